@@ -1,0 +1,27 @@
+Partial Class FWNumber
+
+	Friend WithEvents ErrorProvider1 As System.Windows.Forms.ErrorProvider
+
+	Private components As System.ComponentModel.IContainer
+
+	Protected Overloads Overrides Sub Dispose(ByVal disposing As Boolean)
+		If disposing Then
+			If Not (components Is Nothing) Then
+				components.Dispose()
+			End If
+		End If
+		MyBase.Dispose(disposing)
+	End Sub
+
+	'NOTE: The following procedure is required by the Windows Form Designer
+	'It can be modified using the Windows Form Designer.  
+	'Do not modify it using the code editor.
+	<System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
+		Me.ErrorProvider1 = New System.Windows.Forms.ErrorProvider
+		Me.components = New System.ComponentModel.Container
+
+		Me.Text = "0"
+
+	End Sub
+
+End Class

@@ -1,0 +1,10 @@
+Imports FWShared.SharedData
+Imports System.Data.OleDb
+Imports FWControls.modControls
+Partial Public Class frmMain
+    Inherits System.Windows.Forms.Form
+#Region "Windows Form Designer generated code "
+#End Region
+
+
+End Class

@@ -1,0 +1,147 @@
+Partial Class frmSalesTaxReports
+    Inherits FWReportForms.frmRptStandard
+
+    'Form overrides dispose to clean up the component list.
+    Protected Overloads Overrides Sub Dispose(ByVal Disposing As Boolean)
+        If Disposing Then
+            If Not components Is Nothing Then
+                components.Dispose()
+            End If
+        End If
+        MyBase.Dispose(Disposing)
+    End Sub
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    Friend WithEvents lookFirstCode As FWControls.FWLookUp
+    Friend WithEvents lookLastCode As FWControls.FWLookUp
+    Friend WithEvents lblFirstCode As System.Windows.Forms.Label
+    Friend WithEvents lblLastCode As System.Windows.Forms.Label
+    Friend WithEvents lblSelectReport As System.Windows.Forms.Label
+    Friend WithEvents cmbReportLevel As FWControls.FWComboBox
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents dFirstDate As FWControls.FWDate
+    Friend WithEvents dLastDate As FWControls.FWDate
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
+        Me.lookFirstCode = New FWControls.FWLookUp()
+        Me.lookLastCode = New FWControls.FWLookUp()
+        Me.lblFirstCode = New System.Windows.Forms.Label()
+        Me.lblLastCode = New System.Windows.Forms.Label()
+        Me.lblSelectReport = New System.Windows.Forms.Label()
+        Me.cmbReportLevel = New FWControls.FWComboBox()
+        Me.dFirstDate = New FWControls.FWDate()
+        Me.dLastDate = New FWControls.FWDate()
+        Me.Label1 = New System.Windows.Forms.Label()
+        Me.Label2 = New System.Windows.Forms.Label()
+        Me.SuspendLayout()
+        '
+        'lookFirstCode
+        '
+        Me.lookFirstCode.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.lookFirstCode.Filter = ""
+        Me.lookFirstCode.Location = New System.Drawing.Point(116, 48)
+        Me.lookFirstCode.Name = "lookFirstCode"
+        Me.lookFirstCode.PrimaryKey = 1
+        Me.lookFirstCode.Size = New System.Drawing.Size(208, 20)
+        Me.lookFirstCode.SortOrder = ""
+        Me.lookFirstCode.TabIndex = 7
+        Me.lookFirstCode.TableName = ""
+        Me.lookFirstCode.Text = ""
+        '
+        'lookLastCode
+        '
+        Me.lookLastCode.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.lookLastCode.Filter = ""
+        Me.lookLastCode.Location = New System.Drawing.Point(116, 76)
+        Me.lookLastCode.Name = "lookLastCode"
+        Me.lookLastCode.PrimaryKey = 1
+        Me.lookLastCode.Size = New System.Drawing.Size(208, 20)
+        Me.lookLastCode.SortOrder = ""
+        Me.lookLastCode.TabIndex = 9
+        Me.lookLastCode.TableName = ""
+        Me.lookLastCode.Text = ""
+        '
+        'lblFirstCode
+        '
+        Me.lblFirstCode.AutoSize = True
+        Me.lblFirstCode.Location = New System.Drawing.Point(40, 52)
+        Me.lblFirstCode.Name = "lblFirstCode"
+        Me.lblFirstCode.Size = New System.Drawing.Size(59, 13)
+        Me.lblFirstCode.TabIndex = 6
+        Me.lblFirstCode.Text = "First Code:"
+        '
+        'lblLastCode
+        '
+        Me.lblLastCode.AutoSize = True
+        Me.lblLastCode.Location = New System.Drawing.Point(40, 80)
+        Me.lblLastCode.Name = "lblLastCode"
+        Me.lblLastCode.Size = New System.Drawing.Size(59, 13)
+        Me.lblLastCode.TabIndex = 8
+        Me.lblLastCode.Text = "Last Code:"
+        '
+        'lblSelectReport
+        '
+        Me.lblSelectReport.AutoSize = True
+        Me.lblSelectReport.Location = New System.Drawing.Point(40, 20)
+        Me.lblSelectReport.Name = "lblSelectReport"
+        Me.lblSelectReport.Size = New System.Drawing.Size(71, 13)
+        Me.lblSelectReport.TabIndex = 2
+        Me.lblSelectReport.Text = "Report Level:"
+        '
+        'cmbReportLevel
+        '
+        Me.cmbReportLevel.Location = New System.Drawing.Point(116, 16)
+        Me.cmbReportLevel.Name = "cmbReportLevel"
+        Me.cmbReportLevel.Size = New System.Drawing.Size(208, 21)
+        Me.cmbReportLevel.Sorted = True
+        Me.cmbReportLevel.TabIndex = 3
+        '
+        'dFirstDate
+        '
+        Me.dFirstDate.Location = New System.Drawing.Point(116, 104)
+        Me.dFirstDate.Name = "dFirstDate"
+        Me.dFirstDate.Size = New System.Drawing.Size(70, 20)
+        Me.dFirstDate.TabIndex = 15
+        Me.dFirstDate.Text = ""
+        '
+        'dLastDate
+        '
+        Me.dLastDate.Location = New System.Drawing.Point(116, 132)
+        Me.dLastDate.Name = "dLastDate"
+        Me.dLastDate.Size = New System.Drawing.Size(70, 20)
+        Me.dLastDate.TabIndex = 17
+        Me.dLastDate.Text = "FwDate2"
+        '
+        'Label1
+        '
+        Me.Label1.AutoSize = True
+        Me.Label1.Location = New System.Drawing.Point(40, 108)
+        Me.Label1.Name = "Label1"
+        Me.Label1.Size = New System.Drawing.Size(56, 13)
+        Me.Label1.TabIndex = 14
+        Me.Label1.Text = "First Date:"
+        '
+        'Label2
+        '
+        Me.Label2.AutoSize = True
+        Me.Label2.Location = New System.Drawing.Point(40, 136)
+        Me.Label2.Name = "Label2"
+        Me.Label2.Size = New System.Drawing.Size(56, 13)
+        Me.Label2.TabIndex = 16
+        Me.Label2.Text = "Last Date:"
+        '
+        'frmSalesTaxReports
+        '
+        Me.AutoScaleBaseSize = New System.Drawing.Size(5, 13)
+        Me.ClientSize = New System.Drawing.Size(382, 195)
+        Me.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label2, Me.Label1, Me.lblSelectReport, Me.lblLastCode, Me.lblFirstCode, Me.dLastDate, Me.dFirstDate, Me.cmbReportLevel, Me.lookLastCode, Me.lookFirstCode})
+        Me.Name = "frmSalesTaxReports"
+        Me.Tag = "frmReport"
+        Me.ResumeLayout(False)
+
+    End Sub
+End Class

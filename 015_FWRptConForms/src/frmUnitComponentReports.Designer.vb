@@ -1,0 +1,214 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class frmUnitComponentReports
+#Region "Windows Form Designer generated code "
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing AndAlso components IsNot Nothing Then
+            components.Dispose()
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+
+    Private components As System.ComponentModel.IContainer
+
+	'This call is required by the Windows Form Designer.
+	<System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
+        Me.lookFirstCode = New FWRptControls.FWLookUp()
+        Me.lookLastCode = New FWRptControls.FWLookUp()
+        Me.lblFirstCode = New System.Windows.Forms.Label()
+        Me.lblLastCode = New System.Windows.Forms.Label()
+        Me.lblSelectReport = New System.Windows.Forms.Label()
+        Me.cmbReportLevel = New FWRptControls.FWComboBox()
+        Me.lblSortOrder = New System.Windows.Forms.Label()
+        Me.cmbSortOrder = New FWRptControls.FWComboBox()
+        Me.chkActiveOnly = New FWRptControls.FWCheckBox()
+        Me.Label3 = New System.Windows.Forms.Label()
+        Me.lblLastCompany = New System.Windows.Forms.Label()
+        Me.lblFirstCompany = New System.Windows.Forms.Label()
+        Me.lookLastCompany = New FWRptControls.FWLookUp()
+        Me.lookFirstCompany = New FWRptControls.FWLookUp()
+        Me.SuspendLayout()
+        '
+        'lookFirstCode
+        '
+        Me.lookFirstCode.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.lookFirstCode.Filter = ""
+        Me.lookFirstCode.Location = New System.Drawing.Point(132, 148)
+        Me.lookFirstCode.Name = "lookFirstCode"
+        Me.lookFirstCode.PrimaryKey = 1
+        Me.lookFirstCode.Size = New System.Drawing.Size(208, 20)
+        Me.lookFirstCode.SortOrder = ""
+        Me.lookFirstCode.TabIndex = 9
+        Me.lookFirstCode.TableName = ""
+        Me.lookFirstCode.Text = ""
+        '
+        'lookLastCode
+        '
+        Me.lookLastCode.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.lookLastCode.Filter = ""
+        Me.lookLastCode.Location = New System.Drawing.Point(132, 180)
+        Me.lookLastCode.Name = "lookLastCode"
+        Me.lookLastCode.PrimaryKey = 1
+        Me.lookLastCode.Size = New System.Drawing.Size(208, 20)
+        Me.lookLastCode.SortOrder = ""
+        Me.lookLastCode.TabIndex = 11
+        Me.lookLastCode.TableName = ""
+        Me.lookLastCode.Text = ""
+        '
+        'lblFirstCode
+        '
+        Me.lblFirstCode.AutoSize = True
+        Me.lblFirstCode.Location = New System.Drawing.Point(48, 152)
+        Me.lblFirstCode.Name = "lblFirstCode"
+        Me.lblFirstCode.Size = New System.Drawing.Size(59, 16)
+        Me.lblFirstCode.TabIndex = 8
+        Me.lblFirstCode.Text = "First Code:"
+        '
+        'lblLastCode
+        '
+        Me.lblLastCode.AutoSize = True
+        Me.lblLastCode.Location = New System.Drawing.Point(48, 184)
+        Me.lblLastCode.Name = "lblLastCode"
+        Me.lblLastCode.Size = New System.Drawing.Size(59, 16)
+        Me.lblLastCode.TabIndex = 10
+        Me.lblLastCode.Text = "Last Code:"
+        '
+        'lblSelectReport
+        '
+        Me.lblSelectReport.AutoSize = True
+        Me.lblSelectReport.Location = New System.Drawing.Point(48, 24)
+        Me.lblSelectReport.Name = "lblSelectReport"
+        Me.lblSelectReport.Size = New System.Drawing.Size(71, 16)
+        Me.lblSelectReport.TabIndex = 0
+        Me.lblSelectReport.Text = "Report Level:"
+        '
+        'cmbReportLevel
+        '
+        Me.cmbReportLevel.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cmbReportLevel.Location = New System.Drawing.Point(132, 20)
+        Me.cmbReportLevel.Name = "cmbReportLevel"
+        Me.cmbReportLevel.Size = New System.Drawing.Size(292, 21)
+        Me.cmbReportLevel.Sorted = True
+        Me.cmbReportLevel.TabIndex = 1
+        '
+        'lblSortOrder
+        '
+        Me.lblSortOrder.AutoSize = True
+        Me.lblSortOrder.Location = New System.Drawing.Point(48, 56)
+        Me.lblSortOrder.Name = "lblSortOrder"
+        Me.lblSortOrder.Size = New System.Drawing.Size(60, 16)
+        Me.lblSortOrder.TabIndex = 2
+        Me.lblSortOrder.Text = "Sort Order:"
+        '
+        'cmbSortOrder
+        '
+        Me.cmbSortOrder.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cmbSortOrder.Location = New System.Drawing.Point(132, 52)
+        Me.cmbSortOrder.Name = "cmbSortOrder"
+        Me.cmbSortOrder.Size = New System.Drawing.Size(292, 21)
+        Me.cmbSortOrder.Sorted = True
+        Me.cmbSortOrder.TabIndex = 3
+        '
+        'chkActiveOnly
+        '
+        Me.chkActiveOnly.BackColor = System.Drawing.Color.FromArgb(CType(CType(150, Byte), Integer), CType(CType(170, Byte), Integer), CType(CType(255, Byte), Integer))
+        Me.chkActiveOnly.Location = New System.Drawing.Point(132, 212)
+        Me.chkActiveOnly.Name = "chkActiveOnly"
+        Me.chkActiveOnly.Size = New System.Drawing.Size(52, 12)
+        Me.chkActiveOnly.TabIndex = 13
+        Me.chkActiveOnly.Text = "Yes"
+        '
+        'Label3
+        '
+        Me.Label3.AutoSize = True
+        Me.Label3.BackColor = System.Drawing.Color.FromArgb(CType(CType(150, Byte), Integer), CType(CType(170, Byte), Integer), CType(CType(255, Byte), Integer))
+        Me.Label3.Location = New System.Drawing.Point(48, 212)
+        Me.Label3.Name = "Label3"
+        Me.Label3.Size = New System.Drawing.Size(65, 16)
+        Me.Label3.TabIndex = 12
+        Me.Label3.Text = "Active Only:"
+        '
+        'lblLastCompany
+        '
+        Me.lblLastCompany.AutoSize = True
+        Me.lblLastCompany.Location = New System.Drawing.Point(48, 120)
+        Me.lblLastCompany.Name = "lblLastCompany"
+        Me.lblLastCompany.Size = New System.Drawing.Size(80, 16)
+        Me.lblLastCompany.TabIndex = 6
+        Me.lblLastCompany.Text = "Last Company:"
+        '
+        'lblFirstCompany
+        '
+        Me.lblFirstCompany.AutoSize = True
+        Me.lblFirstCompany.Location = New System.Drawing.Point(48, 88)
+        Me.lblFirstCompany.Name = "lblFirstCompany"
+        Me.lblFirstCompany.Size = New System.Drawing.Size(81, 16)
+        Me.lblFirstCompany.TabIndex = 4
+        Me.lblFirstCompany.Text = "First Company:"
+        '
+        'lookLastCompany
+        '
+        Me.lookLastCompany.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.lookLastCompany.Cursor = System.Windows.Forms.Cursors.Default
+        Me.lookLastCompany.Filter = ""
+        Me.lookLastCompany.Location = New System.Drawing.Point(132, 116)
+        Me.lookLastCompany.Name = "lookLastCompany"
+        Me.lookLastCompany.PrimaryKey = 1
+        Me.lookLastCompany.Size = New System.Drawing.Size(208, 20)
+        Me.lookLastCompany.SortOrder = ""
+        Me.lookLastCompany.TabIndex = 7
+        Me.lookLastCompany.TableName = ""
+        Me.lookLastCompany.Text = ""
+        '
+        'lookFirstCompany
+        '
+        Me.lookFirstCompany.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.lookFirstCompany.Filter = ""
+        Me.lookFirstCompany.Location = New System.Drawing.Point(132, 84)
+        Me.lookFirstCompany.Name = "lookFirstCompany"
+        Me.lookFirstCompany.PrimaryKey = 1
+        Me.lookFirstCompany.Size = New System.Drawing.Size(208, 20)
+        Me.lookFirstCompany.SortOrder = ""
+        Me.lookFirstCompany.TabIndex = 5
+        Me.lookFirstCompany.TableName = ""
+        Me.lookFirstCompany.Text = ""
+        '
+        'frmUnitComponentReports
+        '
+        Me.AutoScaleBaseSize = New System.Drawing.Size(5, 13)
+        Me.ClientSize = New System.Drawing.Size(470, 275)
+        Me.Controls.Add(Me.lblLastCompany)
+        Me.Controls.Add(Me.lblFirstCompany)
+        Me.Controls.Add(Me.lookLastCompany)
+        Me.Controls.Add(Me.lookFirstCompany)
+        Me.Controls.Add(Me.Label3)
+        Me.Controls.Add(Me.lblSortOrder)
+        Me.Controls.Add(Me.lblSelectReport)
+        Me.Controls.Add(Me.lblLastCode)
+        Me.Controls.Add(Me.lblFirstCode)
+        Me.Controls.Add(Me.chkActiveOnly)
+        Me.Controls.Add(Me.cmbSortOrder)
+        Me.Controls.Add(Me.cmbReportLevel)
+        Me.Controls.Add(Me.lookLastCode)
+        Me.Controls.Add(Me.lookFirstCode)
+        Me.Name = "frmUnitComponentReports"
+        Me.Tag = "frmReport"
+        Me.ResumeLayout(False)
+
+    End Sub
+	Friend WithEvents lookFirstCode As FWRptControls.FWLookUp
+	Friend WithEvents lookLastCode As FWRptControls.FWLookUp
+	Friend WithEvents lblFirstCode As System.Windows.Forms.Label
+	Friend WithEvents lblLastCode As System.Windows.Forms.Label
+	Friend WithEvents lblSelectReport As System.Windows.Forms.Label
+	Friend WithEvents cmbSortOrder As FWRptControls.FWComboBox
+	Friend WithEvents lblSortOrder As System.Windows.Forms.Label
+	Friend WithEvents cmbReportLevel As FWRptControls.FWComboBox
+	Friend WithEvents chkActiveOnly As FWRptControls.FWCheckBox
+	Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents lblLastCompany As System.Windows.Forms.Label
+    Friend WithEvents lblFirstCompany As System.Windows.Forms.Label
+    Friend WithEvents lookLastCompany As FWRptControls.FWLookUp
+    Friend WithEvents lookFirstCompany As FWRptControls.FWLookUp
+	
+#End Region 
+End Class

@@ -1,0 +1,261 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class frmUnitTrackerReports
+    Inherits FWRptConForms.frmRptStandard
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    Protected Overloads Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing Then
+            If Not (components Is Nothing) Then
+                components.Dispose()
+            End If
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+
+    Friend WithEvents lookFirstCode As FWRptControls.FWLookUp
+    Friend WithEvents lookLastCode As FWRptControls.FWLookUp
+    Friend WithEvents lblFirstCode As System.Windows.Forms.Label
+    Friend WithEvents lblLastCode As System.Windows.Forms.Label
+    Friend WithEvents lblSelectReport As System.Windows.Forms.Label
+    Friend WithEvents cmbFilter As FWRptControls.FWComboBox
+    Friend WithEvents lblFilter As System.Windows.Forms.Label
+    Friend WithEvents cmbReportLevel As FWRptControls.FWComboBox
+    Friend WithEvents dFirstDate As FWRptControls.FWDate
+    Friend WithEvents dLastDate As FWRptControls.FWDate
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents cmbTypeReport As FWRptControls.FWComboBox
+    Friend WithEvents lblLastCompany As System.Windows.Forms.Label
+    Friend WithEvents lblFirstCompany As System.Windows.Forms.Label
+    Friend WithEvents lookLastCompany As FWRptControls.FWLookUp
+    Friend WithEvents lookFirstCompany As FWRptControls.FWLookUp
+    <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
+        Me.lookFirstCode = New FWRptControls.FWLookUp
+        Me.lookLastCode = New FWRptControls.FWLookUp
+        Me.lblFirstCode = New System.Windows.Forms.Label
+        Me.lblLastCode = New System.Windows.Forms.Label
+        Me.lblSelectReport = New System.Windows.Forms.Label
+        Me.cmbReportLevel = New FWRptControls.FWComboBox
+        Me.lblFilter = New System.Windows.Forms.Label
+        Me.cmbFilter = New FWRptControls.FWComboBox
+        Me.dFirstDate = New FWRptControls.FWDate
+        Me.dLastDate = New FWRptControls.FWDate
+        Me.Label1 = New System.Windows.Forms.Label
+        Me.Label2 = New System.Windows.Forms.Label
+        Me.Label3 = New System.Windows.Forms.Label
+        Me.cmbTypeReport = New FWRptControls.FWComboBox
+        Me.lblLastCompany = New System.Windows.Forms.Label
+        Me.lblFirstCompany = New System.Windows.Forms.Label
+        Me.lookLastCompany = New FWRptControls.FWLookUp
+        Me.lookFirstCompany = New FWRptControls.FWLookUp
+        Me.SuspendLayout()
+        '
+        'lookFirstCode
+        '
+        Me.lookFirstCode.CharacterCasing = CharacterCasing.Upper
+        Me.lookFirstCode.Filter = ""
+        Me.lookFirstCode.Location = New System.Drawing.Point(124, 176)
+        Me.lookFirstCode.Name = "lookFirstCode"
+        Me.lookFirstCode.PrimaryKey = 1
+        Me.lookFirstCode.Size = New System.Drawing.Size(208, 20)
+        Me.lookFirstCode.SortOrder = ""
+        Me.lookFirstCode.TabIndex = 11
+        Me.lookFirstCode.TableName = ""
+        Me.lookFirstCode.Text = ""
+        '
+        'lookLastCode
+        '
+        Me.lookLastCode.CharacterCasing = CharacterCasing.Upper
+        Me.lookLastCode.Filter = ""
+        Me.lookLastCode.Location = New System.Drawing.Point(124, 208)
+        Me.lookLastCode.Name = "lookLastCode"
+        Me.lookLastCode.PrimaryKey = 1
+        Me.lookLastCode.Size = New System.Drawing.Size(208, 20)
+        Me.lookLastCode.SortOrder = ""
+        Me.lookLastCode.TabIndex = 13
+        Me.lookLastCode.TableName = ""
+        Me.lookLastCode.Text = ""
+        '
+        'lblFirstCode
+        '
+        Me.lblFirstCode.AutoSize = True
+        Me.lblFirstCode.Location = New System.Drawing.Point(36, 180)
+        Me.lblFirstCode.Name = "lblFirstCode"
+        Me.lblFirstCode.Size = New System.Drawing.Size(59, 16)
+        Me.lblFirstCode.TabIndex = 10
+        Me.lblFirstCode.Text = "First Code:"
+        '
+        'lblLastCode
+        '
+        Me.lblLastCode.AutoSize = True
+        Me.lblLastCode.Location = New System.Drawing.Point(36, 212)
+        Me.lblLastCode.Name = "lblLastCode"
+        Me.lblLastCode.Size = New System.Drawing.Size(59, 16)
+        Me.lblLastCode.TabIndex = 12
+        Me.lblLastCode.Text = "Last Code:"
+        '
+        'lblSelectReport
+        '
+        Me.lblSelectReport.AutoSize = True
+        Me.lblSelectReport.Location = New System.Drawing.Point(36, 56)
+        Me.lblSelectReport.Name = "lblSelectReport"
+        Me.lblSelectReport.Size = New System.Drawing.Size(71, 16)
+        Me.lblSelectReport.TabIndex = 2
+        Me.lblSelectReport.Text = "Report Level:"
+        '
+        'cmbReportLevel
+        '
+        Me.cmbReportLevel.DropDownStyle = ComboBoxStyle.DropDownList
+        Me.cmbReportLevel.Location = New System.Drawing.Point(124, 52)
+        Me.cmbReportLevel.Name = "cmbReportLevel"
+        Me.cmbReportLevel.Size = New System.Drawing.Size(208, 21)
+        Me.cmbReportLevel.Sorted = True
+        Me.cmbReportLevel.TabIndex = 3
+        '
+        'lblFilter
+        '
+        Me.lblFilter.AutoSize = True
+        Me.lblFilter.Location = New System.Drawing.Point(36, 88)
+        Me.lblFilter.Name = "lblFilter"
+        Me.lblFilter.Size = New System.Drawing.Size(33, 16)
+        Me.lblFilter.TabIndex = 4
+        Me.lblFilter.Text = "Filter:"
+        '
+        'cmbFilter
+        '
+        Me.cmbFilter.DropDownStyle = ComboBoxStyle.DropDownList
+        Me.cmbFilter.Location = New System.Drawing.Point(124, 84)
+        Me.cmbFilter.Name = "cmbFilter"
+        Me.cmbFilter.Size = New System.Drawing.Size(208, 21)
+        Me.cmbFilter.Sorted = True
+        Me.cmbFilter.TabIndex = 5
+        '
+        'dFirstDate
+        '
+        Me.dFirstDate.Location = New System.Drawing.Point(124, 236)
+        Me.dFirstDate.Name = "dFirstDate"
+        Me.dFirstDate.Size = New System.Drawing.Size(70, 20)
+        Me.dFirstDate.TabIndex = 15
+        Me.dFirstDate.Text = "FwDate1"
+        '
+        'dLastDate
+        '
+        Me.dLastDate.Location = New System.Drawing.Point(124, 268)
+        Me.dLastDate.Name = "dLastDate"
+        Me.dLastDate.Size = New System.Drawing.Size(70, 20)
+        Me.dLastDate.TabIndex = 17
+        Me.dLastDate.Text = "FwDate2"
+        '
+        'Label1
+        '
+        Me.Label1.AutoSize = True
+        Me.Label1.Location = New System.Drawing.Point(36, 240)
+        Me.Label1.Name = "Label1"
+        Me.Label1.Size = New System.Drawing.Size(56, 16)
+        Me.Label1.TabIndex = 14
+        Me.Label1.Text = "First Date:"
+        '
+        'Label2
+        '
+        Me.Label2.AutoSize = True
+        Me.Label2.Location = New System.Drawing.Point(36, 272)
+        Me.Label2.Name = "Label2"
+        Me.Label2.Size = New System.Drawing.Size(56, 16)
+        Me.Label2.TabIndex = 16
+        Me.Label2.Text = "Last Date:"
+        '
+        'Label3
+        '
+        Me.Label3.AutoSize = True
+        Me.Label3.Location = New System.Drawing.Point(36, 24)
+        Me.Label3.Name = "Label3"
+        Me.Label3.Size = New System.Drawing.Size(76, 16)
+        Me.Label3.TabIndex = 0
+        Me.Label3.Text = "Select Report:"
+        '
+        'cmbTypeReport
+        '
+        Me.cmbTypeReport.DropDownStyle = ComboBoxStyle.DropDownList
+        Me.cmbTypeReport.Location = New System.Drawing.Point(124, 20)
+        Me.cmbTypeReport.Name = "cmbTypeReport"
+        Me.cmbTypeReport.Size = New System.Drawing.Size(308, 21)
+        Me.cmbTypeReport.Sorted = True
+        Me.cmbTypeReport.TabIndex = 1
+        '
+        'lblLastCompany
+        '
+        Me.lblLastCompany.AutoSize = True
+        Me.lblLastCompany.Location = New System.Drawing.Point(36, 148)
+        Me.lblLastCompany.Name = "lblLastCompany"
+        Me.lblLastCompany.Size = New System.Drawing.Size(80, 16)
+        Me.lblLastCompany.TabIndex = 8
+        Me.lblLastCompany.Text = "Last Company:"
+        '
+        'lblFirstCompany
+        '
+        Me.lblFirstCompany.AutoSize = True
+        Me.lblFirstCompany.Location = New System.Drawing.Point(36, 120)
+        Me.lblFirstCompany.Name = "lblFirstCompany"
+        Me.lblFirstCompany.Size = New System.Drawing.Size(81, 16)
+        Me.lblFirstCompany.TabIndex = 6
+        Me.lblFirstCompany.Text = "First Company:"
+        '
+        'lookLastCompany
+        '
+        Me.lookLastCompany.CharacterCasing = CharacterCasing.Upper
+        Me.lookLastCompany.Cursor = System.Windows.Forms.Cursors.Default
+        Me.lookLastCompany.Filter = ""
+        Me.lookLastCompany.Location = New System.Drawing.Point(124, 144)
+        Me.lookLastCompany.Name = "lookLastCompany"
+        Me.lookLastCompany.PrimaryKey = 1
+        Me.lookLastCompany.Size = New System.Drawing.Size(208, 20)
+        Me.lookLastCompany.SortOrder = ""
+        Me.lookLastCompany.TabIndex = 9
+        Me.lookLastCompany.TableName = ""
+        Me.lookLastCompany.Text = ""
+        '
+        'lookFirstCompany
+        '
+        Me.lookFirstCompany.CharacterCasing = CharacterCasing.Upper
+        Me.lookFirstCompany.Filter = ""
+        Me.lookFirstCompany.Location = New System.Drawing.Point(124, 116)
+        Me.lookFirstCompany.Name = "lookFirstCompany"
+        Me.lookFirstCompany.PrimaryKey = 1
+        Me.lookFirstCompany.Size = New System.Drawing.Size(208, 20)
+        Me.lookFirstCompany.SortOrder = ""
+        Me.lookFirstCompany.TabIndex = 7
+        Me.lookFirstCompany.TableName = ""
+        Me.lookFirstCompany.Text = ""
+        '
+        'frmUnitTrackerReports
+        '
+        Me.AutoScaleBaseSize = New System.Drawing.Size(5, 13)
+        Me.ClientSize = New System.Drawing.Size(482, 331)
+        Me.Controls.Add(Me.lblLastCompany)
+        Me.Controls.Add(Me.lblFirstCompany)
+        Me.Controls.Add(Me.lookLastCompany)
+        Me.Controls.Add(Me.lookFirstCompany)
+        Me.Controls.Add(Me.Label3)
+        Me.Controls.Add(Me.Label2)
+        Me.Controls.Add(Me.Label1)
+        Me.Controls.Add(Me.lblFilter)
+        Me.Controls.Add(Me.lblSelectReport)
+        Me.Controls.Add(Me.lblLastCode)
+        Me.Controls.Add(Me.lblFirstCode)
+        Me.Controls.Add(Me.cmbTypeReport)
+        Me.Controls.Add(Me.dLastDate)
+        Me.Controls.Add(Me.dFirstDate)
+        Me.Controls.Add(Me.cmbFilter)
+        Me.Controls.Add(Me.cmbReportLevel)
+        Me.Controls.Add(Me.lookLastCode)
+        Me.Controls.Add(Me.lookFirstCode)
+        Me.Name = "frmUnitTrackerReports"
+        Me.Tag = "frmReport"
+        Me.ResumeLayout(False)
+
+    End Sub
+
+End Class
