@@ -704,7 +704,7 @@ Public Class clsFuelPumpInterface
                 ' "02/15/2023". A value that fails IsDate falls back to today's date.
                 strDate = Mid(drTicket("TranDateTime").ToString, 5, 2) & "/" & _
                  Mid(drTicket("TranDateTime").ToString, 7, 2) & "/" & _
-                 Left(drTicket("TranDateTime").ToString, 4)
+                 Microsoft.VisualBasic.Left(drTicket("TranDateTime").ToString, 4)
 
                 If IsDate(strDate) Then
                     clsTicket.fldDReadingDate = strDate
@@ -878,7 +878,7 @@ Public Class clsFuelPumpInterface
 
                     ' TranDate is month, day and four-digit year, so "02152023" becomes
                     ' "02/15/2023".
-                    strDate = Left(drTicket("TranDate").ToString, 2) & "/" & _
+                    strDate = Microsoft.VisualBasic.Left(drTicket("TranDate").ToString, 2) & "/" & _
                      Mid(drTicket("TranDate").ToString, 3, 2) & "/" & _
                      Right(drTicket("TranDate").ToString, 4)
 
@@ -1100,7 +1100,7 @@ Public Class clsFuelPumpInterface
 
                     ' TranDate is six characters, month, day and two-digit year, so "021523"
                     ' becomes "02/15/23".
-                    strDate = Left(drTicket("TranDate").ToString, 2) & "/" & _
+                    strDate = Microsoft.VisualBasic.Left(drTicket("TranDate").ToString, 2) & "/" & _
                      Mid(drTicket("TranDate").ToString, 3, 2) & "/" & _
                      Right(drTicket("TranDate").ToString, 2)
 
@@ -1133,14 +1133,14 @@ Public Class clsFuelPumpInterface
                     ' one decimal: "00125" becomes "0012.5", or 12.5. ExtAmt has seven digits with
                     ' two decimals: "0004063" becomes "00040.63", or 40.63. A non-numeric result
                     ' counts as zero.
-                    strTemp = Left(drTicket("Quantity"), 4) & "." & _
+                    strTemp = Microsoft.VisualBasic.Left(drTicket("Quantity"), 4) & "." & _
                      Right(drTicket("Quantity"), 1)
                     If IsNumeric(strTemp) Then
                         sngQuantity = CSng(strTemp)
                     Else
                         sngQuantity = 0
                     End If
-                    strTemp = Left(drTicket("ExtAmt"), 5) & "." & _
+                    strTemp = Microsoft.VisualBasic.Left(drTicket("ExtAmt"), 5) & "." & _
                      Right(drTicket("ExtAmt"), 2)
                     If IsNumeric(strTemp) Then
                         sngTotalCost = CSng(strTemp)
@@ -1364,7 +1364,7 @@ Public Class clsFuelPumpInterface
                         clsTicket.SystemID = Me.SystemID
                         clsTicket.fldIntUnitID = clsMeter.intUnitID
                         clsTicket.fldStrPumpTransactionNo = drTicket("TranNumb") & " - " & Trim(UCase(CStr(drTicket("UnitID"))))
-                        strDate = Left(drTicket("TranDate").ToString, 2) & "/" & _
+                        strDate = Microsoft.VisualBasic.Left(drTicket("TranDate").ToString, 2) & "/" & _
                          Mid(drTicket("TranDate").ToString, 3, 2) & "/" & _
                          Right(drTicket("TranDate").ToString, 2)
 

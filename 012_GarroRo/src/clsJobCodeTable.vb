@@ -501,7 +501,7 @@ Public Class clsJobCodeTable
     Get
       ' Tells the base class that Criteria holds text. CreateLookID converts it to a number
       ' itself.
-      TypeCriteria = enCriteriaDataType.enString
+      TypeCriteria = eTypeCriteria.StringCriteria
     End Get
   End Property
 

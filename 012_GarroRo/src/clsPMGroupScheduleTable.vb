@@ -696,7 +696,7 @@ Public Class clsPMGroupScheduleTable
             If Not IsDBNull(drUnit.Item("ScheduleID")) Then
                 tblUnitPMSchedule.Criteria = CType(drUnit.Item("ScheduleID"), String)
                 tblUnitPMSchedule.Filter = filterNoFilter
-                tblUnitPMSchedule.LoadRecordSet(DataSetActionConstants.Current)
+                tblUnitPMSchedule.LoadRecordSet(eLookType.eBrowse)
             Else
                 tblUnitPMSchedule.NewRecord()
             End If 'If Not IsDBNull(drUnit.Item("ScheduleID")) Then

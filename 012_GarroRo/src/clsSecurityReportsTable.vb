@@ -187,7 +187,7 @@ Public Class clsSecurityReportsTable
 
     Public Overrides ReadOnly Property TypeCriteria() As Integer
         Get
-            Return RESTReturnType.Number
+            Return eTypeCriteria.NumericCriteria
         End Get
     End Property
 

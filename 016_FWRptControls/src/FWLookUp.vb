@@ -40,7 +40,7 @@ Public Class FWLookUp
             ' The browse starts from the current text and loads at most 100 rows.
             clsTable.Criteria = Me.Text
             clsTable.MaxRecords = 100
-            clsTable.LoadRecordSet(FWLoadType.CGETFIRST)
+            clsTable.LoadRecordSet(eLookType.eBrowse)
             frmLookup.BasicTable = clsTable
             frmLookup.ShowDialog()
             frmLookup = Nothing
@@ -90,12 +90,12 @@ Public Class FWLookUp
                         Eof = False
                     End If
                     If Not Eof Then
-                        clsTable.LoadRecordSet(FWLoadType.CGETNEXT)
+                        clsTable.LoadRecordSet(eLookType.eForward)
                         ' An empty result means there is no next code. Reloading the exact match
                         ' restores the current row, so the box keeps its code and later Down
                         ' presses only beep.
                         If clsTable.RecordCount = 0 Then
-                            clsTable.LoadRecordSet(FWLoadType.CMATCHINNO)
+                            clsTable.LoadRecordSet(eLookType.eCode)
                             Eof = True
                             ' Bof is cleared so Up can still move back from the end.
                             Bof = False
@@ -118,11 +118,11 @@ Public Class FWLookUp
                         Eof = False
                     End If
                     If Not Bof Then
-                        clsTable.LoadRecordSet(FWLoadType.CGETPREV)
+                        clsTable.LoadRecordSet(eLookType.eBackWard)
                         ' No previous code: the current row is restored and Bof is set so further
                         ' Up presses only beep.
                         If clsTable.RecordCount = 0 Then
-                            clsTable.LoadRecordSet(FWLoadType.CMATCHINNO)
+                            clsTable.LoadRecordSet(eLookType.eCode)
                             Bof = True
                             Eof = False
                         End If
@@ -191,7 +191,7 @@ Public Class FWLookUp
                 Case Else
                     ' For numeric tables only the single typed character is tested, not the whole
                     ' text.
-                    If clsTable.TypeCriteria = FWReturnType.CNUMERIC Then
+                    If clsTable.TypeCriteria = eTypeCriteria.NumericCriteria Then
                         If Not IsNumeric(e.KeyChar.ToString) Then
                             e.Handled = True
                             Beep()
@@ -212,7 +212,7 @@ Public Class FWLookUp
                     ' Criteria is kept equal to the typed prefix, so a later Down or Up press
                     ' continues from it without resetting the end flags.
                     clsTable.Criteria = strLocalMe.ToUpper
-                    clsTable.LoadRecordSet(FWLoadType.CMATCHINNO)
+                    clsTable.LoadRecordSet(eLookType.eCode)
                     If clsTable.RecordCount > 0 Then
                         strLastfound = clsTable.LookupCode
                         ' The match is only accepted when the found code starts with the typed
@@ -284,7 +284,7 @@ Public Class FWLookUp
             '   someone typed in a value without selecting an item
             If Me.Text <> clsTable.LookupCode Then
                 clsTable.Criteria = Me.Text
-                clsTable.LoadRecordSet(FWLoadType.CMATCHINNO)
+                clsTable.LoadRecordSet(eLookType.eCode)
                 ' The comparison uses the uppercased text, so only an exact code match is
                 ' accepted, not a nearest match.
                 If strLastFoundText = clsTable.LookupCode Then
@@ -331,15 +331,15 @@ Public Class FWLookUp
     Public Sub GetFirstCode()
         Try
             Select Case clsTable.TypeCriteria
-                Case FWReturnType.CDATE
+                Case eTypeCriteria.DateCriteria
                     clsTable.Criteria = "01/01/1980"
-                Case FWReturnType.CNUMERIC
+                Case eTypeCriteria.NumericCriteria
                     clsTable.Criteria = "0"
-                Case FWReturnType.CSTRING
+                Case eTypeCriteria.StringCriteria
                     clsTable.Criteria = Space(0)
             End Select
             If Me.SQLConnection.State = ConnectionState.Open Then _
-             clsTable.LoadRecordSet(FWLoadType.CGETNEXT)
+             clsTable.LoadRecordSet(eLookType.eForward)
             Me.Text = clsTable.LookupCode
             Me.PrimaryKey = clsTable.LookupID
             ' This is the only place Active is updated.
@@ -366,16 +366,16 @@ Public Class FWLookUp
     Public Sub GetLastCode()
         Try
             Select Case clsTable.TypeCriteria
-                Case FWReturnType.CDATE
+                Case eTypeCriteria.DateCriteria
                     clsTable.Criteria = Today.ToShortDateString
-                Case FWReturnType.CNUMERIC
+                Case eTypeCriteria.NumericCriteria
                     clsTable.Criteria = "99999999"
-                Case FWReturnType.CSTRING
+                Case eTypeCriteria.StringCriteria
                     clsTable.Criteria = "ZZZZZZZZZZZZZZZZZZZZZZZZZZZZZZZZZZZZZZZZZZZZZZZZZ"
             End Select
 
             If Me.SQLConnection.State = ConnectionState.Open Then _
-              clsTable.LoadRecordSet(FWLoadType.CGETPREV)
+              clsTable.LoadRecordSet(eLookType.eBackWard)
             clsTable.MoveLastRec()
             Me.Text = clsTable.LookupCode
             Me.PrimaryKey = clsTable.LookupID
@@ -595,7 +595,7 @@ Public Class FWLookUp
     Public Shadows Sub Validate()
         Try
             clsTable.Criteria = Me.Text
-            clsTable.LoadRecordSet(FWLoadType.CMATCHINNO)
+            clsTable.LoadRecordSet(eLookType.eCode)
             Me.PrimaryKey = clsTable.LookupID
             Me.Text = clsTable.LookupCode
         Catch ex As SqlException
@@ -670,83 +670,83 @@ Public Class FWLookUp
         With mssgCurrent
             Select Case strTableName
                 Case "AssemblyCodeTable"
-                    .Msg = FWRptShared.FWRePrintMessages.AssemblyCodes
+                    .Msg = FWRptShared.eTableLookups.eAssemblyCodeTable
                 Case "BinShelfCodeTable"
-                    .Msg = FWRptShared.FWRePrintMessages.BinShelfCodes
+                    .Msg = FWRptShared.eTableLookups.eBinShelfTable
                 Case "CategoryCodeTable"
-                    .Msg = FWRptShared.FWRePrintMessages.CategoryCodes
+                    .Msg = FWRptShared.eTableLookups.eCategoryCodeTable
                 Case "ClassCodeTable"
-                    .Msg = FWRptShared.FWRePrintMessages.ClassCodes
+                    .Msg = FWRptShared.eTableLookups.eClassCodeTable
                 Case "ComponentCodeTable"
-                    .Msg = FWRptShared.FWRePrintMessages.ComponentCodes
+                    .Msg = FWRptShared.eTableLookups.eComponentCodeTable
                 Case "CostCodeTable"
-                    .Msg = FWRptShared.FWRePrintMessages.CostCodes
+                    .Msg = FWRptShared.eTableLookups.eCostCodeTable
                 Case "CustomerCodeTable"
-                    .Msg = FWRptShared.FWRePrintMessages.CustomerCodes
+                    .Msg = FWRptShared.eTableLookups.eCustomerCodeTable
                 Case "DepartmentCodeTable"
-                    .Msg = FWRptShared.FWRePrintMessages.DepartmentCodes
+                    .Msg = FWRptShared.eTableLookups.eDepartmentCodeTable
                 Case "EmployeeMasterTable"
-                    .Msg = FWRptShared.FWRePrintMessages.Employee
+                    .Msg = FWRptShared.eTableLookups.eEmployeeMasterTable
                 Case "JobCodeTable"
-                    .Msg = FWRptShared.FWRePrintMessages.JobCodes
+                    .Msg = FWRptShared.eTableLookups.eJobCodeTable
                 Case "LicenseTypeCodeTable"
-                    .Msg = FWRptShared.FWRePrintMessages.LicenseTypeCodes
+                    .Msg = FWRptShared.eTableLookups.eLicenseTypeCodeTable
                 Case "LocationCodeTable"
-                    .Msg = FWRptShared.FWRePrintMessages.LocationCodes
+                    .Msg = FWRptShared.eTableLookups.eLocationCodeTable
                 Case "ManufacturerCodeTable"
-                    .Msg = FWRptShared.FWRePrintMessages.ManufactureCodes
+                    .Msg = FWRptShared.eTableLookups.eManufacturerCodeTable
                 Case "ModelCodeTable"
-                    .Msg = FWRptShared.FWRePrintMessages.ModelCodes
+                    .Msg = FWRptShared.eTableLookups.eModelCodeTable
                 Case "PartCodeTable"
-                    .Msg = FWRptShared.FWRePrintMessages.PartsCodes
+                    .Msg = FWRptShared.eTableLookups.ePartCodeTable
                 Case "PMGroupCodeTable"
-                    .Msg = FWRptShared.FWRePrintMessages.PMGroupCodes
+                    .Msg = FWRptShared.eTableLookups.ePMGroupCodeTable
                 Case "PriceLevelTable"
-                    .Msg = FWRptShared.FWRePrintMessages.PriceLevelCodes
+                    .Msg = FWRptShared.eTableLookups.ePriceLevelTable
                 Case "ReasonCodeTable"
-                    .Msg = FWRptShared.FWRePrintMessages.ReasonCodes
+                    .Msg = FWRptShared.eTableLookups.eReasonCodeTable
                 Case "RepairCodeTable"
-                    .Msg = FWRptShared.FWRePrintMessages.RepairCodes
+                    .Msg = FWRptShared.eTableLookups.eRepairCodeTable
                 Case "TankCodeTable"
-                    .Msg = FWRptShared.FWRePrintMessages.TankCodes
+                    .Msg = FWRptShared.eTableLookups.eTankCodeTable
                 Case "TaxCodeTable"
-                    .Msg = FWRptShared.FWRePrintMessages.TaxCodes
+                    .Msg = FWRptShared.eTableLookups.eTaxCodeTable
                 Case "TermsCodeTable"
-                    .Msg = FWRptShared.FWRePrintMessages.TermsCodes
+                    .Msg = FWRptShared.eTableLookups.eTermsCodeTable
                 Case "TireDefinitionCodeTable"
-                    .Msg = FWRptShared.FWRePrintMessages.TireDefinitionCodes
+                    .Msg = FWRptShared.eTableLookups.eTireDefinitionTable
                 Case "TireLocationTable"
-                    .Msg = FWRptShared.FWRePrintMessages.TireLocation
+                    .Msg = FWRptShared.eTableLookups.eTireLocationTable
                 Case "TireManufacturerCodeTable"
-                    .Msg = FWRptShared.FWRePrintMessages.TireManufacturerCodes
+                    .Msg = FWRptShared.eTableLookups.eTireManufacturerTable
                 Case "TireInventoryTable"
-                    .Msg = FWRptShared.FWRePrintMessages.TireInventory
+                    .Msg = FWRptShared.eTableLookups.eTireMasterTable
                 Case "TrackerOtherCodeTable"
-                    .Msg = FWRptShared.FWRePrintMessages.TrackerOtherCodes
+                    .Msg = FWRptShared.eTableLookups.eTrackerOtherCodeTable
                 Case "TypeFluidCodeTable"
-                    .Msg = FWRptShared.FWRePrintMessages.TypeFluidCodes
+                    .Msg = FWRptShared.eTableLookups.eTypeFluidCodeTable
                 Case "UnitRecurringChargeTable"
-                    .Msg = FWRptShared.FWRePrintMessages.UnitRecurringCharge
+                    .Msg = FWRptShared.eTableLookups.eUnitCharges
                 Case "UnitLicenseTable"
-                    .Msg = FWRptShared.FWRePrintMessages.UnitLicense
+                    .Msg = FWRptShared.eTableLookups.eUnitLicenses
                 Case "UnitComponentTable"
-                    .Msg = FWRptShared.FWRePrintMessages.UnitComponent
+                    .Msg = FWRptShared.eTableLookups.eUnitComponents
                 Case "UnitMasterTable"
-                    .Msg = FWRptShared.FWRePrintMessages.UnitMaster
+                    .Msg = FWRptShared.eTableLookups.eUnitMasterTable
                 Case "UnitMeterTable"
-                    .Msg = FWRptShared.FWRePrintMessages.UnitMeter
+                    .Msg = FWRptShared.eTableLookups.eUnitMeters
                 Case "UnitPartsTable"
-                    .Msg = FWRptShared.FWRePrintMessages.UnitParts
+                    .Msg = FWRptShared.eTableLookups.eUnitParts
                 Case "UnitPictureTable"
-                    .Msg = FWRptShared.FWRePrintMessages.UnitPicture
+                    .Msg = FWRptShared.eTableLookups.eUnitPictures
                 Case "UnitPMScheduleTable"
-                    .Msg = FWRptShared.FWRePrintMessages.UnitPMSchedule
+                    .Msg = FWRptShared.eTableLookups.eUnitPMSched
                 Case "UnitStatusCodeTable"
-                    .Msg = FWRptShared.FWRePrintMessages.UnitStatusCodes
+                    .Msg = FWRptShared.eTableLookups.eUnitStatusCodeTable
                 Case "UnitTicklerTable"
-                    .Msg = FWRptShared.FWRePrintMessages.UnitTickler
+                    .Msg = FWRptShared.eTableLookups.eUnitTicklers
                 Case "VendorCodeTable"
-                    .Msg = FWRptShared.FWRePrintMessages.VendorCodes
+                    .Msg = FWRptShared.eTableLookups.eVendorCodeTable
                 Case Else
                     Exit Sub
             End Select

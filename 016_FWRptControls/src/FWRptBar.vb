@@ -79,9 +79,9 @@ Public Class FWRptBar
 				Case "cmdPrint"
 					' Subscribers run inside this Try, so their exceptions end up in the error
 					' dialog.
-					RaiseEvent ButtonClick(FWCommandButtons.cmdPrint)
+					RaiseEvent ButtonClick(eCommands.cmdPrint)
 				Case "cmdPreview"
-					RaiseEvent ButtonClick(FWCommandButtons.cmdPreview)
+					RaiseEvent ButtonClick(eCommands.cmdPreview)
 			End Select
 		Catch ex1 As SqlClient.SqlException
             Dim frmDErr As New FWRptShared.frmDisplayError

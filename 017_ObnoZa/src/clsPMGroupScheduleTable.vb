@@ -398,10 +398,10 @@ Public Class clsPMGroupScheduleTable
             'Specify the data types of each criteria used in combination with the search order
             Select Case SortOrder
                 Case sortRepairID
-                    Return clsTable.snglCriteria.Number
+                    Return eTypeCriteria.NumericCriteria
 
                 Case Else
-                    Return clsTable.snglCriteria.String
+                    Return eTypeCriteria.StringCriteria
             End Select
 
         End Get

@@ -305,10 +305,10 @@ Public Class clsPayrollTimeTable
             'Specify the data types of each criteria used in combination with the search order
             Select Case SortOrder
                 Case sortBeginningDate
-                    Return clsTable.snglCriteria.Date
+                    Return eTypeCriteria.DateCriteria
 
                 Case Else
-                    Return clsTable.snglCriteria.String
+                    Return eTypeCriteria.StringCriteria
             End Select
         End Get
 

@@ -257,19 +257,19 @@ Public MustInherit Class clsTableStandard
 		Select Case intTypeRecordSet
 			' All lookups set PerformingLookup so GetCurrentRow reads only the ID and code
 			' columns.
-			Case FWDataField.msOpeningLookForward
+			Case eLookType.eForward
 				PerformingLookup = True
 				CreateLookForward()
-			Case FWDataField.msOpeningLookBackward
+			Case eLookType.eBackWard
 				PerformingLookup = True
 				CreateLookBackward()
-			Case FWDataField.msOpeningByCode
+			Case eLookType.eCode
 				PerformingLookup = True
 				CreateLookCode()
-			Case FWDataField.msOpeningByID
+			Case eLookType.eValidID
 				PerformingLookup = True
 				CreateLookID()
-			Case FWDataField.msOpeningFindFirst, FWDataField.msOpeningFindPrevious, FWDataField.msOpeningFindNext
+			Case eLookType.eBrowse
 				PerformingLookup = False
 				CreateSelectCommand()
 			Case Else
@@ -501,15 +501,15 @@ Public MustInherit Class clsTableStandard
 			' Changing the sort order resets Criteria to the default for the criteria type, and
 			' listeners are told the new type.
 			Select Case TypeCriteria
-				Case FWDataField.msTypeDate
+				Case eTypeCriteria.DateCriteria
 					Criteria = "01/01/1980"
-					RaiseEvent TypeCriteriaChanged(FWDataField.msTypeDate)
-				Case FWDataField.msTypeNumber
+					RaiseEvent TypeCriteriaChanged(eTypeCriteria.DateCriteria)
+				Case eTypeCriteria.NumericCriteria
 					Criteria = "0"
-					RaiseEvent TypeCriteriaChanged(FWDataField.msTypeNumber)
+					RaiseEvent TypeCriteriaChanged(eTypeCriteria.NumericCriteria)
 				Case Else
 					Criteria = Space(0)
-					RaiseEvent TypeCriteriaChanged(FWDataField.msTypeString)
+					RaiseEvent TypeCriteriaChanged(eTypeCriteria.StringCriteria)
 			End Select
 		End Set
 	End Property

@@ -7,7 +7,7 @@ Imports FWRptShared.clsGeneralView
 ''' current row into the fld fields and lays out the grid columns.
 ''' </summary>
 Public Class clsTireLocationTable
-    Inherits FWRptShared.clsTableStandard
+    Inherits ObnoZa.clsTableStandard
     Public Const sortTireLocationCode As String = "TIRE LOCATION"
 
     Public fldIntTireLocationID As Integer = 0

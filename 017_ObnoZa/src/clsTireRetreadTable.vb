@@ -7,7 +7,7 @@ Imports FWRptShared.clsGeneralView
 ''' and cmdMiles reads a tire's ActualMiles.
 ''' </summary>
 Public Class clsTireRetreadTable
-    Inherits FWRptShared.clsTableStandard
+    Inherits ObnoZa.clsTableStandard
     Public Const sortTireCode As String = "TIRE CODE"
     Public Const sortVendorCode As String = "VENDOR CODE"
     Public cmdMiles As New SqlCommand

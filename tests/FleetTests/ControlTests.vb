@@ -1,0 +1,32 @@
+Imports Xunit
+
+''' <summary>Rules of the family A controls (005 FWControls) and family B controls (016 FWRptControls).</summary>
+Public Class ControlTests
+
+    <Fact>
+    Public Sub EditModeOffersSaveAndUndoAndBrowseModeOffersEdit()
+        Dim tbMain As New FWControls.FWToolbar
+        tbMain.RecordCount = 3
+        tbMain.FormMode = FWShared.eFormMode.EditMode
+        Assert.True(tbMain.SaveButtonEnabled)
+        Assert.True(tbMain.UndoButtonEnabled)
+        Assert.False(tbMain.EditButtonEnabled)
+        Assert.False(tbMain.BrowseButtonEnabled)
+        tbMain.FormMode = FWShared.eFormMode.BrowseMode
+        Assert.True(tbMain.EditButtonEnabled)
+        Assert.False(tbMain.SaveButtonEnabled)
+    End Sub
+
+    <Fact>
+    Public Sub TheReportBarReportsPrintAndPreviewAsTheirCommands()
+        Dim rbMain As New FWRptControls.FWRptBar
+        Dim colClicked As New List(Of Integer)
+        AddHandler rbMain.ButtonClick, Sub(intCommand) colClicked.Add(intCommand)
+        Dim tbMain As ToolBar = SharedTests.AllControls(rbMain).OfType(Of ToolBar)().Single()
+        Dim miClick = GetType(ToolBar).GetMethod("OnButtonClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+        For Each tbbButton As ToolBarButton In tbMain.Buttons
+            miClick.Invoke(tbMain, New Object() {New ToolBarButtonClickEventArgs(tbbButton)})
+        Next
+        Assert.Equal(New Integer() {FWRptShared.eCommands.cmdPrint, FWRptShared.eCommands.cmdPreview}, colClicked.ToArray())
+    End Sub
+End Class
