@@ -209,18 +209,15 @@ Public MustInherit Class clsStandardReport
             Select Case ThisItem
                 Case "FirstCode"
                     strHeader = "FIRST CODE:  " & Me.FirstCode
-                    objObjs = New Object() {strHeader.ToUpper}
-                    obj.SetText(objObjs)
+                    obj.SetText(strHeader.ToUpper)
                 Case "LastCode"
                     ' A blank LastCode shows here as the all-Z default from the LastCode getter,
                     ' not as blank.
                     strHeader = "LAST CODE:  " & Me.LastCode
-                    objObjs = New Object() {strHeader.ToUpper}
-                    obj.SetText(objObjs)
+                    obj.SetText(strHeader.ToUpper)
                 Case "Filter"
                     strHeader = "FILTER:  " & Me.ReportFilterText
-                    objObjs = New Object() {strHeader.ToUpper}
-                    obj.SetText(objObjs)
+                    obj.SetText(strHeader.ToUpper)
             End Select
         Next
 
@@ -442,10 +439,10 @@ Public MustInherit Class clsStandardReport
         strFileType = strFileType.ToUpper
 
         If strFileType <> strReportName Then
-            strReportLocation = strReportLocation.ToUpper
-            ' This works only on the uppercased path and only if the assembly file is named
-            ' FWReportClass.dll. Otherwise Replace leaves the path unchanged.
-            strReportLocation = strReportLocation.Replace("FWREPORTCLASS.DLL", "FWREPORTS\")
+            ' The name is matched without regard to case and the folder keeps its own case. This
+            ' works only if the assembly file is named FWReportClass.dll. Otherwise Replace leaves
+            ' the path unchanged.
+            strReportLocation = Replace(strReportLocation, "FWREPORTCLASS.DLL", "FWREPORTS\", Compare:=CompareMethod.Text)
             strFileLocation = strReportLocation & strReportName
             strFileType = Dir(strFileLocation)
             strFileType = strFileType.ToUpper

@@ -287,7 +287,7 @@ Public Class frmSignOn
 
             cnLocal = New SqlConnection("user id=sa;password=YOUR_SA_PASSWORD;initial catalog=Master;" & _
                                         "integrated security=False;persist security info=True;" & _
-                                        "Data Source=LocalHost;packet size=4096;net=dbmssocn")
+                                        "Data Source=LocalHost;packet size=4096")
 
             cnLocal.Open()
 
@@ -307,7 +307,7 @@ Public Class frmSignOn
 
             cnLocal = New SqlConnection("user id=sa;password=YOUR_SA_PASSWORD;initial catalog=" & conDBName & ";" & _
                                         "integrated security=False;persist security info=False;" & _
-                                        "Data Source=LocalHost;packet size=4096;net=dbmssocn")
+                                        "Data Source=LocalHost;packet size=4096")
 
             cnLocal.Open()
 

@@ -38,9 +38,9 @@ Public Class clsIniFile
 #End Region
 #Region "Properties"
     ''' <summary>
-    ''' The settings file must sit beside this assembly. Replace is case-sensitive, so the path is
-    ''' uppercased first. The name only changes if the assembly's file is FWRPTSHARED.DLL, e.g.
-    ''' C:\APP\FWRPTSHARED.DLL becomes C:\APP\DrabeDexVB.INI.
+    ''' The settings file must sit beside this assembly. The file name is matched without regard
+    ''' to case and the folder keeps its own case. The name only changes if the assembly's file is
+    ''' FWRPTSHARED.DLL, e.g. C:\App\FWRptShared.dll becomes C:\App\DrabeDexVB.INI.
     ''' </summary>
     Public ReadOnly Property INIFullPath() As String
         Get
@@ -49,10 +49,10 @@ Public Class clsIniFile
             Dim strtemp As String
             Dim sTempDir As String
 
-            sApplicationRoot = System.Reflection.Assembly.GetExecutingAssembly.Location.ToUpper
+            sApplicationRoot = System.Reflection.Assembly.GetExecutingAssembly.Location
             sIniName = "DrabeDexVB.INI"
 
-            sTempDir = sApplicationRoot.Replace("FWRPTSHARED.DLL", sIniName)
+            sTempDir = Replace(sApplicationRoot, "FWRPTSHARED.DLL", sIniName, Compare:=CompareMethod.Text)
             strtemp = sTempDir
             Return strtemp
         End Get

@@ -21,10 +21,6 @@ Partial Public Class frmMain
     Private strUserName As String = Space(0)
     Private intSystemID As Integer = 0
 
-    Private clsPermission As New clsSecurityPermissionTable
-    Private clsOther As New clsSecurityOtherTable
-    Private clsReports As New clsSecurityReportsTable
-    Private clsUtilities As New clsSecurityUtilitiesTable
 
     Private bHasInventory As Boolean = False
     Private bHasTireModule As Boolean = False

@@ -117,10 +117,10 @@ Partial Public Class frmMain
     ''' These are declared WithEvents so their events can be handled in this class with Handles
     ''' clauses. Load gives each one cnMainFormSQL and initializes it.
     ''' </summary>
-    Private WithEvents clsPermission As clsSecurityPermissionTable
-    Private WithEvents clsOther As clsSecurityOtherTable
-    Private WithEvents clsReports As clsSecurityReportsTable
-    Private WithEvents clsUtilities As clsSecurityUtilitiesTable
+    Private WithEvents clsPermission As New clsSecurityPermissionTable
+    Private WithEvents clsOther As New clsSecurityOtherTable
+    Private WithEvents clsReports As New clsSecurityReportsTable
+    Private WithEvents clsUtilities As New clsSecurityUtilitiesTable
 
 #End Region
 
@@ -222,6 +222,19 @@ Partial Public Class frmMain
             Case Else
                 mnuDuePMs.PerformClick()
         End Select
+    End Sub
+
+    Private Sub frmMain_HelpRequested(ByVal sender As System.Object, ByVal hlpevent As System.Windows.Forms.HelpEventArgs) Handles MyBase.HelpRequested
+        Try
+            HelpProvider1.SetShowHelp(Me, True)
+            HelpProvider1.HelpNamespace = strHelpPath
+            HelpProvider1.SetHelpNavigator(Me, HelpNavigator.KeywordIndex)
+            HelpProvider1.SetHelpKeyword(Me, "Desktop")
+        Catch ex As System.Exception
+            MessageBox.Show(ex.Message)
+        Finally
+            Cursor = Cursors.Default
+        End Try
     End Sub
 
 

@@ -110,7 +110,7 @@ Public Class frmSignOn
 
     End Sub
 
-    Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
         Me.DialogResult = DialogResult.Cancel
     End Sub
 
@@ -564,7 +564,7 @@ Public Class frmSignOn
             cnLocal = New SqlClient.SqlConnection
             strConnectionString = "user id=sa;password=<sa-password>;initial catalog=Master;" & _
                                     "integrated security=False;persist security info=True;" & _
-                                    "packet size=4096;net=dbmssocn"
+                                    "packet size=4096"
 
             cnLocal.ConnectionString = strConnectionString
             cnLocal.Open()
@@ -587,7 +587,7 @@ Public Class frmSignOn
             cnLocal = New SqlClient.SqlConnection
             strConnectionString = "user id=sa;password=<sa-password>;initial catalog=DrabeDexVB;" & _
                                     "integrated security=False;persist security info=False;" & _
-                                    "packet size=4096;net=dbmssocn"
+                                    "packet size=4096"
 
             cnLocal.ConnectionString = strConnectionString
             cnLocal.Open()

@@ -271,7 +271,7 @@ Public Class frmFluidTicketReports
 
         dLastDate.Text = Today.ToShortDateString()
 
-        FormMode = enumFormMode.enumAdd
+        FormMode = FWShared.eFormMode.ReportMode
 
     End Sub
 

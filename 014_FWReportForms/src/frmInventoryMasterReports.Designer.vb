@@ -299,7 +299,7 @@ Partial Public Class frmInventoryMasterReports
         Me.numPercentInclude.Size = New System.Drawing.Size(48, 20)
         Me.numPercentInclude.TabIndex = 19
         Me.numPercentInclude.Text = "$0"
-        Me.numPercentInclude.TypeNumber = FWControls.FWNumber.Type.Dollar
+        Me.numPercentInclude.TypeNumber = FWShared.eTypeNumber.eCurrency
         Me.numPercentInclude.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label8

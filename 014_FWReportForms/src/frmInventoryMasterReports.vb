@@ -191,10 +191,10 @@ Partial Public Class frmInventoryMasterReports
         ' The designer sets this control to a dollar type showing "$0"; it is switched to a whole
         ' number with a default of 1.
         numPercentInclude.Decimals = 0
-        numPercentInclude.TypeNumber = FWControls.FWNumber.Type.Number
+        numPercentInclude.TypeNumber = FWShared.eTypeNumber.eInteger
         numPercentInclude.Text = "1"
         chkIncludeDescription.Checked = True
-        FormMode = FWReportClass.ReportFormMode.eDefault
+        FormMode = FWShared.eFormMode.ReportMode
 
     End Sub
 

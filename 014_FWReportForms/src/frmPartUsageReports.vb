@@ -83,7 +83,7 @@ Partial Public Class frmPartUsageReports
         Me.ResumeLayout()
 
         'Set The Form Mode
-        Me.FormMode = ENUM_FORMMODE.FORMMODE_ADD
+        Me.FormMode = FWShared.eFormMode.ReportMode
 
     End Sub
 

@@ -36,7 +36,7 @@ Public Class frmPreTripInspectionReports
         dLastDate.Text = dtNow.ToShortDateString
         Me.ResumeLayout()
 
-        Me.FormMode = FWShared.FWBase.Reports.ReportMode
+        Me.FormMode = FWShared.eFormMode.ReportMode
     End Sub
     Private Sub frmPreTripInspectionReports_PrintReport(ByVal cmdOutPut As String) Handles MyBase.PrintReport
         Try

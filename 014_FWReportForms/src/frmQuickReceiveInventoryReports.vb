@@ -118,7 +118,7 @@ Public Class frmQuickReceiveInventoryReports
         'Set the default Value to Print the Description or not
         chkIncludeDescription.Checked = False
 
-        Me.FormMode = EnumRptForm.RptBasicSelectForm
+        Me.FormMode = FWShared.eFormMode.ReportMode
 
 
     End Sub

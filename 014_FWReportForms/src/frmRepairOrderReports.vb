@@ -45,7 +45,7 @@ Public Class frmRepairOrderReports
         dLastDate.Text = Today.ToShortDateString
 
         ' This form only collects criteria, so it stays in search view.
-        FormMode = FormModes.SearchView     ' Always in Query Mode
+        FormMode = FWShared.eFormMode.ReportMode     ' Always in Query Mode
     End Sub
 
 

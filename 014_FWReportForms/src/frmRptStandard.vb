@@ -43,10 +43,10 @@ Public Class frmRptStandard
 
         Select Case intCommand
 
-            Case FWControls.FWToolbar.ToolBarCommands.cmdPrint
+            Case FWShared.eCommands.cmdPrint
                 mnuPrint.PerformClick()
 
-            Case FWControls.FWToolbar.ToolBarCommands.cmdPreview
+            Case FWShared.eCommands.cmdPreview
                 mnuPreview.PerformClick()
 
         End Select
@@ -103,10 +103,10 @@ Public Class frmRptStandard
             Me.Tag = "frmReport"
 
             'Set window location
-            Top = CInt(GetWindowsSetting("Top", strFormName))
+            Top = CInt(FWShared.modWindowLocation.Top(strFormName))
             ' If the stored Top value can't be converted, CInt throws, this line is skipped, and
             ' the error is shown in the message box.
-            Left = CInt(GetWindowsSetting("Left", strFormName))
+            Left = CInt(FWShared.modWindowLocation.Left(strFormName))
 
         Catch ex As Exception
             MessageBox.Show(ex.ToString, "Error Message", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1, MessageBoxOptions.DefaultDesktopOnly)
@@ -126,8 +126,8 @@ Public Class frmRptStandard
 
                 ' The position is saved only in the Normal state, so a minimized or maximized
                 ' position never becomes the restore position.
-                SaveWindowsSetting("Top", Top.ToString, strFormName)
-                SaveWindowsSetting("Left", Left.ToString, strFormName)
+                FWShared.modWindowLocation.Top(strFormName) = Top.ToString
+                FWShared.modWindowLocation.Left(strFormName) = Left.ToString
             End If
 
             'perform cleanup of form

@@ -2,7 +2,7 @@ Public Class frmSuppliesInventoryReports
 	Inherits FWReportForms.frmRptStandard
 	Private clsRpt As New FWReportClass.clsSuppliesRpts
 
-	Private Sub chkIncludeDescription_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+	Private Sub chkIncludeDescription_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkIncludeDescription.Click
 		If chkIncludeDescription.Checked = True Then
 			clsRpt.IncludeDescription = True
 		Else

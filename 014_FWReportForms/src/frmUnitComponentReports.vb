@@ -71,7 +71,7 @@ Public Class frmUnitComponentReports
         End With
 
         ' set the form mode
-        FormMode = eFormMode.eMode_CLURPRINT
+        FormMode = FWShared.eFormMode.ReportMode
 
         Me.ResumeLayout()
     End Sub

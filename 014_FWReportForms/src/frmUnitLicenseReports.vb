@@ -129,7 +129,7 @@ Public Class frmUnitLicenseReports
         lookLastStatus.GetLastCode()
         lookLastStatus.Enabled = True
 
-        FormMode = FWReportClass.clsStandardReport.SCREEN_MODES.Report
+        FormMode = FWShared.eFormMode.ReportMode
 
     End Sub
 

@@ -176,7 +176,7 @@ Partial Class frmUnitPMReports
         Me.numMiles.Size = New System.Drawing.Size(68, 20)
         Me.numMiles.TabIndex = 13
         Me.numMiles.Text = "$0"
-        Me.numMiles.TypeNumber = FWControls.FWNumber.NumberType.Currency
+        Me.numMiles.TypeNumber = FWShared.eTypeNumber.eCurrency
         Me.numMiles.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'numHours
@@ -190,7 +190,7 @@ Partial Class frmUnitPMReports
         Me.numHours.Size = New System.Drawing.Size(68, 20)
         Me.numHours.TabIndex = 15
         Me.numHours.Text = "$0"
-        Me.numHours.TypeNumber = FWControls.FWNumber.NumberType.Currency
+        Me.numHours.TypeNumber = FWShared.eTypeNumber.eCurrency
         Me.numHours.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label4
@@ -213,7 +213,7 @@ Partial Class frmUnitPMReports
         Me.numGallons.Size = New System.Drawing.Size(68, 20)
         Me.numGallons.TabIndex = 19
         Me.numGallons.Text = "$0"
-        Me.numGallons.TypeNumber = FWControls.FWNumber.NumberType.Currency
+        Me.numGallons.TypeNumber = FWShared.eTypeNumber.eCurrency
         Me.numGallons.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label5
@@ -236,7 +236,7 @@ Partial Class frmUnitPMReports
         Me.numDays.Size = New System.Drawing.Size(68, 20)
         Me.numDays.TabIndex = 17
         Me.numDays.Text = "$0"
-        Me.numDays.TypeNumber = FWControls.FWNumber.NumberType.Currency
+        Me.numDays.TypeNumber = FWShared.eTypeNumber.eCurrency
         Me.numDays.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label6
@@ -259,7 +259,7 @@ Partial Class frmUnitPMReports
         Me.numOther.Size = New System.Drawing.Size(68, 20)
         Me.numOther.TabIndex = 21
         Me.numOther.Text = "$0"
-        Me.numOther.TypeNumber = FWControls.FWNumber.NumberType.Currency
+        Me.numOther.TypeNumber = FWShared.eTypeNumber.eCurrency
         Me.numOther.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label7

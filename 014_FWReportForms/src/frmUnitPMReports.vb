@@ -41,11 +41,11 @@ Public Class frmUnitPMReports
         numOther.Decimals = 0
         ' The designer creates these fields as Currency with "$0" text, so they are switched to
         ' whole numbers before the saved thresholds are shown.
-        numDays.TypeNumber = FWControls.FWNumber.NumberType.WholeNumber
-        numGallons.TypeNumber = FWControls.FWNumber.NumberType.WholeNumber
-        numHours.TypeNumber = FWControls.FWNumber.NumberType.WholeNumber
-        numMiles.TypeNumber = FWControls.FWNumber.NumberType.WholeNumber
-        numOther.TypeNumber = FWControls.FWNumber.NumberType.WholeNumber
+        numDays.TypeNumber = FWShared.eTypeNumber.eInteger
+        numGallons.TypeNumber = FWShared.eTypeNumber.eInteger
+        numHours.TypeNumber = FWShared.eTypeNumber.eInteger
+        numMiles.TypeNumber = FWShared.eTypeNumber.eInteger
+        numOther.TypeNumber = FWShared.eTypeNumber.eInteger
         numDays.Text = clsRpt.intBufferDays.ToString
         numGallons.Text = clsRpt.intBufferGallons.ToString
         numHours.Text = clsRpt.intBufferHours.ToString

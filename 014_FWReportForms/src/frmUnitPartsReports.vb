@@ -67,7 +67,7 @@ Public Class frmUnitPartsReports
             .Enabled = True
             .Text = clsRpt.SortOrder
         End With
-        FormMode = EnumFormMode.ReportMode
+        FormMode = FWShared.eFormMode.ReportMode
     End Sub
 
     Private Sub frmUnitPartsReports_PrintReport(ByVal cmdOutPut As String) Handles MyBase.PrintReport

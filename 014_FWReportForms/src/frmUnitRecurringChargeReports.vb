@@ -79,7 +79,7 @@ Public Class frmUnitRecurringChargeReports
             .Enabled = True
             .Text = clsRpt.SortOrder
         End With
-        FormMode = enumFormMode.ModeInactive
+        FormMode = FWShared.eFormMode.ReportMode
 
     End Sub
 

@@ -161,7 +161,7 @@ Partial Class frmUnitWarrantyReports
         Me.numMiles.Size = New System.Drawing.Size(68, 20)
         Me.numMiles.TabIndex = 11
         Me.numMiles.Text = "$0"
-        Me.numMiles.TypeNumber = FWControls.FWNumber.fwTypeNumber.Currency
+        Me.numMiles.TypeNumber = FWShared.eTypeNumber.eCurrency
         Me.numMiles.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'numHours
@@ -175,7 +175,7 @@ Partial Class frmUnitWarrantyReports
         Me.numHours.Size = New System.Drawing.Size(68, 20)
         Me.numHours.TabIndex = 13
         Me.numHours.Text = "$0"
-        Me.numHours.TypeNumber = FWControls.FWNumber.fwTypeNumber.Currency
+        Me.numHours.TypeNumber = FWShared.eTypeNumber.eCurrency
         Me.numHours.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label5
@@ -198,7 +198,7 @@ Partial Class frmUnitWarrantyReports
         Me.numDays.Size = New System.Drawing.Size(68, 20)
         Me.numDays.TabIndex = 9
         Me.numDays.Text = "$0"
-        Me.numDays.TypeNumber = FWControls.FWNumber.fwTypeNumber.Currency
+        Me.numDays.TypeNumber = FWShared.eTypeNumber.eCurrency
         Me.numDays.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'frmUnitWarrantyReports

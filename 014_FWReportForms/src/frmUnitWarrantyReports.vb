@@ -18,13 +18,13 @@ Public Class frmUnitWarrantyReports
         lookLastCode.Enabled = True
 
         'This information is used to place value in the number boxes
-        numDays.TypeNumber = FWControls.FWNumber.fwTypeNumber.Nonnegative
+        numDays.TypeNumber = FWShared.eTypeNumber.eInteger
         ' This replaces the Currency type and "$0" text set in the designer, so days, miles and
         ' hours show as plain counts.
         numDays.Text = "0"
-        numMiles.TypeNumber = FWControls.FWNumber.fwTypeNumber.Nonnegative
+        numMiles.TypeNumber = FWShared.eTypeNumber.eInteger
         numMiles.Text = "0"
-        numHours.TypeNumber = FWControls.FWNumber.fwTypeNumber.Nonnegative
+        numHours.TypeNumber = FWShared.eTypeNumber.eInteger
         numHours.Text = "0"
 
         'This information is used to initialize the report and sort order comboboxes

@@ -1,4 +1,4 @@
-Partial Class frmPurchaseOrderReports
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> Partial Class frmPurchaseOrderReports
 #Region "Windows Form Designer generated code "
     Private components As System.ComponentModel.IContainer
 

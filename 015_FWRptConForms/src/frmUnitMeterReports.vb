@@ -72,7 +72,7 @@ Public Class frmUnitMeterReports
         lookLastCompany.InitializeLookup(SQLConnection, "SystemControlTable", Me, "NONE")
         lookLastCompany.GetLastCode()
 
-        numYear.TypeNumber = FWRptControls.NumberControl.NumberSortOrderEnum.YearNumber
+        numYear.TypeNumber = FWRptShared.eTypeNumber.eYear
         numYear.Text = Today.Year.ToString
 
         With cmbMonth

@@ -1,0 +1,120 @@
+Imports System.Data.SqlClient
+Imports System.IO
+Imports Xunit
+
+''' <summary>
+''' FWConDemo (009) behind its key check: sign-on through frmSignOn against the SQL Server stand-in,
+''' the main window created as modStartUp.LoadMainForm creates it, and its Reports menu. The sign-on
+''' opens the database named DrabeDexVB, so a fresh copy of DrabeDexVB.MDF is attached under that
+''' name for the test and detached after it.
+''' </summary>
+Public Class ConDemoTests
+
+    <Fact>
+    Public Sub EveryReportsMenuItemOpensItsReportForm()
+        Dim strFile As String = Path.Combine(Path.GetTempPath(), "DrabeDexVB_" & Guid.NewGuid().ToString("N") & ".MDF")
+        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "DrabeDexVB.MDF"), strFile)
+        ' A sign-on before this one may have attached the program's own file under that name.
+        If RunOnMaster("SELECT COUNT(*) FROM sysdatabases WHERE name = @dbname", Nothing) > 0 Then RunOnMaster("EXEC sp_detach_db @dbname", Nothing)
+        RunOnMaster("EXEC sp_attach_db @dbname, @filename1", strFile)
+        Dim strShown As String = Nothing
+        Dim colNotOpened As New List(Of String)
+        Dim intItems As Integer = 0
+        Dim dlg As New FWConDemo.frmSignOn
+        Dim tmrWatch As New Timer With {.Interval = 500}
+        AddHandler tmrWatch.Tick, Sub()
+                                      For Each frmOpen As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Modal AndAlso f IsNot dlg).ToList()
+                                          strShown &= frmOpen.Text & ": " & String.Join(" ", (From c As Control In SharedTests.AllControls(frmOpen) Select c.Text).ToArray()) & vbNewLine
+                                          frmOpen.Close()
+                                      Next
+                                  End Sub
+        Try
+            Using cnTest As New SqlConnection(TestDatabase.ServerConnectionString() & "Initial Catalog=DrabeDexVB")
+                cnTest.Open()
+                Dim cmd As New SqlCommand("INSERT INTO SecurityCodeTable (UserName, Password) VALUES (@UserName, @Password)", cnTest)
+                cmd.Parameters.AddWithValue("@UserName", "REPORTER")
+                cmd.Parameters.AddWithValue("@Password", "pw")
+                cmd.ExecuteNonQuery()
+            End Using
+            tmrWatch.Start()
+
+            ' As modStartUp.SignOnServer: the dialog, then the values copied out of it.
+            dlg.NetworkSystem = False
+            AddHandler dlg.Shown, Sub()
+                                      Dim colControls As List(Of Control) = SharedTests.AllControls(dlg)
+                                      colControls.Single(Function(c) c.Name = "txtUserName").Text = "REPORTER"
+                                      colControls.Single(Function(c) c.Name = "txtPassword").Text = "pw"
+                                      CType(colControls.Single(Function(c) c.Name = "btnSignOn"), Button).PerformClick()
+                                      If dlg.DialogResult = DialogResult.None Then dlg.DialogResult = DialogResult.Abort
+                                  End Sub
+            Assert.Equal(DialogResult.OK, dlg.ShowDialog())
+
+            ' As modStartUp.LoadMainForm, shown without a modal loop so the test can use its menu.
+            Dim frmMain As New FWConDemo.frmMain
+            frmMain.HelpPath = Space(0)
+            frmMain.HasInventoryModule = False
+            frmMain.HasTireModule = False
+            frmMain.HasTrackerModule = False
+            frmMain.IsMdiContainer = True
+            frmMain.SQLConnection = dlg.SQLConnection
+            frmMain.SecurityID = dlg.SecurityID
+            frmMain.UserName = dlg.UserName
+            dlg.Dispose()
+            frmMain.Show()
+
+            Dim mnuReports As MenuItem = frmMain.Menu.MenuItems.Cast(Of MenuItem)().Single(Function(m) m.Text = "&Reports Menu")
+            For Each mnuItem As MenuItem In MenuLeaves(mnuReports)
+                intItems += 1
+                mnuItem.PerformClick()
+                Dim frmOpened As Form() = frmMain.MdiChildren
+                If frmOpened.Length <> 1 OrElse Not TypeOf frmOpened(0) Is FWRptConForms.frmRptStandard OrElse Not frmOpened(0).Visible Then
+                    colNotOpened.Add(mnuItem.Text)
+                End If
+                For Each frmChild As Form In frmOpened
+                    frmChild.Close()
+                Next
+                Application.DoEvents()
+            Next
+            frmMain.Close()
+        Finally
+            tmrWatch.Stop()
+            SqlConnection.ClearAllPools()
+            RunOnMaster("EXEC sp_detach_db @dbname", Nothing)
+            File.Delete(strFile)
+        End Try
+        Assert.True(strShown Is Nothing, strShown)
+        Assert.Empty(colNotOpened)
+        Assert.Equal(63, intItems)
+    End Sub
+
+    Private Shared Function MenuLeaves(ByVal mnuParent As MenuItem) As List(Of MenuItem)
+        Dim colLeaves As New List(Of MenuItem)
+        For Each mnuChild As MenuItem In mnuParent.MenuItems
+            If mnuChild.MenuItems.Count > 0 Then
+                colLeaves.AddRange(MenuLeaves(mnuChild))
+            ElseIf mnuChild.Text <> "-" Then
+                colLeaves.Add(mnuChild)
+            End If
+        Next
+        Return colLeaves
+    End Function
+
+    ''' <summary>Runs a command about the database named DrabeDexVB on master: an attach (with a file),
+    ''' a detach or a count (without).</summary>
+    Private Shared Function RunOnMaster(ByVal strCommand As String, ByVal strFile As String) As Integer
+        Using cnMaster As New SqlConnection(TestDatabase.ServerConnectionString() & "Initial Catalog=master")
+            cnMaster.Open()
+            Dim cmd As New SqlCommand(strCommand, cnMaster)
+            cmd.Parameters.AddWithValue("@dbname", "DrabeDexVB")
+            If strFile IsNot Nothing Then cmd.Parameters.AddWithValue("@filename1", strFile)
+            ' A detach is refused while the server still closes the program's session.
+            For intTry As Integer = 1 To 50
+                Try
+                    Return CInt(cmd.ExecuteScalar())
+                Catch ex As SqlException When intTry < 50 AndAlso strFile Is Nothing
+                    Threading.Thread.Sleep(100)
+                End Try
+            Next
+        End Using
+    End Function
+End Class
