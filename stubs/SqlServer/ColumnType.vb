@@ -259,8 +259,19 @@ Public Module DateText
     Private ReadOnly UsPattern As New Regex("^\s*(\d{1,2})/(\d{1,2})/(\d{4})(?:\s+(\d{1,2}):(\d{2})(?::(\d{2})(?:\.(\d{1,3}))?)?\s*([AaPp][Mm])?)?\s*$")
     Private ReadOnly IsoPattern As New Regex("^\s*(\d{4})-(\d{2})-(\d{2})(?:[ T](\d{2}):(\d{2})(?::(\d{2})(?:\.(\d{1,7}))?)?)?\s*$")
 
+    ''' <summary>The stored form, at datetime's precision (see ToDateTimePrecision).</summary>
     Public Function ToIso(d As DateTime) As String
-        Return d.ToString("yyyy-MM-dd HH:mm:ss.fff", CultureInfo.InvariantCulture)
+        Return ToDateTimePrecision(d).ToString("yyyy-MM-dd HH:mm:ss.fff", CultureInfo.InvariantCulture)
+    End Function
+
+    ''' <summary>
+    ''' SQL Server's datetime keeps 1/300 s: a time is rounded to the nearest 1/300 s, shown as
+    ''' milliseconds ending in 0, 3 or 7 (.432 -> .433, .995 -> .997, .999 -> next second), the
+    ''' way the client rounds a datetime parameter, so stored and sent values compare equal.
+    ''' </summary>
+    Public Function ToDateTimePrecision(d As DateTime) As DateTime
+        Dim units = Math.Round(d.TimeOfDay.Ticks * 300.0 / TimeSpan.TicksPerSecond, MidpointRounding.AwayFromZero)
+        Return d.Date.AddMilliseconds(Math.Round(units * 10.0 / 3.0))
     End Function
 
     ''' <summary>True when the whole text is a date in one of the accepted forms.</summary>

@@ -336,6 +336,8 @@ Public Class Engine
                 For Each row In rows
                     For i = 0 To cols.Count - 1
                         row(i) = cols(i).Type.ToClr(row(i))
+                        ' a stored value the column's type cannot hold is sent as NULL
+                        If row(i) Is Nothing Then cols(i).Nullable = True
                     Next
                 Next
                 Output?.ResultSet(cols, rows)
@@ -537,7 +539,8 @@ Public Class Engine
 
     ''' <summary>
     ''' A value stored into a column takes the column's type as SQL Server converts it: decimal and
-    ''' money rounded to their scale, integer and bit columns whole numbers (SQLite would keep 1.5).
+    ''' money rounded to their scale, integer and bit columns whole numbers (SQLite would keep 1.5)
+    ''' and no text that is not one (SQLite would keep 'abc').
     ''' </summary>
     Private Function Coerce(table As String, column As String, expr As List(Of Tok)) As List(Of Tok)
         Dim info = Columns(table)?.Find(Function(c) String.Equals(c.Name, column, StringComparison.OrdinalIgnoreCase))
@@ -549,9 +552,12 @@ Public Class Engine
                 result.AddRange(expr)
                 result.Add(Tok.MakeRaw("), " & info.Type.NumericScale & ")"))
             Case SqlKind.Int, SqlKind.BigInt, SqlKind.SmallInt, SqlKind.TinyInt, SqlKind.Bit
-                result.Add(Tok.MakeRaw("CAST(("))
+                ' TSQL_INT: text that is no whole number fails with SQL Server's conversion error
+                Dim source = _tr.InferType(expr)
+                Dim sourceName = If(source IsNot Nothing AndAlso source.IsText, source.Kind.ToString().ToLowerInvariant(), "nvarchar")
+                result.Add(Tok.MakeRaw("TSQL_INT(("))
                 result.AddRange(expr)
-                result.Add(Tok.MakeRaw(") AS INTEGER)"))
+                result.Add(Tok.MakeRaw("), '" & sourceName & "', '" & info.Type.Kind.ToString().ToLowerInvariant() & "')"))
             Case Else
                 Return expr
         End Select
@@ -562,6 +568,16 @@ Public Class Engine
     Private Function InsertSql(toks As List(Of Tok)) As String
         Dim after = 0
         Dim table = Translator.ReadObjectName(toks, 2, after)
+        ' the column list names each column alone: INSERT INTO t (t.a, dbo.t.b) -> (a, b)
+        If table IsNot Nothing AndAlso after + 1 < toks.Count AndAlso toks(after).IsOp("(") AndAlso Not toks(after + 1).IsWord("select") Then
+            Dim close = MatchParen(toks, after)
+            Dim list As New List(Of Tok)
+            For Each c In SplitCommas(toks, after + 1, close)
+                If list.Count > 0 Then list.Add(New Tok(TokKind.Op, ","))
+                If c.Count > 0 Then list.Add(c(c.Count - 1))
+            Next
+            toks = toks.Take(after + 1).Concat(list).Concat(toks.Skip(close)).ToList()
+        End If
         Dim valuesAt = FindTop(toks, after, "values")
         Dim cols = Columns(If(table, ""))
         If table Is Nothing OrElse valuesAt < 0 OrElse cols Is Nothing Then Return _tr.Translate(toks)
@@ -1068,6 +1084,8 @@ Public Class Engine
             Return New TSqlException(208, "Invalid object name '" & name & "'.")
         End If
         If detail.StartsWith("no such column: ") Then Return New TSqlException(207, "Invalid column name '" & detail.Substring(16) & "'.")
+        If detail.StartsWith("Conversion failed when converting date") Then Return New TSqlException(241, detail)
+        If detail.StartsWith("Conversion failed when converting the ") Then Return New TSqlException(245, detail)
         If detail.StartsWith("no such function: ") Then Return New TSqlException(195, "'" & detail.Substring(18) & "' is not a recognized built-in function name.", 15, 10)
         If detail.StartsWith("UNIQUE constraint failed: ") OrElse detail.StartsWith("PRIMARY KEY") Then
             Dim cols = detail.Substring(detail.IndexOf(":"c) + 1).Trim()

@@ -34,19 +34,24 @@ Public Class Session
                 Dim msg = _chan.ReadMessage()
                 If msg Is Nothing Then Exit Do
                 If (msg.Status And StatusIgnore) <> 0 Then Continue Do
-                If (msg.Status And (StatusResetConnection Or StatusResetConnectionSkipTran)) <> 0 Then
-                    _engine.Reset((msg.Status And StatusResetConnectionSkipTran) <> 0)
-                End If
                 _w = New TdsWriter
-                Select Case msg.Type
-                    Case PktSqlBatch : SqlBatch(msg.Data)
-                    Case PktRpc : Rpc(msg.Data)
-                    Case PktTransMgr : TransactionRequest(msg.Data)
-                    Case PktAttention : _w.Done(TokDone, DoneAttn, 0, 0)
-                    Case Else
-                        Program.Log("unexpected packet type " & msg.Type & " from " & _appName)
-                        Exit Do
-                End Select
+                Try
+                    If (msg.Status And (StatusResetConnection Or StatusResetConnectionSkipTran)) <> 0 Then
+                        _engine.Reset((msg.Status And StatusResetConnectionSkipTran) <> 0)
+                    End If
+                    Select Case msg.Type
+                        Case PktSqlBatch : SqlBatch(msg.Data)
+                        Case PktRpc : Rpc(msg.Data)
+                        Case PktTransMgr : TransactionRequest(msg.Data)
+                        Case PktAttention : _w.Done(TokDone, DoneAttn, 0, 0)
+                        Case Else
+                            Program.Log("unexpected packet type " & msg.Type & " from " & _appName)
+                            Exit Do
+                    End Select
+                Catch ex As Exception
+                    WriteError(AsTSql(ex))
+                    _w.Done(TokDone, DoneError, 0, 0)
+                End Try
                 _chan.WriteMessage(PktReply, _w.ToArray())
             Loop
         Catch ex As IO.IOException
@@ -285,12 +290,19 @@ Public Class Session
         _inProc = False
         Try
             _engine.ExecuteBatch(sql, Nothing)
-        Catch ex As TSqlException
-            WriteError(ex)
+        Catch ex As Exception
+            WriteError(AsTSql(ex))
             _w.Done(TokDone, DoneError, 0, 0)
         End Try
         If _w.EndsWithDone Then _w.FinishLastDone() Else _w.Done(TokDone, DoneFinal, 0, 0)
     End Sub
+
+    ''' <summary>Any fault while running a request goes to the client as an error; the session goes on.</summary>
+    Private Shared Function AsTSql(ex As Exception) As TSqlException
+        If TypeOf ex Is TSqlException Then Return DirectCast(ex, TSqlException)
+        Program.Log("internal error: " & ex.ToString())
+        Return New TSqlException(50000, "SQL Server stand-in internal error: " & ex.Message)
+    End Function
 
     Private Sub WriteError(ex As TSqlException)
         _w.Message(True, ex.Number, ex.State, ex.Severity, ex.Message, _serverName)
@@ -318,6 +330,9 @@ Public Class Session
                 End While
             Catch ex As NotSupportedException
                 WriteError(New TSqlException(8016, ex.Message))
+                ok = False
+            Catch ex As Exception
+                WriteError(AsTSql(ex))
                 ok = False
             End Try
             Dim last = r.AtEnd OrElse Not ok
@@ -348,8 +363,8 @@ Public Class Session
                 _engine.ExecuteProcedure(name.Trim("["c, "]"c), positional, named)
             End If
             Return True
-        Catch ex As TSqlException
-            WriteError(ex)
+        Catch ex As Exception
+            WriteError(AsTSql(ex))
             Return False
         Finally
             _inProc = False
@@ -381,8 +396,8 @@ Public Class Session
                     Throw New TSqlException(8509, "Distributed transactions are not supported by the stand-in.")
             End Select
             _w.Done(TokDone, DoneFinal, 0, 0)
-        Catch ex As TSqlException
-            WriteError(ex)
+        Catch ex As Exception
+            WriteError(AsTSql(ex))
             _w.Done(TokDone, DoneError, 0, 0)
         End Try
     End Sub
@@ -390,10 +405,13 @@ Public Class Session
     ' ===================== IEngineOutput =====================
 
     Public Sub ResultSet(cols As List(Of ResultColumn), rows As List(Of Object())) Implements IEngineOutput.ResultSet
-        _w.ColMetadata(cols)
+        ' written whole or not at all: a value that fails to encode leaves no half token in the reply
+        Dim w As New TdsWriter
+        w.ColMetadata(cols)
         For Each row In rows
-            _w.Row(cols, row)
+            w.Row(cols, row)
         Next
+        _w.Bytes(w.ToArray())
     End Sub
 
     Public Sub Done(curCmd As Integer, count As Long, hasCount As Boolean) Implements IEngineOutput.Done

@@ -124,6 +124,20 @@ Public Module SqlFunctions
                 If AsDate(v, dt) Then Return DateText.ToIso(dt)
                 Throw New ArgumentException("Conversion failed when converting date and/or time from character string.")
             End Function, True)
+        ' a value stored into an int or bit column: a number cut to a whole one (as CAST AS INTEGER); text
+        ' only when it is a whole number (or 'true'/'false' for bit), else SQL Server's conversion error
+        c.CreateFunction(Of Object, Object, Object, Object)("TSQL_INT",
+            Function(v, source, target)
+                If IsNull(v) OrElse TypeOf v Is Long Then Return v
+                If TypeOf v Is Double Then Return CLng(Math.Truncate(CDbl(v)))
+                Dim s = AsText(v).Trim()
+                Dim n As Long
+                If s = "" Then Return 0L
+                If Long.TryParse(s, NumberStyles.AllowLeadingSign, CultureInfo.InvariantCulture, n) Then Return n
+                If CStr(target) = "bit" AndAlso s.Equals("true", StringComparison.OrdinalIgnoreCase) Then Return 1L
+                If CStr(target) = "bit" AndAlso s.Equals("false", StringComparison.OrdinalIgnoreCase) Then Return 0L
+                Throw New ArgumentException("Conversion failed when converting the " & CStr(source) & " value '" & AsText(v) & "' to data type " & CStr(target) & ".")
+            End Function, True)
         ' datetime -> text as SQL Server converts it by default ("Jan  5 2005 12:00AM")
         c.CreateFunction(Of Object, Object)("TSQL_DATESTR",
             Function(v)

@@ -627,7 +627,7 @@ Public Class TdsWriter
                 Bytes(outBytes)
             Case SqlKind.DateTime, SqlKind.SmallDateTime
                 If v Is Nothing Then U8(0) : Return
-                Dim d = CDate(v)
+                Dim d = DateText.ToDateTimePrecision(CDate(v))
                 Dim baseDate As New DateTime(1900, 1, 1)
                 If t.Kind = SqlKind.SmallDateTime Then
                     Dim minutes = CInt(Math.Round(d.TimeOfDay.TotalMinutes))

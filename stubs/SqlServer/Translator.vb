@@ -5,7 +5,8 @@
 '   SELECT TOP n / TOP (n)     -> ... LIMIT n (also in subqueries)
 '   SELECT TOP n PERCENT       -> ... LIMIT (ceil(count * n / 100) of the same query)
 '   @@IDENTITY, @@ROWCOUNT...  -> the session's value      ISNULL(a,b)       -> IFNULL(a,b)
-'   GETDATE()                  -> local time as 'yyyy-MM-dd HH:mm:ss.fff'
+'   GETDATE()                  -> local time as 'yyyy-MM-dd HH:mm:ss.fff' at datetime's 1/300 s (as every stored date)
+'   INSERT INTO t (t.a, t.b)   -> INSERT INTO t (a, b)
 '   DATEADD(day, n, d)         -> DATEADD('day', n, d) (a function of the stand-in; also DATEDIFF/DATEPART)
 '   YEAR/MONTH/DAY/ISDATE/SPACE/LEN/CHARINDEX: functions of the stand-in; LEFT(/RIGHT( -> TSQL_LEFT/TSQL_RIGHT
 '   CAST(x AS decimal(p,s))    -> ROUND(CAST(x AS REAL), s); AS int -> INTEGER; AS nchar(n) -> padded text;
@@ -239,7 +240,7 @@ Public Class Translator
                         out.Add(New Tok(TokKind.Word, "IFNULL")) : i += 1 : Continue While
                     Case "getdate", "current_timestamp", "getutcdate"
                         Dim close = MatchParen(src, i + 1)
-                        out.Add(Tok.MakeRaw("strftime('%Y-%m-%d %H:%M:%f','now'" & If(t.IsWord("getutcdate"), "", ",'localtime'") & ")"))
+                        out.Add(Tok.MakeRaw("TSQL_DATE(strftime('%Y-%m-%d %H:%M:%f','now'" & If(t.IsWord("getutcdate"), "", ",'localtime'") & "))"))
                         i = close + 1 : Continue While
                     Case "dateadd", "datediff", "datepart", "datename"
                         out.Add(t) : out.Add(nxt)
@@ -266,7 +267,7 @@ Public Class Translator
             End If
 
             If t.Kind = TokKind.Word AndAlso t.IsWord("current_timestamp") Then
-                out.Add(Tok.MakeRaw("strftime('%Y-%m-%d %H:%M:%f','now','localtime')")) : i += 1 : Continue While
+                out.Add(Tok.MakeRaw("TSQL_DATE(strftime('%Y-%m-%d %H:%M:%f','now','localtime'))")) : i += 1 : Continue While
             End If
 
             If t.Kind = TokKind.Str Then
