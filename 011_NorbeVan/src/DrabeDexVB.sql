@@ -276,7 +276,7 @@ GO
 CREATE TABLE JobCodeTable (
     JobID int IDENTITY(1,1) NOT NULL PRIMARY KEY,
     SystemID int NOT NULL DEFAULT 0,
-    CustomerID int NOT NULL DEFAULT 0,
+    CustomerID int NOT NULL DEFAULT 1,
     Active bit NOT NULL DEFAULT 1,
     JobCode nvarchar(30) NOT NULL DEFAULT '',
     Address1 nvarchar(30) NOT NULL DEFAULT '',

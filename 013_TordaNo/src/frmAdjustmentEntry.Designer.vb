@@ -236,7 +236,7 @@ Partial Class frmAdjustmentEntry
         Me.numTranNo.Size = New System.Drawing.Size(84, 20)
         Me.numTranNo.TabIndex = 1
         Me.numTranNo.Text = "$0"
-        Me.numTranNo.TypeNumber = FWControls.FWNumber.NumberType.NumberMoney
+        Me.numTranNo.TypeNumber = eTypeNumber.eCurrency
         Me.numTranNo.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'panelPartInformation
@@ -381,7 +381,7 @@ Partial Class frmAdjustmentEntry
         Me.numNewQuantity.Size = New System.Drawing.Size(84, 20)
         Me.numNewQuantity.TabIndex = 8
         Me.numNewQuantity.Text = "$0"
-        Me.numNewQuantity.TypeNumber = FWControls.FWNumber.NumberType.NumberMoney
+        Me.numNewQuantity.TypeNumber = eTypeNumber.eCurrency
         Me.numNewQuantity.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label9
@@ -405,7 +405,7 @@ Partial Class frmAdjustmentEntry
         Me.numCurrentQty.Size = New System.Drawing.Size(84, 20)
         Me.numCurrentQty.TabIndex = 10
         Me.numCurrentQty.Text = "$0"
-        Me.numCurrentQty.TypeNumber = FWControls.FWNumber.NumberType.NumberMoney
+        Me.numCurrentQty.TypeNumber = eTypeNumber.eCurrency
         Me.numCurrentQty.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label12
@@ -439,7 +439,7 @@ Partial Class frmAdjustmentEntry
         Me.numNewPartCost.Size = New System.Drawing.Size(84, 20)
         Me.numNewPartCost.TabIndex = 12
         Me.numNewPartCost.Text = "$0"
-        Me.numNewPartCost.TypeNumber = FWControls.FWNumber.NumberType.NumberMoney
+        Me.numNewPartCost.TypeNumber = eTypeNumber.eCurrency
         Me.numNewPartCost.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'numCurrentPartCost
@@ -453,7 +453,7 @@ Partial Class frmAdjustmentEntry
         Me.numCurrentPartCost.Size = New System.Drawing.Size(84, 20)
         Me.numCurrentPartCost.TabIndex = 14
         Me.numCurrentPartCost.Text = "$0"
-        Me.numCurrentPartCost.TypeNumber = FWControls.FWNumber.NumberType.NumberMoney
+        Me.numCurrentPartCost.TypeNumber = eTypeNumber.eCurrency
         Me.numCurrentPartCost.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'lookBinShelfCode
@@ -491,7 +491,7 @@ Partial Class frmAdjustmentEntry
         Me.numLowLevel.Size = New System.Drawing.Size(60, 20)
         Me.numLowLevel.TabIndex = 16
         Me.numLowLevel.Text = "$0"
-        Me.numLowLevel.TypeNumber = FWControls.FWNumber.NumberType.NumberMoney
+        Me.numLowLevel.TypeNumber = eTypeNumber.eCurrency
         Me.numLowLevel.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label22
@@ -523,7 +523,7 @@ Partial Class frmAdjustmentEntry
         Me.numHighLevel.Size = New System.Drawing.Size(60, 20)
         Me.numHighLevel.TabIndex = 18
         Me.numHighLevel.Text = "$0"
-        Me.numHighLevel.TypeNumber = FWControls.FWNumber.NumberType.NumberMoney
+        Me.numHighLevel.TypeNumber = eTypeNumber.eCurrency
         Me.numHighLevel.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'panelPartBrowse

@@ -29,7 +29,7 @@ Partial Public Class frmAdjustmentEntry
 
     Private Sub btnLocationInfo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnLocationInfo.Click
         'Always perform save before switching panels
-        If FormMode = FormModes.AddingNew Or FormMode = FormModes.Editing Then
+        If FormMode = eFormMode.AddMode Or FormMode = eFormMode.EditMode Then
             ' Pending edits are saved first, because the panels and objTable below switch to the
             ' header.
             mnuSave.PerformClick()
@@ -67,13 +67,13 @@ Partial Public Class frmAdjustmentEntry
 
         DetailLevel = False
 
-        FormMode = FormModes.ViewingRecords
+        FormMode = eFormMode.BrowseMode
         MainToolBar.FocusCriteria()
     End Sub
 
     Private Sub btnPartInfo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPartInfo.Click
         'Always perform save before switching panels
-        If FormMode = FormModes.AddingNew Or FormMode = FormModes.Editing Then
+        If FormMode = eFormMode.AddMode Or FormMode = eFormMode.EditMode Then
             mnuSave.PerformClick()
         End If
 
@@ -112,7 +112,7 @@ Partial Public Class frmAdjustmentEntry
         RecordCount = clsDetail.RecordCount
         MainToolBar.RecordCount = clsDetail.RecordCount
 
-        FormMode = FormModes.ViewingRecords
+        FormMode = eFormMode.BrowseMode
         dgParts.Focus()
     End Sub
 
@@ -228,7 +228,7 @@ Partial Public Class frmAdjustmentEntry
 
                 ' A saved adjustment's location cannot be changed; it is editable only while
                 ' adding.
-                If FormMode = FormModes.AddingNew Then
+                If FormMode = eFormMode.AddMode Then
                     lookLocationCode.Enabled = True
                 Else
                     lookLocationCode.Enabled = False
@@ -361,7 +361,7 @@ Partial Public Class frmAdjustmentEntry
 
             numTranNo.Decimals = 0
             ' Replaces the designer's money type so the transaction number shows as an integer.
-            numTranNo.TypeNumber = FWControls.FWNumber.NumberType.NumberInteger
+            numTranNo.TypeNumber = eTypeNumber.eInteger
 
             lookPartCode.InitializeLookup(SQLConnection, "PartCodeTable", Me, SecurityID, SystemID, "NONE")
 
@@ -373,20 +373,20 @@ Partial Public Class frmAdjustmentEntry
 
             ' Quantities take one decimal and costs four; these replace the designer's settings.
             numNewQuantity.Decimals = 1
-            numNewQuantity.TypeNumber = FWControls.FWNumber.NumberType.NumberSingle
+            numNewQuantity.TypeNumber = eTypeNumber.eDouble
             numNewPartCost.Decimals = 4
-            numNewPartCost.TypeNumber = FWControls.FWNumber.NumberType.NumberMoney
+            numNewPartCost.TypeNumber = eTypeNumber.eCurrency
             numCurrentQty.Decimals = 1
-            numCurrentQty.TypeNumber = FWControls.FWNumber.NumberType.NumberSingle
+            numCurrentQty.TypeNumber = eTypeNumber.eDouble
             numCurrentPartCost.Decimals = 4
-            numCurrentPartCost.TypeNumber = FWControls.FWNumber.NumberType.NumberMoney
+            numCurrentPartCost.TypeNumber = eTypeNumber.eCurrency
 
             lookBinShelfCode.InitializeLookup(SQLConnection, "BinShelfCodeTable", Me, SecurityID, SystemID, "NONE")   'Because security for this table is on a form level it is being called here.
 
             numHighLevel.Decimals = 0
-            numHighLevel.TypeNumber = FWControls.FWNumber.NumberType.NumberInteger
+            numHighLevel.TypeNumber = eTypeNumber.eInteger
             numLowLevel.Decimals = 0
-            numLowLevel.TypeNumber = FWControls.FWNumber.NumberType.NumberInteger
+            numLowLevel.TypeNumber = eTypeNumber.eInteger
 
             dAdjDate.Enabled = False
 
@@ -438,7 +438,7 @@ Partial Public Class frmAdjustmentEntry
         ActivePanel = panelLocationInformation.Name
         MainToolBar.SpecialButtonToolTip = "Post the entire Adjustment."
 
-        FormMode = FormModes.ViewingRecords
+        FormMode = eFormMode.BrowseMode
     End Sub
 
     Private Sub frmAdjustmentEntry_SaveRecord() Handles Me.SaveRecord
@@ -462,7 +462,7 @@ Partial Public Class frmAdjustmentEntry
                     '---Save the data
                     clsHeader.SaveRecord()
                     transAdjust.Commit()
-                    FormMode = FormModes.ViewingRecords
+                    FormMode = eFormMode.BrowseMode
 
                 Case Else
                     clsDetail.Transaction = transAdjust
@@ -516,7 +516,7 @@ Partial Public Class frmAdjustmentEntry
                     ' either rolls back both.
                     transAdjust.Commit()
 
-                    FormMode = FormModes.ViewingRecords
+                    FormMode = eFormMode.BrowseMode
                     dgParts.Focus()
             End Select
 
@@ -717,7 +717,7 @@ Partial Public Class frmAdjustmentEntry
 
             MessageBox.Show("The Adjustments were posted successfully!", "DrabeDexVB.NET", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, MessageBoxOptions.DefaultDesktopOnly)
 
-            FormMode = FormModes.ViewingRecords
+            FormMode = eFormMode.BrowseMode
 
         Catch SQLException As SqlException
             transAdjust.Rollback()
@@ -775,7 +775,7 @@ Partial Public Class frmAdjustmentEntry
         If ReadOnlyForm = True Or Posted = True Then
             numNewQuantity.Enabled = False
             numNewPartCost.Enabled = False
-        ElseIf FormMode = FormModes.ViewingRecords Then
+        ElseIf FormMode = eFormMode.BrowseMode Then
             numNewQuantity.Enabled = False
             numNewPartCost.Enabled = False
         ElseIf numCurrentPartCost.Value = 0 Or numCurrentQty.Value = 0 Then

@@ -22,7 +22,7 @@ Partial Class frmContractCodeTable
         Me.numAllocation.Size = New System.Drawing.Size(84, 20)
         Me.numAllocation.TabIndex = 5
         Me.numAllocation.Text = "$0"
-        Me.numAllocation.TypeNumber = FWControls.FWNumber.Number.Standard
+        Me.numAllocation.TypeNumber = eTypeNumber.eGeneral
         Me.numAllocation.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label3

@@ -15,7 +15,7 @@ Public Class frmContractCodeTable
         ' without calling the data class.
         If clsTable.fldIntContractID = 1 Then
             MessageBox.Show("You can not delete the system constant UNKNOWN code.", "DrabeDexVB.Net", MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1, MessageBoxOptions.DefaultDesktopOnly)
-            FormMode = TordaNo.frmStandard.enumFormMode.Browse
+            FormMode = eFormMode.BrowseMode
             Return
         End If
         Try
@@ -34,7 +34,7 @@ Public Class frmContractCodeTable
     Private Sub frmContractCodeTable_EnableFields(ByVal bEnabled As Boolean) Handles Me.EnableFields
         ' In Update mode the UNKNOWN code keeps its name locked, but its active flag, allocation
         ' and notes stay editable. All other rows follow bEnabled.
-        If FormMode = enumFormMode.Update And clsTable.fldIntContractID = 1 Then
+        If FormMode = eFormMode.EditMode And clsTable.fldIntContractID = 1 Then
             txtContractCode.Enabled = False
         Else
             txtContractCode.Enabled = bEnabled
@@ -81,7 +81,7 @@ Public Class frmContractCodeTable
             txtContractCode.CharacterCasing = CharacterCasing.Upper
 
             '*** Set the number format of the allocation field ***
-            numAllocation.TypeNumber = FWControls.FWNumber.Number.Currency
+            numAllocation.TypeNumber = eTypeNumber.eCurrency
             ' This overrides the designer's Standard format with 0 decimals, so allocations show
             ' as currency with two places.
             numAllocation.Decimals = 2
@@ -103,7 +103,7 @@ Public Class frmContractCodeTable
     End Sub
 
     Private Sub frmContractCodeTable_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        FormMode = enumFormMode.Browse
+        FormMode = eFormMode.BrowseMode
     End Sub
 
     Private Sub frmContractCodeTable_SaveRecord() Handles Me.SaveRecord
@@ -115,7 +115,7 @@ Public Class frmContractCodeTable
             clsTable.SaveRecord()
             ' Browse is set only after SaveRecord returns. On an error the form stays in edit mode
             ' with the user's input intact.
-            FormMode = enumFormMode.Browse
+            FormMode = eFormMode.BrowseMode
         Catch SQLerror As SqlClient.SqlException
             Dim frmErr As New FWShared.frmDisplayError
             frmErr.SQLError = SQLerror

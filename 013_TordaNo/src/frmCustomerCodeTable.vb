@@ -10,7 +10,7 @@ Public Class frmCustomerCodeTable
     Private Sub TabControl1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles TabControl1.Click
         ' In criteria mode focus goes to the toolbar criteria. In any other mode it goes to the
         ' first field of the current page.
-        If Me.FormMode <> FWBase.Management.Mode.FW_MODE_CRITERIA Then
+        If Me.FormMode <> eFormMode.BrowseMode Then
             If TabPage1.Visible = True Then
                 txtCustomerCode.Focus()
             Else
@@ -55,7 +55,7 @@ Public Class frmCustomerCodeTable
         ' drops back to criteria mode without calling the table class.
         If clsTable.fldIntCustomerID = 1 Then
             MessageBox.Show("You can not delete the system constant UNKNOWN code.", "DrabeDexVB.Net", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1, MessageBoxOptions.DefaultDesktopOnly)
-            Me.FormMode = FWBase.Management.Mode.FW_MODE_CRITERIA
+            Me.FormMode = eFormMode.BrowseMode
             Exit Sub
         End If
         Try
@@ -72,9 +72,9 @@ Public Class frmCustomerCodeTable
     End Sub
 
     Private Sub frmCustomerCodeTable_EnableFields(ByVal bEnabled As Boolean) Handles MyBase.EnableFields
-        ' While clsTable still holds ID 1 in new mode, the code box stays locked. In every other
+        ' While clsTable holds ID 1 in edit mode, the code box stays locked. In every other
         ' case it follows bEnabled like the other fields.
-        If Me.FormMode = FWBase.Management.Mode.FW_MODE_NEW And clsTable.fldIntCustomerID = 1 Then
+        If Me.FormMode = eFormMode.EditMode And clsTable.fldIntCustomerID = 1 Then
             txtCustomerCode.Enabled = False
         Else
             txtCustomerCode.Enabled = bEnabled
@@ -192,7 +192,7 @@ Public Class frmCustomerCodeTable
             tp.Visible = True
         Next
         ' The form always opens in criteria mode, with no record loaded for editing.
-        Me.FormMode = FWBase.Management.Mode.FW_MODE_CRITERIA
+        Me.FormMode = eFormMode.BrowseMode
     End Sub
 
     Private Sub frmCustomerCodeTable_SaveRecord() Handles MyBase.SaveRecord
@@ -224,7 +224,7 @@ Public Class frmCustomerCodeTable
             clsTable.SaveRecord()
             ' Criteria mode is entered only after a successful save. If the save throws, the form
             ' stays in edit mode with the user's entries intact.
-            Me.FormMode = FWBase.Management.Mode.FW_MODE_CRITERIA
+            Me.FormMode = eFormMode.BrowseMode
         Catch SqlX As SqlClient.SqlException
             Dim ErrorMessage As New FWShared.frmDisplayError
             ErrorMessage.SQLError = SqlX

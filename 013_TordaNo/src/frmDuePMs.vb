@@ -241,7 +241,7 @@ Partial Public Class frmDuePMs
         Try
             Me.Text = Me.Name
 
-            Me.WindowState = Get_State(strFormName)
+            Me.WindowState = FWShared.modWindowLocation.State(strFormName)
             Me.StartPosition = FormStartPosition.CenterScreen
 
             'Setup the class and call the initialization routines

@@ -72,7 +72,7 @@ Public Class frmEmployeeTable
     Private Sub tabEmployees_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tabEmployees.Click
         ' In edit modes, focus goes to the first field of whichever tab is showing. In maintain
         ' mode it goes to the toolbar criteria.
-        If FormMode <> FormModeConstants.FormMode_Maintain Then
+        If FormMode <> eFormMode.BrowseMode Then
             If tabInfo.Visible Then
                 txtEmployeeCode.Focus()
             Else
@@ -89,7 +89,7 @@ Public Class frmEmployeeTable
         ' maintain mode instead of staying in delete.
         If clsTable.fldIntEmployeeID = 1 Then
             MessageBox.Show("You can not delete the system constant UNKNOWN code.", "DrabeDexVB.Net", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1, MessageBoxOptions.DefaultDesktopOnly)
-            FormMode = FormModeConstants.FormMode_Maintain    'Put form back to maintain mode.
+            FormMode = eFormMode.BrowseMode    'Put form back to maintain mode.
         Else
             ' Related records are removed before the employee row. If either call throws, the rest
             ' is skipped and the error is shown.
@@ -114,9 +114,9 @@ Public Class frmEmployeeTable
 #End Region
 #Region " Sub frmEmployeeTable_EnableFields"
     Private Sub frmEmployeeTable_EnableFields(ByVal bEnabled As Boolean) Handles Me.EnableFields
-        ' The code box stays disabled only when the form is in New mode and the loaded ID is 1. In
+        ' The code box stays disabled only when the form is in Edit mode and the loaded ID is 1. In
         ' every other case it follows bEnabled.
-        If FormMode = FormModeConstants.FormMode_New And clsTable.fldIntEmployeeID = 1 Then
+        If FormMode = eFormMode.EditMode And clsTable.fldIntEmployeeID = 1 Then
             'Leave disabled
             txtEmployeeCode.Enabled = False
         Else
@@ -257,7 +257,7 @@ Public Class frmEmployeeTable
         Next
 
         'Set the form mode
-        FormMode = FormModeConstants.FormMode_Maintain
+        FormMode = eFormMode.BrowseMode
     End Sub
 #End Region
 #Region " Sub frmEmployeeTable_SaveRecord"
@@ -305,7 +305,7 @@ Public Class frmEmployeeTable
             clsTable.SaveRecord()
             ' Maintain mode is restored only after SaveRecord succeeds. On an error the form stays
             ' editable and keeps the entered values.
-            FormMode = FormModeConstants.FormMode_Maintain
+            FormMode = eFormMode.BrowseMode
         Catch SQLError As SqlClient.SqlException
             Dim SQLErrorDisplay As New frmDisplayError
             SQLErrorDisplay.SQLError = SQLError

@@ -83,7 +83,7 @@ Public Class frmFluidTicketEntryForm
         Dim blnCostPerUnit As Boolean = True
 
         ' In read-only mode neither cost field may be edited, whatever the checkbox says.
-        If FormMode <> Security.ReadOnly Then
+        If FormMode <> eFormMode.BrowseMode Then
             Select Case chkCostPerUnit.Checked
                 Case False
                     numTotalCost.Enabled = True
@@ -106,7 +106,7 @@ Public Class frmFluidTicketEntryForm
     Private Sub chkMeterReading_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkMeterReading.CheckedChanged
         Dim blnMeter As Boolean = True
 
-        If FormMode <> Security.ReadOnly Then
+        If FormMode <> eFormMode.BrowseMode Then
             Select Case chkMeterReading.Checked
                 Case False
                     numNewReading.Enabled = False
@@ -579,7 +579,7 @@ Public Class frmFluidTicketEntryForm
     ''' </summary>
     Private Sub frmFluidTicketEntryForm_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         panelError.Visible = False
-        FormMode = Security.ReadOnly  'For a new Form set its mode to ReadOnly
+        FormMode = eFormMode.BrowseMode  'For a new Form set its mode to ReadOnly
         HasSpecialButton = True
     End Sub
 
@@ -639,7 +639,7 @@ Public Class frmFluidTicketEntryForm
             ' dialog is shown and the form stays editable.
             clsTable.SaveRecord()
             ' Return to read-only mode when the save completes
-            FormMode = Security.ReadOnly
+            FormMode = eFormMode.BrowseMode
 
         Catch SQLException As SqlException
             Dim SQLErrorDialog As New FWShared.frmDisplayError
@@ -677,7 +677,7 @@ Public Class frmFluidTicketEntryForm
         Dim sngCostPerUnit As Single
         Dim sngQuantity As Single
 
-        If FormMode <> Security.ReadOnly Then
+        If FormMode <> eFormMode.BrowseMode Then
             blnCostPerUnit = chkCostPerUnit.Checked
             sngCostPerUnit = CSng(numUnitCost.Value)
             sngTotalCost = CSng(numTotalCost.Value)

@@ -53,7 +53,7 @@ Public Class frmJobCodeTable
             ' Job ID 1 is the UNKNOWN entry, so deletion is refused and the form returns to view
             ' mode.
             MessageBox.Show("You can not delete the system constant UNKNOWN code.", "DrabeDex VB.Net", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1, MessageBoxOptions.DefaultDesktopOnly)
-            FormMode = FWClientServer.FormModeConstants.FormView
+            FormMode = eFormMode.BrowseMode
             Exit Sub
         End If
 
@@ -86,9 +86,9 @@ Public Class frmJobCodeTable
 
     Private Sub frmJobCodeTable_EnableFields(ByVal bEnabled As Boolean) Handles Me.EnableFields
 
-        ' While adding, if the loaded record is job ID 1, the job code stays disabled even when
+        ' While editing, if the loaded record is job ID 1, the job code stays disabled even when
         ' other fields are enabled.
-        If Me.FormMode = FWClientServer.FormModeConstants.FormAddInit And clsTable.fldIntJobID = 1 Then
+        If Me.FormMode = eFormMode.EditMode And clsTable.fldIntJobID = 1 Then
             txtJobCode.Enabled = False
         Else
             txtJobCode.Enabled = bEnabled
@@ -213,7 +213,7 @@ Public Class frmJobCodeTable
             objTab.Visible = True
         Next objTab
 
-        FormMode = FWClientServer.FormModeConstants.FormView
+        FormMode = eFormMode.BrowseMode
 
     End Sub
 
@@ -253,7 +253,7 @@ Public Class frmJobCodeTable
             clsTable.SaveRecord()
             ' View mode is restored only after SaveRecord succeeds. On an error the form stays in
             ' edit mode with the user's input kept.
-            FormMode = FWClientServer.FormModeConstants.FormView
+            FormMode = eFormMode.BrowseMode
 
         Catch SQLError As SqlException
 

@@ -73,7 +73,7 @@ Partial Class frmPMGroupScheduleTable
         Me.numServiceOther.Size = New System.Drawing.Size(64, 20)
         Me.numServiceOther.TabIndex = 19
         Me.numServiceOther.Text = "0"
-        Me.numServiceOther.TypeNumber = FWControls.FWNumber.modType.tDecimal
+        Me.numServiceOther.TypeNumber = eTypeNumber.eDouble
         Me.numServiceOther.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'numServiceGallons
@@ -87,7 +87,7 @@ Partial Class frmPMGroupScheduleTable
         Me.numServiceGallons.Size = New System.Drawing.Size(64, 20)
         Me.numServiceGallons.TabIndex = 17
         Me.numServiceGallons.Text = "0"
-        Me.numServiceGallons.TypeNumber = FWControls.FWNumber.modType.tDecimal
+        Me.numServiceGallons.TypeNumber = eTypeNumber.eDouble
         Me.numServiceGallons.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'numServiceHours
@@ -101,7 +101,7 @@ Partial Class frmPMGroupScheduleTable
         Me.numServiceHours.Size = New System.Drawing.Size(64, 20)
         Me.numServiceHours.TabIndex = 15
         Me.numServiceHours.Text = "0"
-        Me.numServiceHours.TypeNumber = FWControls.FWNumber.modType.tDecimal
+        Me.numServiceHours.TypeNumber = eTypeNumber.eDouble
         Me.numServiceHours.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'numServiceMiles
@@ -115,7 +115,7 @@ Partial Class frmPMGroupScheduleTable
         Me.numServiceMiles.Size = New System.Drawing.Size(64, 20)
         Me.numServiceMiles.TabIndex = 13
         Me.numServiceMiles.Text = "0"
-        Me.numServiceMiles.TypeNumber = FWControls.FWNumber.modType.tDecimal
+        Me.numServiceMiles.TypeNumber = eTypeNumber.eDouble
         Me.numServiceMiles.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'numServiceDays
@@ -129,7 +129,7 @@ Partial Class frmPMGroupScheduleTable
         Me.numServiceDays.Size = New System.Drawing.Size(64, 20)
         Me.numServiceDays.TabIndex = 11
         Me.numServiceDays.Text = "0"
-        Me.numServiceDays.TypeNumber = FWControls.FWNumber.modType.tDecimal
+        Me.numServiceDays.TypeNumber = eTypeNumber.eDouble
         Me.numServiceDays.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'cmbServiceLevel

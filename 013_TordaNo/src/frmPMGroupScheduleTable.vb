@@ -136,11 +136,11 @@ Public Class frmPMGroupScheduleTable
 
             ' The designer leaves these as tDecimal. Switching them to tInteger here matches the
             ' Integer fields they are saved into.
-            numServiceDays.TypeNumber = FWControls.FWNumber.modType.tInteger
-            numServiceMiles.TypeNumber = FWControls.FWNumber.modType.tInteger
-            numServiceHours.TypeNumber = FWControls.FWNumber.modType.tInteger
-            numServiceGallons.TypeNumber = FWControls.FWNumber.modType.tInteger
-            numServiceOther.TypeNumber = FWControls.FWNumber.modType.tInteger
+            numServiceDays.TypeNumber = eTypeNumber.eInteger
+            numServiceMiles.TypeNumber = eTypeNumber.eInteger
+            numServiceHours.TypeNumber = eTypeNumber.eInteger
+            numServiceGallons.TypeNumber = eTypeNumber.eInteger
+            numServiceOther.TypeNumber = eTypeNumber.eInteger
             Call Me.CreateSQLLists(Me.clsTable)
 
             MainToolBar.SpecialButtonToolTip = "Update Unit PM Schedules - F5"
@@ -160,7 +160,7 @@ Public Class frmPMGroupScheduleTable
     End Sub
 
     Private Sub frmPMGroupScheduleTable_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Me.FormMode = frmStandard.modFormMode.BrowseMode
+        Me.FormMode = eFormMode.BrowseMode
     End Sub
 
     Private Sub frmPMGroupScheduleTable_SaveRecord() Handles Me.SaveRecord
@@ -195,7 +195,7 @@ Public Class frmPMGroupScheduleTable
             clsTable.SaveRecord()
             ' The form returns to browse mode only after a successful save. On an exception it
             ' stays editable with the user's values.
-            Me.FormMode = frmStandard.modFormMode.BrowseMode
+            Me.FormMode = eFormMode.BrowseMode
 
         Catch SQLEx As SqlClient.SqlException
 
@@ -225,7 +225,7 @@ Public Class frmPMGroupScheduleTable
 
                 ' Browse mode is set before Commit. If Commit fails, the catch rolls back and
                 ' shows the error.
-                Me.FormMode = frmStandard.modFormMode.BrowseMode
+                Me.FormMode = eFormMode.BrowseMode
 
                 cnTransaction.Commit()
                 ' Cleared after Commit so the reference is not kept for a finished transaction.

@@ -53,7 +53,7 @@ Partial Class frmPayrollTimeTable
         Me.numSngHours.Size = New System.Drawing.Size(72, 20)
         Me.numSngHours.TabIndex = 9
         Me.numSngHours.Text = "$0"
-        Me.numSngHours.TypeNumber = FWControls.GlobalConstants.NumberType.IsWholeIntegerNum
+        Me.numSngHours.TypeNumber = eTypeNumber.eInteger
         Me.numSngHours.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'lookEmployeeCode

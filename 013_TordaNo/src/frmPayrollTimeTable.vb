@@ -77,7 +77,7 @@ Partial Class frmPayrollTimeTable
             txtComments.TrimLength = 60
             txtComments.CharacterCasing = CharacterCasing.Upper
             'Set the rules for numbers (type and decimals)
-            numSngHours.TypeNumber = FWControls.GlobalConstants.NumberType.IsDecimalNum
+            numSngHours.TypeNumber = eTypeNumber.eDouble
             ' These override the designer's whole-number type and 0 decimals, so hours can be
             ' entered with two decimals, such as 7.25.
             numSngHours.Decimals = 2
@@ -99,7 +99,7 @@ Partial Class frmPayrollTimeTable
     End Sub
 
     Private Sub frmPayrollTimeTable_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
-        FormMode = FormModes.Browse
+        FormMode = eFormMode.BrowseMode
     End Sub
 
     Private Sub frmPayrollTimeTable_SaveRecord() Handles MyBase.SaveRecord
@@ -113,7 +113,7 @@ Partial Class frmPayrollTimeTable
             clsTable.SaveRecord()
             ' Reached only when SaveRecord does not throw, so after a failed save the form keeps
             ' its mode and the entry can be corrected.
-            FormMode = FormModes.Browse
+            FormMode = eFormMode.BrowseMode
         Catch SQLErr As SqlClient.SqlException
             Dim frmTemp As New frmDisplayError
             frmTemp.SQLError() = SQLErr

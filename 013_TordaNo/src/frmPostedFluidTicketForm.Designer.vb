@@ -183,7 +183,7 @@ Partial Class frmPostedFluidTicketForm
         Me.numMilesPerGallon.Size = New System.Drawing.Size(72, 20)
         Me.numMilesPerGallon.TabIndex = 32
         Me.numMilesPerGallon.Text = "$0"
-        Me.numMilesPerGallon.TypeNumber = FWControls.Number.NumberType.curNumber
+        Me.numMilesPerGallon.TypeNumber = eTypeNumber.eCurrency
         Me.numMilesPerGallon.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'lblMilesPerGallon
@@ -206,7 +206,7 @@ Partial Class frmPostedFluidTicketForm
         Me.numReadingChange.Size = New System.Drawing.Size(72, 20)
         Me.numReadingChange.TabIndex = 30
         Me.numReadingChange.Text = "$0"
-        Me.numReadingChange.TypeNumber = FWControls.Number.NumberType.curNumber
+        Me.numReadingChange.TypeNumber = eTypeNumber.eCurrency
         Me.numReadingChange.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label17
@@ -229,7 +229,7 @@ Partial Class frmPostedFluidTicketForm
         Me.numLastReading.Size = New System.Drawing.Size(72, 20)
         Me.numLastReading.TabIndex = 28
         Me.numLastReading.Text = "$0"
-        Me.numLastReading.TypeNumber = FWControls.Number.NumberType.curNumber
+        Me.numLastReading.TypeNumber = eTypeNumber.eCurrency
         Me.numLastReading.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label16
@@ -261,7 +261,7 @@ Partial Class frmPostedFluidTicketForm
         Me.numNewReading.Size = New System.Drawing.Size(72, 20)
         Me.numNewReading.TabIndex = 26
         Me.numNewReading.Text = "$0"
-        Me.numNewReading.TypeNumber = FWControls.Number.NumberType.curNumber
+        Me.numNewReading.TypeNumber = eTypeNumber.eCurrency
         Me.numNewReading.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label6
@@ -302,7 +302,7 @@ Partial Class frmPostedFluidTicketForm
         Me.numTotalCost.Size = New System.Drawing.Size(72, 20)
         Me.numTotalCost.TabIndex = 20
         Me.numTotalCost.Text = "$0"
-        Me.numTotalCost.TypeNumber = FWControls.Number.NumberType.curNumber
+        Me.numTotalCost.TypeNumber = eTypeNumber.eCurrency
         Me.numTotalCost.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label5
@@ -325,7 +325,7 @@ Partial Class frmPostedFluidTicketForm
         Me.numUnitCost.Size = New System.Drawing.Size(72, 20)
         Me.numUnitCost.TabIndex = 18
         Me.numUnitCost.Text = "$0"
-        Me.numUnitCost.TypeNumber = FWControls.Number.NumberType.curNumber
+        Me.numUnitCost.TypeNumber = eTypeNumber.eCurrency
         Me.numUnitCost.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label7
@@ -348,7 +348,7 @@ Partial Class frmPostedFluidTicketForm
         Me.numQuantity.Size = New System.Drawing.Size(72, 20)
         Me.numQuantity.TabIndex = 16
         Me.numQuantity.Text = "$0"
-        Me.numQuantity.TypeNumber = FWControls.Number.NumberType.curNumber
+        Me.numQuantity.TypeNumber = eTypeNumber.eCurrency
         Me.numQuantity.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label21
@@ -443,7 +443,7 @@ Partial Class frmPostedFluidTicketForm
         Me.numTicketID.TabIndex = 2
         Me.numTicketID.TabStop = False
         Me.numTicketID.Text = "$0"
-        Me.numTicketID.TypeNumber = FWControls.Number.NumberType.curNumber
+        Me.numTicketID.TypeNumber = eTypeNumber.eCurrency
         Me.numTicketID.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label2
@@ -584,7 +584,7 @@ Partial Class frmPostedFluidTicketForm
         Me.numMeterNumber.Size = New System.Drawing.Size(48, 20)
         Me.numMeterNumber.TabIndex = 40
         Me.numMeterNumber.Text = "$0"
-        Me.numMeterNumber.TypeNumber = FWControls.Number.NumberType.curNumber
+        Me.numMeterNumber.TypeNumber = eTypeNumber.eCurrency
         Me.numMeterNumber.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label18

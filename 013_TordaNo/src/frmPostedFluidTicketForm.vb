@@ -290,7 +290,7 @@ Public Class frmPostedFluidTicketForm : Inherits frmStandard
 
             'Formats controls displaying numeric information
             numTicketID.Decimals = 0
-            numTicketID.TypeNumber = FWControls.Number.NumberType.intNumber
+            numTicketID.TypeNumber = eTypeNumber.eInteger
 
             'Sets the Text Case for alphabetic character fields displaying Text.
             txtTranNo.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
@@ -323,23 +323,23 @@ Public Class frmPostedFluidTicketForm : Inherits frmStandard
             'Format numbers 
             '******************************************************
             numUnitCost.Decimals = 4
-            numUnitCost.TypeNumber = FWControls.Number.NumberType.curNumber
+            numUnitCost.TypeNumber = eTypeNumber.eCurrency
             numTotalCost.Decimals = 4
-            numTotalCost.TypeNumber = FWControls.Number.NumberType.curNumber
+            numTotalCost.TypeNumber = eTypeNumber.eCurrency
             ' Quantity keeps 2 decimals and costs keep 4 decimals, so a derived unit cost is
             ' displayed to 4 places.
             numQuantity.Decimals = 2
-            numQuantity.TypeNumber = FWControls.Number.NumberType.dblNumber
+            numQuantity.TypeNumber = eTypeNumber.eDouble
             numNewReading.Decimals = 1
-            numNewReading.TypeNumber = FWControls.Number.NumberType.dblNumber
+            numNewReading.TypeNumber = eTypeNumber.eDouble
             numLastReading.Decimals = 1
-            numLastReading.TypeNumber = FWControls.Number.NumberType.dblNumber
+            numLastReading.TypeNumber = eTypeNumber.eDouble
             numMeterNumber.Decimals = 0
-            numMeterNumber.TypeNumber = FWControls.Number.NumberType.intNumber
+            numMeterNumber.TypeNumber = eTypeNumber.eInteger
             numReadingChange.Decimals = 1
-            numReadingChange.TypeNumber = FWControls.Number.NumberType.dblNumber
+            numReadingChange.TypeNumber = eTypeNumber.eDouble
             numMilesPerGallon.Decimals = 4
-            numMilesPerGallon.TypeNumber = FWControls.Number.NumberType.dblNumber
+            numMilesPerGallon.TypeNumber = eTypeNumber.eDouble
 
             'Generates the SQL List Box Columns and creates and populates
             'the clsSQLList object with table field info.

@@ -47,7 +47,7 @@ Public Class frmReceivePO
 
     Private Sub btnVendorInfo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnVendorInfo.Click
         ' A pending edit is saved before changing panels.
-        If FormMode = FormModes.Edit Or FormMode = FormModes.Add_Renamed Then mnuSave.PerformClick()
+        If FormMode = eFormMode.EditMode Or FormMode = eFormMode.AddMode Then mnuSave.PerformClick()
 
         With panelPartBrowse
             .SendToBack()
@@ -92,14 +92,14 @@ Public Class frmReceivePO
         MainToolBar.RecordCount = clsHeader.RecordCount
 
         'set form mode to browse
-        FormMode = FormModes.Browse
+        FormMode = eFormMode.BrowseMode
 
     End Sub
 
     Private Sub btnPartInfo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPartInfo.Click
 
         ' A pending edit is saved before changing panels.
-        If FormMode = FormModes.Edit Or FormMode = FormModes.Add_Renamed Then mnuSave.PerformClick()
+        If FormMode = eFormMode.EditMode Or FormMode = eFormMode.AddMode Then mnuSave.PerformClick()
 
         With panelPartInformation
             .BringToFront()
@@ -137,7 +137,7 @@ Public Class frmReceivePO
         RecordCount = clsDetail.RecordCount
         MainToolBar.RecordCount = clsDetail.RecordCount
 
-        FormMode = FormModes.Browse
+        FormMode = eFormMode.BrowseMode
         ' New stays disabled on the part panels. Receipt lines come from CreateDetail when a
         ' receipt is added.
         MainToolBar.NewButtonEnabled = False
@@ -228,7 +228,7 @@ Public Class frmReceivePO
     Private Sub EnableHeader(ByVal bEnabled As Boolean)
 
         ' A PO can be chosen only while adding. After that the receipt stays tied to its PO.
-        If FormMode = FormModes.Add_Renamed Then
+        If FormMode = eFormMode.AddMode Then
             lookPurchaseOrders.Enabled = True 'select po
         Else
             lookPurchaseOrders.Enabled = False 'select po
@@ -637,7 +637,7 @@ Public Class frmReceivePO
         clsDetail.SetDataGrid(dgParts)
 
         ActivePanel = panelVendorInformation.Name 'set the active panel property
-        FormMode = FormModes.Browse
+        FormMode = eFormMode.BrowseMode
     End Sub
 
     ''' <summary>
@@ -690,14 +690,14 @@ Public Class frmReceivePO
 
                 ' Only a new receipt copies the PO lines. CreateDetail runs after the first
                 ' SaveRecord so that the receive header ID it is given belongs to the saved row.
-                If FormMode = FormModes.Add_Renamed Then
+                If FormMode = eFormMode.AddMode Then
                     clsRecPOCommon.Transaction = tnThisTransaction
                     clsRecPOCommon.CreateDetail(clsHeader.fldIntReceivePOHeaderID, clsHeader.fldIntPOHeaderID)
                     clsHeader.SaveRecord() 'save the header information to update from the purchase order table
                 End If
 
                 tnThisTransaction.Commit()
-                FormMode = FormModes.Browse
+                FormMode = eFormMode.BrowseMode
             Else
 
                 'Set Detail data on the clsDetail object
@@ -719,7 +719,7 @@ Public Class frmReceivePO
                 tnThisTransaction.Commit()
                 'recalculate the total cost
                 CalculateFreightFactor()
-                FormMode = FormModes.Browse
+                FormMode = eFormMode.BrowseMode
                 MainToolBar.NewButtonEnabled = False
                 mnuNew.Enabled = False
 
@@ -791,7 +791,7 @@ Public Class frmReceivePO
             numPOTotalFreight.Text = clsRecPOCommon.fldSng_POFreight.ToString
             ' Receipt freight defaults to the PO freight only when adding, so editing does not
             ' overwrite freight already entered.
-            If FormMode = FormModes.Add_Renamed Then
+            If FormMode = eFormMode.AddMode Then
                 numRecTotalFreight.Text = clsRecPOCommon.fldSng_POFreight.ToString
             End If
             numPOTotal.Text = numPOTotalPartCost.Value + numPOTotalSalesTax.Value + numPOTotalFreight.Value
@@ -1174,7 +1174,7 @@ Public Class frmReceivePO
                 Me.Refresh()
                 Me.Cursor = Cursors.Default
                 MessageBox.Show("The receipt was posted successfully!", "DrabeDexVB.NET", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, MessageBoxOptions.DefaultDesktopOnly)
-                FormMode = FormModes.Browse
+                FormMode = eFormMode.BrowseMode
 
 
             Catch SQLex As SqlClient.SqlException

@@ -43,7 +43,7 @@ Partial Public Class frmRepairCodeTable
 		If Me.clsTable.fldIntRepairID = 1 Then
 			MessageBox.Show("You can not delete the system constant UNKNOWN code.", "DrabeDexVB.Net", MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1, MessageBoxOptions.DefaultDesktopOnly)
 			' Drops back to View so the form leaves delete mode with the record unchanged.
-			Me.FormMode = Enums.FormModeConstants.View
+			Me.FormMode = eFormMode.BrowseMode
 			Return
 		End If
 
@@ -68,7 +68,7 @@ Partial Public Class frmRepairCodeTable
 
 		' ID 1 is the UNKNOWN system code. In Edit its code text stays locked so it cannot be
 		' renamed, while its other fields still follow bEnabled.
-		If Me.FormMode = Enums.FormModeConstants.Edit And Me.clsTable.fldIntRepairID = 1 Then
+		If Me.FormMode = eFormMode.EditMode And Me.clsTable.fldIntRepairID = 1 Then
 			Me.txtRepairCode.Enabled = False
 		Else
 			Me.txtRepairCode.Enabled = bEnabled
@@ -136,7 +136,7 @@ Partial Public Class frmRepairCodeTable
 
 			' Replaces the designer's whole-number setting (Decimals = 0), so standard time takes
 			' two decimal places.
-			Me.numStandardTime.TypeNumber = Constants.DecimalTypes.NumericDecimal
+			Me.numStandardTime.TypeNumber = eTypeNumber.eDouble
 			Me.numStandardTime.Decimals = 2
 
 			' Lookup table support for other non standard fields.
@@ -163,7 +163,7 @@ Partial Public Class frmRepairCodeTable
 	Private Sub frmRepairCodeTable_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
 		' The form always opens in View mode, before any record is added or edited.
-		Me.FormMode = Enums.FormModeConstants.View
+		Me.FormMode = eFormMode.BrowseMode
 
 	End Sub
 
@@ -183,7 +183,7 @@ Partial Public Class frmRepairCodeTable
 
 			' Reached only when the save succeeds; on an error the form keeps its mode, so the
 			' user can correct the entry and save again.
-			Me.FormMode = Enums.FormModeConstants.View
+			Me.FormMode = eFormMode.BrowseMode
 
 		Catch eSQL As SqlException
 			Dim frmError As New FWShared.frmDisplayError

@@ -31,8 +31,8 @@ Partial Public Class frmRepairOrder
             'don't allow data edit on post tab
             If Not ReadOnlyForm And (Not Posted) Then
                 'alert the user to an unsaved edit or new record
-                If FormMode = ModeConstants.ModeEnum.Edit _
-                Or FormMode = ModeConstants.ModeEnum.AddNew Then
+                If FormMode = eFormMode.EditMode _
+                Or FormMode = eFormMode.AddMode Then
                     'hammer the edits down to the table level object
                     If Not Validate() Then Exit Sub
 
@@ -65,7 +65,7 @@ Partial Public Class frmRepairOrder
             'set this form into a mode
             'that prepares it for display of this level of data
             DetailLevel = False
-            FormMode = ModeConstants.ModeEnum.Browse
+            FormMode = eFormMode.BrowseMode
             ActivePanel = 0
             'gives the combo box focus
             MainToolBar.FocusCriteria()
@@ -96,8 +96,8 @@ Partial Public Class frmRepairOrder
                 clsROCommon.GetCustomerPriceMarkup(clsHeader.fldIntUnitID)
 
                 'alert the user to an unsaved edit or new record
-                If FormMode = ModeConstants.ModeEnum.Edit _
-                Or FormMode = ModeConstants.ModeEnum.AddNew Then
+                If FormMode = eFormMode.EditMode _
+                Or FormMode = eFormMode.AddMode Then
                     'hammer the edits down to the table level object
                     If Not Validate() Then Exit Sub
 
@@ -124,7 +124,7 @@ Partial Public Class frmRepairOrder
             ' vendor or parts saves the loaded detail set and keeps its position.
             If iPreviousPanel = 0 Then
                 'add pm checkout time
-                If Not Posted And FormMode = ModeConstants.ModeEnum.Browse Then
+                If Not Posted And FormMode = eFormMode.BrowseMode Then
                     ' PM checkout time is added only for an unposted order that is in Browse mode
                     ' after the save step.
                     AddPMs()
@@ -153,7 +153,7 @@ Partial Public Class frmRepairOrder
             'that prepares it for display of this level of data
             ActivePanel = 1
             DetailLevel = True
-            FormMode = ModeConstants.ModeEnum.Browse
+            FormMode = eFormMode.BrowseMode
             dgRepairCodes.Focus()
         Catch SQLError As SqlException
             Dim frmE As New frmDisplayError
@@ -177,8 +177,8 @@ Partial Public Class frmRepairOrder
             'don't allow data edit on post tab
             If Not ReadOnlyForm And (Not Posted) Then
                 'alert the user to an unsaved edit or new record
-                If FormMode = ModeConstants.ModeEnum.Edit _
-                Or FormMode = ModeConstants.ModeEnum.AddNew Then
+                If FormMode = eFormMode.EditMode _
+                Or FormMode = eFormMode.AddMode Then
                     'hammer the edits down to the table level object
                     If Not Validate() Then Exit Sub
                     'store the unsaved data
@@ -247,7 +247,7 @@ Partial Public Class frmRepairOrder
             'that prepares it for display of this level of data
             ActivePanel = 2
             DetailLevel = True
-            FormMode = ModeConstants.ModeEnum.Browse
+            FormMode = eFormMode.BrowseMode
             dgLaborVendor.Focus()
         Catch SQLError As SqlException
             Dim frmE As New frmDisplayError
@@ -271,8 +271,8 @@ Partial Public Class frmRepairOrder
             'don't allow data edit on post tab
             If Not ReadOnlyForm And (Not Posted) Then
                 'alert the user to an unsaved edit or new record
-                If FormMode = ModeConstants.ModeEnum.Edit _
-                Or FormMode = ModeConstants.ModeEnum.AddNew Then
+                If FormMode = eFormMode.EditMode _
+                Or FormMode = eFormMode.AddMode Then
                     'hammer the edits down to the table level object
                     If Not Validate() Then Exit Sub
 
@@ -311,7 +311,7 @@ Partial Public Class frmRepairOrder
             'that prepares it for display of this level of data
             ActivePanel = 3
             DetailLevel = True
-            FormMode = ModeConstants.ModeEnum.Browse
+            FormMode = eFormMode.BrowseMode
             dgParts.Focus()
         Catch SQLError As SqlException
             Dim frmE As New frmDisplayError
@@ -444,7 +444,7 @@ Partial Public Class frmRepairOrder
     End Sub
     Private Sub clsHeader_MovedRecords() Handles clsHeader.MovedRecords
         ' The warranty check is skipped while a record is being added or edited.
-        If FormMode = ModeConstants.ModeEnum.Browse Then
+        If FormMode = eFormMode.BrowseMode Then
             CheckVehicleWarranty()
         End If
     End Sub
@@ -579,8 +579,8 @@ Partial Public Class frmRepairOrder
     Private Sub HeaderNewCommand()
         Try
             Cursor = Cursors.WaitCursor
-            If FormMode = ModeConstants.ModeEnum.Edit _
-            Or FormMode = ModeConstants.ModeEnum.AddNew Then
+            If FormMode = eFormMode.EditMode _
+            Or FormMode = eFormMode.AddMode Then
                 'hammer the edits down to the table level object
                 If Not Validate() Then Exit Sub
                 'store the unsaved data
@@ -588,12 +588,12 @@ Partial Public Class frmRepairOrder
             End If
             ' A new record is started only if the form is in Browse mode after the save step. If
             ' the form is still in Edit or AddNew, the pending header is kept as is.
-            If FormMode = ModeConstants.ModeEnum.Browse Then
+            If FormMode = eFormMode.BrowseMode Then
                 clsHeader.NewRecord()
                 ' A new order is never posted, which keeps the data editable and the panel
                 ' switches saving.
                 Posted = False
-                FormMode = ModeConstants.ModeEnum.AddNew
+                FormMode = eFormMode.AddMode
             End If
             ' Enabled directly because the header record count may still be zero for an unsaved
             ' new order.
@@ -618,7 +618,7 @@ Partial Public Class frmRepairOrder
             Cursor = Cursors.WaitCursor
 
             clsHeader.EditRecord()
-            FormMode = ModeConstants.ModeEnum.Edit
+            FormMode = eFormMode.EditMode
             Cursor = Cursors.Default
 
         Catch SQLError As SqlException

@@ -17,7 +17,7 @@ Partial Public Class frmRepairOrder
             clsHeader.UndoRecord()
 
             '  Save current mode of form
-            FormMode = Mode.Unloaded
+            FormMode = eFormMode.BrowseMode
 
             ' Repair codes stay available only while header records remain after the undo.
             If clsHeader.RecordCount > 0 Then
@@ -142,7 +142,7 @@ Partial Public Class frmRepairOrder
 
 
             '  Save current mode of form
-            FormMode = Mode.Unloaded
+            FormMode = eFormMode.BrowseMode
 
             ' Once the last header is deleted, repair codes can no longer be opened.
             If clsHeader.RecordCount > 0 Then
@@ -328,19 +328,19 @@ Partial Public Class frmRepairOrder
 
             ' A pending add or edit is saved first. If validation fails, nothing is saved and no
             ' new row is started.
-            If FormMode = Mode.AddNew Or FormMode = Mode.Editing Then
+            If FormMode = eFormMode.AddMode Or FormMode = eFormMode.EditMode Then
                 '  Update the current record.
                 If Me.Validate = False Then Exit Sub
                 SaveDetail()
             End If
 
             ' A new detail row starts only when no record is pending after the save above.
-            If FormMode = Mode.Unloaded Then
+            If FormMode = eFormMode.BrowseMode Then
                 '  Insert a record.
                 clsDetail.NewRecord()
 
                 '  Save current mode of form
-                FormMode = Mode.AddNew
+                FormMode = eFormMode.AddMode
 
             End If
 
@@ -397,7 +397,7 @@ Partial Public Class frmRepairOrder
             clsDetail.EditRecord()
 
             '  Save current mode of form
-            FormMode = Mode.Editing
+            FormMode = eFormMode.EditMode
 
 
         Catch eSQL As SqlClient.SqlException
@@ -443,7 +443,7 @@ Partial Public Class frmRepairOrder
             clsDetail.UndoRecord()
 
             '  Save current mode of form
-            FormMode = Mode.Unloaded
+            FormMode = eFormMode.BrowseMode
 
 
         Catch eSQL As SqlClient.SqlException
@@ -537,7 +537,7 @@ Partial Public Class frmRepairOrder
             End If
 
             '  Save current mode of form
-            FormMode = Mode.Unloaded
+            FormMode = eFormMode.BrowseMode
 
             ' The delete moves the bind manager's position, so the grid selection is synced to it.
             ' The same sync runs when the operator declines.
@@ -583,7 +583,7 @@ Partial Public Class frmRepairOrder
             Me.Cursor = Cursors.WaitCursor
 
             ' A pending part add or edit is saved before the new part row starts.
-            If FormMode = Mode.AddNew Or FormMode = Mode.Editing Then
+            If FormMode = eFormMode.AddMode Or FormMode = eFormMode.EditMode Then
                 '  Update the current record.
                 If Me.Validate = False Then Exit Sub
                 SavePart()
@@ -596,7 +596,7 @@ Partial Public Class frmRepairOrder
             numMarkUp.Text = clsROCommon.fldSngCustomerPartsMarkup.ToString
 
             '  Save current mode of form
-            FormMode = Mode.AddNew
+            FormMode = eFormMode.AddMode
 
 
         Catch eSQL As SqlClient.SqlException
@@ -637,7 +637,7 @@ Partial Public Class frmRepairOrder
             clsParts.EditRecord()
 
             '  Save current mode of form
-            FormMode = Mode.Editing
+            FormMode = eFormMode.EditMode
 
 
         Catch eSQL As SqlClient.SqlException
@@ -683,7 +683,7 @@ Partial Public Class frmRepairOrder
             clsParts.UndoRecord()
 
             '  Save current mode of form
-            FormMode = Mode.Unloaded
+            FormMode = eFormMode.BrowseMode
 
 
         Catch eSQL As SqlClient.SqlException
@@ -784,7 +784,7 @@ Partial Public Class frmRepairOrder
             End If
 
             '  Save current mode of form
-            FormMode = Mode.Unloaded
+            FormMode = eFormMode.BrowseMode
 
             ' Syncs the grid selection to the part row the bind manager moved to.
             dgParts.CurrentRowIndex = clsParts.BindMgr.Position
@@ -827,7 +827,7 @@ Partial Public Class frmRepairOrder
 
 
             ' A pending labor or vendor row is saved before a new one starts.
-            If FormMode = Mode.AddNew Or FormMode = Mode.Editing Then
+            If FormMode = eFormMode.AddMode Or FormMode = eFormMode.EditMode Then
                 '  Update the current record.
                 If Me.Validate = False Then Exit Sub
 
@@ -844,7 +844,7 @@ Puked:
 
             ' A new row starts only if FormMode is Unloaded here. If the save above leaves the
             ' form in AddNew or Editing, no second row is added.
-            If FormMode = Mode.Unloaded Then
+            If FormMode = eFormMode.BrowseMode Then
                 '  Insert a record.
                 Select Case clsDetail.fldB_InsideRepair
                     Case False
@@ -857,7 +857,7 @@ Puked:
 
 
                 '  Save current mode of form
-                FormMode = Mode.AddNew
+                FormMode = eFormMode.AddMode
             End If
 
         Catch eSQL As SqlClient.SqlException
@@ -909,7 +909,7 @@ Puked:
             End Select
 
             '  Save current mode of form
-            FormMode = Mode.Editing
+            FormMode = eFormMode.EditMode
 
 
         Catch eSQL As SqlClient.SqlException

@@ -60,7 +60,7 @@ Partial Public Class frmRepairOrder
             End Select
 
             'Indicate that we are no longer updating/adding a record and set to appropriate value.
-            FormMode = FormModeEnumerator.fmView
+            FormMode = eFormMode.BrowseMode
         Catch x_sql As SqlException
             Dim frmErr As New FWShared.frmDisplayError
 
@@ -93,7 +93,7 @@ Partial Public Class frmRepairOrder
                     clsLabor.UndoRecord()
             End Select
 
-            FormMode = FormModeEnumerator.fmView
+            FormMode = eFormMode.BrowseMode
         Catch x_sql As SqlException
             Dim frmErr As New FWShared.frmDisplayError
             frmErr.SQLError = x_sql
@@ -131,7 +131,7 @@ Partial Public Class frmRepairOrder
                     clsLabor.DeleteRecord()
             End Select
 
-            FormMode = FormModeEnumerator.fmView
+            FormMode = eFormMode.BrowseMode
         Catch x_sql As SqlException
             Dim frmErr As New FWShared.frmDisplayError
             frmErr.SQLError = x_sql
@@ -281,7 +281,7 @@ Partial Public Class frmRepairOrder
             Else
                 ' In edit mode, a detail line that already has related records keeps its
                 ' inside/outside choice and repair location locked; adds follow bEnabled.
-                If FormMode = FormModeEnumerator.fmEdit Then
+                If FormMode = eFormMode.EditMode Then
                     If clsROCommon.DetailHasRelatedRecords(clsDetail.fldIntRODetailID, clsDetail.fldB_InsideRepair) Then
                         chkInsideRepair.Enabled = False
                         lookRepairLocation.Enabled = False
@@ -319,7 +319,7 @@ Partial Public Class frmRepairOrder
             Else
                 ' In view mode focus returns to the grid; in any other mode it goes to the
                 ' toolbar.
-                If FormMode = FormModeEnumerator.fmView Then
+                If FormMode = eFormMode.BrowseMode Then
                     dgRepairCodes.Focus()
                 Else
                     MainToolBar.Focus()
@@ -413,7 +413,7 @@ Partial Public Class frmRepairOrder
             If bEnabled Then
                 d_LaborDate.Focus()
             Else
-                If FormMode = FormModeEnumerator.fmView Then
+                If FormMode = eFormMode.BrowseMode Then
                     dgLaborVendor.Focus()
                 Else
                     MainToolBar.Focus()
@@ -493,7 +493,7 @@ Partial Public Class frmRepairOrder
             If bEnabled Then
                 d_LaborDate.Focus()
             Else
-                If FormMode = FormModeEnumerator.fmView Then
+                If FormMode = eFormMode.BrowseMode Then
                     dgLaborVendor.Focus()
                 Else
                     MainToolBar.Focus()
@@ -581,7 +581,7 @@ Partial Public Class frmRepairOrder
                 ' During an add the user picks the part source with chkFromInventory; on an
                 ' existing part the source is fixed by clsParts.fldB_InventoryPart and the
                 ' checkbox stays disabled.
-                If FormMode = FormModeEnumerator.fmAdd Then
+                If FormMode = eFormMode.AddMode Then
                     'This is undecideable which is which during adds.
                     If IsInventoryLocation Then
                         chkFromInventory.Enabled = bEnabled
@@ -686,7 +686,7 @@ Partial Public Class frmRepairOrder
                 End If
 
             Else
-                If FormMode = FormModeEnumerator.fmView Then
+                If FormMode = eFormMode.BrowseMode Then
                     dgParts.Focus()
                 Else
                     MainToolBar.Focus()

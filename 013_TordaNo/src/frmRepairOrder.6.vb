@@ -221,7 +221,7 @@ Partial Public Class frmRepairOrder
 			End If
 
 			'reset formmode
-			Me.FormMode = GlobalEnums.FormModes.DoneDataEdit
+			Me.FormMode = eFormMode.BrowseMode
 
 		Catch SQLError As SqlException
 			Dim Display As New frmDisplayError
@@ -289,7 +289,7 @@ Partial Public Class frmRepairOrder
 			End If
 
 			'reset formmode
-			Me.FormMode = GlobalEnums.FormModes.DoneDataEdit
+			Me.FormMode = eFormMode.BrowseMode
 
 		Catch SQLError As SqlException
 			tranRO.Rollback()
@@ -362,7 +362,7 @@ Partial Public Class frmRepairOrder
 				tranRO.Commit()
 			End If
 			'reset formmode
-			Me.FormMode = GlobalEnums.FormModes.DoneDataEdit
+			Me.FormMode = eFormMode.BrowseMode
 
 			' Only reached when no exception is thrown. On failure the grid position is left
 			' unchanged.
@@ -439,7 +439,7 @@ Partial Public Class frmRepairOrder
 			End If
 
 			'reset formmode
-			Me.FormMode = GlobalEnums.FormModes.DoneDataEdit
+			Me.FormMode = eFormMode.BrowseMode
 
 			Me.dgLaborVendor.CurrentRowIndex = clsVendor.BindMgr.Position
 
@@ -583,7 +583,7 @@ Partial Public Class frmRepairOrder
 
 			End If
 			'reset formmode
-			Me.FormMode = GlobalEnums.FormModes.DoneDataEdit
+			Me.FormMode = eFormMode.BrowseMode
 			Me.dgParts.CurrentRowIndex = clsParts.BindMgr.Position
 
 		Catch SQLError As SqlException

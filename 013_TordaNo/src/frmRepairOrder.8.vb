@@ -276,7 +276,7 @@ Partial Public Class frmRepairOrder
 		Me.numLaborTime.Size = New System.Drawing.Size(88, 20)
 		Me.numLaborTime.TabIndex = 6
 		Me.numLaborTime.Text = "$0"
-		Me.numLaborTime.TypeNumber = FWControls.FWNumber.NumberTypes.typeNumber
+		Me.numLaborTime.TypeNumber = eTypeNumber.eGeneral
 		Me.numLaborTime.Value = New Decimal(New Integer() {0, 0, 0, 0})
 		'
 		'numLaborRate
@@ -290,7 +290,7 @@ Partial Public Class frmRepairOrder
 		Me.numLaborRate.Size = New System.Drawing.Size(88, 20)
 		Me.numLaborRate.TabIndex = 10
 		Me.numLaborRate.Text = "$0"
-		Me.numLaborRate.TypeNumber = FWControls.FWNumber.NumberTypes.typeNumber
+		Me.numLaborRate.TypeNumber = eTypeNumber.eGeneral
 		Me.numLaborRate.Value = New Decimal(New Integer() {0, 0, 0, 0})
 		'
 		'lblLaborRate
@@ -322,7 +322,7 @@ Partial Public Class frmRepairOrder
 		Me.numLaborTotal.Size = New System.Drawing.Size(88, 20)
 		Me.numLaborTotal.TabIndex = 13
 		Me.numLaborTotal.Text = "$0"
-		Me.numLaborTotal.TypeNumber = FWControls.FWNumber.NumberTypes.typeNumber
+		Me.numLaborTotal.TypeNumber = eTypeNumber.eGeneral
 		Me.numLaborTotal.Value = New Decimal(New Integer() {0, 0, 0, 0})
 		'
 		'panelLaborVendorEntry
@@ -486,7 +486,7 @@ Partial Public Class frmRepairOrder
 		Me.Labor_RONumber.Size = New System.Drawing.Size(84, 20)
 		Me.Labor_RONumber.TabIndex = 1
 		Me.Labor_RONumber.Text = "$0"
-		Me.Labor_RONumber.TypeNumber = FWControls.FWNumber.NumberTypes.typeNumber
+		Me.Labor_RONumber.TypeNumber = eTypeNumber.eGeneral
 		Me.Labor_RONumber.Value = New Decimal(New Integer() {0, 0, 0, 0})
 		'
 		'Label48
@@ -767,7 +767,7 @@ Partial Public Class frmRepairOrder
 		Me.numRONumber.Size = New System.Drawing.Size(84, 20)
 		Me.numRONumber.TabIndex = 1
 		Me.numRONumber.Text = "$0"
-		Me.numRONumber.TypeNumber = FWControls.FWNumber.NumberTypes.typeNumber
+		Me.numRONumber.TypeNumber = eTypeNumber.eGeneral
 		Me.numRONumber.Value = New Decimal(New Integer() {0, 0, 0, 0})
 		'
 		'Label8
@@ -841,7 +841,7 @@ Partial Public Class frmRepairOrder
 		Me.numOtherMeter.Size = New System.Drawing.Size(84, 20)
 		Me.numOtherMeter.TabIndex = 7
 		Me.numOtherMeter.Text = "$0"
-		Me.numOtherMeter.TypeNumber = FWControls.FWNumber.NumberTypes.typeNumber
+		Me.numOtherMeter.TypeNumber = eTypeNumber.eGeneral
 		Me.numOtherMeter.Value = New Decimal(New Integer() {0, 0, 0, 0})
 		'
 		'Label15
@@ -864,7 +864,7 @@ Partial Public Class frmRepairOrder
 		Me.numHourMeter.Size = New System.Drawing.Size(84, 20)
 		Me.numHourMeter.TabIndex = 3
 		Me.numHourMeter.Text = "$0"
-		Me.numHourMeter.TypeNumber = FWControls.FWNumber.NumberTypes.typeNumber
+		Me.numHourMeter.TypeNumber = eTypeNumber.eGeneral
 		Me.numHourMeter.Value = New Decimal(New Integer() {0, 0, 0, 0})
 		'
 		'Label13
@@ -887,7 +887,7 @@ Partial Public Class frmRepairOrder
 		Me.numOdometer.Size = New System.Drawing.Size(84, 20)
 		Me.numOdometer.TabIndex = 5
 		Me.numOdometer.Text = "$0"
-		Me.numOdometer.TypeNumber = FWControls.FWNumber.NumberTypes.typeNumber
+		Me.numOdometer.TypeNumber = eTypeNumber.eGeneral
 		Me.numOdometer.Value = New Decimal(New Integer() {0, 0, 0, 0})
 		'
 		'Label12
@@ -1093,7 +1093,7 @@ Partial Public Class frmRepairOrder
 		Me.numROOther.Size = New System.Drawing.Size(88, 20)
 		Me.numROOther.TabIndex = 5
 		Me.numROOther.Text = "$0"
-		Me.numROOther.TypeNumber = FWControls.FWNumber.NumberTypes.typeNumber
+		Me.numROOther.TypeNumber = eTypeNumber.eGeneral
 		Me.numROOther.Value = New Decimal(New Integer() {0, 0, 0, 0})
 		'
 		'numROParts
@@ -1107,7 +1107,7 @@ Partial Public Class frmRepairOrder
 		Me.numROParts.Size = New System.Drawing.Size(88, 20)
 		Me.numROParts.TabIndex = 3
 		Me.numROParts.Text = "$0"
-		Me.numROParts.TypeNumber = FWControls.FWNumber.NumberTypes.typeNumber
+		Me.numROParts.TypeNumber = eTypeNumber.eGeneral
 		Me.numROParts.Value = New Decimal(New Integer() {0, 0, 0, 0})
 		'
 		'numROLabor
@@ -1121,7 +1121,7 @@ Partial Public Class frmRepairOrder
 		Me.numROLabor.Size = New System.Drawing.Size(88, 20)
 		Me.numROLabor.TabIndex = 1
 		Me.numROLabor.Text = "$0"
-		Me.numROLabor.TypeNumber = FWControls.FWNumber.NumberTypes.typeNumber
+		Me.numROLabor.TypeNumber = eTypeNumber.eGeneral
 		Me.numROLabor.Value = New Decimal(New Integer() {0, 0, 0, 0})
 		'
 		'numROTotal
@@ -1135,7 +1135,7 @@ Partial Public Class frmRepairOrder
 		Me.numROTotal.Size = New System.Drawing.Size(88, 20)
 		Me.numROTotal.TabIndex = 9
 		Me.numROTotal.Text = "$0"
-		Me.numROTotal.TypeNumber = FWControls.FWNumber.NumberTypes.typeNumber
+		Me.numROTotal.TypeNumber = eTypeNumber.eGeneral
 		Me.numROTotal.Value = New Decimal(New Integer() {0, 0, 0, 0})
 		'
 		'lblTotal
@@ -1277,7 +1277,7 @@ Partial Public Class frmRepairOrder
 		Me.numMarkUp.Size = New System.Drawing.Size(52, 20)
 		Me.numMarkUp.TabIndex = 14
 		Me.numMarkUp.Text = "$0"
-		Me.numMarkUp.TypeNumber = FWControls.FWNumber.NumberTypes.typeNumber
+		Me.numMarkUp.TypeNumber = eTypeNumber.eGeneral
 		Me.numMarkUp.Value = New Decimal(New Integer() {0, 0, 0, 0})
 		'
 		'lblMarkUp
@@ -1360,7 +1360,7 @@ Partial Public Class frmRepairOrder
 		Me.numPartQty.Size = New System.Drawing.Size(76, 20)
 		Me.numPartQty.TabIndex = 1
 		Me.numPartQty.Text = "$0"
-		Me.numPartQty.TypeNumber = FWControls.FWNumber.NumberTypes.typeNumber
+		Me.numPartQty.TypeNumber = eTypeNumber.eGeneral
 		Me.numPartQty.Value = New Decimal(New Integer() {0, 0, 0, 0})
 		'
 		'numPartCost
@@ -1374,7 +1374,7 @@ Partial Public Class frmRepairOrder
 		Me.numPartCost.Size = New System.Drawing.Size(76, 20)
 		Me.numPartCost.TabIndex = 3
 		Me.numPartCost.Text = "$0"
-		Me.numPartCost.TypeNumber = FWControls.FWNumber.NumberTypes.typeNumber
+		Me.numPartCost.TypeNumber = eTypeNumber.eGeneral
 		Me.numPartCost.Value = New Decimal(New Integer() {0, 0, 0, 0})
 		'
 		'Label44
@@ -1408,7 +1408,7 @@ Partial Public Class frmRepairOrder
 		Me.numPartTax.Size = New System.Drawing.Size(76, 20)
 		Me.numPartTax.TabIndex = 5
 		Me.numPartTax.Text = "$0"
-		Me.numPartTax.TypeNumber = FWControls.FWNumber.NumberTypes.typeNumber
+		Me.numPartTax.TypeNumber = eTypeNumber.eGeneral
 		Me.numPartTax.Value = New Decimal(New Integer() {0, 0, 0, 0})
 		'
 		'Label39
@@ -1432,7 +1432,7 @@ Partial Public Class frmRepairOrder
 		Me.numPartFreight.Size = New System.Drawing.Size(76, 20)
 		Me.numPartFreight.TabIndex = 7
 		Me.numPartFreight.Text = "$0"
-		Me.numPartFreight.TypeNumber = FWControls.FWNumber.NumberTypes.typeNumber
+		Me.numPartFreight.TypeNumber = eTypeNumber.eGeneral
 		Me.numPartFreight.Value = New Decimal(New Integer() {0, 0, 0, 0})
 		'
 		'numPartTotal
@@ -1446,7 +1446,7 @@ Partial Public Class frmRepairOrder
 		Me.numPartTotal.Size = New System.Drawing.Size(76, 20)
 		Me.numPartTotal.TabIndex = 9
 		Me.numPartTotal.Text = "$0"
-		Me.numPartTotal.TypeNumber = FWControls.FWNumber.NumberTypes.typeNumber
+		Me.numPartTotal.TypeNumber = eTypeNumber.eGeneral
 		Me.numPartTotal.Value = New Decimal(New Integer() {0, 0, 0, 0})
 		'
 		'Label40
@@ -1485,7 +1485,7 @@ Partial Public Class frmRepairOrder
 		Me.numQtyOnHand.Size = New System.Drawing.Size(56, 20)
 		Me.numQtyOnHand.TabIndex = 16
 		Me.numQtyOnHand.Text = "$0"
-		Me.numQtyOnHand.TypeNumber = FWControls.FWNumber.NumberTypes.typeNumber
+		Me.numQtyOnHand.TypeNumber = eTypeNumber.eGeneral
 		Me.numQtyOnHand.Value = New Decimal(New Integer() {0, 0, 0, 0})
 		'
 		'd_PartDate
@@ -1574,7 +1574,7 @@ Partial Public Class frmRepairOrder
 		Me.numWarrantyMiles.TabIndex = 3
 		Me.numWarrantyMiles.TabStop = False
 		Me.numWarrantyMiles.Text = "$0"
-		Me.numWarrantyMiles.TypeNumber = FWControls.FWNumber.NumberTypes.typeNumber
+		Me.numWarrantyMiles.TypeNumber = eTypeNumber.eGeneral
 		Me.numWarrantyMiles.Value = New Decimal(New Integer() {0, 0, 0, 0})
 		'
 		'Label61
@@ -1607,7 +1607,7 @@ Partial Public Class frmRepairOrder
 		Me.numWarrantyHours.TabIndex = 5
 		Me.numWarrantyHours.TabStop = False
 		Me.numWarrantyHours.Text = "$0"
-		Me.numWarrantyHours.TypeNumber = FWControls.FWNumber.NumberTypes.typeNumber
+		Me.numWarrantyHours.TypeNumber = eTypeNumber.eGeneral
 		Me.numWarrantyHours.Value = New Decimal(New Integer() {0, 0, 0, 0})
 		'
 		'Label42
@@ -1777,7 +1777,7 @@ Partial Public Class frmRepairOrder
 		Me.Parts_RONumber.Size = New System.Drawing.Size(84, 20)
 		Me.Parts_RONumber.TabIndex = 1
 		Me.Parts_RONumber.Text = "$0"
-		Me.Parts_RONumber.TypeNumber = FWControls.FWNumber.NumberTypes.typeNumber
+		Me.Parts_RONumber.TypeNumber = eTypeNumber.eGeneral
 		Me.Parts_RONumber.Value = New Decimal(New Integer() {0, 0, 0, 0})
 		'
 		'Label35
@@ -1892,7 +1892,7 @@ Partial Public Class frmRepairOrder
 		Me.RC_RONumber.Size = New System.Drawing.Size(84, 20)
 		Me.RC_RONumber.TabIndex = 1
 		Me.RC_RONumber.Text = "$0"
-		Me.RC_RONumber.TypeNumber = FWControls.FWNumber.NumberTypes.typeNumber
+		Me.RC_RONumber.TypeNumber = eTypeNumber.eGeneral
 		Me.RC_RONumber.Value = New Decimal(New Integer() {0, 0, 0, 0})
 		'
 		'Label52
@@ -1974,7 +1974,7 @@ Partial Public Class frmRepairOrder
 		Me.numQuantity.Size = New System.Drawing.Size(64, 20)
 		Me.numQuantity.TabIndex = 19
 		Me.numQuantity.Text = "$0"
-		Me.numQuantity.TypeNumber = FWControls.FWNumber.NumberTypes.typeNumber
+		Me.numQuantity.TypeNumber = eTypeNumber.eGeneral
 		Me.numQuantity.Value = New Decimal(New Integer() {0, 0, 0, 0})
 		'
 		'lblComponentWarranty
@@ -2009,7 +2009,7 @@ Partial Public Class frmRepairOrder
 		Me.numStandardTime.Size = New System.Drawing.Size(64, 20)
 		Me.numStandardTime.TabIndex = 17
 		Me.numStandardTime.Text = "$0"
-		Me.numStandardTime.TypeNumber = FWControls.FWNumber.NumberTypes.typeNumber
+		Me.numStandardTime.TypeNumber = eTypeNumber.eGeneral
 		Me.numStandardTime.Value = New Decimal(New Integer() {0, 0, 0, 0})
 		'
 		'lblCheckTireModule
@@ -2235,7 +2235,7 @@ Partial Public Class frmRepairOrder
 		Me.numDetailTotal.Size = New System.Drawing.Size(84, 20)
 		Me.numDetailTotal.TabIndex = 9
 		Me.numDetailTotal.Text = "$0"
-		Me.numDetailTotal.TypeNumber = FWControls.FWNumber.NumberTypes.typeNumber
+		Me.numDetailTotal.TypeNumber = eTypeNumber.eGeneral
 		Me.numDetailTotal.Value = New Decimal(New Integer() {0, 0, 0, 0})
 		'
 		'Label29
@@ -2267,7 +2267,7 @@ Partial Public Class frmRepairOrder
 		Me.numDetailOther.Size = New System.Drawing.Size(84, 20)
 		Me.numDetailOther.TabIndex = 5
 		Me.numDetailOther.Text = "$0"
-		Me.numDetailOther.TypeNumber = FWControls.FWNumber.NumberTypes.typeNumber
+		Me.numDetailOther.TypeNumber = eTypeNumber.eGeneral
 		Me.numDetailOther.Value = New Decimal(New Integer() {0, 0, 0, 0})
 		'
 		'Label32
@@ -2290,7 +2290,7 @@ Partial Public Class frmRepairOrder
 		Me.numDetailParts.Size = New System.Drawing.Size(84, 20)
 		Me.numDetailParts.TabIndex = 3
 		Me.numDetailParts.Text = "$0"
-		Me.numDetailParts.TypeNumber = FWControls.FWNumber.NumberTypes.typeNumber
+		Me.numDetailParts.TypeNumber = eTypeNumber.eGeneral
 		Me.numDetailParts.Value = New Decimal(New Integer() {0, 0, 0, 0})
 		'
 		'Label33
@@ -2313,7 +2313,7 @@ Partial Public Class frmRepairOrder
 		Me.numDetailLabor.Size = New System.Drawing.Size(84, 20)
 		Me.numDetailLabor.TabIndex = 1
 		Me.numDetailLabor.Text = "$0"
-		Me.numDetailLabor.TypeNumber = FWControls.FWNumber.NumberTypes.typeNumber
+		Me.numDetailLabor.TypeNumber = eTypeNumber.eGeneral
 		Me.numDetailLabor.Value = New Decimal(New Integer() {0, 0, 0, 0})
 		'
 		'Label45

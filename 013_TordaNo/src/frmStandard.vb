@@ -33,7 +33,7 @@ Public Class frmStandard
     'NOTE: If a form is in READ ONLY mode, it is only enabled during the
     'initialization process.  After the add/edit toolkit initializes, this
     'method is only used to control whether the Save/Undo items are enabled.
-    Private intFormMode As Integer = FormModeConstants.modeBrowse
+    Private intFormMode As Integer = eFormMode.BrowseMode
     ''' <summary>
     ''' Cached copy of objTable.RecordCount, refreshed by the FormMode setter and by
     ''' RecordCountChanged; the menu rules read this value.
@@ -104,8 +104,8 @@ Public Class frmStandard
             'However, if we are in EDIT Mode, then we should refetch the
             'record, as changes may have occurred between the time Edit was 
             'was cliced and now.
-            If FormMode = FormModeConstants.modeAdd Or _
-                FormMode = FormModeConstants.modeEdit Then
+            If FormMode = eFormMode.AddMode Or _
+                FormMode = eFormMode.EditMode Then
 
                 'Give the form focus so we can validate it.
                 Focus()
@@ -127,7 +127,7 @@ Public Class frmStandard
             RaiseEvent ClearGrids()
 
             'Set the form mode to "Add" mode
-            FormMode = FormModeConstants.modeAdd
+            FormMode = eFormMode.AddMode
 
         Catch SQLErr As SqlException
             Dim frmErr As New FWShared.frmDisplayError
@@ -151,7 +151,7 @@ Public Class frmStandard
             objTable.EditRecord()
 
             'Set the form mode to EDIT mode
-            FormMode = FormModeConstants.modeEdit
+            FormMode = eFormMode.EditMode
         Catch SQLErr As SqlException
             Dim frmErr As New FWShared.frmDisplayError
             frmErr.SQLError = SQLErr
@@ -212,7 +212,7 @@ Public Class frmStandard
             objTable.UndoRecord()
 
             'Set the form mode back to BROWSE mode
-            FormMode = FormModeConstants.modeBrowse
+            FormMode = eFormMode.BrowseMode
 
         Catch SQLErr As SqlException
             Dim frmErr As New FWShared.frmDisplayError
@@ -249,7 +249,7 @@ Public Class frmStandard
                 RecordCount = objTable.RecordCount
 
                 'Set the mode to BROWSE.
-                FormMode = FormModeConstants.modeBrowse
+                FormMode = eFormMode.BrowseMode
             End If
         Catch SQLErr As SqlException
             Dim frmErr As New FWShared.frmDisplayError
@@ -404,14 +404,14 @@ Public Class frmStandard
                         SetReadOnlyMode()
                     Case Else
                         Select Case Value
-                            Case FormModeConstants.modeBrowse
+                            Case eFormMode.BrowseMode
                                 SetModeBrowse()
-                            Case FormModeConstants.modeEdit, _
-                                    FormModeConstants.modeAdd
+                            Case eFormMode.EditMode, _
+                                    eFormMode.AddMode
                                 SetModeAddEdit()
-                            Case FormModeConstants.modeReport
+                            Case eFormMode.ReportMode
                                 SetModeReport()
-                            Case FormModeConstants.modeDisabled
+                            Case eFormMode.DisabledMode
                                 SetModeDisabled()
                         End Select
                 End Select
@@ -436,7 +436,7 @@ Public Class frmStandard
     ''' </summary>
     Private Sub SetSystemControlMode(ByVal intMode As Integer)
         If Not ReadOnlyForm Then
-            If intMode = FormModeConstants.modeBrowse Then
+            If intMode = eFormMode.BrowseMode Then
                 mnuNew.Enabled = False
                 mnuEdit.Enabled = True
                 mnuSave.Enabled = False
@@ -452,7 +452,7 @@ Public Class frmStandard
                 mnuLast.Enabled = False
                 mnuLoadSQL.Enabled = False
                 RaiseEvent EnableFields(False)
-            ElseIf intMode = FormModeConstants.modeEdit Then
+            ElseIf intMode = eFormMode.EditMode Then
                 mnuNew.Enabled = False
                 mnuEdit.Enabled = False
                 mnuSave.Enabled = True
@@ -499,7 +499,7 @@ Public Class frmStandard
     Private Sub SetLevelFormMode(ByVal intMode As Integer)
         If Not DetailLevel Then 'Master level (at "User" level)
             Select Case intMode
-                Case FormModeConstants.modeBrowse 'In Browse Mode...
+                Case eFormMode.BrowseMode 'In Browse Mode...
                     If Not ReadOnlyForm Then
                         mnuNew.Enabled = True
                     Else
@@ -554,7 +554,7 @@ Public Class frmStandard
                         mnuSpecial.Enabled = False
                     End If
                     mnuLoadSQL.Enabled = True
-                Case FormModeConstants.modeEdit, FormModeConstants.modeAdd 'In Edit/Add Mode...
+                Case eFormMode.EditMode, eFormMode.AddMode 'In Edit/Add Mode...
                     ' New stays enabled in add and edit mode at master level because NewCommand
                     ' validates and saves the current record before starting the next one.
                     mnuNew.Enabled = True
@@ -574,7 +574,7 @@ Public Class frmStandard
             End Select
         Else 'Detail level
             Select Case intMode
-                Case FormModeConstants.modeBrowse 'In Browse Mode...
+                Case eFormMode.BrowseMode 'In Browse Mode...
                     ' Detail level reads objTable.RecordCount directly; it matches the cached
                     ' RecordCount because the setter has just refreshed it.
                     If objTable.RecordCount > 0 Then
@@ -603,7 +603,7 @@ Public Class frmStandard
                     End If
                     mnuSave.Enabled = False
                     mnuUndo.Enabled = False
-                Case FormModeConstants.modeEdit, FormModeConstants.modeAdd 'In Edit/Add Mode...
+                Case eFormMode.EditMode, eFormMode.AddMode 'In Edit/Add Mode...
                     ' Read-only or posted detail forms can still enter edit mode (Edit is enabled
                     ' with records present), but Save stays disabled, so Undo is the only way out.
                     If Not ReadOnlyForm And Not Posted Then
@@ -637,7 +637,7 @@ Public Class frmStandard
         MainToolBar.FormMode = intFormMode
         ' At this level fields are enabled in every non-browse mode regardless of ReadOnlyForm or
         ' Posted; Save is what those flags restrict.
-        If Not intMode = FormModeConstants.modeBrowse Then
+        If Not intMode = eFormMode.BrowseMode Then
             RaiseEvent EnableFields(True)
         Else
             RaiseEvent EnableFields(False)
@@ -659,7 +659,7 @@ Public Class frmStandard
     ''' the menu items as they were and only updates the toolbar and fields.
     ''' </summary>
     Private Sub SetEditOnlyForms(ByVal intMode As Integer)
-        If intMode = FormModeConstants.modeBrowse Then
+        If intMode = eFormMode.BrowseMode Then
             mnuNew.Enabled = False
             If RecordCount > 0 Then
                 mnuEdit.Enabled = True
@@ -690,7 +690,7 @@ Public Class frmStandard
             mnuLoadSQL.Enabled = True
             RaiseEvent EnableFields(False)
 
-        ElseIf intMode = FormModeConstants.modeEdit Then
+        ElseIf intMode = eFormMode.EditMode Then
             mnuNew.Enabled = False
             mnuEdit.Enabled = False
             mnuSave.Enabled = True
@@ -715,7 +715,7 @@ Public Class frmStandard
         ' This EnableFields call runs after the one in the branch above, so it decides the final
         ' state; in edit mode fields are enabled only when the form is neither read-only nor
         ' posted.
-        If intMode <> FormModeConstants.modeBrowse Then
+        If intMode <> eFormMode.BrowseMode Then
             If Not ReadOnlyForm And Not Posted Then
                 RaiseEvent EnableFields(True)
             Else
@@ -859,7 +859,7 @@ Public Class frmStandard
         MainToolBar.HasDeleteButton = HasDeleteButton
         MainToolBar.RecordCount = RecordCount
         ' The toolbar is always told browse mode here, whatever intFormMode holds.
-        MainToolBar.FormMode = FormModeConstants.modeBrowse
+        MainToolBar.FormMode = eFormMode.BrowseMode
         MainToolBar.FocusCriteria()
         RaiseEvent EnableFields(Not True)
     End Sub
@@ -884,7 +884,7 @@ Public Class frmStandard
         MainToolBar.HasSpecialButton = False
         MainToolBar.HasDeleteButton = HasDeleteButton
         MainToolBar.RecordCount = 0
-        MainToolBar.FormMode = FormModeConstants.modeDisabled
+        MainToolBar.FormMode = eFormMode.DisabledMode
         MainToolBar.FocusCriteria()
         RaiseEvent EnableFields(Not True)
     End Sub
@@ -911,7 +911,7 @@ Public Class frmStandard
         MainToolBar.HasSpecialButton = False
         MainToolBar.HasDeleteButton = HasDeleteButton
         MainToolBar.RecordCount = 0
-        MainToolBar.FormMode = FormModeConstants.modeReport
+        MainToolBar.FormMode = eFormMode.ReportMode
         MainToolBar.FocusCriteria()
     End Sub
 
@@ -1389,6 +1389,8 @@ Public Class frmStandard
             'Make sure to get the correct value in the local table
             'This is especially important if we change stuff dynamically.
             If Not IsNothing(objTable) Then objTable.BasicSystem = BasicSystem
+            ' Enter, which also hands on SystemID, is not raised for an MDI child under Mono.
+            If Not IsNothing(objTable) Then objTable.SystemID = SystemID
 
         Catch SQLErr As SqlException
             Dim frmErr As New FWShared.frmDisplayError
@@ -1406,7 +1408,7 @@ Public Class frmStandard
         'Depending on the operating mode of the form, we want to pick which
         'control on the form to get the focus.
         Select Case FormMode
-            Case FormModeConstants.modeAdd, FormModeConstants.modeEdit
+            Case eFormMode.AddMode, eFormMode.EditMode
                 ' Paint fires often, so in add and edit mode focus is repeatedly returned to the
                 ' active control, and in every other mode to the search criteria.
                 If Not IsNothing(ActiveControl) Then
@@ -1420,7 +1422,7 @@ Public Class frmStandard
     Private Sub frmStandard_Enter(ByVal sender As Object, _
             ByVal e As System.EventArgs) Handles MyBase.Enter
         'When the form is re-activated, we need to give it the focus.
-        If FormMode = FormModeConstants.modeBrowse Then
+        If FormMode = eFormMode.BrowseMode Then
             MainToolBar.FocusCriteria()
         End If
 
@@ -1466,33 +1468,33 @@ Public Class frmStandard
             Handles MainToolBar.ButtonClick
         Select Case intCommand
             'Commands should be the same as the command words in the routines.
-            Case frmToolBarButtons.cmdNew 'NEW
+            Case eCommands.cmdNew 'NEW
                 NewCommand()
-            Case frmToolBarButtons.cmdEdit 'EDIT
+            Case eCommands.cmdEdit 'EDIT
                 EditCommand()
-            Case frmToolBarButtons.cmdSave 'SAVE
+            Case eCommands.cmdSave 'SAVE
                 SaveCommand()
-            Case frmToolBarButtons.cmdUndo 'UNDO
+            Case eCommands.cmdUndo 'UNDO
                 UndoCommand()
-            Case frmToolBarButtons.cmdDelete 'DELETE
+            Case eCommands.cmdDelete 'DELETE
                 DeleteCommand()
-            Case frmToolBarButtons.cmdBrowse 'BROWSE
+            Case eCommands.cmdBrowse 'BROWSE
                 BrowseCommand()
-            Case frmToolBarButtons.cmdPrint 'PRINT
+            Case eCommands.cmdPrint 'PRINT
                 mnuPrint.PerformClick()
-            Case frmToolBarButtons.cmdPreview 'PREVIEW
+            Case eCommands.cmdPreview 'PREVIEW
                 mnuPreview.PerformClick()
-            Case frmToolBarButtons.cmdSpecial 'SPECIAL
+            Case eCommands.cmdSpecial 'SPECIAL
                 mnuSpecial.PerformClick()
-            Case frmToolBarButtons.cmdFirst 'FIRST
+            Case eCommands.cmdFirst 'FIRST
                 mnuFirst.PerformClick()
-            Case frmToolBarButtons.cmdLast 'LAST
+            Case eCommands.cmdLast 'LAST
                 mnuLast.PerformClick()
-            Case frmToolBarButtons.cmdPrevious 'PREVIOUS
+            Case eCommands.cmdPrevious 'PREVIOUS
                 mnuPrevious.PerformClick()
-            Case frmToolBarButtons.cmdNext 'NEXT
+            Case eCommands.cmdNext 'NEXT
                 mnuNext.PerformClick()
-            Case frmToolBarButtons.cmdRetrieveSQL 'Retrieve SQL
+            Case eCommands.cmdLoadSQL 'Retrieve SQL
                 LoadSQL()
         End Select
     End Sub

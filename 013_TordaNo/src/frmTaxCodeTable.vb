@@ -23,7 +23,7 @@ Public Class frmTaxCodeTable
 		' normal mode.
 		If clsTable.fldIntTaxID = 1 Then
 			MessageBox.Show("You can not delete the system constant UNKNOWN code.", "DrabeDexVB.Net", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1, MessageBoxOptions.DefaultDesktopOnly)
-			FormMode = ParentForm.fMode.normal
+			FormMode = eFormMode.BrowseMode
 		Else
 			Try
 				clsTable.DeleteRecord()
@@ -42,7 +42,7 @@ Public Class frmTaxCodeTable
 	Private Sub frmTaxCodeTable_EnableFields(ByVal bEnabled As Boolean) Handles Me.EnableFields
 		' When row 1 is being edited its code field stays locked so it cannot be renamed, but its
 		' flag and rates stay editable.
-		If FormMode = ParentForm.fMode.update And clsTable.fldIntTaxID = 1 Then
+		If FormMode = eFormMode.EditMode And clsTable.fldIntTaxID = 1 Then
 			txtTaxCode.Enabled = False
 		Else
 			txtTaxCode.Enabled = bEnabled
@@ -80,10 +80,10 @@ Public Class frmTaxCodeTable
 
 			txtTaxCode.TrimLength = 30
 			txtTaxCode.CharacterCasing = CharacterCasing.Upper
-			numTaxLaborRate.TypeNumber = FWControls.FWNumber.numType.Currency
+			numTaxLaborRate.TypeNumber = eTypeNumber.eCurrency
 			' These override the designer's Decimals = 0, so rates keep four decimal places.
 			numTaxLaborRate.Decimals = 4
-			numTaxPartsRate.TypeNumber = FWControls.FWNumber.numType.Currency
+			numTaxPartsRate.TypeNumber = eTypeNumber.eCurrency
 			numTaxPartsRate.Decimals = 4
 			CreateSQLLists(clsTable)
 
@@ -99,7 +99,7 @@ Public Class frmTaxCodeTable
 	End Sub
 
 	Private Sub frmTaxCodeTable_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-		FormMode = ParentForm.fMode.normal
+		FormMode = eFormMode.BrowseMode
 	End Sub
 
 	Private Sub frmTaxCodeTable_SaveRecord() Handles Me.SaveRecord
@@ -111,7 +111,7 @@ Public Class frmTaxCodeTable
 			clsTable.SaveRecord()
 			' Normal mode is restored only after a successful save; on an error the form stays in
 			' edit mode with the entries intact.
-			FormMode = ParentForm.fMode.normal
+			FormMode = eFormMode.BrowseMode
 		Catch SQLErr As SqlClient.SqlException
 			Dim frmErr As New frmDisplayError
 			frmErr.SQLError = SQLErr

@@ -67,7 +67,7 @@ Partial Class frmTermsCodeTable
 		Me.numDueDays.Size = New System.Drawing.Size(48, 20)
 		Me.numDueDays.TabIndex = 5
 		Me.numDueDays.Text = "$0"
-		Me.numDueDays.TypeNumber = FWControls.FWNumber.NumberType.NumberTypeCurrency
+		Me.numDueDays.TypeNumber = eTypeNumber.eCurrency
 		Me.numDueDays.Value = New Decimal(0)
 		'
 		'frmTermsCodeTable

@@ -15,7 +15,7 @@ Public Class frmTermsCodeTable
         ' mode instead.
         If clsTable.fldIntTermsID = 1 Then
             MessageBox.Show("You can not delete the system constant UNKNOWN code.", "DrabeDex VB.Net", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1, MessageBoxOptions.DefaultDesktopOnly)
-            Me.FormMode = kFormCurrentModes.MODE_SEEK
+            Me.FormMode = eFormMode.BrowseMode
         Else
             ' A failed delete shows an error dialog and does not change the form mode.
             Try
@@ -34,9 +34,9 @@ Public Class frmTermsCodeTable
         End If
 	End Sub
 	Private Sub frmTermsCodeTable_EnableFields(ByVal bEnabled As Boolean) Handles Me.EnableFields
-		' The code box stays disabled when adding while the loaded record has ID 1. The other
+		' The code box stays disabled when editing while the loaded record has ID 1. The other
 		' fields always follow bEnabled.
-		If Me.FormMode = kFormCurrentModes.MODE_ADD And Me.clsTable.fldIntTermsID = 1 Then
+		If Me.FormMode = eFormMode.EditMode And Me.clsTable.fldIntTermsID = 1 Then
             Me.txtTermsCode.Enabled = False
 		Else
             Me.txtTermsCode.Enabled = bEnabled
@@ -67,7 +67,7 @@ Public Class frmTermsCodeTable
             txtTermsCode.CharacterCasing = CharacterCasing.Upper
             ' These runtime settings replace the designer's currency type, so due days show as
             ' whole numbers.
-            numDueDays.TypeNumber = FWControls.FWNumber.NumberType.NumberTypeInteger
+            numDueDays.TypeNumber = eTypeNumber.eInteger
             numDueDays.Decimals = 0
 			CreateSQLLists(clsTable)
 		Catch eException As System.Data.SqlClient.SqlException
@@ -84,7 +84,7 @@ Public Class frmTermsCodeTable
 	End Sub
 
 	Private Sub frmTermsCodeTable_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
-		Me.FormMode = kFormCurrentModes.MODE_SEEK
+		Me.FormMode = eFormMode.BrowseMode
 	End Sub
 	Private Sub frmTermsCodeTable_SaveRecord() Handles Me.SaveRecord
 		Try
@@ -97,7 +97,7 @@ Public Class frmTermsCodeTable
 			clsTable.SaveRecord()
 			' The form returns to seek mode only after a successful save. On an error it keeps its
 			' mode and entered values.
-			FormMode = kFormCurrentModes.MODE_SEEK
+			FormMode = eFormMode.BrowseMode
 
 		Catch eException As SqlException
 			Dim frmError As FWShared.frmDisplayError

@@ -52,7 +52,7 @@ Partial Class frmTimeTrackerTable
         Me.numSngTrackTime.Size = New System.Drawing.Size(72, 20)
         Me.numSngTrackTime.TabIndex = 7
         Me.numSngTrackTime.Text = "$0"
-        Me.numSngTrackTime.TypeNumber = FWControls.FWNumber.NumberField.IntegerData
+        Me.numSngTrackTime.TypeNumber = eTypeNumber.eInteger
         Me.numSngTrackTime.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'lookEmployeeCode

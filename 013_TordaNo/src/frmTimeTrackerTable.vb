@@ -85,7 +85,7 @@ Public Class frmTimeTrackerTable
 
             ' The designer sets this field to whole numbers; it is switched here to real data with
             ' two decimals so fractional hours such as 7.25 can be entered.
-            numSngTrackTime.TypeNumber = FWControls.FWNumber.NumberField.RealData
+            numSngTrackTime.TypeNumber = eTypeNumber.eDouble
             numSngTrackTime.Decimals = 2
 
             lookEmployeeCode.InitializeLookup(SQLConnection, "EmployeeMasterTable", Me, SecurityID, SystemID, "NONE")

@@ -143,7 +143,7 @@ Me.numFlatMiles.RightToLeft = System.Windows.Forms.RightToLeft.Yes
 Me.numFlatMiles.Size = New System.Drawing.Size(84, 20)
 Me.numFlatMiles.TabIndex = 13
 Me.numFlatMiles.Text = "0"
-Me.numFlatMiles.TypeNumber = FWControls.FWNumber.TypeDefs.srngType
+Me.numFlatMiles.TypeNumber = eTypeNumber.eDouble
 Me.numFlatMiles.Value = New Decimal(New Integer() {0, 0, 0, 0})
 '
 'Label10
@@ -166,7 +166,7 @@ Me.numFlatCost.RightToLeft = System.Windows.Forms.RightToLeft.Yes
 Me.numFlatCost.Size = New System.Drawing.Size(84, 20)
 Me.numFlatCost.TabIndex = 11
 Me.numFlatCost.Text = "0"
-Me.numFlatCost.TypeNumber = FWControls.FWNumber.TypeDefs.srngType
+Me.numFlatCost.TypeNumber = eTypeNumber.eDouble
 Me.numFlatCost.Value = New Decimal(New Integer() {0, 0, 0, 0})
 '
 'Label9

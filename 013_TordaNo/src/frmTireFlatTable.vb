@@ -97,9 +97,9 @@ Partial Public Class frmTireFlatTable
             ' These values differ from the designer settings: cost gets 2 decimals, miles becomes
             ' an integer type, and the invoice is trimmed to 15 characters instead of 30.
             numFlatCost.Decimals = 2
-            numFlatCost.TypeNumber = FWControls.FWNumber.TypeDefs.srngType
+            numFlatCost.TypeNumber = eTypeNumber.eDouble
             numFlatMiles.Decimals = 0
-            numFlatMiles.TypeNumber = FWControls.FWNumber.TypeDefs.intType
+            numFlatMiles.TypeNumber = eTypeNumber.eInteger
             With txtFlatInvoice
                 .CharacterCasing = CharacterCasing.Upper
                 .TrimLength = 15
@@ -120,7 +120,7 @@ Partial Public Class frmTireFlatTable
         End Try
     End Sub
     Private Sub frmTireFlatTable_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        FormMode = DataGroups.Mode_View
+        FormMode = eFormMode.BrowseMode
     End Sub
     Private Sub frmTireFlatTable_SaveRecord() Handles Me.SaveRecord
         Try
@@ -140,7 +140,7 @@ Partial Public Class frmTireFlatTable
             End With
             ' This is reached only when the save succeeds; after an error the form stays in edit
             ' mode so the entry can be corrected.
-            FormMode = DataGroups.Mode_View
+            FormMode = eFormMode.BrowseMode
         Catch SQLExcept As SqlException
             Dim frmError As New frmDisplayError
             frmError.SQLError = SQLExcept

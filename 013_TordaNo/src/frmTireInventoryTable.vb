@@ -12,7 +12,7 @@ Public Class frmTireInventoryTable
         InitializeComponent()
     End Sub
 
-    Private Sub numPurchasePrice_Validated(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub numPurchasePrice_Validated(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles numPurchasePrice.Validated
         CalculateCPM()
     End Sub
 

@@ -28,7 +28,7 @@ Public Class frmTransferEntry
 
 		' A pending add or edit is saved before switching levels, because the switch changes
 		' objTable.
-		If Me.FormMode = FormModes.MODE_EDIT Or Me.FormMode = FormModes.MODE_ADD Then
+		If Me.FormMode = eFormMode.EditMode Or Me.FormMode = eFormMode.AddMode Then
 			Me.mnuSave.PerformClick()
 		End If
 
@@ -61,14 +61,14 @@ Public Class frmTransferEntry
 		Me.ActivePanel = Me.panelLocationInformation.Name
 
 		Me.DetailLevel = False
-		Me.FormMode = FormModes.MODE_NORMAL
+		Me.FormMode = eFormMode.BrowseMode
 		Me.MainToolBar.FocusCriteria()
 
 	End Sub
 
 	Private Sub btnPartInfo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPartInfo.Click
 
-		If Me.FormMode = FormModes.MODE_EDIT Or Me.FormMode = FormModes.MODE_ADD Then
+		If Me.FormMode = eFormMode.EditMode Or Me.FormMode = eFormMode.AddMode Then
 			Me.mnuSave.PerformClick()
 		End If
 
@@ -106,7 +106,7 @@ Public Class frmTransferEntry
 		Me.RecordCount = Me.clsDetail.RecordCount
 		Me.MainToolBar.RecordCount = Me.clsDetail.RecordCount
 
-		Me.FormMode = FormModes.MODE_NORMAL
+		Me.FormMode = eFormMode.BrowseMode
 		Me.dgParts.Focus()
 
 	End Sub
@@ -244,7 +244,7 @@ Public Class frmTransferEntry
 
 			' Locations are editable only when adding. Saved detail rows hold inventory IDs tied
 			' to these locations, so changing them later would not match those rows.
-			If Me.FormMode = FormModes.MODE_ADD Then
+			If Me.FormMode = eFormMode.AddMode Then
 
 				Me.lookFromLocation.Enabled = True
 				Me.lookToLocation.Enabled = True
@@ -419,7 +419,7 @@ Public Class frmTransferEntry
 			Me.lookFromLocation.InitializeLookup(Me.SQLConnection, "LocationCodeTable", Me, Me.SecurityID, Me.SystemID, "NONE")
 			Me.lookToLocation.InitializeLookup(Me.SQLConnection, "LocationCodeTable", Me, Me.SecurityID, Me.SystemID, "NONE")
 			Me.numTranNo.Decimals = 0
-			Me.numTranNo.TypeNumber = FWNumericFormat.GEN_LONG
+			Me.numTranNo.TypeNumber = eTypeNumber.eInteger
 			Me.lookPartCode.InitializeLookup(Me.SQLConnection, "PartCodeTable", Me, Me.SecurityID, Me.SystemID, "NONE")
 			Me.txtPartDescription.TrimLength = 120
 			Me.txtPartDescription.CharacterCasing = CharacterCasing.Upper
@@ -427,15 +427,15 @@ Public Class frmTransferEntry
 			Me.txtComment.CharacterCasing = CharacterCasing.Upper
 			' Quantities show one decimal and costs four.
 			Me.numQuantity.Decimals = 1
-			Me.numQuantity.TypeNumber = FWNumericFormat.GEN_DOUBLE
+			Me.numQuantity.TypeNumber = eTypeNumber.eDouble
 			Me.numQtyFromLocation.Decimals = 1
-			Me.numQtyFromLocation.TypeNumber = FWNumericFormat.GEN_DOUBLE
+			Me.numQtyFromLocation.TypeNumber = eTypeNumber.eDouble
 			Me.numCostFromLocation.Decimals = 4
-			Me.numCostFromLocation.TypeNumber = FWNumericFormat.GEN_DECIMAL
+			Me.numCostFromLocation.TypeNumber = eTypeNumber.eDouble
 			Me.numQtyToLocation.Decimals = 1
-			Me.numQtyToLocation.TypeNumber = FWNumericFormat.GEN_DOUBLE
+			Me.numQtyToLocation.TypeNumber = eTypeNumber.eDouble
 			Me.numCostToLocation.Decimals = 4
-			Me.numCostToLocation.TypeNumber = FWNumericFormat.GEN_DECIMAL
+			Me.numCostToLocation.TypeNumber = eTypeNumber.eDouble
 
 			Me.lookFromLocation.Enabled = False
 			Me.numTranNo.Enabled = False
@@ -487,14 +487,14 @@ Public Class frmTransferEntry
 		' Criteria holds a header ID, as in GetDetail. This first load lets the grid be set up
 		' before any transfer is selected.
 		Me.clsDetail.Criteria = "0"
-		Me.clsDetail.LoadRecordSet(FWOpenRecordSet.ADO_OPENDYNAMIC)
+		Me.clsDetail.LoadRecordSet(eLookType.eBrowse)
 		Me.clsDetail.DataGridBasics(Me.dgParts, "NONE")
 		Me.clsDetail.SetDataGrid(Me.dgParts)
 
 		Me.ActivePanel = Me.panelLocationInformation.Name
 
 		Me.MainToolBar.SpecialButtonToolTip = "Post the entire Transfer Transaction."
-		Me.FormMode = FormModes.MODE_NORMAL
+		Me.FormMode = eFormMode.BrowseMode
 
 	End Sub
 
@@ -526,7 +526,7 @@ Public Class frmTransferEntry
 
 				tnsSave.Commit()
 
-				Me.FormMode = FormModes.MODE_NORMAL
+				Me.FormMode = eFormMode.BrowseMode
 
 			Else	'---------------------------------------------------------------------------------------------------------------'
 
@@ -581,7 +581,7 @@ Public Class frmTransferEntry
 
 				tnsSave.Commit()
 
-				Me.FormMode = FormModes.MODE_NORMAL
+				Me.FormMode = eFormMode.BrowseMode
 				Me.dgParts.Focus()
 
 			End If
@@ -809,7 +809,7 @@ Public Class frmTransferEntry
 			tnsPostTransfer.Commit()
 			tnsPostTransfer.Dispose()
 			MessageBox.Show("The Transfers were posted successfully!", "DrabeDexVB.NET", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, MessageBoxOptions.DefaultDesktopOnly)
-			Me.FormMode = FormModes.MODE_NORMAL
+			Me.FormMode = eFormMode.BrowseMode
 
 		Catch SQLException
 
@@ -859,7 +859,7 @@ Public Class frmTransferEntry
 
 		Me.clsDetail.Transaction = Me.clsHeader.Transaction
 		Me.clsDetail.Criteria = Me.clsHeader.fldIntTransferHeaderID.ToString
-		Me.clsDetail.LoadRecordSet(FWOpenRecordSet.ADO_OPENDYNAMIC)
+		Me.clsDetail.LoadRecordSet(eLookType.eBrowse)
 		Me.dgParts.DataSource = Me.clsDetail.DataTable
 
 	End Sub

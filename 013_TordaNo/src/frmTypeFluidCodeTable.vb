@@ -26,7 +26,7 @@ Public Class frmTypeFluidCodeTable
     ' Find mode instead.
     If clsTable.fldIntTypeFluidID = 1 Then
       MessageBox.Show("You can not delete the system constant UNKNOWN code.", "DrabeDex VB.Net", MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1, MessageBoxOptions.DefaultDesktopOnly)
-      FormMode = FWBase.Management.FormModeConstants.Find
+      FormMode = eFormMode.BrowseMode
       Exit Sub
     End If
     Try
@@ -46,7 +46,7 @@ Public Class frmTypeFluidCodeTable
   Private Sub frmTypeFluidCodeTable_EnableFields(ByVal bEnabled As Boolean) Handles Me.EnableFields
     ' While updating record ID 1 the code text stays disabled, so the UNKNOWN code cannot be
     ' renamed; its other fields remain editable.
-    If Me.FormMode = FWBase.Management.FormModeConstants.Update And clsTable.fldIntTypeFluidID = 1 Then
+    If Me.FormMode = eFormMode.EditMode And clsTable.fldIntTypeFluidID = 1 Then
       txtTypeFluidCode.Enabled = False
     Else
       txtTypeFluidCode.Enabled = bEnabled
@@ -107,7 +107,7 @@ Public Class frmTypeFluidCodeTable
   End Sub
 
   Private Sub frmTypeFluidCodeTable_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-    Me.FormMode = FWBase.Management.FormModeConstants.Find
+    Me.FormMode = eFormMode.BrowseMode
   End Sub
 
   Private Sub frmTypeFluidCodeTable_SaveRecord() Handles Me.SaveRecord
@@ -122,7 +122,7 @@ Public Class frmTypeFluidCodeTable
       clsTable.SaveRecord()
       ' Reached only when SaveRecord does not throw; on error the form keeps its mode so the user
       ' can correct and retry.
-      Me.FormMode = FWBase.Management.FormModeConstants.Find
+      Me.FormMode = eFormMode.BrowseMode
     Catch ex As SqlException
       Dim frmError As New FWShared.frmDisplayError
       frmError.SQLError = ex

@@ -119,7 +119,7 @@ Partial Class frmUnitComponentTable
         Me.numWarrantyHours.Size = New System.Drawing.Size(76, 20)
         Me.numWarrantyHours.TabIndex = 15
         Me.numWarrantyHours.Text = "0"
-        Me.numWarrantyHours.TypeNumber = FWControls.FWNumber.NumberType.DECIMAL
+        Me.numWarrantyHours.TypeNumber = eTypeNumber.eDouble
         Me.numWarrantyHours.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'numWarrantyMiles
@@ -133,7 +133,7 @@ Partial Class frmUnitComponentTable
         Me.numWarrantyMiles.Size = New System.Drawing.Size(76, 20)
         Me.numWarrantyMiles.TabIndex = 13
         Me.numWarrantyMiles.Text = "0"
-        Me.numWarrantyMiles.TypeNumber = FWControls.FWNumber.NumberType.DECIMAL
+        Me.numWarrantyMiles.TypeNumber = eTypeNumber.eDouble
         Me.numWarrantyMiles.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'dWarrantyDate

@@ -118,10 +118,10 @@ Public Class frmUnitComponentTable : Inherits TordaNo.frmStandard
 
       ' Switches the designer's DECIMAL type to INTEGER, because SaveRecord passes Value through
       ' CInt; the designer's Max and Min of 999999999 stay within Integer range.
-      Me.numWarrantyMiles.TypeNumber = FWControls.FWNumber.NumberType.INTEGER
+      Me.numWarrantyMiles.TypeNumber = eTypeNumber.eInteger
       Me.numWarrantyMiles.Decimals = 0
 
-      Me.numWarrantyHours.TypeNumber = FWControls.FWNumber.NumberType.INTEGER
+      Me.numWarrantyHours.TypeNumber = eTypeNumber.eInteger
       Me.numWarrantyHours.Decimals = 0
 
       Me.txtNotes.CharacterCasing = CharacterCasing.Upper

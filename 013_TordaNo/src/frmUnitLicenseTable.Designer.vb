@@ -106,7 +106,7 @@ Partial Class frmUnitLicenseTable
         Me.numAmount.Size = New System.Drawing.Size(72, 20)
         Me.numAmount.TabIndex = 13
         Me.numAmount.Text = "$0"
-        Me.numAmount.TypeNumber = FWControls.FWNumber.NumberType.WHOLE_DOLLAR_type
+        Me.numAmount.TypeNumber = eTypeNumber.eCurrency
         Me.numAmount.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'dExpirationDate

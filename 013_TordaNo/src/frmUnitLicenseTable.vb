@@ -92,7 +92,7 @@ Public Class frmUnitLicenseTable
             ' run.
             txtLicenseNumber.TrimLength = 50
             txtLicenseNumber.CharacterCasing = CharacterCasing.Upper
-            numAmount.TypeNumber = FWControls.FWNumber.NumberType.WHOLE_DOLLAR_type
+            numAmount.TypeNumber = eTypeNumber.eCurrency
             ' Two decimals here override the designer's setting of 0.
             numAmount.Decimals = 2
             txtNotes.CharacterCasing = CharacterCasing.Upper

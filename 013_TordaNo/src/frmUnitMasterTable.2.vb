@@ -202,7 +202,7 @@ Partial Public Class frmUnitMasterTable
         ' reset to Browse so the form leaves delete mode.
         If clsTable.fldIntUnitID = 1 Then
             MessageBox.Show("You can not delete the system constant UNKNOWN code.", "DrabeDex VB.Net", MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1, MessageBoxOptions.DefaultDesktopOnly)
-            FormMode = frmUnitMasterTable.FormModeEnum.Browse
+            FormMode = eFormMode.BrowseMode
             Exit Sub
         End If
 
@@ -243,7 +243,7 @@ Partial Public Class frmUnitMasterTable
     ''' locked while every other field follows bEnabled.
     ''' </summary>
     Private Sub frmUnitMasterTable_EnableFields(ByVal bEnabled As Boolean) Handles Me.EnableFields
-        If FormMode = FormModeEnum.Add Then
+        If FormMode = eFormMode.AddMode Then
             Me.txtUnitID.Enabled = True
         Else
             Me.txtUnitID.Enabled = False

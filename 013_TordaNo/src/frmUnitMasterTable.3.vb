@@ -10,8 +10,6 @@ Imports GarroRo.clsGlobalDataFunctions
 Partial Public Class frmUnitMasterTable
     Inherits TordaNo.frmStandard
 
-    Private clsTable As New GarroRo.clsUnitMasterTable
-
     Public Sub New()
         InitializeComponent()
     End Sub
@@ -90,17 +88,17 @@ Partial Public Class frmUnitMasterTable
 
             'Page 2 - Meters
             'TypeNumber is that enum thing wherein int=1, single=2 and so on
-            numOdometerID.Decimals = 0 : numOdometerID.TypeNumber = fwNumeric.Int
+            numOdometerID.Decimals = 0 : numOdometerID.TypeNumber = eTypeNumber.eInteger
             ' Meter IDs are whole numbers with no decimals. Meter readings are Single with one
             ' decimal place.
-            numLastOdometer.Decimals = 1 : numLastOdometer.TypeNumber = fwNumeric.Single
-            numHourMeterID.Decimals = 0 : numHourMeterID.TypeNumber = fwNumeric.Int
-            numLastHourMeter.Decimals = 1 : numLastHourMeter.TypeNumber = fwNumeric.Single
-            numOtherMeterID.Decimals = 0 : numOtherMeterID.TypeNumber = fwNumeric.Int
-            numLastOtherMeter.Decimals = 1 : numLastOtherMeter.TypeNumber = fwNumeric.Single
-            numFuelMeterID.Decimals = 0 : numFuelMeterID.TypeNumber = fwNumeric.Int
+            numLastOdometer.Decimals = 1 : numLastOdometer.TypeNumber = eTypeNumber.eDouble
+            numHourMeterID.Decimals = 0 : numHourMeterID.TypeNumber = eTypeNumber.eInteger
+            numLastHourMeter.Decimals = 1 : numLastHourMeter.TypeNumber = eTypeNumber.eDouble
+            numOtherMeterID.Decimals = 0 : numOtherMeterID.TypeNumber = eTypeNumber.eInteger
+            numLastOtherMeter.Decimals = 1 : numLastOtherMeter.TypeNumber = eTypeNumber.eDouble
+            numFuelMeterID.Decimals = 0 : numFuelMeterID.TypeNumber = eTypeNumber.eInteger
 
-            numLastFuelMeter.Decimals = 1 : numLastFuelMeter.TypeNumber = fwNumeric.Single
+            numLastFuelMeter.Decimals = 1 : numLastFuelMeter.TypeNumber = eTypeNumber.eDouble
 
             lookContractNo.InitializeLookup(cnntSQL, "ContractCodeTable", Me, SecurityID, SystemID, "NONE") 'fldIntContractID
             lookTypeFuel.InitializeLookup(cnntSQL, "TypeFluidCodeTable", Me, SecurityID, SystemID, "NONE") 'fldIntTypeFluidID
@@ -130,45 +128,45 @@ Partial Public Class frmUnitMasterTable
 
 
             'Page 4 - Capacity
-            numGVW.TypeNumber = fwNumeric.Int
-            numNVW.TypeNumber = fwNumeric.Int
-            numFrontAxleGVW.TypeNumber = fwNumeric.Int
-            numRearAxleGVW.TypeNumber = fwNumeric.Int
+            numGVW.TypeNumber = eTypeNumber.eInteger
+            numNVW.TypeNumber = eTypeNumber.eInteger
+            numFrontAxleGVW.TypeNumber = eTypeNumber.eInteger
+            numRearAxleGVW.TypeNumber = eTypeNumber.eInteger
 
 
             ' Front and rear tire sizes both draw from TireDefinitionCodeTable, so any tire
             ' definition can be picked for either axle.
             lookFrontTireSize.InitializeLookup(cnntSQL, "TireDefinitionCodeTable", Me, SecurityID, SystemID, "NONE") 'fldIntFrontTireDefinitionID
             lookRearTireSize.InitializeLookup(cnntSQL, "TireDefinitionCodeTable", Me, SecurityID, SystemID, "NONE") 'fldIntRearTireDefinitionID
-            numUnitHeight.TypeNumber = fwNumeric.Single : numUnitHeight.Decimals = 2 'fldSngUnitHeight
-            numUnitLength.TypeNumber = fwNumeric.Single : numUnitLength.Decimals = 2 'fldSngUnitLength
-            numUnitWidth.TypeNumber = fwNumeric.Single : numUnitWidth.Decimals = 2 'fldSngUnitWidth
+            numUnitHeight.TypeNumber = eTypeNumber.eDouble : numUnitHeight.Decimals = 2 'fldSngUnitHeight
+            numUnitLength.TypeNumber = eTypeNumber.eDouble : numUnitLength.Decimals = 2 'fldSngUnitLength
+            numUnitWidth.TypeNumber = eTypeNumber.eDouble : numUnitWidth.Decimals = 2 'fldSngUnitWidth
 
             'Page 5 - Financial
-            numPurchasePrice.TypeNumber = GarroRo.clsGlobalDataFunctions.fwNumeric.Currency : numPurchasePrice.Decimals = 2
-            numTerm.TypeNumber = GarroRo.clsGlobalDataFunctions.fwNumeric.Int
-            numPayment.TypeNumber = GarroRo.clsGlobalDataFunctions.fwNumeric.Currency : numPayment.Decimals = 2
-            numResidualValue.TypeNumber = GarroRo.clsGlobalDataFunctions.fwNumeric.Currency
+            numPurchasePrice.TypeNumber = eTypeNumber.eCurrency : numPurchasePrice.Decimals = 2
+            numTerm.TypeNumber = eTypeNumber.eInteger
+            numPayment.TypeNumber = eTypeNumber.eCurrency : numPayment.Decimals = 2
+            numResidualValue.TypeNumber = eTypeNumber.eCurrency
             ' Dealer and insurance both use VendorCodeTable, so the same vendor list serves both
             ' fields.
             lookDealer.InitializeLookup(cnntSQL, "VendorCodeTable", Me, SecurityID, SystemID, "NONE") 'fldIntDealerID
 
-            numOrigionalMeter.TypeNumber = fwNumeric.Int 'fldIntOriginalOdometer
-            numMarketValue.TypeNumber = GarroRo.clsGlobalDataFunctions.fwNumeric.Currency : numMarketValue.Decimals = 2 'fldSngMarketValue
+            numOrigionalMeter.TypeNumber = eTypeNumber.eInteger 'fldIntOriginalOdometer
+            numMarketValue.TypeNumber = eTypeNumber.eCurrency : numMarketValue.Decimals = 2 'fldSngMarketValue
             lookCustomer.InitializeLookup(cnntSQL, "CustomerCodeTable", Me, SecurityID, SystemID, "NONE") 'fldIntCustomerID
-            numSalePrice.TypeNumber = GarroRo.clsGlobalDataFunctions.fwNumeric.Currency : numSalePrice.Decimals = 2
+            numSalePrice.TypeNumber = eTypeNumber.eCurrency : numSalePrice.Decimals = 2
 
 
             lookInsurance.InitializeLookup(cnntSQL, "VendorCodeTable", Me, SecurityID, SystemID, "NONE") 'fldIntInsuranceID
             txtPolicyNumber.TrimLength = 50
             txtPolicyNumber.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper 'fldStrInsurancePolicy
-            numInsurancePremium.TypeNumber = GarroRo.clsGlobalDataFunctions.fwNumeric.Currency : numInsurancePremium.Decimals = 2 'fldSngInsuranceAmount
+            numInsurancePremium.TypeNumber = eTypeNumber.eCurrency : numInsurancePremium.Decimals = 2 'fldSngInsuranceAmount
 
             'Page 7 - Warranty Information
-            numStandardWarrantyOdometer.TypeNumber = GarroRo.clsGlobalDataFunctions.fwNumeric.Int : numStandardWarrantyOdometer.Decimals = 0 'fldIntWarrantyEndMile
-            numStandardWarrantyHourMeter.TypeNumber = GarroRo.clsGlobalDataFunctions.fwNumeric.Int : numStandardWarrantyHourMeter.Decimals = 0 'fldIntWarrantyEndHour
-            numExtendedWarrantyOdometer.TypeNumber = GarroRo.clsGlobalDataFunctions.fwNumeric.Int : numExtendedWarrantyOdometer.Decimals = 0 'fldIntExtendedWarrantyEndMile
-            numExtendedWarrantyHourMeter.TypeNumber = GarroRo.clsGlobalDataFunctions.fwNumeric.Int : numExtendedWarrantyHourMeter.Decimals = 0 'fldIntExtendedWarrantyEndHour
+            numStandardWarrantyOdometer.TypeNumber = eTypeNumber.eInteger : numStandardWarrantyOdometer.Decimals = 0 'fldIntWarrantyEndMile
+            numStandardWarrantyHourMeter.TypeNumber = eTypeNumber.eInteger : numStandardWarrantyHourMeter.Decimals = 0 'fldIntWarrantyEndHour
+            numExtendedWarrantyOdometer.TypeNumber = eTypeNumber.eInteger : numExtendedWarrantyOdometer.Decimals = 0 'fldIntExtendedWarrantyEndMile
+            numExtendedWarrantyHourMeter.TypeNumber = eTypeNumber.eInteger : numExtendedWarrantyHourMeter.Decimals = 0 'fldIntExtendedWarrantyEndHour
 
 
             'Page 9 - User Interface
@@ -220,7 +218,7 @@ Partial Public Class frmUnitMasterTable
         Next Tab
 
         'Synchronise the toolbar constant and the mode
-        FormMode = FrmModeConstants.Criteria
+        FormMode = eFormMode.BrowseMode
 
     End Sub
 #End Region
@@ -351,7 +349,7 @@ Partial Public Class frmUnitMasterTable
             ' reset above this test would stop the PM schedule and tracker from ever being created
             ' for new units. Both calls run after SaveRecord and take the unit ID from clsTable as
             ' it stands after the save.
-            If FormMode = FrmModeConstants.NewRecord Then
+            If FormMode = eFormMode.AddMode Then
                 clsTable.CreatePMSchedule(clsTable.fldIntUnitID, clsTable.fldIntPMGroupID)
                 clsTable.CreateTrackerMaster(clsTable.fldIntUnitID)
             End If
@@ -361,7 +359,7 @@ Partial Public Class frmUnitMasterTable
             tsSQL.Commit()
             ' FormMode changes only on success. After a failed save the form stays in its current
             ' mode, so the user can correct the data and save again.
-            FormMode = FrmModeConstants.Criteria
+            FormMode = eFormMode.BrowseMode
             Me.Refresh()
         Catch excpError As SqlException
             ' Display errors directly from SQL Server.

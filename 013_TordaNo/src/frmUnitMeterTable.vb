@@ -150,7 +150,7 @@ Public Class frmUnitMeterTable
     Private Sub frmUnitMeterTable_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         ReadOnlyForm = True     ' Force the read only value for this form only
-        FormMode = frmStandard.EFormMode.UpdateRecord
+        FormMode = eFormMode.EditMode
 
     End Sub
 

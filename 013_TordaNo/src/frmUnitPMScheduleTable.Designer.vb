@@ -275,7 +275,7 @@ Partial Public Class frmUnitPMScheduleTable
         Me.numNextOther.Size = New System.Drawing.Size(76, 20)
         Me.numNextOther.TabIndex = 9
         Me.numNextOther.Text = "0"
-        Me.numNextOther.TypeNumber = FWControls.FWNumber.Types.None
+        Me.numNextOther.TypeNumber = eTypeNumber.eGeneral
         Me.numNextOther.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'numNextGallons
@@ -289,7 +289,7 @@ Partial Public Class frmUnitPMScheduleTable
         Me.numNextGallons.Size = New System.Drawing.Size(76, 20)
         Me.numNextGallons.TabIndex = 7
         Me.numNextGallons.Text = "0"
-        Me.numNextGallons.TypeNumber = FWControls.FWNumber.Types.None
+        Me.numNextGallons.TypeNumber = eTypeNumber.eGeneral
         Me.numNextGallons.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'dNextDate
@@ -311,7 +311,7 @@ Partial Public Class frmUnitPMScheduleTable
         Me.numNextHours.Size = New System.Drawing.Size(76, 20)
         Me.numNextHours.TabIndex = 3
         Me.numNextHours.Text = "0"
-        Me.numNextHours.TypeNumber = FWControls.FWNumber.Types.None
+        Me.numNextHours.TypeNumber = eTypeNumber.eGeneral
         Me.numNextHours.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'numNextMiles
@@ -325,7 +325,7 @@ Partial Public Class frmUnitPMScheduleTable
         Me.numNextMiles.Size = New System.Drawing.Size(76, 20)
         Me.numNextMiles.TabIndex = 1
         Me.numNextMiles.Text = "0"
-        Me.numNextMiles.TypeNumber = FWControls.FWNumber.Types.None
+        Me.numNextMiles.TypeNumber = eTypeNumber.eGeneral
         Me.numNextMiles.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'groupLastService
@@ -394,7 +394,7 @@ Partial Public Class frmUnitPMScheduleTable
         Me.numLastOther.Size = New System.Drawing.Size(76, 20)
         Me.numLastOther.TabIndex = 9
         Me.numLastOther.Text = "0"
-        Me.numLastOther.TypeNumber = FWControls.FWNumber.Types.None
+        Me.numLastOther.TypeNumber = eTypeNumber.eGeneral
         Me.numLastOther.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'numLastGallons
@@ -408,7 +408,7 @@ Partial Public Class frmUnitPMScheduleTable
         Me.numLastGallons.Size = New System.Drawing.Size(76, 20)
         Me.numLastGallons.TabIndex = 7
         Me.numLastGallons.Text = "0"
-        Me.numLastGallons.TypeNumber = FWControls.FWNumber.Types.None
+        Me.numLastGallons.TypeNumber = eTypeNumber.eGeneral
         Me.numLastGallons.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'dLastDate
@@ -430,7 +430,7 @@ Partial Public Class frmUnitPMScheduleTable
         Me.numLastHours.Size = New System.Drawing.Size(76, 20)
         Me.numLastHours.TabIndex = 3
         Me.numLastHours.Text = "0"
-        Me.numLastHours.TypeNumber = FWControls.FWNumber.Types.None
+        Me.numLastHours.TypeNumber = eTypeNumber.eGeneral
         Me.numLastHours.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'numLastMiles
@@ -444,7 +444,7 @@ Partial Public Class frmUnitPMScheduleTable
         Me.numLastMiles.Size = New System.Drawing.Size(76, 20)
         Me.numLastMiles.TabIndex = 1
         Me.numLastMiles.Text = "0"
-        Me.numLastMiles.TypeNumber = FWControls.FWNumber.Types.None
+        Me.numLastMiles.TypeNumber = eTypeNumber.eGeneral
         Me.numLastMiles.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'groupServiceInterval
@@ -513,7 +513,7 @@ Partial Public Class frmUnitPMScheduleTable
         Me.numServiceOther.Size = New System.Drawing.Size(76, 20)
         Me.numServiceOther.TabIndex = 9
         Me.numServiceOther.Text = "0"
-        Me.numServiceOther.TypeNumber = FWControls.FWNumber.Types.None
+        Me.numServiceOther.TypeNumber = eTypeNumber.eGeneral
         Me.numServiceOther.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'numServiceGallons
@@ -527,7 +527,7 @@ Partial Public Class frmUnitPMScheduleTable
         Me.numServiceGallons.Size = New System.Drawing.Size(76, 20)
         Me.numServiceGallons.TabIndex = 7
         Me.numServiceGallons.Text = "0"
-        Me.numServiceGallons.TypeNumber = FWControls.FWNumber.Types.None
+        Me.numServiceGallons.TypeNumber = eTypeNumber.eGeneral
         Me.numServiceGallons.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'numServiceDays
@@ -541,7 +541,7 @@ Partial Public Class frmUnitPMScheduleTable
         Me.numServiceDays.Size = New System.Drawing.Size(76, 20)
         Me.numServiceDays.TabIndex = 5
         Me.numServiceDays.Text = "0"
-        Me.numServiceDays.TypeNumber = FWControls.FWNumber.Types.None
+        Me.numServiceDays.TypeNumber = eTypeNumber.eGeneral
         Me.numServiceDays.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'numServiceHours
@@ -555,7 +555,7 @@ Partial Public Class frmUnitPMScheduleTable
         Me.numServiceHours.Size = New System.Drawing.Size(76, 20)
         Me.numServiceHours.TabIndex = 3
         Me.numServiceHours.Text = "0"
-        Me.numServiceHours.TypeNumber = FWControls.FWNumber.Types.None
+        Me.numServiceHours.TypeNumber = eTypeNumber.eGeneral
         Me.numServiceHours.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'numServiceMiles
@@ -569,7 +569,7 @@ Partial Public Class frmUnitPMScheduleTable
         Me.numServiceMiles.Size = New System.Drawing.Size(76, 20)
         Me.numServiceMiles.TabIndex = 1
         Me.numServiceMiles.Text = "0"
-        Me.numServiceMiles.TypeNumber = FWControls.FWNumber.Types.None
+        Me.numServiceMiles.TypeNumber = eTypeNumber.eGeneral
         Me.numServiceMiles.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'cmbServiceLevel

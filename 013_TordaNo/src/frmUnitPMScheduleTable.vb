@@ -285,33 +285,33 @@ Partial Public Class frmUnitPMScheduleTable
             '
             ' Initialize all the numbers.
             '
-            numServiceMiles.TypeNumber = FWControls.FWNumber.Types.WholeNumber
+            numServiceMiles.TypeNumber = eTypeNumber.eInteger
             numServiceMiles.Decimals = 0
-            numServiceHours.TypeNumber = FWControls.FWNumber.Types.WholeNumber
+            numServiceHours.TypeNumber = eTypeNumber.eInteger
             numServiceHours.Decimals = 0
-            numServiceDays.TypeNumber = FWControls.FWNumber.Types.WholeNumber
+            numServiceDays.TypeNumber = eTypeNumber.eInteger
             numServiceDays.Decimals = 0
-            numServiceGallons.TypeNumber = FWControls.FWNumber.Types.WholeNumber
+            numServiceGallons.TypeNumber = eTypeNumber.eInteger
             numServiceGallons.Decimals = 0
-            numServiceOther.TypeNumber = FWControls.FWNumber.Types.WholeNumber
+            numServiceOther.TypeNumber = eTypeNumber.eInteger
             numServiceOther.Decimals = 0
 
-            numLastMiles.TypeNumber = FWControls.FWNumber.Types.WholeNumber
+            numLastMiles.TypeNumber = eTypeNumber.eInteger
             numLastMiles.Decimals = 0
-            numLastHours.TypeNumber = FWControls.FWNumber.Types.WholeNumber
+            numLastHours.TypeNumber = eTypeNumber.eInteger
             numLastHours.Decimals = 0
-            numLastGallons.TypeNumber = FWControls.FWNumber.Types.WholeNumber
+            numLastGallons.TypeNumber = eTypeNumber.eInteger
             numLastGallons.Decimals = 0
-            numLastOther.TypeNumber = FWControls.FWNumber.Types.WholeNumber
+            numLastOther.TypeNumber = eTypeNumber.eInteger
             numLastOther.Decimals = 0
 
-            numNextMiles.TypeNumber = FWControls.FWNumber.Types.WholeNumber
+            numNextMiles.TypeNumber = eTypeNumber.eInteger
             numNextMiles.Decimals = 0
-            numNextHours.TypeNumber = FWControls.FWNumber.Types.WholeNumber
+            numNextHours.TypeNumber = eTypeNumber.eInteger
             numNextHours.Decimals = 0
-            numNextGallons.TypeNumber = FWControls.FWNumber.Types.WholeNumber
+            numNextGallons.TypeNumber = eTypeNumber.eInteger
             numNextGallons.Decimals = 0
-            numNextOther.TypeNumber = FWControls.FWNumber.Types.WholeNumber
+            numNextOther.TypeNumber = eTypeNumber.eInteger
             numNextOther.Decimals = 0
 
             ' Call code to fill the sql data lists.

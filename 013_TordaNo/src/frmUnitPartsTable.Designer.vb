@@ -72,7 +72,7 @@ Partial Class frmUnitPartsTable
 		Me.numWarrantyDays.Size = New System.Drawing.Size(76, 20)
 		Me.numWarrantyDays.TabIndex = 9
 		Me.numWarrantyDays.Text = "$0"
-		Me.numWarrantyDays.TypeNumber = FWControls.FWNumber.NumberType.CURRENCY_TYPE
+		Me.numWarrantyDays.TypeNumber = eTypeNumber.eCurrency
 		Me.numWarrantyDays.Value = New Decimal(New Integer() {0, 0, 0, 0})
 		'
 		'Label2
@@ -148,7 +148,7 @@ Partial Class frmUnitPartsTable
 		Me.numWarrantyMiles.Size = New System.Drawing.Size(76, 20)
 		Me.numWarrantyMiles.TabIndex = 14
 		Me.numWarrantyMiles.Text = "$0"
-		Me.numWarrantyMiles.TypeNumber = FWControls.FWNumber.NumberType.CURRENCY_TYPE
+		Me.numWarrantyMiles.TypeNumber = eTypeNumber.eCurrency
 		Me.numWarrantyMiles.Value = New Decimal(New Integer() {0, 0, 0, 0})
 		'
 		'Label5
@@ -171,7 +171,7 @@ Partial Class frmUnitPartsTable
 		Me.numWarrantyHours.Size = New System.Drawing.Size(76, 20)
 		Me.numWarrantyHours.TabIndex = 16
 		Me.numWarrantyHours.Text = "$0"
-		Me.numWarrantyHours.TypeNumber = FWControls.FWNumber.NumberType.CURRENCY_TYPE
+		Me.numWarrantyHours.TypeNumber = eTypeNumber.eCurrency
 		Me.numWarrantyHours.Value = New Decimal(New Integer() {0, 0, 0, 0})
 		'
 		'Label6

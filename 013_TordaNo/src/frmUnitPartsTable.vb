@@ -58,15 +58,15 @@ Public Class frmUnitPartsTable
             ' The designer sets this to CURRENCY_TYPE with text "$0"; switching to INTEGER_TYPE
             ' with no decimals keeps the day, hour and mile counts from showing as money.
             Me.numWarrantyDays.Decimals = 0
-            Me.numWarrantyDays.TypeNumber = FWControls.FWNumber.NumberType.INTEGER_TYPE
+            Me.numWarrantyDays.TypeNumber = eTypeNumber.eInteger
             Me.numWarrantyDays.Enabled = False
 
             Me.numWarrantyHours.Decimals = 0
-            Me.numWarrantyHours.TypeNumber = FWControls.FWNumber.NumberType.INTEGER_TYPE
+            Me.numWarrantyHours.TypeNumber = eTypeNumber.eInteger
             Me.numWarrantyHours.Enabled = False
 
             Me.numWarrantyMiles.Decimals = 0
-            Me.numWarrantyMiles.TypeNumber = FWControls.FWNumber.NumberType.INTEGER_TYPE
+            Me.numWarrantyMiles.TypeNumber = eTypeNumber.eInteger
             Me.numWarrantyMiles.Enabled = False
             Me.txtCategoryCode.Enabled = False
 

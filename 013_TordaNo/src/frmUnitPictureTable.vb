@@ -71,7 +71,7 @@ Public Class frmUnitPictureTable
     ''' is never typed and is set only through Pick Picture.
     ''' </summary>
     Private Sub frmUnitPictureTable_EnableFields(ByVal bEnabled As Boolean) Handles Me.EnableFields
-        If Me.FormMode = frmMode.adding Then
+        If Me.FormMode = eFormMode.AddMode Then
             Me.lookUnitID.Enabled = True
         Else
             Me.lookUnitID.Enabled = False
@@ -85,7 +85,7 @@ Public Class frmUnitPictureTable
         Me.btnPicPicture.Enabled = bEnabled
 
         If bEnabled = True Then
-            If Me.FormMode = frmMode.adding Then
+            If Me.FormMode = eFormMode.AddMode Then
                 Me.lookUnitID.Focus()
             Else
                 Me.lookAssemblyCode.Focus()
@@ -155,7 +155,7 @@ Public Class frmUnitPictureTable
 
     Private Sub frmUnitPictureTable_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
-        Me.FormMode = frmMode.freeform
+        Me.FormMode = eFormMode.BrowseMode
         Me.MinimizeBox = True
         Me.MaximizeBox = True
         Me.Width = FWShared.modWindowLocation.Width(Me.Name)
@@ -177,7 +177,7 @@ Public Class frmUnitPictureTable
 
             Me.objTable.SaveRecord()
 
-            Me.FormMode = frmMode.freeform
+            Me.FormMode = eFormMode.BrowseMode
 
         Catch ex As SqlException
             Dim frmError As New FWShared.frmDisplayError

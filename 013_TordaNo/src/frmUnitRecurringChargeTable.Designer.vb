@@ -101,7 +101,7 @@ Partial Class frmUnitRecurringChargeTable
         Me.numAmount.Size = New System.Drawing.Size(76, 20)
         Me.numAmount.TabIndex = 11
         Me.numAmount.Text = "0"
-        Me.numAmount.TypeNumber = FWControls.FWNumber.NumberTypeEnum.TYPE_CURRENCY
+        Me.numAmount.TypeNumber = eTypeNumber.eCurrency
         Me.numAmount.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label2

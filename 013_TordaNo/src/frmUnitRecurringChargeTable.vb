@@ -58,7 +58,7 @@ Public Class frmUnitRecurringChargeTable
 
     Private Sub frmUnitRecurringChargeTable_EnableFields(ByVal bEnabled As Boolean) Handles Me.EnableFields
         ' The unit can be chosen only while adding, so an existing charge always keeps its unit.
-        If FormMode = FormModeConstants.FormModeAddRecord Then
+        If FormMode = eFormMode.AddMode Then
             lookUnitID.Enabled = True
         Else
             lookUnitID.Enabled = False
@@ -73,7 +73,7 @@ Public Class frmUnitRecurringChargeTable
         numAmount.Enabled = bEnabled
         txtDescription.Enabled = bEnabled
 
-        If bEnabled = True AndAlso FormMode = FormModeConstants.FormModeAddRecord Then
+        If bEnabled = True AndAlso FormMode = eFormMode.AddMode Then
             lookUnitID.Focus()
         End If
 
@@ -107,7 +107,7 @@ Public Class frmUnitRecurringChargeTable
 
             'same for number
             numAmount.Decimals = 2
-            numAmount.TypeNumber = FWControls.FWNumber.NumberTypeEnum.TYPE_CURRENCY
+            numAmount.TypeNumber = eTypeNumber.eCurrency
 
             'and finally text
             txtDescription.CharacterCasing = CharacterCasing.Upper
@@ -129,7 +129,7 @@ Public Class frmUnitRecurringChargeTable
     End Sub
 
     Private Sub frmUnitRecurringChargeTable_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
-        FormMode = FormModeConstants.FormModeUnset
+        FormMode = eFormMode.BrowseMode
     End Sub
 
     Private Sub frmUnitRecurringChargeTable_SaveRecord() Handles Me.SaveRecord
@@ -144,7 +144,7 @@ Public Class frmUnitRecurringChargeTable
             objTable.SaveRecord()
             ' Reached only when the save succeeds; after an error the form stays in its current
             ' mode so the entry can be corrected and saved again.
-            FormMode = FormModeConstants.FormModeUnset
+            FormMode = eFormMode.BrowseMode
         Catch sqlError As SqlClient.SqlException
             Dim frmErrorHandle As New FWShared.frmDisplayError()
             frmErrorHandle.SQLError = sqlError

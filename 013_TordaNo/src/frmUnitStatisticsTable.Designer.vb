@@ -191,7 +191,7 @@ Partial Class frmUnitStatisticsTable
         Me.numOtherCost.Size = New System.Drawing.Size(84, 20)
         Me.numOtherCost.TabIndex = 7
         Me.numOtherCost.Text = "$0"
-        Me.numOtherCost.TypeNumber = FWControls.FWNumber.FWNumberFormat.CURRENCY_0
+        Me.numOtherCost.TypeNumber = eTypeNumber.eCurrency
         Me.numOtherCost.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label3
@@ -214,7 +214,7 @@ Partial Class frmUnitStatisticsTable
         Me.numLaborCost.Size = New System.Drawing.Size(84, 20)
         Me.numLaborCost.TabIndex = 3
         Me.numLaborCost.Text = "$0"
-        Me.numLaborCost.TypeNumber = FWControls.FWNumber.FWNumberFormat.CURRENCY_0
+        Me.numLaborCost.TypeNumber = eTypeNumber.eCurrency
         Me.numLaborCost.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label14
@@ -237,7 +237,7 @@ Partial Class frmUnitStatisticsTable
         Me.numPartCost.Size = New System.Drawing.Size(84, 20)
         Me.numPartCost.TabIndex = 1
         Me.numPartCost.Text = "$0"
-        Me.numPartCost.TypeNumber = FWControls.FWNumber.FWNumberFormat.CURRENCY_0
+        Me.numPartCost.TypeNumber = eTypeNumber.eCurrency
         Me.numPartCost.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'TabPage2
@@ -271,7 +271,7 @@ Partial Class frmUnitStatisticsTable
         Me.numOtherFluidQty.Size = New System.Drawing.Size(84, 20)
         Me.numOtherFluidQty.TabIndex = 23
         Me.numOtherFluidQty.Text = "$0"
-        Me.numOtherFluidQty.TypeNumber = FWControls.FWNumber.FWNumberFormat.CURRENCY_0
+        Me.numOtherFluidQty.TypeNumber = eTypeNumber.eCurrency
         Me.numOtherFluidQty.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label24
@@ -294,7 +294,7 @@ Partial Class frmUnitStatisticsTable
         Me.numOtherFluidCost.Size = New System.Drawing.Size(84, 20)
         Me.numOtherFluidCost.TabIndex = 21
         Me.numOtherFluidCost.Text = "$0"
-        Me.numOtherFluidCost.TypeNumber = FWControls.FWNumber.FWNumberFormat.CURRENCY_0
+        Me.numOtherFluidCost.TypeNumber = eTypeNumber.eCurrency
         Me.numOtherFluidCost.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label16
@@ -317,7 +317,7 @@ Partial Class frmUnitStatisticsTable
         Me.numHydraulicQty.Size = New System.Drawing.Size(84, 20)
         Me.numHydraulicQty.TabIndex = 19
         Me.numHydraulicQty.Text = "$0"
-        Me.numHydraulicQty.TypeNumber = FWControls.FWNumber.FWNumberFormat.CURRENCY_0
+        Me.numHydraulicQty.TypeNumber = eTypeNumber.eCurrency
         Me.numHydraulicQty.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label17
@@ -340,7 +340,7 @@ Partial Class frmUnitStatisticsTable
         Me.numHydraulicCost.Size = New System.Drawing.Size(84, 20)
         Me.numHydraulicCost.TabIndex = 17
         Me.numHydraulicCost.Text = "$0"
-        Me.numHydraulicCost.TypeNumber = FWControls.FWNumber.FWNumberFormat.CURRENCY_0
+        Me.numHydraulicCost.TypeNumber = eTypeNumber.eCurrency
         Me.numHydraulicCost.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label13
@@ -363,7 +363,7 @@ Partial Class frmUnitStatisticsTable
         Me.numDifferentialQty.Size = New System.Drawing.Size(84, 20)
         Me.numDifferentialQty.TabIndex = 15
         Me.numDifferentialQty.Text = "$0"
-        Me.numDifferentialQty.TypeNumber = FWControls.FWNumber.FWNumberFormat.CURRENCY_0
+        Me.numDifferentialQty.TypeNumber = eTypeNumber.eCurrency
         Me.numDifferentialQty.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label15
@@ -386,7 +386,7 @@ Partial Class frmUnitStatisticsTable
         Me.numDifferentialCost.Size = New System.Drawing.Size(84, 20)
         Me.numDifferentialCost.TabIndex = 13
         Me.numDifferentialCost.Text = "$0"
-        Me.numDifferentialCost.TypeNumber = FWControls.FWNumber.FWNumberFormat.CURRENCY_0
+        Me.numDifferentialCost.TypeNumber = eTypeNumber.eCurrency
         Me.numDifferentialCost.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label11
@@ -409,7 +409,7 @@ Partial Class frmUnitStatisticsTable
         Me.numTransmissionQty.Size = New System.Drawing.Size(84, 20)
         Me.numTransmissionQty.TabIndex = 11
         Me.numTransmissionQty.Text = "$0"
-        Me.numTransmissionQty.TypeNumber = FWControls.FWNumber.FWNumberFormat.CURRENCY_0
+        Me.numTransmissionQty.TypeNumber = eTypeNumber.eCurrency
         Me.numTransmissionQty.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label12
@@ -432,7 +432,7 @@ Partial Class frmUnitStatisticsTable
         Me.numTransmissionCost.Size = New System.Drawing.Size(84, 20)
         Me.numTransmissionCost.TabIndex = 9
         Me.numTransmissionCost.Text = "$0"
-        Me.numTransmissionCost.TypeNumber = FWControls.FWNumber.FWNumberFormat.CURRENCY_0
+        Me.numTransmissionCost.TypeNumber = eTypeNumber.eCurrency
         Me.numTransmissionCost.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label9
@@ -455,7 +455,7 @@ Partial Class frmUnitStatisticsTable
         Me.numOilQty.Size = New System.Drawing.Size(84, 20)
         Me.numOilQty.TabIndex = 7
         Me.numOilQty.Text = "$0"
-        Me.numOilQty.TypeNumber = FWControls.FWNumber.FWNumberFormat.CURRENCY_0
+        Me.numOilQty.TypeNumber = eTypeNumber.eCurrency
         Me.numOilQty.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label10
@@ -478,7 +478,7 @@ Partial Class frmUnitStatisticsTable
         Me.numOilCost.Size = New System.Drawing.Size(84, 20)
         Me.numOilCost.TabIndex = 5
         Me.numOilCost.Text = "$0"
-        Me.numOilCost.TypeNumber = FWControls.FWNumber.FWNumberFormat.CURRENCY_0
+        Me.numOilCost.TypeNumber = eTypeNumber.eCurrency
         Me.numOilCost.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label8
@@ -501,7 +501,7 @@ Partial Class frmUnitStatisticsTable
         Me.numFuelQty.Size = New System.Drawing.Size(84, 20)
         Me.numFuelQty.TabIndex = 3
         Me.numFuelQty.Text = "$0"
-        Me.numFuelQty.TypeNumber = FWControls.FWNumber.FWNumberFormat.CURRENCY_0
+        Me.numFuelQty.TypeNumber = eTypeNumber.eCurrency
         Me.numFuelQty.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label7
@@ -524,7 +524,7 @@ Partial Class frmUnitStatisticsTable
         Me.numFuelCost.Size = New System.Drawing.Size(84, 20)
         Me.numFuelCost.TabIndex = 1
         Me.numFuelCost.Text = "$0"
-        Me.numFuelCost.TypeNumber = FWControls.FWNumber.FWNumberFormat.CURRENCY_0
+        Me.numFuelCost.TypeNumber = eTypeNumber.eCurrency
         Me.numFuelCost.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'TabPage3
@@ -558,7 +558,7 @@ Partial Class frmUnitStatisticsTable
         Me.numAccountingCost.Size = New System.Drawing.Size(84, 20)
         Me.numAccountingCost.TabIndex = 1
         Me.numAccountingCost.Text = "$0"
-        Me.numAccountingCost.TypeNumber = FWControls.FWNumber.FWNumberFormat.CURRENCY_0
+        Me.numAccountingCost.TypeNumber = eTypeNumber.eCurrency
         Me.numAccountingCost.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label22
@@ -581,7 +581,7 @@ Partial Class frmUnitStatisticsTable
         Me.numRevenue.Size = New System.Drawing.Size(84, 20)
         Me.numRevenue.TabIndex = 11
         Me.numRevenue.Text = "$0"
-        Me.numRevenue.TypeNumber = FWControls.FWNumber.FWNumberFormat.CURRENCY_0
+        Me.numRevenue.TypeNumber = eTypeNumber.eCurrency
         Me.numRevenue.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label21
@@ -604,7 +604,7 @@ Partial Class frmUnitStatisticsTable
         Me.numDownMinutes.Size = New System.Drawing.Size(84, 20)
         Me.numDownMinutes.TabIndex = 9
         Me.numDownMinutes.Text = "$0"
-        Me.numDownMinutes.TypeNumber = FWControls.FWNumber.FWNumberFormat.CURRENCY_0
+        Me.numDownMinutes.TypeNumber = eTypeNumber.eCurrency
         Me.numDownMinutes.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label20
@@ -627,7 +627,7 @@ Partial Class frmUnitStatisticsTable
         Me.numOther.Size = New System.Drawing.Size(84, 20)
         Me.numOther.TabIndex = 7
         Me.numOther.Text = "$0"
-        Me.numOther.TypeNumber = FWControls.FWNumber.FWNumberFormat.CURRENCY_0
+        Me.numOther.TypeNumber = eTypeNumber.eCurrency
         Me.numOther.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label18
@@ -650,7 +650,7 @@ Partial Class frmUnitStatisticsTable
         Me.numHours.Size = New System.Drawing.Size(84, 20)
         Me.numHours.TabIndex = 5
         Me.numHours.Text = "$0"
-        Me.numHours.TypeNumber = FWControls.FWNumber.FWNumberFormat.CURRENCY_0
+        Me.numHours.TypeNumber = eTypeNumber.eCurrency
         Me.numHours.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label19
@@ -673,7 +673,7 @@ Partial Class frmUnitStatisticsTable
         Me.numMiles.Size = New System.Drawing.Size(84, 20)
         Me.numMiles.TabIndex = 3
         Me.numMiles.Text = "$0"
-        Me.numMiles.TypeNumber = FWControls.FWNumber.FWNumberFormat.CURRENCY_0
+        Me.numMiles.TypeNumber = eTypeNumber.eCurrency
         Me.numMiles.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'TabControl1

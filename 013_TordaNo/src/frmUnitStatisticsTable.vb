@@ -78,7 +78,7 @@ Public Class frmUnitStatisticsTable
 
         ' Unit and month can be entered only for a new record. On an existing record both stay
         ' locked, whatever bEnabled says.
-        If MyBase.FormMode = FWBase.Pub.FormModes.mAddNew Then
+        If MyBase.FormMode = eFormMode.AddMode Then
             lookUnitID.Enabled = True
             dFirstofMonth.Enabled = True
         Else
@@ -145,53 +145,53 @@ Public Class frmUnitStatisticsTable
             ' the currency format, quantities included. Format changes belong here, not in the
             ' designer.
             numPartCost.Decimals = 2
-            numPartCost.TypeNumber = FWControls.FWNumber.FWNumberFormat.CURRENCY_0
+            numPartCost.TypeNumber = eTypeNumber.eCurrency
             numLaborCost.Decimals = 2
-            numLaborCost.TypeNumber = FWControls.FWNumber.FWNumberFormat.CURRENCY_0
+            numLaborCost.TypeNumber = eTypeNumber.eCurrency
             numOtherCost.Decimals = 2
-            numOtherCost.TypeNumber = FWControls.FWNumber.FWNumberFormat.CURRENCY_0
+            numOtherCost.TypeNumber = eTypeNumber.eCurrency
             numFuelCost.Decimals = 2
-            numFuelCost.TypeNumber = FWControls.FWNumber.FWNumberFormat.CURRENCY_0
+            numFuelCost.TypeNumber = eTypeNumber.eCurrency
             numFuelQty.Decimals = 2
-            numFuelQty.TypeNumber = FWControls.FWNumber.FWNumberFormat.NUMBER_2
+            numFuelQty.TypeNumber = eTypeNumber.eDouble
 
             numOilCost.Decimals = 2
-            numOilCost.TypeNumber = FWControls.FWNumber.FWNumberFormat.CURRENCY_0
+            numOilCost.TypeNumber = eTypeNumber.eCurrency
             numOilQty.Decimals = 2
-            numOilQty.TypeNumber = FWControls.FWNumber.FWNumberFormat.NUMBER_2
+            numOilQty.TypeNumber = eTypeNumber.eDouble
             numTransmissionCost.Decimals = 2
-            numTransmissionCost.TypeNumber = FWControls.FWNumber.FWNumberFormat.CURRENCY_0
+            numTransmissionCost.TypeNumber = eTypeNumber.eCurrency
             numTransmissionQty.Decimals = 2
-            numTransmissionQty.TypeNumber = FWControls.FWNumber.FWNumberFormat.NUMBER_2
+            numTransmissionQty.TypeNumber = eTypeNumber.eDouble
             numDifferentialCost.Decimals = 2
-            numDifferentialCost.TypeNumber = FWControls.FWNumber.FWNumberFormat.CURRENCY_0
+            numDifferentialCost.TypeNumber = eTypeNumber.eCurrency
             numDifferentialQty.Decimals = 2
-            numDifferentialQty.TypeNumber = FWControls.FWNumber.FWNumberFormat.NUMBER_2
+            numDifferentialQty.TypeNumber = eTypeNumber.eDouble
             numHydraulicCost.Decimals = 2
-            numHydraulicCost.TypeNumber = FWControls.FWNumber.FWNumberFormat.CURRENCY_0
+            numHydraulicCost.TypeNumber = eTypeNumber.eCurrency
             numHydraulicQty.Decimals = 2
-            numHydraulicQty.TypeNumber = FWControls.FWNumber.FWNumberFormat.NUMBER_2
+            numHydraulicQty.TypeNumber = eTypeNumber.eDouble
             numOtherFluidCost.Decimals = 2
-            numOtherFluidCost.TypeNumber = FWControls.FWNumber.FWNumberFormat.CURRENCY_0
+            numOtherFluidCost.TypeNumber = eTypeNumber.eCurrency
             numOtherFluidQty.Decimals = 2
-            numOtherFluidQty.TypeNumber = FWControls.FWNumber.FWNumberFormat.NUMBER_2
+            numOtherFluidQty.TypeNumber = eTypeNumber.eDouble
 
 
             numAccountingCost.Decimals = 2
-            numAccountingCost.TypeNumber = FWControls.FWNumber.FWNumberFormat.CURRENCY_0
+            numAccountingCost.TypeNumber = eTypeNumber.eCurrency
 
             numMiles.Decimals = 1
-            numMiles.TypeNumber = FWControls.FWNumber.FWNumberFormat.NUMBER_2
+            numMiles.TypeNumber = eTypeNumber.eDouble
             numHours.Decimals = 1
-            numHours.TypeNumber = FWControls.FWNumber.FWNumberFormat.NUMBER_2
+            numHours.TypeNumber = eTypeNumber.eDouble
             numOther.Decimals = 1
-            numOther.TypeNumber = FWControls.FWNumber.FWNumberFormat.NUMBER_2
+            numOther.TypeNumber = eTypeNumber.eDouble
             ' Down minutes are whole minutes. Miles, hours and other take one decimal place; costs
             ' and quantities take two.
             numDownMinutes.Decimals = 0
-            numDownMinutes.TypeNumber = FWControls.FWNumber.FWNumberFormat.NUMBER_2
+            numDownMinutes.TypeNumber = eTypeNumber.eDouble
             numRevenue.Decimals = 2
-            numRevenue.TypeNumber = FWControls.FWNumber.FWNumberFormat.CURRENCY_0
+            numRevenue.TypeNumber = eTypeNumber.eCurrency
 
             ' This runs last, after the class has been initialized.
             CreateSQLLists(clsTable)
@@ -223,7 +223,7 @@ Public Class frmUnitStatisticsTable
         Me.ResumeLayout()
         TabControl1.Refresh()
         ' The form opens in the unloaded mode, with no record bound.
-        MyBase.FormMode = FWBase.Pub.FormModes.mUnloaded
+        MyBase.FormMode = eFormMode.BrowseMode
     End Sub
     ''' <summary>
     ''' The unit and month are copied even when locked, because on an edit they still hold the bound
@@ -262,7 +262,7 @@ Public Class frmUnitStatisticsTable
             objTable.SaveRecord()
             ' The form goes back to the unloaded mode only after a successful save. On an error
             ' the mode is unchanged, so the entered values stay for correction.
-            MyBase.FormMode = FWBase.Pub.FormModes.mUnloaded
+            MyBase.FormMode = eFormMode.BrowseMode
         Catch SQLExcept As SqlClient.SqlException
             Dim objError As New FWShared.frmDisplayError
             objError.SQLError = SQLExcept

@@ -28,9 +28,9 @@ Public Class frmUnitStatusCodeTable
 
         ' The UNKNOWN code is refused before any delete runs, and the form goes back to empty
         ' browse mode.
-        If clsTable.fldIntUnitStatusID = SystemConstants.modConst._UnitStatusIdentifiers.UNKNOWN Then
+        If clsTable.fldIntUnitStatusID = 1 Then
             MessageBox.Show("You can not delete the system constant UNKNOWN code.", "DrabeDexVB.Net", MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1, MessageBoxOptions.DefaultDesktopOnly)
-            Me.FormMode = modGlobals.FormModeConstants.BROWSE_EMPTY
+            Me.FormMode = eFormMode.BrowseMode
             Exit Sub
         End If
 
@@ -54,7 +54,7 @@ Public Class frmUnitStatusCodeTable
     Private Sub frmUnitStatusCodeTable_EnableFields(ByVal bEnabled As Boolean) Handles Me.EnableFields
         ' The code box stays disabled only when modifying the UNKNOWN row, so that code cannot be
         ' renamed. Adding a new record still enables it.
-        If ((Me.FormMode = modGlobals.FormModeConstants.MODIFY_RECORD) And (clsTable.fldIntUnitStatusID = SystemConstants.modConst._UnitStatusIdentifiers.UNKNOWN)) Then
+        If ((Me.FormMode = eFormMode.EditMode) And (clsTable.fldIntUnitStatusID = 1)) Then
             txtUnitStatusCode.Enabled = False
         Else
             txtUnitStatusCode.Enabled = bEnabled
@@ -109,7 +109,7 @@ Public Class frmUnitStatusCodeTable
     End Sub
 
     Private Sub frmUnitStatusCodeTable_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Me.FormMode = modGlobals.FormModeConstants.BROWSE_EMPTY
+        Me.FormMode = eFormMode.BrowseMode
     End Sub
 
     Private Sub frmUnitStatusCodeTable_SaveRecord() Handles Me.SaveRecord
@@ -122,7 +122,7 @@ Public Class frmUnitStatusCodeTable
             clsTable.fldB_Active = chkActive.Checked
             clsTable.fldBActivePMs = chkActivePMs.Checked
             clsTable.SaveRecord()
-            Me.FormMode = modGlobals.FormModeConstants.BROWSE_EMPTY
+            Me.FormMode = eFormMode.BrowseMode
         Catch oExcept As SqlException
             'unhandled errors will be intercepted and displayed by the frmDisplayError form
             Dim iForm = New frmDisplayError

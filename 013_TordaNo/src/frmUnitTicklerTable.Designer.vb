@@ -85,7 +85,7 @@ Partial Public Class frmUnitTicklerTable
         Me.numOtherMeter.Size = New System.Drawing.Size(76, 20)
         Me.numOtherMeter.TabIndex = 15
         Me.numOtherMeter.Text = "0"
-        Me.numOtherMeter.TypeNumber = FWControls.FWEnumTypeNumber.NumberAll
+        Me.numOtherMeter.TypeNumber = eTypeNumber.eGeneral
         Me.numOtherMeter.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label6
@@ -108,7 +108,7 @@ Partial Public Class frmUnitTicklerTable
         Me.numHourMeter.Size = New System.Drawing.Size(76, 20)
         Me.numHourMeter.TabIndex = 13
         Me.numHourMeter.Text = "0"
-        Me.numHourMeter.TypeNumber = FWControls.FWEnumTypeNumber.NumberAll
+        Me.numHourMeter.TypeNumber = eTypeNumber.eGeneral
         Me.numHourMeter.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'dScheduledDate
@@ -165,7 +165,7 @@ Partial Public Class frmUnitTicklerTable
         Me.numOdometer.Size = New System.Drawing.Size(76, 20)
         Me.numOdometer.TabIndex = 11
         Me.numOdometer.Text = "0"
-        Me.numOdometer.TypeNumber = FWControls.FWEnumTypeNumber.NumberAll
+        Me.numOdometer.TypeNumber = eTypeNumber.eGeneral
         Me.numOdometer.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label2

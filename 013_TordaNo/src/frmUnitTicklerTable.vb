@@ -56,7 +56,7 @@ Partial Public Class frmUnitTicklerTable
     ''' </summary>
     Private Sub frmUnitTicklerTable_EnableFields(ByVal bEnabled As Boolean) Handles Me.EnableFields
 
-        If FormMode = ENUM_FORMMODE.AddMode Then
+        If FormMode = eFormMode.AddMode Then
             Me.lookUnitID.Enabled = True
         Else
             Me.lookUnitID.Enabled = False
@@ -73,7 +73,7 @@ Partial Public Class frmUnitTicklerTable
         Me.txtNotes.Enabled = bEnabled
 
         If bEnabled Then
-            If FormMode = ENUM_FORMMODE.AddMode Then
+            If FormMode = eFormMode.AddMode Then
                 Me.lookUnitID.Focus()
             Else
                 Me.lookRepairCode.Focus()
@@ -121,11 +121,11 @@ Partial Public Class frmUnitTicklerTable
             ' meter readings cannot go negative. Zero decimals keeps the Integer conversion in
             ' SaveRecord exact.
             Me.numOdometer.Decimals = 0
-            Me.numOdometer.TypeNumber = FWControls.FWEnumTypeNumber.NumberNoNegative
+            Me.numOdometer.TypeNumber = eTypeNumber.eInteger
             Me.numHourMeter.Decimals = 0
-            Me.numHourMeter.TypeNumber = FWControls.FWEnumTypeNumber.NumberNoNegative
+            Me.numHourMeter.TypeNumber = eTypeNumber.eInteger
             Me.numOtherMeter.Decimals = 0
-            Me.numOtherMeter.TypeNumber = FWControls.FWEnumTypeNumber.NumberNoNegative
+            Me.numOtherMeter.TypeNumber = eTypeNumber.eInteger
 
             Me.txtNotes.CharacterCasing = CharacterCasing.Upper
 
@@ -164,7 +164,7 @@ Partial Public Class frmUnitTicklerTable
             Me.objTable.SaveRecord()
             ' This is reached only if the save did not throw. After an error the form stays in its
             ' editing mode, so the user can correct the entry and try again.
-            Me.FormMode = frmStandard.ENUM_FORMMODE.ViewOnlyMode
+            Me.FormMode = eFormMode.BrowseMode
 
         Catch oExcept As SqlClient.SqlException
             Dim frmERR As New FWShared.frmDisplayError

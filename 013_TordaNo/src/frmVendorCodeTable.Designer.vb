@@ -234,7 +234,7 @@ Partial Class frmVendorCodeTable
         Me.numPartsTaxRate.Size = New System.Drawing.Size(68, 20)
         Me.numPartsTaxRate.TabIndex = 17
         Me.numPartsTaxRate.Text = "$0"
-        Me.numPartsTaxRate.TypeNumber = FWControls.FWNumber.Type.Number
+        Me.numPartsTaxRate.TypeNumber = eTypeNumber.eGeneral
         Me.numPartsTaxRate.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label11
@@ -257,7 +257,7 @@ Partial Class frmVendorCodeTable
         Me.numLaborRate.Size = New System.Drawing.Size(68, 20)
         Me.numLaborRate.TabIndex = 15
         Me.numLaborRate.Text = "$0"
-        Me.numLaborRate.TypeNumber = FWControls.FWNumber.Type.Number
+        Me.numLaborRate.TypeNumber = eTypeNumber.eGeneral
         Me.numLaborRate.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label10
@@ -287,7 +287,7 @@ Partial Class frmVendorCodeTable
         Me.txtNightPhone.Size = New System.Drawing.Size(80, 20)
         Me.txtNightPhone.TabIndex = 7
         Me.txtNightPhone.Text = ""
-        Me.txtNightPhone.TypeNumber = FWControls.FWPhone.Type.Number
+        Me.txtNightPhone.TypeNumber = eTypeNumber.eGeneral
         '
         'Label9
         '
@@ -306,7 +306,7 @@ Partial Class frmVendorCodeTable
         Me.txtFax.Size = New System.Drawing.Size(80, 20)
         Me.txtFax.TabIndex = 5
         Me.txtFax.Text = ""
-        Me.txtFax.TypeNumber = FWControls.FWPhone.Type.Number
+        Me.txtFax.TypeNumber = eTypeNumber.eGeneral
         '
         'Label8
         '
@@ -325,7 +325,7 @@ Partial Class frmVendorCodeTable
         Me.txtPhone.Size = New System.Drawing.Size(80, 20)
         Me.txtPhone.TabIndex = 3
         Me.txtPhone.Text = ""
-        Me.txtPhone.TypeNumber = FWControls.FWPhone.Type.Number
+        Me.txtPhone.TypeNumber = eTypeNumber.eGeneral
         '
         'Label7
         '
@@ -532,7 +532,7 @@ Partial Class frmVendorCodeTable
         Me.numLaborTaxRate.Size = New System.Drawing.Size(68, 20)
         Me.numLaborTaxRate.TabIndex = 19
         Me.numLaborTaxRate.Text = "$0"
-        Me.numLaborTaxRate.TypeNumber = FWControls.FWNumber.Type.Number
+        Me.numLaborTaxRate.TypeNumber = eTypeNumber.eGeneral
         Me.numLaborTaxRate.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'frmVendorCodeTable

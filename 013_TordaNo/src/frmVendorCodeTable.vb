@@ -54,7 +54,7 @@ Public Class frmVendorCodeTable
 
     Private Sub TabControl1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TabControl1.Click
         ' In criteria mode, focus goes to the toolbar's criteria field, not a record field.
-        If FormMode <> enumFormMode.formCriteria Then
+        If FormMode <> eFormMode.BrowseMode Then
             If TabPage1.Visible Then
                 txtVendorCode.Focus()
             Else ' vendors notes
@@ -70,7 +70,7 @@ Public Class frmVendorCodeTable
         ' the form drops back to criteria mode.
         If clsTable.fldIntVendorID = 1 Then
             MessageBox.Show("You can not delete the system constant UNKNOWN code.", "DrabeDexVB.Net", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1, MessageBoxOptions.DefaultDesktopOnly)
-            FormMode = enumFormMode.formCriteria
+            FormMode = eFormMode.BrowseMode
             Exit Sub
         End If
         ' On failure the error is shown and the form mode is left unchanged.
@@ -88,9 +88,9 @@ Public Class frmVendorCodeTable
     End Sub
 
     Private Sub frmVendorCodeTable_EnableFields(ByVal bEnabled As Boolean) Handles MyBase.EnableFields
-        ' While adding, if the current record is ID 1, the vendor code stays locked whatever
+        ' While editing, if the current record is ID 1, the vendor code stays locked whatever
         ' bEnabled says.
-        If FormMode = enumFormMode.formAdd And clsTable.fldIntVendorID = 1 Then
+        If FormMode = eFormMode.EditMode And clsTable.fldIntVendorID = 1 Then
             txtVendorCode.Enabled = False
         Else
             txtVendorCode.Enabled = bEnabled
@@ -168,11 +168,11 @@ Public Class frmVendorCodeTable
             txtEmail.CharacterCasing = CharacterCasing.Lower
             txtFederalID.TrimLength = 15
             txtFederalID.CharacterCasing = CharacterCasing.Upper
-            numLaborRate.TypeNumber = FWControls.FWNumber.Type.Number
+            numLaborRate.TypeNumber = eTypeNumber.eGeneral
             numLaborRate.Decimals = 2
-            numPartsTaxRate.TypeNumber = FWControls.FWNumber.Type.Percent
+            numPartsTaxRate.TypeNumber = eTypeNumber.ePercent
             numPartsTaxRate.Decimals = 4
-            numLaborTaxRate.TypeNumber = FWControls.FWNumber.Type.Percent
+            numLaborTaxRate.TypeNumber = eTypeNumber.ePercent
             numLaborTaxRate.Decimals = 4
             txtNotes.CharacterCasing = CharacterCasing.Upper
 
@@ -197,7 +197,7 @@ Public Class frmVendorCodeTable
             ' enters criteria mode.
             tabPage.Visible = True
         Next
-        FormMode = enumFormMode.formCriteria
+        FormMode = eFormMode.BrowseMode
     End Sub
 
     Private Sub frmVendorCodeTable_SaveRecord() Handles MyBase.SaveRecord
@@ -229,7 +229,7 @@ Public Class frmVendorCodeTable
             ' All fields are copied before saving. Criteria mode is reached only on success. After
             ' an error the form keeps its mode and the user's entries.
             clsTable.SaveRecord()
-            FormMode = enumFormMode.formCriteria
+            FormMode = eFormMode.BrowseMode
         Catch SQLError As SqlException
             Dim SQLMsg As New frmDisplayError
             SQLMsg.SQLError = SQLError
