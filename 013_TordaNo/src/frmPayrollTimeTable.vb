@@ -1,6 +1,6 @@
 Imports FWShared
 
-Partial Class frmPayrollTimeTable
+Partial Public Class frmPayrollTimeTable
 #Region "Windows Form frmPayrollTimeTable code "
 
     Dim WithEvents clsTable As New GarroRo.clsPayrollTimeTable
