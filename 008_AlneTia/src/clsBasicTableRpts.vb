@@ -231,6 +231,7 @@ Public Class clsBasicTableRpts
                "SecurityPermissionTable.ReadOnly FROM SecurityCodeTable INNER JOIN " & _
                "SecurityPermissionTable ON SecurityCodeTable.SecurityID = " & _
                "SecurityPermissionTable.SecurityID " & _
+               "Where UserName Between @FirstCode and @LastCode " & _
                "Union All " & _
                "SELECT SecurityCodeTable.SecurityID, SecurityCodeTable.Password, " & _
                "SecurityCodeTable.UserName, 'REPORT' as Type, " & _
@@ -239,6 +240,7 @@ Public Class clsBasicTableRpts
                " FROM SecurityCodeTable INNER JOIN " & _
                "SecurityReportsTable ON SecurityCodeTable.SecurityID = " & _
                "SecurityReportsTable.SecurityID " & _
+               "Where UserName Between @FirstCode and @LastCode " & _
                "Union All " & _
                "SELECT SecurityCodeTable.SecurityID, SecurityCodeTable.Password, " & _
                "SecurityCodeTable.UserName, 'UTILITY' as Type, " & _
@@ -247,6 +249,7 @@ Public Class clsBasicTableRpts
                    "FROM SecurityCodeTable INNER JOIN " & _
                "SecurityUtilitiesTable ON SecurityCodeTable.SecurityID = " & _
                "SecurityUtilitiesTable.SecurityID " & _
+               "Where UserName Between @FirstCode and @LastCode " & _
                "Union All " & _
                 "SELECT SecurityCodeTable.SecurityID, SecurityCodeTable.Password, " & _
                 "SecurityCodeTable.UserName, 'OTHER' as Type, " & _
@@ -255,8 +258,9 @@ Public Class clsBasicTableRpts
                "FROM SecurityCodeTable INNER JOIN " & _
                "SecurityOtherTable ON SecurityCodeTable.SecurityID = " & _
                "SecurityOtherTable.SecurityID  " & _
-               "Where UserName Between '" & SqlText(FirstCode) & "' and '" & SqlText(LastCode) & _
-               "'  Order By UserName, SecurityItem;"
+               "Where UserName Between @FirstCode and @LastCode  Order By UserName, SecurityItem;"
+                AddSQLParameter("@FirstCode", FirstCode)
+                AddSQLParameter("@LastCode", LastCode)
             Case "PM Group Schedule List"
                 ' Inner joins drop schedule rows whose PM group or repair code is missing. This
                 ' list has no active-only filter.

@@ -90,7 +90,8 @@ Public Class frmInventoryMasterReports : Inherits frmRptStandard
                 lookLastPart.GetLastCode()
                 lookLastPart.Width = 412
 
-            Case "BIN/SHELF CODE"
+            ' Every sort but part code ranges the bin/shelf codes in clsInventoryMasterRpts.
+            Case "BIN/SHELF CODE", "LOCATION CODE"
 
                 ' ***** initialize the FROM lookup
                 lookFirstPart.InitializeLookup(SQLConnection, "BinShelfCodeTable", Me, "NONE")

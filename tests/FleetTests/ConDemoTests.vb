@@ -49,21 +49,10 @@ Public Class ConDemoTests
                                   End Sub
             Assert.Equal(DialogResult.OK, dlg.ShowDialog())
 
-            ' As modStartUp.LoadMainForm, shown without a modal loop so the test can use its menu.
-            Dim frmMain As New FWConDemo.frmMain
-            frmMain.HelpPath = Space(0)
-            frmMain.HasInventoryModule = False
-            frmMain.HasTireModule = False
-            frmMain.HasTrackerModule = False
-            frmMain.IsMdiContainer = True
-            frmMain.SQLConnection = dlg.SQLConnection
-            frmMain.SecurityID = dlg.SecurityID
-            frmMain.UserName = dlg.UserName
+            Dim frmMain As FWConDemo.frmMain = ShowMainWindow(dlg.SQLConnection, dlg.SecurityID, dlg.UserName)
             dlg.Dispose()
-            frmMain.Show()
 
-            Dim mnuReports As MenuItem = frmMain.Menu.MenuItems.Cast(Of MenuItem)().Single(Function(m) m.Text = "&Reports Menu")
-            For Each mnuItem As MenuItem In MenuLeaves(mnuReports)
+            For Each mnuItem As MenuItem In ReportMenuItems(frmMain)
                 intItems += 1
                 mnuItem.PerformClick()
                 Dim frmOpened As Form() = frmMain.MdiChildren
@@ -86,6 +75,28 @@ Public Class ConDemoTests
         Assert.Empty(colNotOpened)
         Assert.Equal(63, intItems)
     End Sub
+
+    ''' <summary>The main window as modStartUp.LoadMainForm makes it on the signed-on connection (no
+    ''' module flags, as when the key check has not run), shown without a modal loop so a test can use
+    ''' its menu.</summary>
+    Friend Shared Function ShowMainWindow(ByVal cn As SqlConnection, ByVal intSecurityID As Integer, ByVal strUserName As String) As FWConDemo.frmMain
+        Dim frmMain As New FWConDemo.frmMain
+        frmMain.HelpPath = Space(0)
+        frmMain.HasInventoryModule = False
+        frmMain.HasTireModule = False
+        frmMain.HasTrackerModule = False
+        frmMain.IsMdiContainer = True
+        frmMain.SQLConnection = cn
+        frmMain.SecurityID = intSecurityID
+        frmMain.UserName = strUserName
+        frmMain.Show()
+        Return frmMain
+    End Function
+
+    ''' <summary>The items of the main window's Reports menu that open a report.</summary>
+    Friend Shared Function ReportMenuItems(ByVal frmMain As FWConDemo.frmMain) As List(Of MenuItem)
+        Return MenuLeaves(frmMain.Menu.MenuItems.Cast(Of MenuItem)().Single(Function(m) m.Text = "&Reports Menu"))
+    End Function
 
     Private Shared Function MenuLeaves(ByVal mnuParent As MenuItem) As List(Of MenuItem)
         Dim colLeaves As New List(Of MenuItem)

@@ -54,7 +54,7 @@ Public Class ReportTests
     End Sub
 
     ''' <summary>The text the job printed: the one file it wrote into a print folder of its own.</summary>
-    Private Shared Function Printed(ByVal runPrint As Action) As String
+    Friend Shared Function Printed(ByVal runPrint As Action) As String
         Dim strFolder As String = Path.Combine(Path.GetTempPath(), "printed_" & Guid.NewGuid().ToString("N"))
         Environment.SetEnvironmentVariable("CRYSTAL_PRINT_DIR", strFolder)
         Try
@@ -68,7 +68,7 @@ Public Class ReportTests
     End Function
 
     ''' <summary>The text the job's preview window shows; the window is closed after.</summary>
-    Private Shared Function Previewed(Of T As Form)(ByVal runPreview As Action) As String
+    Friend Shared Function Previewed(Of T As Form)(ByVal runPreview As Action) As String
         RunJob(runPreview)
         Dim frmViewer As T = Application.OpenForms.OfType(Of T)().Single()
         Dim strText As String = String.Join(vbLf, (From c As Control In SharedTests.AllControls(frmViewer) Select c.Text).ToArray())
@@ -78,7 +78,7 @@ Public Class ReportTests
 
     ''' <summary>The cells of the report's rows (tab-separated lines) that start with the prefix, in
     ''' the order they show.</summary>
-    Private Shared Function Codes(ByVal strReport As String, ByVal strPrefix As String) As String()
+    Friend Shared Function Codes(ByVal strReport As String, ByVal strPrefix As String) As String()
         Return (From strLine In strReport.Split(New Char() {ControlChars.Cr, ControlChars.Lf}) Where strLine.Contains(vbTab)
                 From strCell In strLine.Split(ControlChars.Tab) Where strCell.StartsWith(strPrefix) Select strCell).ToArray()
     End Function

@@ -15,11 +15,24 @@ Public Class TestDatabase
     Private ReadOnly strFile As String
 
     Public Sub New()
-        strName = "DrabeDexVB_" & Guid.NewGuid().ToString("N")
-        strFile = Path.Combine(Path.GetTempPath(), strName & ".MDF")
+        Me.New("DrabeDexVB_" & Guid.NewGuid().ToString("N"))
+    End Sub
+
+    ''' <summary>Attaches the copy under strDatabaseName, after detaching a database left under that
+    ''' name by an earlier run.</summary>
+    Protected Sub New(ByVal strDatabaseName As String)
+        strName = strDatabaseName
+        strFile = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".MDF")
         File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "DrabeDexVB.MDF"), strFile)
         Using cnMaster As New SqlConnection(ServerConnectionString() & "Initial Catalog=master")
             cnMaster.Open()
+            Dim cmdFind As New SqlCommand("SELECT COUNT(*) FROM sysdatabases WHERE name = @dbname", cnMaster)
+            cmdFind.Parameters.AddWithValue("@dbname", strName)
+            If CInt(cmdFind.ExecuteScalar()) > 0 Then
+                Dim cmdDetach As New SqlCommand("EXEC sp_detach_db @dbname", cnMaster)
+                cmdDetach.Parameters.AddWithValue("@dbname", strName)
+                cmdDetach.ExecuteNonQuery()
+            End If
             Dim cmd As New SqlCommand("EXEC sp_attach_db @dbname, @filename1", cnMaster)
             cmd.Parameters.AddWithValue("@dbname", strName)
             cmd.Parameters.AddWithValue("@filename1", strFile)
@@ -41,6 +54,8 @@ Public Class TestDatabase
     ''' session when the detach arrives, so a refusal is tried again for a few seconds.</summary>
     Public Sub Dispose() Implements IDisposable.Dispose
         Connection.Close()
+        ' Connections a program under test opened stay in the pool and keep their session.
+        SqlConnection.ClearAllPools()
         Using cnMaster As New SqlConnection(ServerConnectionString() & "Initial Catalog=master")
             cnMaster.Open()
             Dim cmd As New SqlCommand("EXEC sp_detach_db @dbname", cnMaster)
@@ -55,5 +70,17 @@ Public Class TestDatabase
             Next
         End Using
         File.Delete(strFile)
+    End Sub
+End Class
+
+''' <summary>
+''' A fresh DrabeDexVB attached under the name the programs' sign-on opens, for tests that sign on
+''' through a program's own frmSignOn (which reaches the stand-in on its default port).
+''' </summary>
+Public Class ProgramDatabase
+    Inherits TestDatabase
+
+    Public Sub New()
+        MyBase.New("DrabeDexVB")
     End Sub
 End Class
