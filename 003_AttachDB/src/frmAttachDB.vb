@@ -57,17 +57,17 @@ Public Class frmAttachDB
                     Exit Sub
                 End If
                 fileselected = .FileName
-                ' The last 15 characters are compared upper-cased, so "C:\Data\DrabeDexVB.mdf"
+                ' The last 14 characters are compared upper-cased, so "C:\Data\DrabeDexVB.mdf"
                 ' gives "DRABEDEXVB.MDF" in any letter case; any other file name ends the click
                 ' with no message.
-                filetest = Microsoft.VisualBasic.Right(fileselected, 15)
+                filetest = Microsoft.VisualBasic.Right(fileselected, 14)
                 filetest = filetest.ToUpper
                 If filetest = "DRABEDEXVB.MDF" Then
                     ' Connection String For Master Database - Must Create New DrabeDexVB Database
                     Me.cnLocal = New SqlConnection()
                     ' Connects to master because the target database may not exist yet; the server
                     ' name is used exactly as typed, with Windows authentication.
-                    Me.cnLocal.ConnectionString = "initial catalog=Master;integrated security=True;persist security info=False;Data Source=" & Me.txtServerName.Text & ";packet size=4096;net=dbmssocn"
+                    Me.cnLocal.ConnectionString = "initial catalog=Master;integrated security=True;persist security info=False;Data Source=" & Me.txtServerName.Text & ";packet size=4096"
                     Me.cnLocal.Open()
                     With cmdLocal
                         .CommandText = "SELECT name FROM sysdatabases where [name] = 'DrabeDexVB';"

@@ -43,10 +43,9 @@ Public Class frmSecurity
             Dim sServerName As String = txtServerName.Text
             sqlCon = New SqlClient.SqlConnection
             ' The initial catalog makes the database-level procedures below act on DrabeDexVB.
-            ' Integrated security runs them as the Windows account using this tool, and
-            ' net=dbmssocn selects TCP/IP.
+            ' Integrated security runs them as the Windows account using this tool.
             sqlCon.ConnectionString = "initial catalog= " & "DrabeDexVB" & ";integrated security=SSPI;persist security info=False;" & _
-              "Data Source=" & sServerName & ";" & "packet size=4096;net=dbmssocn"
+              "Data Source=" & sServerName & ";" & "packet size=4096"
             sqlCon.Open()
             sqlCmd.Connection = sqlCon
             ' The name is passed as a parameter value rather than spliced into the command text.
@@ -120,7 +119,7 @@ Public Class frmSecurity
             Dim sServerName As String = txtServerName.Text
             sqlCon = New SqlClient.SqlConnection
             sqlCon.ConnectionString = "initial catalog=drabedexvb;integrated security=SSPI;persist security info=False;" & _
-              "Data Source=" & sServerName & ";" & "packet size=4096;net=dbmssocn"
+              "Data Source=" & sServerName & ";" & "packet size=4096"
             sqlCon.Open()
             sqlCmd.Connection = sqlCon
             sqlCmd.Parameters.AddWithValue("@sName", sName)

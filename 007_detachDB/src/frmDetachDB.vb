@@ -34,7 +34,7 @@ Public Class frmDetachDB
             cnLocal = New SqlClient.SqlConnection
             ' Connects to master rather than the target database, because a database cannot be
             ' detached while this connection is using it.
-            cnLocal.ConnectionString = "initial catalog=Master;integrated security=True;persist security info=False;Data Source=" & txtServerName.Text & ";packet size=4096;net=dbmssocn"
+            cnLocal.ConnectionString = "initial catalog=Master;integrated security=True;persist security info=False;Data Source=" & txtServerName.Text & ";packet size=4096"
             cnLocal.Open()
             With cmdLocal
                 .CommandText = "SELECT name FROM sysdatabases where [name] = 'DrabeDexVB';"
