@@ -179,6 +179,9 @@ Public MustInherit Class clsTableStandard
 			.SelectionForeColor = Color.WhiteSmoke
 			.ReadOnly = True
 			.TableStyles.AddRange(New DataGridTableStyle() {dgs})
+			' SetDataGrid names this style and adds it again. Taking it out when it is named lets that
+			' add through, where the grid would refuse the same mapping name twice.
+			AddHandler dgs.MappingNameChanged, Sub() dg.TableStyles.Remove(dgs)
 			.AllowSorting = True
 			.AllowNavigation = False
 		End With

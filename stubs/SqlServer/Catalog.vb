@@ -210,6 +210,10 @@ Public Class Catalog
     End Function
 
     Public Sub GrantLogin(name As String)
+        ' a Windows name needs an account after its domain: "" and "DOMAIN\" name none
+        If String.IsNullOrWhiteSpace(name) OrElse name.TrimEnd().EndsWith("\") Then
+            Throw New TSqlException(15401, "Windows NT user or group '" & name & "' not found. Check the name again.", 11)
+        End If
         WithMaster(Function(c) Exec(c, "INSERT OR IGNORE INTO syslogins (name, isntname, dbname, sysadmin, createdate) VALUES (@p0, 1, 'master', 0, @p1)", name, DateText.ToIso(DateTime.Now)))
     End Sub
 

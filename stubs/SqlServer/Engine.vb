@@ -31,6 +31,8 @@ Public Class Engine
     Private _fmtOnly As Boolean
     Public Output As IEngineOutput
     Private _tr As Translator
+    Private _triggerTable As String     ' while a trigger's body is translated: its table and event
+    Private _triggerEvent As String
 
     Public Sub New(catalog As Catalog)
         Me.Catalog = catalog
@@ -106,6 +108,7 @@ Public Class Engine
     ' ===================== ITranslateContext =====================
 
     Public Function Columns(table As String) As List(Of ColInfo) Implements ITranslateContext.Columns
+        If _triggerTable IsNot Nothing AndAlso (table.Equals("inserted", StringComparison.OrdinalIgnoreCase) OrElse table.Equals("deleted", StringComparison.OrdinalIgnoreCase)) Then Return Columns(_triggerTable)
         Dim cached As List(Of ColInfo) = Nothing
         If _columns.TryGetValue(table, cached) Then Return cached
         For Each schema In {"temp", "main", "master"}
@@ -158,6 +161,21 @@ Public Class Engine
         If databaseName.Equals("master", StringComparison.OrdinalIgnoreCase) Then Return "master"
         If databaseName.Equals("tempdb", StringComparison.OrdinalIgnoreCase) Then Return "temp"
         Throw New TSqlException(208, "Database '" & databaseName & "' is not the current database; the stand-in runs statements in the current database only.")
+    End Function
+
+    ''' <summary>In a trigger's body: inserted is the NEW row, deleted the OLD one (none where the event has none).</summary>
+    Public Function RowSource(name As String) As String Implements ITranslateContext.RowSource
+        If _triggerTable Is Nothing Then Return Nothing
+        Dim row As String
+        If name.Equals("inserted", StringComparison.OrdinalIgnoreCase) Then
+            row = If(_triggerEvent = "DELETE", Nothing, "NEW")
+        ElseIf name.Equals("deleted", StringComparison.OrdinalIgnoreCase) Then
+            row = If(_triggerEvent = "INSERT", Nothing, "OLD")
+        Else
+            Return Nothing
+        End If
+        Dim cols = Columns(_triggerTable).Select(Function(c) If(row Is Nothing, "NULL", row & "." & Translator.Quote(c.Name)) & " AS " & Translator.Quote(c.Name))
+        Return "SELECT " & String.Join(", ", cols) & If(row Is Nothing, " WHERE 0", "")
     End Function
 
     ' ===================== SQLite helpers =====================
@@ -659,7 +677,19 @@ Public Class Engine
 
         ' the target is one of the joined tables: each row takes its values from its own joined row
         Dim refTok = NameTok(inFrom.RefName)
-        out.Add(New Tok(TokKind.Word, "UPDATE")) : out.Add(NameTok(inFrom.Table)) : out.Add(Tok.MakeRaw("AS __u SET"))
+        Dim outer = "__u"
+        If _triggerTable IsNot Nothing Then
+            ' a trigger's UPDATE takes no alias in SQLite: the table's own name stands for the row
+            ' updated, and a joined copy under that same name is renamed __f
+            outer = Translator.Quote(inFrom.Table)
+            If String.Equals(inFrom.RefName, inFrom.Table, StringComparison.OrdinalIgnoreCase) Then
+                fromToks = RenameRef(fromToks, inFrom, True)
+                whereToks = RenameRef(whereToks, inFrom, False)
+                exprs = exprs.Select(Function(e) RenameRef(e, inFrom, False)).ToList()
+                refTok = New Tok(TokKind.Word, "__f")
+            End If
+        End If
+        out.Add(New Tok(TokKind.Word, "UPDATE")) : out.Add(NameTok(inFrom.Table)) : out.Add(Tok.MakeRaw(If(outer = "__u", "AS __u SET", "SET")))
         out.Add(New Tok(TokKind.Op, "("))
         For i = 0 To cols.Count - 1
             If i > 0 Then out.Add(New Tok(TokKind.Op, ","))
@@ -672,15 +702,39 @@ Public Class Engine
             out.AddRange(exprs(i))
         Next
         out.Add(New Tok(TokKind.Word, "FROM")) : out.AddRange(fromToks)
-        out.Add(New Tok(TokKind.Word, "WHERE")) : out.Add(refTok) : out.Add(Tok.MakeRaw(".rowid = __u.rowid"))
+        out.Add(New Tok(TokKind.Word, "WHERE")) : out.Add(refTok) : out.Add(Tok.MakeRaw(".rowid = " & outer & ".rowid"))
         If whereAt > 0 Then out.Add(New Tok(TokKind.Word, "AND")) : out.Add(New Tok(TokKind.Op, "(")) : out.AddRange(whereToks) : out.Add(New Tok(TokKind.Op, ")"))
         out.Add(New Tok(TokKind.Word, "LIMIT")) : out.Add(New Tok(TokKind.Num, "1"))
         out.Add(New Tok(TokKind.Op, ")"))
-        out.Add(Tok.MakeRaw("WHERE __u.rowid IN")) : out.Add(New Tok(TokKind.Op, "(")) : out.Add(New Tok(TokKind.Word, "SELECT"))
+        out.Add(Tok.MakeRaw("WHERE " & outer & ".rowid IN")) : out.Add(New Tok(TokKind.Op, "(")) : out.Add(New Tok(TokKind.Word, "SELECT"))
         out.Add(refTok) : out.Add(Tok.MakeRaw(".rowid")) : out.Add(New Tok(TokKind.Word, "FROM")) : out.AddRange(fromToks)
         If whereAt > 0 Then out.Add(New Tok(TokKind.Word, "WHERE")) : out.AddRange(whereToks)
         out.Add(New Tok(TokKind.Op, ")"))
+        If refTok.IsWord("__f") Then _tr.SetScope(out)
         Return _tr.Translate(out)
+    End Function
+
+    ''' <summary>The joined copy of an UPDATE's target renamed __f: its qualifier, and in FROM its alias.</summary>
+    Private Shared Function RenameRef(list As List(Of Tok), ref As FromRef, isFrom As Boolean) As List(Of Tok)
+        Dim result As New List(Of Tok)
+        Dim k = 0
+        While k < list.Count
+            Dim t = list(k)
+            Dim nextDot = k + 1 < list.Count AndAlso list(k + 1).IsOp(".")
+            Dim prevDot = k > 0 AndAlso list(k - 1).IsOp(".")
+            If t.IsName AndAlso nextDot AndAlso Not prevDot AndAlso String.Equals(t.Name, ref.RefName, StringComparison.OrdinalIgnoreCase) Then
+                result.Add(New Tok(TokKind.Word, "__f")) : k += 1 : Continue While
+            End If
+            result.Add(t)
+            k += 1
+            If isFrom AndAlso t.IsName AndAlso Not nextDot AndAlso String.Equals(t.Name, ref.Table, StringComparison.OrdinalIgnoreCase) AndAlso
+               (k = 1 OrElse list(k - 2).IsWord("from", "join") OrElse list(k - 2).IsOp(",", ".")) Then
+                If k < list.Count AndAlso list(k).IsWord("as") Then k += 1
+                If k < list.Count AndAlso list(k).IsName AndAlso String.Equals(list(k).Name, ref.RefName, StringComparison.OrdinalIgnoreCase) Then k += 1
+                result.Add(New Tok(TokKind.Word, "__f"))
+            End If
+        End While
+        Return result
     End Function
 
     ''' <summary>DELETE [FROM] t [FROM t JOIN ...] [WHERE ...].</summary>
@@ -752,6 +806,8 @@ Public Class Engine
             _tr.SetScope(body)
             NonQuery("CREATE VIEW " & Translator.Quote(name) & " AS " & _tr.Translate(body))
             _columns.Clear()
+        ElseIf toks(k).IsWord("trigger") AndAlso k = 1 Then
+            CreateTrigger(toks)
         ElseIf toks(k).IsWord("database") Then
             Dim after = 0
             Dim name = Translator.ReadObjectName(toks, k + 1, after)
@@ -769,6 +825,86 @@ Public Class Engine
         End If
         Done(CmdNone, 0, False)
     End Sub
+
+    ''' <summary>
+    ''' CREATE TRIGGER name ON t [WITH ENCRYPTION] {FOR | AFTER | INSTEAD OF} INSERT, UPDATE, DELETE
+    ''' [NOT FOR REPLICATION] AS [BEGIN] statements [END]: one SQLite trigger FOR EACH ROW per event,
+    ''' named name#event, its INSERT/UPDATE/DELETE statements translated as the session's are, with
+    ''' inserted and deleted the row it fires for. A body that sets values from the tables (sums kept
+    ''' in a header) so gives what SQL Server's once-per-statement run gives; one that adds to a value
+    ''' adds once per row. SET statements in the body are dropped; its row counts are not sent (as
+    ''' with SET NOCOUNT ON).
+    ''' </summary>
+    Private Sub CreateTrigger(toks As List(Of Tok))
+        Dim after = 0
+        Dim name = Translator.ReadObjectName(toks, 2, after)
+        If name Is Nothing OrElse after >= toks.Count OrElse Not toks(after).IsWord("on") Then Throw New TSqlException(102, "Incorrect syntax near 'TRIGGER'.", 15)
+        Dim table = Translator.ReadObjectName(toks, after + 1, after)
+        Dim asAt = FindTop(toks, after, "as")
+        If table Is Nothing OrElse asAt < 0 Then Throw New TSqlException(102, "Incorrect syntax near '" & name & "'.", 15)
+        If Columns(table) Is Nothing Then Throw New TSqlException(8197, "The object '" & table & "' does not exist or is invalid for this operation.")
+        If TriggerNames(name).Count > 0 Then Throw New TSqlException(2714, "There is already an object named '" & name & "' in the database.")
+        Dim timing = "AFTER"
+        Dim events As New List(Of String)
+        For j = after To asAt - 1
+            If toks(j).IsWord("instead") Then timing = "INSTEAD OF"
+            If toks(j).IsWord("insert", "update", "delete") Then events.Add(toks(j).Text.ToUpperInvariant())
+        Next
+        If events.Count = 0 Then Throw New TSqlException(102, "Incorrect syntax near 'AS'.", 15)
+        Dim body = toks.Skip(asAt + 1).ToList()
+        If body.Count >= 2 AndAlso body(0).IsWord("begin") AndAlso body(body.Count - 1).IsWord("end") Then body = body.GetRange(1, body.Count - 2)
+        Dim statements = SplitStatements(body)
+        Dim creates As New List(Of String)
+        For Each ev In events
+            Dim parts As New List(Of String)
+            _triggerTable = table : _triggerEvent = ev
+            Try
+                For Each st In statements
+                    _tr = New Translator(Me)
+                    _tr.SetScope(st)
+                    If st(0).IsWord("set") Then Continue For
+                    If st(0).IsWord("insert") Then
+                        If st.Count > 1 AndAlso Not st(1).IsWord("into") Then st.Insert(1, New Tok(TokKind.Word, "INTO"))
+                        parts.Add(InsertSql(st))
+                    ElseIf st(0).IsWord("update") Then
+                        parts.Add(UpdateSql(st))
+                    ElseIf st(0).IsWord("delete") Then
+                        parts.Add(DeleteSql(st))
+                    Else
+                        Throw New TSqlException(102, "Incorrect syntax near '" & st(0).Text & "'. (The stand-in's triggers hold INSERT, UPDATE, DELETE and SET statements.)", 15)
+                    End If
+                Next
+            Finally
+                _triggerTable = Nothing : _triggerEvent = Nothing
+            End Try
+            If parts.Count = 0 Then parts.Add("SELECT 1")
+            creates.Add("CREATE TRIGGER " & Translator.Quote(name & "#" & ev.ToLowerInvariant()) & " " & timing & " " & ev & " ON " & Translator.Quote(table) &
+                        " FOR EACH ROW BEGIN " & String.Join(" ", parts.Select(Function(p) p & ";")) & " END")
+        Next
+        Try
+            For Each sql In creates : NonQuery(sql) : Next
+        Catch ex As SqliteException
+            For Each n In TriggerNames(name) : NonQuery("DROP TRIGGER " & Translator.Quote(n)) : Next
+            Throw
+        End Try
+    End Sub
+
+    ''' <summary>The SQLite triggers (name#event) that make up the trigger of this name.</summary>
+    Private Function TriggerNames(name As String) As List(Of String)
+        Dim list As New List(Of String)
+        Using cmd = _conn.CreateCommand()
+            cmd.CommandText = "SELECT name FROM sqlite_master WHERE type = 'trigger'"
+            cmd.Transaction = _tx
+            Using r = cmd.ExecuteReader()
+                While r.Read()
+                    Dim n = r.GetString(0)
+                    Dim hash = n.LastIndexOf("#"c)
+                    If hash > 0 AndAlso String.Equals(n.Substring(0, hash), name, StringComparison.OrdinalIgnoreCase) Then list.Add(n)
+                End While
+            End Using
+        End Using
+        Return list
+    End Function
 
     Private Sub Drop(toks As List(Of Tok))
         If toks.Count < 3 Then Throw New TSqlException(102, "Incorrect syntax near 'DROP'.", 15)
@@ -792,6 +928,12 @@ Public Class Engine
                     Dim table = If(part.Count >= 3 AndAlso part(1).IsOp("."), part(0).Name, Nothing)
                     If after < part.Count AndAlso part(after).IsWord("on") Then table = Translator.ReadObjectName(part, after + 1, after)
                     NonQuery("DROP INDEX" & If(ifExists, " IF EXISTS ", " ") & Translator.Quote(If(table IsNot Nothing, table & "." & name, name)))
+                Case "TRIGGER"
+                    Dim names = TriggerNames(name)
+                    If names.Count = 0 AndAlso Not ifExists Then Throw New TSqlException(3701, "Cannot drop the trigger '" & name & "', because it does not exist or you do not have permission.")
+                    For Each n In names
+                        NonQuery("DROP TRIGGER " & Translator.Quote(n))
+                    Next
                 Case "DATABASE"
                     RequireSysAdmin()
                     Dim file = Catalog.DatabaseFile(name)

@@ -95,7 +95,23 @@ Public Module SqlFunctions
         Return CLng(dt.Millisecond)
     End Function
 
+    ''' <summary>
+    ''' Text as SQL_Latin1_General_CP1_CI_AS compares it with = &lt; &gt; (LIKE aside): letter case
+    ''' and trailing spaces do not count. Replaces SQLite's NOCASE, the collation of every text column.
+    ''' </summary>
+    Public Function CompareText(a As String, b As String) As Integer
+        Dim la = a.Length, lb = b.Length
+        While la > 0 AndAlso a(la - 1) = " "c : la -= 1 : End While
+        While lb > 0 AndAlso b(lb - 1) = " "c : lb -= 1 : End While
+        For i = 0 To Math.Min(la, lb) - 1
+            Dim x = Char.ToLowerInvariant(a(i)), y = Char.ToLowerInvariant(b(i))
+            If x <> y Then Return If(x < y, -1, 1)
+        Next
+        Return la.CompareTo(lb)
+    End Function
+
     Public Sub Register(c As SqliteConnection)
+        c.CreateCollation("NOCASE", AddressOf CompareText)
         c.CreateFunction(Of Object, Object, Object, Object)("DATEADD", AddressOf DateAdd, True)
         c.CreateFunction(Of Object, Object, Object, Object)("DATEDIFF", AddressOf DateDiff, True)
         c.CreateFunction(Of Object, Object, Object)("DATEPART", AddressOf DatePart, True)

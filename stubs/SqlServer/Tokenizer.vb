@@ -211,7 +211,8 @@ Public Module Tokenizer
 
     ''' <summary>
     ''' Splits a batch into statements: at semicolons, and at a word that starts a statement
-    ''' (outside parentheses) where the statement so far cannot go on with it.
+    ''' (outside parentheses) where the statement so far cannot go on with it. CREATE TRIGGER takes
+    ''' the rest of the batch (its body), as in SQL Server.
     ''' </summary>
     Public Function SplitStatements(toks As List(Of Tok)) As List(Of List(Of Tok))
         Dim result As New List(Of List(Of Tok))
@@ -219,6 +220,10 @@ Public Module Tokenizer
         Dim depth = 0
         For i = 0 To toks.Count - 1
             Dim t = toks(i)
+            If cur.Count >= 2 AndAlso cur(0).IsWord("create") AndAlso cur(1).IsWord("trigger") Then
+                cur.Add(t)
+                Continue For
+            End If
             If t.IsOp(";") AndAlso depth = 0 Then
                 If cur.Count > 0 Then result.Add(cur)
                 cur = New List(Of Tok)
@@ -238,6 +243,7 @@ Public Module Tokenizer
 
     Private Function StartsNew(cur As List(Of Tok), t As Tok, prev As Tok) As Boolean
         Dim first = cur(0)
+        If first.IsWord("set") AndAlso prev IsNot Nothing AndAlso prev.IsWord("on") Then Return True   ' SET NOCOUNT ON UPDATE ...
         If prev IsNot Nothing AndAlso prev.IsWord("on", "for", "instead", "after", "union", "all", "except", "intersect", "as", "rollback", "commit", "begin") Then Return False
         If t.IsWord("select") Then
             If first.IsWord("insert") AndAlso Not cur.Exists(Function(x) x.IsWord("values", "select")) Then Return False

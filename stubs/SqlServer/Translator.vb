@@ -17,8 +17,9 @@
 '   moneycol = @p              -> ROUND(moneycol, 4) = ROUND(@p, 4) (decimal/money columns are stored as REAL)
 '   UPDATE t SET .. FROM ..    -> UPDATE .. FROM (t not in FROM) or correlated subquery by rowid (t in FROM)
 '   DELETE t FROM t JOIN ..    -> DELETE FROM t WHERE rowid IN (SELECT t.rowid FROM t JOIN ..)
+'   FROM inserted (a trigger)  -> FROM (SELECT NEW."a" AS "a", ...) AS inserted; deleted -> OLD (see Engine.CreateTrigger)
 '   CREATE TABLE               -> T-SQL types kept as declared types, text columns COLLATE NOCASE (case-
-'                                 insensitive as SQL_Latin1_General_CP1_CI_AS), IDENTITY -> INTEGER PRIMARY KEY
+'                                 insensitive, trailing spaces ignored: SqlFunctions.CompareText), IDENTITY -> INTEGER PRIMARY KEY
 '                                 AUTOINCREMENT, DEFAULT (getdate()) / SPACE(0) translated, ON [PRIMARY] dropped
 Imports System.Globalization
 
@@ -46,6 +47,8 @@ Public Interface ITranslateContext
     Function SysVar(name As String) As Tok
     ''' <summary>The schema prefix for a database name: "" for the current one, "master" for the catalog.</summary>
     Function SchemaFor(database As String) As String
+    ''' <summary>SQLite rows that stand for a table name (a trigger's inserted/deleted), Nothing for a table.</summary>
+    Function RowSource(name As String) As String
 End Interface
 
 Public Class Translator
@@ -332,6 +335,16 @@ Public Class Translator
                 End If
             End If
 
+            ' a trigger's inserted/deleted in a FROM list: the row the trigger fires for
+            If t.IsName AndAlso (nxt Is Nothing OrElse Not nxt.IsOp(".")) AndAlso IsTableRefAt(src, i) Then
+                Dim rows = _ctx.RowSource(t.Name)
+                If rows IsNot Nothing Then
+                    out.Add(Tok.MakeRaw("(" & rows & ")"))
+                    If nxt Is Nothing OrElse Not (nxt.IsWord("as") OrElse nxt.IsName) Then out.Add(Tok.MakeRaw("AS " & Quote(t.Name)))
+                    i += 1 : Continue While
+                End If
+            End If
+
             out.Add(t)
             i += 1
         End While
@@ -402,6 +415,23 @@ Public Class Translator
         End If
         out.Add(Tok.MakeRaw(sql))
         Return close + 1
+    End Function
+
+    ''' <summary>True when src(i) names a table of a FROM list (after FROM, JOIN, or a comma of that list).</summary>
+    Private Shared Function IsTableRefAt(src As List(Of Tok), i As Integer) As Boolean
+        If i = 0 Then Return False
+        If src(i - 1).IsWord("from", "join") Then Return True
+        If Not src(i - 1).IsOp(",") Then Return False
+        Dim depth = 0
+        For k = i - 2 To 0 Step -1
+            If src(k).IsOp(")") Then depth += 1
+            If src(k).IsOp("(") Then
+                depth -= 1
+                If depth < 0 Then Return False
+            End If
+            If depth = 0 AndAlso src(k).Kind = TokKind.Word AndAlso Tokenizer.IsReserved(src(k).Text) AndAlso Not src(k).IsWord("as") Then Return src(k).IsWord("from", "join")
+        Next
+        Return False
     End Function
 
     ''' <summary>The column reference that ends the output list, if any (start gets its first index).</summary>

@@ -57,6 +57,23 @@ Public Class TordaNoTests
     End Sub
 
     <Fact>
+    Public Sub TheBrowseCommandListsTheRecordsInTheBrowseWindow()
+        Dim frmParent As Form = Nothing
+        Dim frm As TordaNo.frmStandard = OpenForm(New TordaNo.frmJobCodeTable, "Job Code Table", frmParent)
+        Using watch As New ModalWatch()
+            Try
+                CType(FindControl(frm.FormToolBar, "btnLoadSQL"), Button).PerformClick()
+                ClickToolbar(frm.FormToolBar, "cmdBrowse")
+            Finally
+                frmParent.Close()
+            End Try
+            ' The browse window alone, with no error window before it.
+            Assert.True(watch.Closed.Count = 1, watch.Shown)
+            Assert.IsType(Of FWControls.frmBrowseForm)(watch.Closed(0))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub ClosingARepairOrderPostsItsOdometerToTheUnit()
         Dim clsUnit As New GarroRo.clsUnitMasterTable
         clsUnit.SQLConnection = cn
