@@ -205,6 +205,9 @@ Public MustInherit Class clsTableStandard
         ' Each call adds another table style to the grid.
         Dim objDGS As New DataGridTableStyle()
         dg.TableStyles.AddRange(New System.Windows.Forms.DataGridTableStyle() {objDGS})
+        ' SetDataGrid names this style and adds it again. Taking it out when it is named lets that
+        ' add through, where the grid would refuse the same mapping name twice.
+        AddHandler objDGS.MappingNameChanged, Sub() dg.TableStyles.Remove(objDGS)
         dg.AllowSorting = True
         dg.AllowNavigation = False
 

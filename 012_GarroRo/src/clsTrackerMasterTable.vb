@@ -730,7 +730,7 @@ Public Class clsTrackerMasterTable
         ' The statistics row is keyed by the first day of the stop month. The whole period's
         ' revenue is therefore credited to the month in which it stopped, even when the period
         ' began in an earlier month.
-        dStatDate = CDate(fldDStopDateTime.Month & "\01\" & fldDStopDateTime.Year)
+        dStatDate = New Date(fldDStopDateTime.Year, fldDStopDateTime.Month, 1)
         ' Every command run here must carry the open transaction, because SqlClient refuses to
         ' execute a command on a connection with a pending local transaction unless the command's
         ' Transaction is set. CalculateTime must then run before the history parameters are

@@ -41,6 +41,8 @@ Public Class frmSecurityTable
     ''' </summary>
     Private Sub LoadPermissions()
 
+        DetachGrids()
+
         clsPermission.Criteria = clsTable.fldIntSecurityID.ToString
         clsPermission.LoadRecordSet(3)
         dgPermissions.DataSource = clsPermission.DataTable
@@ -60,6 +62,17 @@ Public Class frmSecurityTable
     End Sub
 
 #Region " Rights grids "
+    ''' <summary>
+    ''' The grids are detached while their lists are reloaded or written and bound again after, so
+    ''' that a grid never follows rows it has not laid out.
+    ''' </summary>
+    Private Sub DetachGrids()
+        dgPermissions.DataSource = Nothing
+        dgReports.DataSource = Nothing
+        dgUtilities.DataSource = Nothing
+        dgOther.DataSource = Nothing
+    End Sub
+
     Private Sub clsPermission_BindRow() Handles clsPermission.BindRow
         bBinding = True
         chkTableGranted.Checked = clsPermission.fldB_Granted
@@ -153,6 +166,7 @@ Public Class frmSecurityTable
 
         Dim tsSQL As SqlTransaction = SQLConnection.BeginTransaction
         bSaving = True
+        DetachGrids()
 
         Try
 
@@ -301,6 +315,7 @@ Public Class frmSecurityTable
 
         Dim tsSQL As SqlTransaction = SQLConnection.BeginTransaction
         bSaving = True
+        DetachGrids()
 
         Try
 
@@ -358,9 +373,9 @@ Public Class frmSecurityTable
         End Try
 
         ' Browse mode comes back only after the save succeeds; on an error the form stays in add
-        ' or edit mode with the user's input kept.
+        ' or edit mode with the user's input kept, and the rights as they are stored.
+        LoadPermissions()
         If bSaved Then
-            LoadPermissions()
             FormMode = eFormMode.BrowseMode
         End If
 

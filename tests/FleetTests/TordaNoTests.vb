@@ -127,12 +127,12 @@ Public Class TordaNoTests
         Return frm
     End Function
 
-    Private Shared Function FindControl(ByVal ctlParent As Control, ByVal strName As String) As Control
+    Friend Shared Function FindControl(ByVal ctlParent As Control, ByVal strName As String) As Control
         Return SharedTests.AllControls(ctlParent).Single(Function(c) c.Name = strName)
     End Function
 
     ''' <summary>Clicks the toolbar button whose Tag is the command, as a mouse click does.</summary>
-    Private Shared Sub ClickToolbar(ByVal tbMain As FWControls.FWToolbar, ByVal strCommand As String)
+    Friend Shared Sub ClickToolbar(ByVal tbMain As FWControls.FWToolbar, ByVal strCommand As String)
         Dim miClick = GetType(ToolBar).GetMethod("OnButtonClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
         For Each tbBar As ToolBar In SharedTests.AllControls(tbMain).OfType(Of ToolBar)()
             For Each tbbButton As ToolBarButton In tbBar.Buttons

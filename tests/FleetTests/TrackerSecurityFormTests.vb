@@ -1,0 +1,378 @@
+Imports System.Data.SqlClient
+Imports System.IO
+Imports Xunit
+
+''' <summary>
+''' The unit tracker, security and system control screens of 013 TordaNo, opened the way NorbeVan's
+''' frmMain.CreateForm opens them, driven through their controls and toolbar, checked in the
+''' database, in the code that reads what they save, and in what they print through the Crystal
+''' Reports stand-in.
+''' </summary>
+Public Class TrackerSecurityFormTests
+    Implements IClassFixture(Of TestDatabase)
+
+    Private ReadOnly cn As SqlConnection
+
+    Public Sub New(ByVal db As TestDatabase)
+        cn = db.Connection
+    End Sub
+
+    <Fact>
+    Public Sub TheTrackerMasterFindsAUnitKeepsItsRateAndWillNotMoveItNowhere()
+        AddUnit("VAN 1")
+        AddUnit("VAN 2")
+        Dim frmParent As Form = Nothing
+        Using watch As New DialogWatch
+            Dim frm As TordaNo.frmStandard = OpenForm(New TordaNo.frmTrackerMasterTable, "Tracker Master Table", frmParent)
+            Try
+                Dim tbMain As FWControls.FWToolbar = frm.FormToolBar
+                TordaNoTests.FindControl(tbMain, "txtCriteria").Text = "VAN 2"
+                CType(TordaNoTests.FindControl(tbMain, "btnLoadSQL"), Button).PerformClick()
+                Assert.Equal("VAN 2", TordaNoTests.FindControl(frm, "txtUnitID").Text)
+                Assert.False(tbMain.NewButtonEnabled)
+                Assert.False(tbMain.DeleteButtonEnabled)
+
+                ClickToolbar(tbMain, "cmdEdit", True)
+                TordaNoTests.FindControl(frm, "numDailyRate").Text = "80"
+                TordaNoTests.FindControl(frm, "txtComments").Text = "SPARE"
+                ClickToolbar(tbMain, "cmdSave", True)
+                Assert.Equal(80D, CDec(Scalar("SELECT DailyRate FROM TrackerMasterTable WHERE UnitID = " & UnitID("VAN 2"))))
+                Assert.Equal("SPARE", Scalar("SELECT Comments FROM TrackerMasterTable WHERE UnitID = " & UnitID("VAN 2")))
+
+                ' Special without a new location: refused with its message, nothing written.
+                ClickToolbar(tbMain, "cmdSpecial", True)
+                Assert.Contains("You must enter a valid New Location!", watch.Shown)
+                Assert.Equal(0, CInt(Scalar("SELECT COUNT(*) FROM TrackerHistoryTable")))
+
+                Dim strPrinted As String = Print(tbMain)
+                Assert.Contains("SUMMARY TRACKER LOCATION LIST", strPrinted)
+                Assert.Contains("VAN 1", strPrinted)
+                Assert.Contains("VAN 2", strPrinted)
+            Finally
+                frmParent.Close()
+            End Try
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Out to a customer puts a unit on rent; back in to the garage takes it off. Each move closes
+    ''' the period at the old place into the history, and the rental period's charge (two days at the
+    ''' daily rate) goes to the unit's statistics for the month it ended.
+    ''' </summary>
+    <Fact>
+    Public Sub MovingAUnitOutAndBackInBillsTheRentalToItsHistoryAndStatistics()
+        Dim intUnitID As Integer = AddUnit("TRAILER 9")
+        Exec("UPDATE TrackerMasterTable SET DailyRate = 80 WHERE UnitID = " & intUnitID)
+        Exec("INSERT INTO CustomerCodeTable (SystemID, CustomerCode) VALUES (1, 'ACME')")
+        Exec("INSERT INTO LocationCodeTable (SystemID, LocationCode) VALUES (1, 'YARD')")
+        Dim datOut As Date = Today.AddDays(1).AddHours(8)
+        Dim frmParent As Form = Nothing
+        Using watch As New DialogWatch
+            Dim frm As TordaNo.frmStandard = OpenForm(New TordaNo.frmTrackerMasterTable, "Tracker Master Table", frmParent)
+            Try
+                Dim tbMain As FWControls.FWToolbar = frm.FormToolBar
+                TordaNoTests.FindControl(tbMain, "txtCriteria").Text = "TRAILER 9"
+                CType(TordaNoTests.FindControl(tbMain, "btnLoadSQL"), Button).PerformClick()
+
+                Move(frm, "CUSTOMER", "ACME", datOut, 1200)
+                Assert.True(watch.Shown Is Nothing, watch.Shown)
+                Assert.Equal("CUSTOMER", TordaNoTests.FindControl(frm, "txtLocationType").Text)
+                Assert.Equal("ACME", TordaNoTests.FindControl(frm, "txtCustomerCode").Text)
+                Assert.True(CType(TordaNoTests.FindControl(frm, "chkOnRent"), CheckBox).Checked)
+
+                Move(frm, "GARAGE", "YARD", datOut.AddDays(2), 1450)
+                Assert.True(watch.Shown Is Nothing, watch.Shown)
+            Finally
+                frmParent.Close()
+            End Try
+        End Using
+
+        Dim dtMaster As DataTable = Table("SELECT TrackerMasterTable.LocationType, TrackerMasterTable.OnRent, TrackerMasterTable.StartOdometer, LocationCodeTable.LocationCode FROM TrackerMasterTable INNER JOIN LocationCodeTable ON TrackerMasterTable.LocationID = LocationCodeTable.LocationID WHERE UnitID = " & intUnitID)
+        Assert.Equal("GARAGE", dtMaster.Rows(0)("LocationType"))
+        Assert.False(CBool(dtMaster.Rows(0)("OnRent")))
+        Assert.Equal("YARD", dtMaster.Rows(0)("LocationCode"))
+        Assert.Equal(1450D, CDec(dtMaster.Rows(0)("StartOdometer")))
+
+        Dim dtHistory As DataTable = Table("SELECT LocationType, OnRent, TotalDays, StartOdometer, StopOdometer, StopDateTime FROM TrackerHistoryTable WHERE UnitID = " & intUnitID & " ORDER BY StopDateTime")
+        Assert.Equal(2, dtHistory.Rows.Count)
+        Assert.False(CBool(dtHistory.Rows(0)("OnRent")))
+        Assert.Equal(datOut, CDate(dtHistory.Rows(0)("StopDateTime")))
+        Assert.Equal("CUSTOMER", dtHistory.Rows(1)("LocationType"))
+        Assert.True(CBool(dtHistory.Rows(1)("OnRent")))
+        Assert.Equal(2, CInt(dtHistory.Rows(1)("TotalDays")))
+        Assert.Equal(1200D, CDec(dtHistory.Rows(1)("StartOdometer")))
+        Assert.Equal(1450D, CDec(dtHistory.Rows(1)("StopOdometer")))
+
+        Dim dtStats As DataTable = Table("SELECT StatDate, Revenue FROM UnitStatisticsTable WHERE UnitID = " & intUnitID)
+        Assert.Equal(1, dtStats.Rows.Count)
+        Assert.Equal(160D, CDec(dtStats.Rows(0)("Revenue")))
+        Assert.Equal(New Date(datOut.AddDays(2).Year, datOut.AddDays(2).Month, 1), CDate(dtStats.Rows(0)("StatDate")))
+    End Sub
+
+    <Fact>
+    Public Sub TheTrackerHistoryFindsARentalByCustomerAndRepricesACorrectedCount()
+        Dim intUnitID As Integer = AddUnit("TRUCK 12")
+        Exec("INSERT INTO CustomerCodeTable (SystemID, CustomerCode) VALUES (1, 'BETA CO')")
+        ' Out for three days at 50 a day and back in, as the tracker master's moves write it.
+        Dim clsMaster As New GarroRo.clsTrackerMasterTable
+        clsMaster.SQLConnection = cn
+        clsMaster.SystemID = 1
+        clsMaster.InitializeClass()
+        clsMaster.TypeSearch = "EXACT"
+        clsMaster.Criteria = "TRUCK 12"
+        clsMaster.LoadRecordSet(3)
+        clsMaster.fldSngDailyRate = 50
+        Dim datOut As Date = Today.AddDays(1).AddHours(9)
+        For Each objMove In {New With {.Type = "CUSTOMER", .ID = CInt(Scalar("SELECT CustomerID FROM CustomerCodeTable WHERE CustomerCode = 'BETA CO'")), .At = datOut},
+                             New With {.Type = "GARAGE", .ID = 1, .At = datOut.AddDays(3)}}
+            clsMaster.fldDStopDateTime = objMove.At
+            clsMaster.fldStrNewLocationType = objMove.Type
+            clsMaster.fldIntNewSelectedID = objMove.ID
+            clsMaster.CreateRevenueRecord()
+        Next
+
+        Dim frmParent As Form = Nothing
+        Using watch As New DialogWatch
+            Dim frm As TordaNo.frmStandard = OpenForm(New TordaNo.frmTrackerHistoryTable, "Tracker History Table", frmParent)
+            Try
+                Dim tbMain As FWControls.FWToolbar = frm.FormToolBar
+                CType(TordaNoTests.FindControl(tbMain, "cmbSortOrder"), ComboBox).SelectedItem = GarroRo.clsTrackerHistoryTable.sortCustomerCode
+                TordaNoTests.FindControl(tbMain, "txtCriteria").Text = "BETA CO"
+                CType(TordaNoTests.FindControl(tbMain, "btnLoadSQL"), Button).PerformClick()
+                Assert.Equal("TRUCK 12", TordaNoTests.FindControl(frm, "txtUnitID").Text)
+                Assert.Equal("BETA CO", TordaNoTests.FindControl(frm, "txtCustomerCode").Text)
+                Assert.Equal(3D, CType(TordaNoTests.FindControl(frm, "numTotalDays"), FWControls.FWNumber).Value)
+                Assert.Equal(150D, CType(TordaNoTests.FindControl(frm, "numNetCost"), FWControls.FWNumber).Value)
+                ' The history is written by the moves: it is corrected here, never added to or cut.
+                Assert.False(tbMain.NewButtonEnabled)
+                Assert.False(tbMain.DeleteButtonEnabled)
+
+                ClickToolbar(tbMain, "cmdEdit", True)
+                TordaNoTests.FindControl(frm, "numTotalDays").Text = "2"
+                TordaNoTests.FindControl(frm, "txtComments").Text = "RETURNED EARLY"
+                ClickToolbar(tbMain, "cmdSave", True)
+                Assert.True(watch.Shown Is Nothing, watch.Shown)
+                Assert.Equal(100D, CType(TordaNoTests.FindControl(frm, "numNetCost"), FWControls.FWNumber).Value)
+                Dim dtHistory As DataTable = Table("SELECT TotalDays, Comments FROM TrackerHistoryTable WHERE UnitID = " & intUnitID & " ORDER BY StopDateTime")
+                Assert.Equal("", dtHistory.Rows(0)("Comments"))
+                Assert.Equal(2, CInt(dtHistory.Rows(1)("TotalDays")))
+                Assert.Equal("RETURNED EARLY", dtHistory.Rows(1)("Comments"))
+
+                Dim strPrinted As String = Print(tbMain)
+                Assert.Contains("DETAIL UNIT REVENUE REPORT", strPrinted)
+                Assert.Contains("TRUCK 12", strPrinted)
+            Finally
+                frmParent.Close()
+            End Try
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' A user added on the security screen gets every right; rights taken away on its grids are what
+    ''' frmMain then reads for the user: SetTableSecurity's rows (a menu item per row) and
+    ''' CreateForm's CheckIsReadOnly.
+    ''' </summary>
+    <Fact>
+    Public Sub TheSecurityScreenGivesANewUserEveryRightAndTakesAwayTheOnesUnticked()
+        Dim intClerk As Integer
+        Dim frmParent As Form = Nothing
+        Using watch As New DialogWatch
+            Dim frm As TordaNo.frmStandard = OpenForm(New TordaNo.frmSecurityTable, "Security Master Table", frmParent)
+            Try
+                Dim tbMain As FWControls.FWToolbar = frm.FormToolBar
+                ' A user without a name is refused with its message.
+                ClickToolbar(tbMain, "cmdNew", True)
+                ClickToolbar(tbMain, "cmdSave", True)
+                Assert.Contains("You must enter a valid User Name!", watch.Shown)
+                Assert.Equal(FWShared.eFormMode.AddMode, CType(frm.FormMode, FWShared.eFormMode))
+                Assert.Equal(0, CInt(Scalar("SELECT COUNT(*) FROM SecurityCodeTable")))
+                Dim strRefused As String = watch.Shown
+
+                For Each strUser As String In {"CLERK", "MANAGER"}
+                    If frm.FormMode <> FWShared.eFormMode.AddMode Then ClickToolbar(tbMain, "cmdNew", True)
+                    TordaNoTests.FindControl(frm, "txtUserName").Text = strUser
+                    TordaNoTests.FindControl(frm, "txtPassword").Text = strUser.Substring(0, 3) & "1"
+                    ClickToolbar(tbMain, "cmdSave", True)
+                Next
+                intClerk = CInt(Scalar("SELECT SecurityID FROM SecurityCodeTable WHERE UserName = 'CLERK'"))
+                Dim intManager As Integer = CInt(Scalar("SELECT SecurityID FROM SecurityCodeTable WHERE UserName = 'MANAGER'"))
+                For Each strRights As String In {"SecurityPermissionTable", "SecurityReportsTable", "SecurityUtilitiesTable", "SecurityOtherTable"}
+                    Assert.Equal(0, CInt(Scalar("SELECT COUNT(*) FROM " & strRights & " WHERE SecurityID = " & intClerk & " AND Granted = 0")))
+                Next
+                Assert.True(CInt(Scalar("SELECT COUNT(*) FROM SecurityPermissionTable WHERE SecurityID = " & intClerk)) > 60)
+                Assert.Equal(7, CInt(Scalar("SELECT COUNT(*) FROM SecurityUtilitiesTable WHERE SecurityID = " & intClerk)))
+
+                TordaNoTests.FindControl(tbMain, "txtCriteria").Text = "CLERK"
+                CType(TordaNoTests.FindControl(tbMain, "btnLoadSQL"), Button).PerformClick()
+                Assert.Equal("CLERK", TordaNoTests.FindControl(frm, "txtUserName").Text)
+                ClickToolbar(tbMain, "cmdEdit", True)
+                SelectRight(frm, "dgPermissions", "Unit Master Table")
+                CType(TordaNoTests.FindControl(frm, "chkTableGranted"), CheckBox).Checked = False
+                SelectRight(frm, "dgPermissions", "Vendor Code Table")
+                CType(TordaNoTests.FindControl(frm, "chkTableReadOnly"), CheckBox).Checked = True
+                SelectRight(frm, "dgReports", "Unit Tracker Reports")
+                CType(TordaNoTests.FindControl(frm, "chkReportGranted"), CheckBox).Checked = False
+                ClickToolbar(tbMain, "cmdSave", True)
+                Assert.Equal(strRefused, watch.Shown)
+
+                Dim strPrinted As String = Print(tbMain)
+                Assert.Contains("CLERK", strPrinted)
+                Assert.Contains("MANAGER", strPrinted)
+
+                TordaNoTests.FindControl(tbMain, "txtCriteria").Text = "MANAGER"
+                CType(TordaNoTests.FindControl(tbMain, "btnLoadSQL"), Button).PerformClick()
+                ClickToolbar(tbMain, "cmdDelete", True)
+                Assert.Equal(0, CInt(Scalar("SELECT COUNT(*) FROM SecurityCodeTable WHERE SecurityID = " & intManager)))
+                Assert.Equal(0, CInt(Scalar("SELECT COUNT(*) FROM SecurityPermissionTable WHERE SecurityID = " & intManager)))
+                Assert.Equal(0, CInt(Scalar("SELECT COUNT(*) FROM SecurityReportsTable WHERE SecurityID = " & intManager)))
+            Finally
+                frmParent.Close()
+            End Try
+
+            ' What frmMain reads for the clerk, by its own classes.
+            Dim clsPermission As New GarroRo.clsSecurityPermissionTable
+            clsPermission.SQLConnection = cn
+            clsPermission.InitializeClass()
+            clsPermission.Criteria = intClerk.ToString
+            clsPermission.LoadRecordSet(3)
+            Dim colGranted = clsPermission.DataTable.Rows.Cast(Of DataRow)().ToDictionary(Function(r) CStr(r("SecurityItem")), Function(r) CBool(r("Granted")))
+            Assert.False(colGranted("Unit Master Table"))
+            Assert.True(colGranted("Vendor Code Table"))
+            Assert.True(clsPermission.CheckIsReadOnly(intClerk, "Vendor Code Table"))
+            Assert.False(clsPermission.CheckIsReadOnly(intClerk, "Unit Component Table"))
+            Dim clsReports As New GarroRo.clsSecurityReportsTable
+            clsReports.SQLConnection = cn
+            clsReports.InitializeClass()
+            Assert.False(clsReports.CheckPermission(intClerk, "Unit Tracker Reports"))
+            Assert.True(clsReports.CheckPermission(intClerk, "Unit Master List"))
+        End Using
+    End Sub
+
+    ''' <summary>Highlights the row of a right on one of the security screen's grids.</summary>
+    Private Shared Sub SelectRight(ByVal frm As Form, ByVal strGrid As String, ByVal strItem As String)
+        Dim dgRights As DataGrid = CType(TordaNoTests.FindControl(frm, strGrid), DataGrid)
+        ' The grid's tab is chosen first, as a user does; the grid exists on screen only then.
+        CType(dgRights.Parent.Parent, TabControl).SelectedTab = CType(dgRights.Parent, TabPage)
+        Application.DoEvents()
+        Dim dvRights As DataView = CType(dgRights.DataSource, DataTable).DefaultView
+        dgRights.CurrentRowIndex = Enumerable.Range(0, dvRights.Count).Single(Function(i) CStr(dvRights(i)("SecurityItem")) = strItem)
+    End Sub
+
+    ''' <summary>Sets what frmMain.CreateForm sets on a standard screen, then shows it as an MDI child.</summary>
+    Private Function OpenForm(ByVal frm As TordaNo.frmStandard, ByVal strFormName As String, ByRef frmParent As Form) As TordaNo.frmStandard
+        frmParent = New Form
+        frmParent.IsMdiContainer = True
+        frmParent.Show()
+        frm.Name = strFormName
+        frm.InitializeForm(cn, FWShared.conDefaultCompany)
+        frm.SecurityID = 0
+        frm.SystemID = 1
+        frm.UserName = "TESTER"
+        frm.ReadOnlyForm = False
+        frm.HelpPath = Space(0)
+        frm.HasTracker = True
+        frm.BasicSystem = True
+        frm.MdiParent = frmParent
+        frm.Show()
+        Return frm
+    End Function
+
+    ''' <summary>Moves the unit on screen through the Change Location fields and Special.</summary>
+    Private Sub Move(ByVal frm As TordaNo.frmStandard, ByVal strType As String, ByVal strCode As String, ByVal datMoved As Date, ByVal sngOdometer As Single)
+        CType(TordaNoTests.FindControl(frm, "cboNewLocationType"), ComboBox).SelectedItem = strType
+        TordaNoTests.FindControl(frm, "lookNewLocation").Text = strCode
+        TordaNoTests.FindControl(frm, "dMoveDate").Text = datMoved.ToShortDateString
+        TordaNoTests.FindControl(frm, "tMoveTime").Text = datMoved.ToShortTimeString
+        TordaNoTests.FindControl(frm, "numMoveOdometer").Text = sngOdometer.ToString
+        ClickToolbar(frm.FormToolBar, "cmdSpecial", True)
+    End Sub
+
+    ''' <summary>Clicks a toolbar button after checking it is offered.</summary>
+    Private Shared Sub ClickToolbar(ByVal tbMain As FWControls.FWToolbar, ByVal strCommand As String, ByVal bOffered As Boolean)
+        Dim tbbButton As ToolBarButton = (From tbBar In SharedTests.AllControls(tbMain).OfType(Of ToolBar)()
+                                          From b As ToolBarButton In tbBar.Buttons Where CStr(b.Tag) = strCommand Select b).Single()
+        Assert.Equal(bOffered, tbbButton.Enabled)
+        TordaNoTests.ClickToolbar(tbMain, strCommand)
+    End Sub
+
+    ''' <summary>Prints through the toolbar into the Crystal stand-in's print folder; the text printed.</summary>
+    Private Shared Function Print(ByVal tbMain As FWControls.FWToolbar) As String
+        Dim strFolder As String = Path.Combine(Path.GetTempPath(), "printed_" & Guid.NewGuid().ToString("N"))
+        Environment.SetEnvironmentVariable("CRYSTAL_PRINT_DIR", strFolder)
+        Try
+            ClickToolbar(tbMain, "cmdPrint", True)
+            Return File.ReadAllText(Directory.GetFiles(strFolder).Single())
+        Finally
+            Environment.SetEnvironmentVariable("CRYSTAL_PRINT_DIR", Nothing)
+            If Directory.Exists(strFolder) Then Directory.Delete(strFolder, True)
+        End Try
+    End Function
+
+    ''' <summary>A unit with the tracker row that frmUnitMasterTable's save adds for a new unit.</summary>
+    Private Function AddUnit(ByVal strUnitCode As String) As Integer
+        Dim clsUnit As New GarroRo.clsUnitMasterTable
+        clsUnit.SQLConnection = cn
+        clsUnit.SystemID = 1
+        clsUnit.InitializeClass()
+        clsUnit.LoadRecordSet(3)
+        clsUnit.NewRecord()
+        clsUnit.fldStrUnitCode = strUnitCode
+        clsUnit.fldIntEmployeeID = 1
+        clsUnit.fldIntLocationID = 1
+        clsUnit.fldIntCustomerID = 1
+        clsUnit.SaveRecord()
+        clsUnit.CreateTrackerMaster(clsUnit.fldIntUnitID)
+        Return clsUnit.fldIntUnitID
+    End Function
+
+    Private Function UnitID(ByVal strUnitCode As String) As Integer
+        Return CInt(Scalar("SELECT UnitID FROM UnitMasterTable WHERE UnitCode = '" & strUnitCode & "'"))
+    End Function
+
+    Private Function Scalar(ByVal strSQL As String) As Object
+        Return New SqlCommand(strSQL, cn).ExecuteScalar()
+    End Function
+
+    Private Sub Exec(ByVal strSQL As String)
+        Call New SqlCommand(strSQL, cn).ExecuteNonQuery()
+    End Sub
+
+    Private Function Table(ByVal strSQL As String) As DataTable
+        Dim dt As New DataTable
+        Call New SqlDataAdapter(strSQL, cn).Fill(dt)
+        Return dt
+    End Function
+
+    ''' <summary>
+    ''' While a test drives a form, answers every modal window it opens: a Yes/No question with Yes,
+    ''' anything else (a message, the error window) by closing it, keeping what each showed.
+    ''' </summary>
+    Private Class DialogWatch
+        Implements IDisposable
+
+        Private WithEvents tmrWatch As New Timer With {.Interval = 300}
+        Public Shown As String = Nothing
+
+        Public Sub New()
+            tmrWatch.Start()
+        End Sub
+
+        Private Sub tmrWatch_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles tmrWatch.Tick
+            For Each frmOpen As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Modal).ToList()
+                Dim colControls As List(Of Control) = SharedTests.AllControls(frmOpen)
+                Shown &= frmOpen.Text & ": " & String.Join(" ", (From c As Control In colControls Select c.Text).ToArray())
+                ' Mono's message box draws its text from a field of its own, not from a control.
+                For Each fiText As Reflection.FieldInfo In frmOpen.GetType().GetFields(Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Where(Function(fi) fi.FieldType Is GetType(String) AndAlso fi.DeclaringType Is frmOpen.GetType())
+                    Shown &= " " & CStr(fiText.GetValue(frmOpen))
+                Next
+                Shown &= vbNewLine
+                Dim btnYes As Button = colControls.OfType(Of Button)().FirstOrDefault(Function(b) b.Text.Replace("&", "") = "Yes")
+                If btnYes IsNot Nothing Then btnYes.PerformClick() Else frmOpen.Close()
+            Next
+        End Sub
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            tmrWatch.Stop()
+        End Sub
+    End Class
+End Class
