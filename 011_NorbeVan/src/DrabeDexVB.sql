@@ -1387,9 +1387,12 @@ INSERT INTO LocationCodeTable (SystemID, LocationCode) VALUES (1, 'UNKNOWN')
 GO
 INSERT INTO InventoryMasterTable (SystemID, PartID, LocationID, QtyOnHand) VALUES (1, 1, 1, 0)
 GO
-INSERT INTO TankCodeTable (SystemID, TankCode) VALUES (1, 'UNKNOWN')
+-- The UNKNOWN tank holds the UNKNOWN fluid in the inventory row above; the tank lists join both.
+INSERT INTO TankCodeTable (SystemID, TankCode, TypeFluidID, InventoryID) VALUES (1, 'UNKNOWN', 1, 1)
 GO
-INSERT INTO UnitMasterTable (SystemID, UnitCode) VALUES (1, 'UNKNOWN')
+-- The UNKNOWN unit, on which a fuel ticket of an unknown unit code lands (clsGetLastMeter.GetUnitCode),
+-- joins the UNKNOWN employee, location and customer.
+INSERT INTO UnitMasterTable (SystemID, UnitCode, EmployeeID, LocationID, CustomerID) VALUES (1, 'UNKNOWN', 1, 1, 1)
 GO
 INSERT INTO TrackerMasterTable (SystemID, UnitID) VALUES (1, 1)
 GO
