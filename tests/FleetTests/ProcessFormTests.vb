@@ -36,10 +36,11 @@ Public Class ProcessFormTests
         frmPost.MdiParent = frmParent
         frmPost.HelpPath = Space(0)
         frmPost.Show()
-        Dim strShown As String = ClosingModals(Sub() CType(FindControl(frmPost, "btnPost"), Button).PerformClick())
-        frmParent.Close()
-
-        Assert.Equal("DrabeDexVB.Net: Fluid tickets posted sucessfully." & vbNewLine, strShown)
+        Using watch As New ModalWatch()
+            CType(FindControl(frmPost, "btnPost"), Button).PerformClick()
+            frmParent.Close()
+            Assert.Equal(New String() {"Fluid tickets posted sucessfully."}, Messages(watch))
+        End Using
         Assert.True(frmPost.IsDisposed)
         Assert.Equal("1100 1000 100|1250 1100 150", Rows("SELECT NewReading, LastReading, ReadingChange FROM PostedFluidTicketTable WHERE UnitID = @p0 ORDER BY ReadingDate", intUnitID))
         Assert.Equal("1400 False", Rows("SELECT NewReading, Tagged FROM FluidTicketEntryTable WHERE UnitID = @p0", intUnitID))
@@ -93,16 +94,17 @@ Public Class ProcessFormTests
         frmImport.HelpPath = Space(0)
         frmImport.Show()
         FindControl(frmImport, "txtFileName").Text = strFile
-        Dim strShown As String = ClosingModals(Sub() CType(FindControl(frmImport, "btnImport"), Button).PerformClick())
-        Assert.True(strShown Is Nothing, strShown)
-        Assert.Equal("0", Rows("SELECT COUNT(*) FROM FluidTicketEntryTable WHERE UnitID IN (@p0, 1)", intUnitID))
+        Using watch As New ModalWatch()
+            CType(FindControl(frmImport, "btnImport"), Button).PerformClick()
+            Assert.True(watch.Shown Is Nothing, watch.Shown)
+            Assert.Equal("0", Rows("SELECT COUNT(*) FROM FluidTicketEntryTable WHERE UnitID IN (@p0, 1)", intUnitID))
 
-        Dim clsImport As Object = GetType(TordaNo.frmImportFluidTicketsProcess).GetField("_clsImport", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(frmImport)
-        Dim miReader As Reflection.MethodInfo = GetType(GarroRo.clsFuelPumpInterface).GetMethod("Tornedor", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
-        strShown = ClosingModals(Sub() miReader.Invoke(clsImport, Nothing))
-        frmParent.Close()
-
-        Assert.Equal("DrabeDexVB.Net: Fuel tickets imported sucessfully." & vbNewLine, strShown)
+            ' WithEvents keeps the object in the field _clsImport.
+            Dim clsImport As Object = GetType(TordaNo.frmImportFluidTicketsProcess).GetField("_clsImport", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(frmImport)
+            GetType(GarroRo.clsFuelPumpInterface).GetMethod("Tornedor", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(clsImport, Nothing)
+            frmParent.Close()
+            Assert.Equal(New String() {"Fuel tickets imported sucessfully."}, Messages(watch))
+        End Using
         Assert.True(frmImport.IsDisposed)
         Assert.Equal("2/15/2024 12150.5 12000 150.5 25 True|2/16/2024 12250 12150.5 99.5 10 True", Rows("SELECT ReadingDate, NewReading, LastReading, ReadingChange, Quantity, OutSidePurchase FROM FluidTicketEntryTable WHERE UnitID = @p0 ORDER BY ReadingDate", intUnitID))
         ' The card code names no unit, so those tickets go to the UNKNOWN unit.
@@ -123,10 +125,12 @@ Public Class ProcessFormTests
         clsImport.SystemID = 1
         clsImport.FullPath = strFile
         clsImport.InitializeClass()
-        Dim strShown As String = ClosingModals(Sub() GetType(GarroRo.clsFuelPumpInterface).GetMethod("Tornedor", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(clsImport, Nothing))
+        Using watch As New ModalWatch()
+            GetType(GarroRo.clsFuelPumpInterface).GetMethod("Tornedor", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(clsImport, Nothing)
+            Assert.True(watch.Shown Is Nothing, watch.Shown)
+        End Using
         File.Delete(Path.ChangeExtension(strFile, "OLD"))
 
-        Assert.True(strShown Is Nothing, strShown)
         Dim strToday As String = Today.ToString("M/d/yyyy", Globalization.CultureInfo.InvariantCulture)
         Assert.Equal(strToday & " 8000 0 7.5|" & strToday & " 8000 0 7.5", Rows("SELECT ReadingDate, NewReading, ReadingChange, Quantity FROM FluidTicketEntryTable WHERE UnitID = @p0", intUnitID))
     End Sub
@@ -136,7 +140,7 @@ Public Class ProcessFormTests
         Dim intUnitID As Integer = AddUnit("TRUCK M", 45000)
         Scalar("UPDATE UnitMasterTable SET OdometerDate = @p0 WHERE UnitID = @p1", #1/10/2020#, intUnitID)
 
-        Dim strShown As String = RunNewMeter(Sub(dlg)
+        Dim watch As ModalWatch = RunNewMeter(Sub(dlg)
                                                  FindControl(dlg, "lookUnitCode").Text = "TRUCK M"
                                                  CType(FindControl(dlg, "cmbMeterType"), ComboBox).SelectedIndex = 0
                                                  FindControl(dlg, "numNewReading").Text = "10"
@@ -144,7 +148,7 @@ Public Class ProcessFormTests
                                                  CType(FindControl(dlg, "btnCreate"), Button).PerformClick()
                                              End Sub)
 
-        Assert.True(strShown Is Nothing, strShown)
+        Assert.True(watch.Shown Is Nothing, watch.Shown)
         Dim strToday As String = Today.ToString("M/d/yyyy", Globalization.CultureInfo.InvariantCulture)
         Assert.Equal("ODOMETER 1 1/10/2020 " & strToday & " ODOMETER REPLACED 45000", Rows("SELECT MeterType, MeterNumber, StartDate, StopDate, Description, Reading FROM UnitMeterTable WHERE UnitID = @p0", intUnitID))
         Assert.Equal("2 " & strToday & " 10", Rows("SELECT OdometerID, OdometerDate, LastOdometer FROM UnitMasterTable WHERE UnitID = @p0", intUnitID))
@@ -160,14 +164,14 @@ Public Class ProcessFormTests
     <Fact>
     Public Sub ANewMeterWithoutAUnitIsRefusedAndChangesNothing()
         Dim strMeters As String = Rows("SELECT COUNT(*) FROM UnitMeterTable")
-        Dim strShown As String = RunNewMeter(Sub(dlg)
+        Dim watch As ModalWatch = RunNewMeter(Sub(dlg)
                                                  FindControl(dlg, "numNewReading").Text = "10"
                                                  CType(FindControl(dlg, "btnCreate"), Button).PerformClick()
                                                  Assert.False(dlg.IsDisposed)
                                                  CType(FindControl(dlg, "btnCancel"), Button).PerformClick()
                                              End Sub)
 
-        Assert.Equal("Error Message: You must enter a valid Unit ID!" & vbNewLine, strShown)
+        Assert.Equal(New String() {"You must enter a valid Unit ID!"}, Messages(watch))
         Assert.Equal(strMeters, Rows("SELECT COUNT(*) FROM UnitMeterTable"))
     End Sub
 
@@ -181,14 +185,14 @@ Public Class ProcessFormTests
         Dim intOldOpen As Integer = AddAdjustment(#3/1/2023#, "OPEN")
         Dim intNewClosed As Integer = AddAdjustment(#8/1/2023#, "CLOSED")
 
-        Dim strShown As String = RunPurge(Sub(dlg)
+        Dim watch As ModalWatch = RunPurge(Sub(dlg)
                                               FindControl(dlg, "dPurgeDate").Text = "7/1/2023"
                                               CType(FindControl(dlg, "chkFluidTickets"), CheckBox).Checked = True
                                               CType(FindControl(dlg, "chkAdjustments"), CheckBox).Checked = True
                                               CType(FindControl(dlg, "btnPurge"), Button).PerformClick()
                                           End Sub)
 
-        Assert.Equal(String.Concat(Enumerable.Repeat("DrabeDexVB.Net: Purge Completed Sucessfully" & vbNewLine, 2)), strShown)
+        Assert.Equal(New String() {"Purge Completed Sucessfully", "Purge Completed Sucessfully"}, Messages(watch))
         Assert.Equal("7/1/2023", Rows("SELECT ReadingDate FROM PostedFluidTicketTable WHERE UnitID = @p0", intUnitID))
         Assert.Equal(intOldOpen & "|" & intNewClosed, Rows("SELECT AdjustmentHeaderID FROM AdjustmentHeaderTable WHERE AdjustmentHeaderID IN (@p0, @p1, @p2) ORDER BY AdjustmentHeaderID", intOldClosed, intOldOpen, intNewClosed))
         Assert.Equal(intOldOpen & "|" & intNewClosed, Rows("SELECT AdjustmentHeaderID FROM AdjustmentDetailTable WHERE AdjustmentHeaderID IN (@p0, @p1, @p2) ORDER BY AdjustmentHeaderID", intOldClosed, intOldOpen, intNewClosed))
@@ -199,7 +203,7 @@ Public Class ProcessFormTests
         Dim intUnitID As Integer = AddUnit("TRUCK Y", 0)
         Scalar("INSERT INTO PostedFluidTicketTable (SystemID, UnitID, ReadingDate) VALUES (1, @p0, @p1)", intUnitID, #1/5/2023#)
 
-        Dim strShown As String = RunPurge(Sub(dlg)
+        Dim watch As ModalWatch = RunPurge(Sub(dlg)
                                               FindControl(dlg, "dPurgeDate").Text = Space(0)
                                               CType(FindControl(dlg, "chkFluidTickets"), CheckBox).Checked = True
                                               CType(FindControl(dlg, "btnPurge"), Button).PerformClick()
@@ -207,13 +211,13 @@ Public Class ProcessFormTests
 
         ' The date that SQL Server cannot hold is refused as the class's comment says, and its
         ' transaction rolled back.
-        Assert.Contains("SqlDateTime overflow", strShown)
-        Assert.DoesNotContain("Purge Completed", strShown)
+        Assert.Contains("SqlDateTime overflow", watch.Shown)
+        Assert.Empty(Messages(watch))
         Assert.Equal("1", Rows("SELECT COUNT(*) FROM PostedFluidTicketTable WHERE UnitID = @p0", intUnitID))
     End Sub
 
     ''' <summary>As the "Create New Meter" Case of CreateForm: the dialog, driven once it is shown.</summary>
-    Private Function RunNewMeter(ByVal actDrive As Action(Of Form)) As String
+    Private Function RunNewMeter(ByVal actDrive As Action(Of Form)) As ModalWatch
         Dim frmMain As New Form
         Dim dlg As New TordaNo.frmNewMeter
         dlg.Name = "Create New Meter"
@@ -226,7 +230,7 @@ Public Class ProcessFormTests
     End Function
 
     ''' <summary>As the "Purge Tables" Case of CreateForm: the dialog, driven once it is shown.</summary>
-    Private Function RunPurge(ByVal actDrive As Action(Of Form)) As String
+    Private Function RunPurge(ByVal actDrive As Action(Of Form)) As ModalWatch
         Dim frmMain As New Form
         Dim dlg As New TordaNo.frmPurgeTables
         dlg.Name = "Purge Tables"
@@ -236,9 +240,13 @@ Public Class ProcessFormTests
         Return RunDialog(dlg, frmMain, actDrive)
     End Function
 
-    Private Shared Function RunDialog(ByVal dlg As Form, ByVal frmOwner As Form, ByVal actDrive As Action(Of Form)) As String
+    ''' <summary>
+    ''' Shows the dialog as CreateForm does (ShowDialog, the main window its owner), drives it from
+    ''' inside its modal loop, where a click arrives, and returns the watch that closed the windows
+    ''' it opened.
+    ''' </summary>
+    Private Shared Function RunDialog(ByVal dlg As Form, ByVal frmOwner As Form, ByVal actDrive As Action(Of Form)) As ModalWatch
         Dim exDrive As Exception = Nothing
-        ' Driven from inside the dialog's modal loop, where a click would arrive.
         AddHandler dlg.Shown, Sub() dlg.BeginInvoke(Sub()
                                                         Try
                                                             actDrive(dlg)
@@ -248,39 +256,24 @@ Public Class ProcessFormTests
                                                         If Not dlg.IsDisposed Then dlg.Close()
                                                     End Sub)
         frmOwner.Show()
-        Dim strShown As String = ClosingModals(Sub() dlg.ShowDialog(frmOwner), dlg)
-        frmOwner.Close()
+        Dim watch As New ModalWatch(dlg)
+        Try
+            dlg.ShowDialog(frmOwner)
+        Finally
+            watch.Dispose()
+            frmOwner.Close()
+        End Try
         If exDrive IsNot Nothing Then Throw New Exception("Driving the dialog failed", exDrive)
-        Return strShown
+        Return watch
     End Function
 
-    ''' <summary>
-    ''' Runs actDo while a timer closes every other modal window that opens (message boxes, error
-    ''' windows) and returns their captions and texts, one line each; Nothing when none opened.
-    ''' Mono's message box draws its text, which it keeps in its field msgbox_text.
-    ''' </summary>
-    Private Shared Function ClosingModals(ByVal actDo As Action, Optional ByVal frmKeep As Form = Nothing) As String
-        Dim strShown As String = Nothing
-        Dim tmrWatch As New Timer With {.Interval = 300}
-        AddHandler tmrWatch.Tick, Sub()
-                                      For Each frmOpen As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Modal AndAlso f IsNot frmKeep).ToList()
-                                          Dim fiText As Reflection.FieldInfo = frmOpen.GetType().GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
-                                          If fiText IsNot Nothing Then
-                                              strShown &= frmOpen.Text & ": " & CStr(fiText.GetValue(frmOpen)) & vbNewLine
-                                          Else
-                                              strShown &= frmOpen.Text & ": " & String.Join(" ", (From c As Control In SharedTests.AllControls(frmOpen) Select c.Text).ToArray()) & vbNewLine
-                                          End If
-                                          frmOpen.Close()
-                                      Next
-                                  End Sub
-        tmrWatch.Start()
-        Try
-            actDo()
-        Finally
-            tmrWatch.Stop()
-            tmrWatch.Dispose()
-        End Try
-        Return strShown
+    ''' <summary>The texts of the message boxes the watch closed. Mono's message box draws its text,
+    ''' which it keeps in its field msgbox_text.</summary>
+    Private Shared Function Messages(ByVal watch As ModalWatch) As String()
+        Return (From frmClosed As Form In watch.Closed
+                Let fiText = frmClosed.GetType().GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+                Where fiText IsNot Nothing
+                Select CStr(fiText.GetValue(frmClosed))).ToArray()
     End Function
 
     ''' <summary>A unit on the UNKNOWN codes, with the company's UNKNOWN employee, location and customer.</summary>
