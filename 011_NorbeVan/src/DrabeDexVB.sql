@@ -1390,7 +1390,9 @@ GO
 -- The UNKNOWN tank holds the UNKNOWN fluid in the inventory row above; the tank lists join both.
 INSERT INTO TankCodeTable (SystemID, TankCode, TypeFluidID, InventoryID) VALUES (1, 'UNKNOWN', 1, 1)
 GO
-INSERT INTO UnitMasterTable (SystemID, UnitCode) VALUES (1, 'UNKNOWN')
+-- The UNKNOWN unit, on which a fuel ticket of an unknown unit code lands (clsGetLastMeter.GetUnitCode),
+-- joins the UNKNOWN employee, location and customer.
+INSERT INTO UnitMasterTable (SystemID, UnitCode, EmployeeID, LocationID, CustomerID) VALUES (1, 'UNKNOWN', 1, 1, 1)
 GO
 INSERT INTO TrackerMasterTable (SystemID, UnitID) VALUES (1, 1)
 GO
