@@ -1107,7 +1107,10 @@ CREATE TABLE UnitMasterTable (
     UserDefined7 varchar(45) NOT NULL DEFAULT '',
     UserDefined8 varchar(45) NOT NULL DEFAULT '',
     UserDefined9 varchar(45) NOT NULL DEFAULT '',
-    Notes text NULL DEFAULT ''
+    Notes text NULL DEFAULT '',
+    -- A unit code is kept once per company: a second one is refused with error 2627, which
+    -- frmDisplayError shows as "This code already exists in the table."
+    CONSTRAINT UQ_UnitMasterTable_UnitCode UNIQUE (SystemID, UnitCode)
 )
 GO
 
@@ -1200,7 +1203,8 @@ CREATE TABLE UnitStatusCodeTable (
     UnitStatusID int IDENTITY(1,1) NOT NULL PRIMARY KEY,
     UnitStatusCode nvarchar(30) NOT NULL DEFAULT '',
     Active bit NOT NULL DEFAULT 1,
-    ActivePMs bit NOT NULL DEFAULT 1
+    ActivePMs bit NOT NULL DEFAULT 1,
+    CONSTRAINT UQ_UnitStatusCodeTable_UnitStatusCode UNIQUE (UnitStatusCode)
 )
 GO
 

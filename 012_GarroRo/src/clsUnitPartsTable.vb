@@ -152,6 +152,20 @@ Public Class clsUnitPartsTable
     ''' </summary>
     Protected Overrides Sub GetCurrentRow()
 
+        ' An empty record set (as while a reload clears the table) leaves no current row: the
+        ' fields are blank, as for a unit without parts.
+        If IsNothing(drCurrentRow) Then
+            fldStrUnitCode = Space(0)
+            fldB_Active = False
+            fldStrModelCode = Space(0)
+            fldStrPartCode = Space(0)
+            fldStrDescription = Space(0)
+            fldIntWarrantyDays = 0
+            fldIntWarrantyMiles = 0
+            fldIntWarrantyHours = 0
+            fldStrCategoryCode = Space(0)
+            Return
+        End If
         If Not IsDBNull(drCurrentRow.Item("UnitCode")) Then
             fldStrUnitCode = drCurrentRow.Item("UnitCode")
         Else

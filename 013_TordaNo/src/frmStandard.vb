@@ -331,6 +331,24 @@ Public Class frmStandard
     End Sub
 #End Region
 
+    ''' <summary>
+    ''' Validates the control being edited (a lookup resolves its code), as leaving it does, and
+    ''' returns False when it refuses its value. Mono's ContainerControl.Validate validates nothing
+    ''' and returns True, so there the next field is made the active control, which runs the
+    ''' edited control's Validating and Validated; a refusal keeps it active.
+    ''' </summary>
+    Public Shadows Function Validate() As Boolean
+        Dim ctlEdited As Control = ActiveControl
+        If IsNothing(Type.GetType("Mono.Runtime")) OrElse IsNothing(ctlEdited) Then Return MyBase.Validate()
+        Dim ctlNext As Control = GetNextControl(ctlEdited, True)
+        Do Until IsNothing(ctlNext) OrElse (ctlNext.CanSelect AndAlso Not ctlEdited.Contains(ctlNext))
+            ctlNext = GetNextControl(ctlNext, True)
+        Loop
+        If IsNothing(ctlNext) Then Return True
+        ActiveControl = ctlNext
+        Return ActiveControl Is ctlNext
+    End Function
+
     Public Sub New()
         MyBase.New()
 

@@ -28,7 +28,8 @@ Public Class frmUnitPictureTable
         Me.txtDescription.Text = Me.clsTable.fldStrDescription
         Me.txtFileName.Text = Me.clsTable.fldStrFileName
 
-        strPath = Me.strPictureFilePath & Me.txtFileName.Text
+        ' The file name is kept as "\name"; Image.FromFile needs the system's own separator.
+        strPath = (Me.strPictureFilePath & Me.txtFileName.Text).Replace("\"c, IO.Path.DirectorySeparatorChar)
 
         If strPath <> Space(0) Then
             ' Dir returns an empty string when the file is not found, so a missing picture clears
@@ -258,7 +259,7 @@ Public Class frmUnitPictureTable
             ' Each pass drops everything up to and including the next backslash. "C:\Pics\a.jpg"
             ' becomes "Pics\a.jpg", then "a.jpg", then InStr returns 0 and the loop ends.
             Do While lSlshPos <> 0
-                lSlshPos = InStr(strTemp, "\", CompareMethod.Text)
+                lSlshPos = InStr(strTemp, IO.Path.DirectorySeparatorChar, CompareMethod.Text)
                 If lSlshPos > 0 Then
                     ' InStr is 1-based and Substring is 0-based, so Substring(lSlshPos) starts
                     ' just after the backslash.
