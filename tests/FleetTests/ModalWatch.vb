@@ -12,6 +12,8 @@ Public Class ModalWatch
     Public Shown As String = Nothing
     ''' <summary>The windows closed, in order.</summary>
     Public ReadOnly Closed As New List(Of Form)
+    ''' <summary>When set, a question with a button of this text (e.g. "Yes") is answered with it.</summary>
+    Public Answer As String = Nothing
 
     Public Sub New(ByVal ParamArray frmLeft() As Form)
         colLeft.AddRange(frmLeft)
@@ -20,9 +22,15 @@ Public Class ModalWatch
 
     Private Sub tmrWatch_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles tmrWatch.Tick
         For Each frmOpen As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Modal AndAlso Not colLeft.Contains(f)).ToList()
-            Shown &= frmOpen.Text & ": " & String.Join(" ", (From c As Control In SharedTests.AllControls(frmOpen) Select c.Text).ToArray()) & vbNewLine
+            Shown &= frmOpen.Text & ": " & String.Join(" ", (From c As Control In SharedTests.AllControls(frmOpen) Select c.Text).ToArray())
+            ' Mono's message box draws its text from a field of its own, not from a control.
+            For Each fiText As Reflection.FieldInfo In frmOpen.GetType().GetFields(Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Where(Function(fi) fi.FieldType Is GetType(String) AndAlso fi.DeclaringType Is frmOpen.GetType())
+                Shown &= " " & CStr(fiText.GetValue(frmOpen))
+            Next
+            Shown &= vbNewLine
             Closed.Add(frmOpen)
-            frmOpen.Close()
+            Dim btnAnswer As Button = SharedTests.AllControls(frmOpen).OfType(Of Button)().FirstOrDefault(Function(b) Answer IsNot Nothing AndAlso b.Text.Replace("&", "") = Answer)
+            If btnAnswer IsNot Nothing Then btnAnswer.PerformClick() Else frmOpen.Close()
         Next
     End Sub
 

@@ -22,7 +22,7 @@ Public Class TrackerSecurityFormTests
         AddUnit("VAN 1")
         AddUnit("VAN 2")
         Dim frmParent As Form = Nothing
-        Using watch As New DialogWatch
+        Using watch As New ModalWatch
             Dim frm As TordaNo.frmStandard = OpenForm(New TordaNo.frmTrackerMasterTable, "Tracker Master Table", frmParent)
             Try
                 Dim tbMain As FWControls.FWToolbar = frm.FormToolBar
@@ -42,9 +42,10 @@ Public Class TrackerSecurityFormTests
                 ' Special without a new location: refused with its message, nothing written.
                 ClickToolbar(tbMain, "cmdSpecial", True)
                 Assert.Contains("You must enter a valid New Location!", watch.Shown)
-                Assert.Equal(0, CInt(Scalar("SELECT COUNT(*) FROM TrackerHistoryTable")))
+                Assert.Equal(0, CInt(Scalar("SELECT COUNT(*) FROM TrackerHistoryTable WHERE UnitID = " & UnitID("VAN 2"))))
 
-                Dim strPrinted As String = Print(tbMain)
+                ' Unit Tracker Reports, as its menu item opens it: where every unit is.
+                Dim strPrinted As String = PrintListReport(New FWReportForms.frmUnitTrackerReports, "Unit Tracker Reports", Sub(colChoices) Return)
                 Assert.Contains("SUMMARY TRACKER LOCATION LIST", strPrinted)
                 Assert.Contains("VAN 1", strPrinted)
                 Assert.Contains("VAN 2", strPrinted)
@@ -67,7 +68,7 @@ Public Class TrackerSecurityFormTests
         Exec("INSERT INTO LocationCodeTable (SystemID, LocationCode) VALUES (1, 'YARD')")
         Dim datOut As Date = Today.AddDays(1).AddHours(8)
         Dim frmParent As Form = Nothing
-        Using watch As New DialogWatch
+        Using watch As New ModalWatch
             Dim frm As TordaNo.frmStandard = OpenForm(New TordaNo.frmTrackerMasterTable, "Tracker Master Table", frmParent)
             Try
                 Dim tbMain As FWControls.FWToolbar = frm.FormToolBar
@@ -132,7 +133,7 @@ Public Class TrackerSecurityFormTests
         Next
 
         Dim frmParent As Form = Nothing
-        Using watch As New DialogWatch
+        Using watch As New ModalWatch
             Dim frm As TordaNo.frmStandard = OpenForm(New TordaNo.frmTrackerHistoryTable, "Tracker History Table", frmParent)
             Try
                 Dim tbMain As FWControls.FWToolbar = frm.FormToolBar
@@ -176,7 +177,7 @@ Public Class TrackerSecurityFormTests
     Public Sub TheSecurityScreenGivesANewUserEveryRightAndTakesAwayTheOnesUnticked()
         Dim intClerk As Integer
         Dim frmParent As Form = Nothing
-        Using watch As New DialogWatch
+        Using watch As New ModalWatch
             Dim frm As TordaNo.frmStandard = OpenForm(New TordaNo.frmSecurityTable, "Security Master Table", frmParent)
             Try
                 Dim tbMain As FWControls.FWToolbar = frm.FormToolBar
@@ -196,11 +197,15 @@ Public Class TrackerSecurityFormTests
                 Next
                 intClerk = CInt(Scalar("SELECT SecurityID FROM SecurityCodeTable WHERE UserName = 'CLERK'"))
                 Dim intManager As Integer = CInt(Scalar("SELECT SecurityID FROM SecurityCodeTable WHERE UserName = 'MANAGER'"))
-                For Each strRights As String In {"SecurityPermissionTable", "SecurityReportsTable", "SecurityUtilitiesTable", "SecurityOtherTable"}
-                    Assert.Equal(0, CInt(Scalar("SELECT COUNT(*) FROM " & strRights & " WHERE SecurityID = " & intClerk & " AND Granted = 0")))
+                ' One granted row for each item each rights class lists.
+                For Each objRights In {New With {.Table = "SecurityPermissionTable", .Items = Listed(New GarroRo.clsSecurityPermissionTable, Function(c) c.colSecurityItems)},
+                                       New With {.Table = "SecurityReportsTable", .Items = Listed(New GarroRo.clsSecurityReportsTable, Function(c) c.colSecurityItems)},
+                                       New With {.Table = "SecurityUtilitiesTable", .Items = Listed(New GarroRo.clsSecurityUtilitiesTable, Function(c) c.colSecurityItems)},
+                                       New With {.Table = "SecurityOtherTable", .Items = Listed(New GarroRo.clsSecurityOtherTable, Function(c) c.colSecurityItems)}}
+                    Dim dtRights As DataTable = Table("SELECT SecurityItem, Granted FROM " & objRights.Table & " WHERE SecurityID = " & intClerk)
+                    Assert.Equal(objRights.Items, dtRights.Rows.Count)
+                    Assert.True(dtRights.Rows.Cast(Of DataRow)().All(Function(r) CBool(r("Granted"))))
                 Next
-                Assert.True(CInt(Scalar("SELECT COUNT(*) FROM SecurityPermissionTable WHERE SecurityID = " & intClerk)) > 60)
-                Assert.Equal(7, CInt(Scalar("SELECT COUNT(*) FROM SecurityUtilitiesTable WHERE SecurityID = " & intClerk)))
 
                 TordaNoTests.FindControl(tbMain, "txtCriteria").Text = "CLERK"
                 CType(TordaNoTests.FindControl(tbMain, "btnLoadSQL"), Button).PerformClick()
@@ -215,12 +220,18 @@ Public Class TrackerSecurityFormTests
                 ClickToolbar(tbMain, "cmdSave", True)
                 Assert.Equal(strRefused, watch.Shown)
 
-                Dim strPrinted As String = Print(tbMain)
-                Assert.Contains("CLERK", strPrinted)
-                Assert.Contains("MANAGER", strPrinted)
+                ' The Security List, as its menu item opens it, for the clerk: each right once.
+                Dim strPrinted As String = PrintListReport(New FWReportForms.frmMasterTableReports, "Security Master List", Sub(colChoices)
+                                                                                                                            colChoices.Single(Function(c) c.Name = "lookFirstCode").Text = "CLERK"
+                                                                                                                            colChoices.Single(Function(c) c.Name = "lookLastCode").Text = "CLERK"
+                                                                                                                        End Sub)
+                Assert.Contains("SECURITY CODE LIST", strPrinted)
+                Assert.Contains("Unit Tracker Reports", strPrinted)
+                Assert.DoesNotContain("MANAGER", strPrinted)
 
                 TordaNoTests.FindControl(tbMain, "txtCriteria").Text = "MANAGER"
                 CType(TordaNoTests.FindControl(tbMain, "btnLoadSQL"), Button).PerformClick()
+                watch.Answer = "Yes"
                 ClickToolbar(tbMain, "cmdDelete", True)
                 Assert.Equal(0, CInt(Scalar("SELECT COUNT(*) FROM SecurityCodeTable WHERE SecurityID = " & intManager)))
                 Assert.Equal(0, CInt(Scalar("SELECT COUNT(*) FROM SecurityPermissionTable WHERE SecurityID = " & intManager)))
@@ -247,6 +258,64 @@ Public Class TrackerSecurityFormTests
             Assert.True(clsReports.CheckPermission(intClerk, "Unit Master List"))
         End Using
     End Sub
+
+    ''' <summary>
+    ''' The company's one settings row: edited and saved (an undone change is not), printed, and read
+    ''' back by the tracker's pricing, which bills a day once a period reaches the hours set here.
+    ''' </summary>
+    <Fact>
+    Public Sub TheSystemControlScreenSavesTheSettingsTheTrackerBillsBy()
+        Dim frmParent As Form = Nothing
+        Using watch As New ModalWatch
+            Dim frm As TordaNo.frmStandard = OpenForm(New TordaNo.frmSystemControlTable, "System Control Table", frmParent)
+            Try
+                Dim tbMain As FWControls.FWToolbar = frm.FormToolBar
+                Assert.Equal("DEFAULT COMPANY", TordaNoTests.FindControl(frm, "txtCompanyName").Text)
+                Assert.False(tbMain.NewButtonEnabled)
+                Assert.False(tbMain.DeleteButtonEnabled)
+
+                ClickToolbar(tbMain, "cmdEdit", True)
+                TordaNoTests.FindControl(frm, "txtCompanyName").Text = "WRONG COMPANY"
+                ClickToolbar(tbMain, "cmdUndo", True)
+                Assert.Equal("DEFAULT COMPANY", TordaNoTests.FindControl(frm, "txtCompanyName").Text)
+
+                ClickToolbar(tbMain, "cmdEdit", True)
+                TordaNoTests.FindControl(frm, "txtCompanyName").Text = "FLEET RENTALS"
+                TordaNoTests.FindControl(frm, "numHoursDailyRate").Text = "8"
+                TordaNoTests.FindControl(frm, "txtUserName1").Text = "Lease Number:"
+                ClickToolbar(tbMain, "cmdSave", True)
+                Assert.True(watch.Shown Is Nothing, watch.Shown)
+                Dim dtControl As DataTable = Table("SELECT CompanyName, HoursForDailyRate, UserName1, DaysForWeeklyRate FROM SystemControlTable WHERE SystemID = 1")
+                Assert.Equal("FLEET RENTALS", dtControl.Rows(0)("CompanyName"))
+                Assert.Equal(8, CInt(dtControl.Rows(0)("HoursForDailyRate")))
+                Assert.Equal("Lease Number:", dtControl.Rows(0)("UserName1"))
+                Assert.Equal(7, CInt(dtControl.Rows(0)("DaysForWeeklyRate")))
+
+                Dim strPrinted As String = Print(tbMain)
+                Assert.Contains("SYSTEM CONTROL REPORT", strPrinted)
+                Assert.Contains("FLEET RENTALS", strPrinted)
+            Finally
+                frmParent.Close()
+            End Try
+        End Using
+
+        ' Ten hours out, priced as the tracker master prices a period: a day at the new setting.
+        Dim clsTracker As New GarroRo.clsTrackerMasterTable
+        clsTracker.SQLConnection = cn
+        clsTracker.SystemID = 1
+        clsTracker.InitializeClass()
+        clsTracker.fldD_StartDateTime = Today.AddDays(1).AddHours(8)
+        clsTracker.CalculateTime(Today.AddDays(1).AddHours(18))
+        Assert.Equal(1, clsTracker.fldIntDays)
+        Assert.Equal(0, clsTracker.fldIntHours)
+    End Sub
+
+    ''' <summary>How many different items a rights class lists once initialized.</summary>
+    Private Function Listed(Of T As GarroRo.clsTableStandard)(ByVal clsRights As T, ByVal getItems As Func(Of T, ArrayList)) As Integer
+        clsRights.SQLConnection = cn
+        clsRights.InitializeClass()
+        Return getItems(clsRights).Cast(Of String)().Distinct().Count()
+    End Function
 
     ''' <summary>Highlights the row of a right on one of the security screen's grids.</summary>
     Private Shared Sub SelectRight(ByVal frm As Form, ByVal strGrid As String, ByVal strItem As String)
@@ -308,6 +377,29 @@ Public Class TrackerSecurityFormTests
         End Try
     End Function
 
+    ''' <summary>
+    ''' Opens a report form as frmMain.CreateReportForm does, lets the test make its choices on it,
+    ''' prints it through its toolbar; the text printed.
+    ''' </summary>
+    Private Function PrintListReport(ByVal frmReports As FWReportForms.frmRptStandard, ByVal strTitle As String, ByVal setChoices As Action(Of List(Of Control))) As String
+        Dim frmMdi As New Form With {.IsMdiContainer = True}
+        frmMdi.Show()
+        Try
+            frmReports.InitializeForm(cn, FWShared.conDefaultCompany)
+            frmReports.HasTracker = True
+            frmReports.SystemID = 1
+            frmReports.Name = strTitle
+            frmReports.MdiParent = frmMdi
+            frmReports.SecurityID = 0
+            frmReports.HelpPath = Space(0)
+            frmReports.Show()
+            setChoices(SharedTests.AllControls(frmReports))
+            Return Print(frmReports.FormToolBar)
+        Finally
+            frmMdi.Close()
+        End Try
+    End Function
+
     ''' <summary>A unit with the tracker row that frmUnitMasterTable's save adds for a new unit.</summary>
     Private Function AddUnit(ByVal strUnitCode As String) As Integer
         Dim clsUnit As New GarroRo.clsUnitMasterTable
@@ -342,37 +434,4 @@ Public Class TrackerSecurityFormTests
         Call New SqlDataAdapter(strSQL, cn).Fill(dt)
         Return dt
     End Function
-
-    ''' <summary>
-    ''' While a test drives a form, answers every modal window it opens: a Yes/No question with Yes,
-    ''' anything else (a message, the error window) by closing it, keeping what each showed.
-    ''' </summary>
-    Private Class DialogWatch
-        Implements IDisposable
-
-        Private WithEvents tmrWatch As New Timer With {.Interval = 300}
-        Public Shown As String = Nothing
-
-        Public Sub New()
-            tmrWatch.Start()
-        End Sub
-
-        Private Sub tmrWatch_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles tmrWatch.Tick
-            For Each frmOpen As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Modal).ToList()
-                Dim colControls As List(Of Control) = SharedTests.AllControls(frmOpen)
-                Shown &= frmOpen.Text & ": " & String.Join(" ", (From c As Control In colControls Select c.Text).ToArray())
-                ' Mono's message box draws its text from a field of its own, not from a control.
-                For Each fiText As Reflection.FieldInfo In frmOpen.GetType().GetFields(Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Where(Function(fi) fi.FieldType Is GetType(String) AndAlso fi.DeclaringType Is frmOpen.GetType())
-                    Shown &= " " & CStr(fiText.GetValue(frmOpen))
-                Next
-                Shown &= vbNewLine
-                Dim btnYes As Button = colControls.OfType(Of Button)().FirstOrDefault(Function(b) b.Text.Replace("&", "") = "Yes")
-                If btnYes IsNot Nothing Then btnYes.PerformClick() Else frmOpen.Close()
-            Next
-        End Sub
-
-        Public Sub Dispose() Implements IDisposable.Dispose
-            tmrWatch.Stop()
-        End Sub
-    End Class
 End Class
