@@ -9,12 +9,14 @@ Imports Xunit
 ''' Reports stand-in.
 ''' </summary>
 Public Class TrackerSecurityFormTests
-    Implements IClassFixture(Of TestDatabase)
+    Implements IClassFixture(Of TestDatabase), IClassFixture(Of ProgramDatabase)
 
     Private ReadOnly cn As SqlConnection
+    Private ReadOnly cnProgram As SqlConnection
 
-    Public Sub New(ByVal db As TestDatabase)
+    Public Sub New(ByVal db As TestDatabase, ByVal dbProgram As ProgramDatabase)
         cn = db.Connection
+        cnProgram = dbProgram.Connection
     End Sub
 
     <Fact>
@@ -169,9 +171,8 @@ Public Class TrackerSecurityFormTests
     End Sub
 
     ''' <summary>
-    ''' A user added on the security screen gets every right; rights taken away on its grids are what
-    ''' frmMain then reads for the user: SetTableSecurity's rows (a menu item per row) and
-    ''' CreateForm's CheckIsReadOnly.
+    ''' A user added on the security screen gets every right, which its grids then change; the user
+    ''' and the rights are listed on the Security List and deleted together.
     ''' </summary>
     <Fact>
     Public Sub TheSecurityScreenGivesANewUserEveryRightAndTakesAwayTheOnesUnticked()
@@ -240,24 +241,58 @@ Public Class TrackerSecurityFormTests
                 frmParent.Close()
             End Try
 
-            ' What frmMain reads for the clerk, by its own classes.
-            Dim clsPermission As New GarroRo.clsSecurityPermissionTable
-            clsPermission.SQLConnection = cn
-            clsPermission.InitializeClass()
-            clsPermission.Criteria = intClerk.ToString
-            clsPermission.LoadRecordSet(3)
-            Dim colGranted = clsPermission.DataTable.Rows.Cast(Of DataRow)().ToDictionary(Function(r) CStr(r("SecurityItem")), Function(r) CBool(r("Granted")))
-            Assert.False(colGranted("Unit Master Table"))
-            Assert.True(colGranted("Vendor Code Table"))
-            Assert.True(clsPermission.CheckIsReadOnly(intClerk, "Vendor Code Table"))
-            Assert.False(clsPermission.CheckIsReadOnly(intClerk, "Unit Component Table"))
-            Dim clsReports As New GarroRo.clsSecurityReportsTable
-            clsReports.SQLConnection = cn
-            clsReports.InitializeClass()
-            Assert.False(clsReports.CheckPermission(intClerk, "Unit Tracker Reports"))
-            Assert.True(clsReports.CheckPermission(intClerk, "Unit Master List"))
+            ' The clerk's rights as the grids left them.
+            Dim dtTables As DataTable = Table("SELECT SecurityItem, Granted, ReadOnly FROM SecurityPermissionTable WHERE SecurityID = " & intClerk & " AND (Granted = 0 OR ReadOnly = 1)")
+            Assert.Equal({"Unit Master Table/False/False", "Vendor Code Table/True/True"}, dtTables.Rows.Cast(Of DataRow)().Select(Function(r) r(0) & "/" & CBool(r(1)) & "/" & CBool(r(2))).OrderBy(Function(x) x).ToArray())
+            Assert.Equal("Unit Tracker Reports", Scalar("SELECT SecurityItem FROM SecurityReportsTable WHERE Granted = 0 AND SecurityID = " & intClerk))
         End Using
     End Sub
+
+    ''' <summary>
+    ''' The menu items frmMain enables for the signed-on user follow the user's rights rows
+    ''' (SetTableSecurity, which SetSecurity runs once the key is valid: the test starts behind the
+    ''' key), and a read-only row opens that screen read-only (CreateForm's CheckIsReadOnly).
+    ''' </summary>
+    <Fact>
+    Public Sub FrmMainEnablesAndOpensTheTablesAsTheUsersRightsRowsSay()
+        ' The user NorbeVanTests.ShowMainWindow signs on as, with every right as the security
+        ' screen's save gives it; then one table taken away and one made read-only.
+        Dim cmdUser As New SqlCommand("INSERT INTO SecurityCodeTable (SystemID, UserName, Password) VALUES (1, 'TESTER', ''); SELECT SecurityID FROM SecurityCodeTable WHERE UserName = 'TESTER'", cnProgram)
+        Dim intTester As Integer = CInt(cmdUser.ExecuteScalar())
+        Dim clsPermission As New GarroRo.clsSecurityPermissionTable
+        clsPermission.SQLConnection = cnProgram
+        clsPermission.InitializeClass()
+        clsPermission.CheckAllPermissionsExist(intTester)
+        Dim cmdRights As New SqlCommand("UPDATE SecurityPermissionTable SET Granted = 0 WHERE SecurityID = @ID AND SecurityItem = 'Tracker History Table'; " &
+                                        "UPDATE SecurityPermissionTable SET ReadOnly = 1 WHERE SecurityID = @ID AND SecurityItem = 'Tracker Master Table'", cnProgram)
+        cmdRights.Parameters.AddWithValue("@ID", intTester)
+        cmdRights.ExecuteNonQuery()
+
+        Dim frmMain As NorbeVan.frmMain = NorbeVanTests.ShowMainWindow()
+        Try
+            Assert.Equal(intTester, frmMain.SecurityID)
+            GetType(NorbeVan.frmMain).GetMethod("SetTableSecurity", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frmMain, Nothing)
+            Assert.False(MainMenuItem(frmMain, "mnuTrackerHistoryTable").Enabled)
+            Assert.True(MainMenuItem(frmMain, "mnuTrackerMasterTable").Enabled)
+            Assert.True(MainMenuItem(frmMain, "mnuSecurityTable").Enabled)
+
+            Using watch As New ModalWatch(frmMain)
+                MainMenuItem(frmMain, "mnuTrackerMasterTable").PerformClick()
+                Dim frmTracker As TordaNo.frmStandard = frmMain.MdiChildren.OfType(Of TordaNo.frmTrackerMasterTable)().Single()
+                CType(TordaNoTests.FindControl(frmTracker.FormToolBar, "btnLoadSQL"), Button).PerformClick()
+                Assert.True(watch.Shown Is Nothing, watch.Shown)
+                Assert.True(frmTracker.ReadOnlyForm)
+                Assert.False(frmTracker.FormToolBar.EditButtonEnabled)
+                Assert.False(TordaNoTests.FindControl(frmTracker, "grpChangeLocation").Enabled)
+            End Using
+        Finally
+            frmMain.Close()
+        End Try
+    End Sub
+
+    Private Shared Function MainMenuItem(ByVal frmMain As NorbeVan.frmMain, ByVal strName As String) As MenuItem
+        Return CType(GetType(NorbeVan.frmMain).GetProperty(strName, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(frmMain), MenuItem)
+    End Function
 
     ''' <summary>
     ''' The company's one settings row: edited and saved (an undone change is not), printed, and read
@@ -422,16 +457,23 @@ Public Class TrackerSecurityFormTests
     End Function
 
     Private Function Scalar(ByVal strSQL As String) As Object
-        Return New SqlCommand(strSQL, cn).ExecuteScalar()
+        Return New SqlCommand(strSQL, Db()).ExecuteScalar()
     End Function
 
     Private Sub Exec(ByVal strSQL As String)
-        Call New SqlCommand(strSQL, cn).ExecuteNonQuery()
+        Call New SqlCommand(strSQL, Db()).ExecuteNonQuery()
     End Sub
 
     Private Function Table(ByVal strSQL As String) As DataTable
         Dim dt As New DataTable
-        Call New SqlDataAdapter(strSQL, cn).Fill(dt)
+        Call New SqlDataAdapter(strSQL, Db()).Fill(dt)
         Return dt
+    End Function
+
+    ''' <summary>The test's connection, open: a screen closing closes the connection it was given,
+    ''' as it does frmMain's.</summary>
+    Private Function Db() As SqlConnection
+        If cn.State = ConnectionState.Closed Then cn.Open()
+        Return cn
     End Function
 End Class
