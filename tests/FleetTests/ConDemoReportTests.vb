@@ -39,6 +39,16 @@ Public Class ConDemoReportTests
         Return If(IsDBNull(objKey), 0, CInt(objKey))
     End Function
 
+    ''' <summary>The company's unit with the code, added (its codes the UNKNOWN ones) when the company
+    ''' has none yet: the cases of a theory share the database, and a company keeps a unit code once.</summary>
+    Private Function Unit(ByVal intSystemID As Integer, ByVal strCode As String) As Integer
+        Dim cmd As New SqlCommand("SELECT UnitID FROM UnitMasterTable WHERE SystemID = @SystemID AND UnitCode = @UnitCode", cn)
+        cmd.Parameters.AddWithValue("@SystemID", intSystemID)
+        cmd.Parameters.AddWithValue("@UnitCode", strCode)
+        Dim objKey As Object = cmd.ExecuteScalar()
+        Return If(objKey Is Nothing, Add("UnitMasterTable", "SystemID", intSystemID, "UnitCode", strCode, "LocationID", 1, "EmployeeID", 1, "CustomerID", 1), CInt(objKey))
+    End Function
+
     ''' <summary>Runs addRows for each company with its key and the code prefix-company.</summary>
     Private Sub ForEachCompany(ByVal strPrefix As String, ByVal addRows As Action(Of Integer, String))
         For intCompany As Integer = 0 To strCompanies.Length - 1
@@ -50,7 +60,7 @@ Public Class ConDemoReportTests
     ''' table, one row of it for the unit with the given column/value pairs.</summary>
     Private Sub AddUnits(ByVal strPrefix As String, ByVal strTable As String, ByVal ParamArray objPairs() As Object)
         ForEachCompany(strPrefix, Sub(intSystemID, strCode)
-                                      Dim intUnit As Integer = Add("UnitMasterTable", "SystemID", intSystemID, "UnitCode", strCode, "LocationID", 1, "EmployeeID", 1, "CustomerID", 1)
+                                      Dim intUnit As Integer = Unit(intSystemID, strCode)
                                       If strTable IsNot Nothing Then Add(strTable, New Object() {"SystemID", intSystemID, "UnitID", intUnit}.Concat(objPairs).ToArray())
                                   End Sub)
     End Sub
@@ -208,7 +218,7 @@ Public Class ConDemoReportTests
     ''' line, and on it a part from inventory with its tax.</summary>
     Private Sub AddClosedRepairOrders(ByVal strPrefix As String)
         ForEachCompany(strPrefix, Sub(intSystemID, strCode)
-                                      Dim intUnit As Integer = Add("UnitMasterTable", "SystemID", intSystemID, "UnitCode", strCode, "LocationID", 1, "EmployeeID", 1, "CustomerID", 1)
+                                      Dim intUnit As Integer = Unit(intSystemID, strCode)
                                       Dim intRO As Integer = Add("ROHeaderTable", "SystemID", intSystemID, "UnitID", intUnit, "Status", "CLOSED", "DateCompleted", Today.AddDays(-1), "DepartmentID", 1, "TaxID", 1)
                                       Dim intLine As Integer = Add("RODetailTable", "ROHeaderID", intRO, "RepairID", 1, "AssemblyID", 1, "CostID", 1)
                                       Add("ROInventoryPartsTable", "RODetailID", intLine, "InventoryID", 1, "ROQty", 2, "ROCost", 5, "ROTax", 1)
