@@ -759,7 +759,9 @@ Public MustInherit Class clsTableStandard
         ' RejectChanges reverts every uncommitted change in the whole table and drops rows that
         ' were added but not saved, not just the current one.
         dtMaster.RejectChanges()
-        GetCurrentRow()
+        ' The row is read again from the binding: an undone new row has left the table, and the
+        ' record shown is the one the binding is back on.
+        GetRow()
         RaiseEvent BindRow()
         RaiseEvent RecordCountChanged(dtMaster.Rows.Count)
         intRecordCount = dtMaster.Rows.Count

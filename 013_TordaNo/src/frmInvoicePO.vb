@@ -93,7 +93,7 @@ Public Class frmInvoicePO
         RecordCount = clsDetail.RecordCount
         MainToolBar.RecordCount = clsDetail.RecordCount
         FormMode = eFormMode.BrowseMode
-        dgParts.Focus()
+        FocusParts()
     End Sub
 
     Private Sub clsHeader_BindRow() Handles clsHeader.BindRow
@@ -177,7 +177,7 @@ Public Class frmInvoicePO
             End With
             ActivePanel = panelPartBrowse.Name
             dgParts.DataSource = clsDetail.DataTable
-            dgParts.Focus()
+            FocusParts()
         End If
     End Sub
 
@@ -316,6 +316,18 @@ Public Class frmInvoicePO
             strActivePanel = Value
         End Set
     End Property
+
+    ''' <summary>
+    ''' The grid takes the focus only when it shows lines: with none, or with no data source, Mono's
+    ''' DataGrid starts editing a row 0 it does not have and throws.
+    ''' </summary>
+    Private Sub FocusParts()
+        If clsDetail.RecordCount > 0 Then
+            dgParts.Focus()
+        Else
+            MainToolBar.Focus()
+        End If
+    End Sub
 
     Private Sub GetDetail()
         'Fill datatable with the lines of the invoice shown.

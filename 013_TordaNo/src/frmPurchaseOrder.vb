@@ -101,7 +101,7 @@ Public Class frmPurchaseOrder
         RecordCount = clsDetail.RecordCount
         MainToolBar.RecordCount = clsDetail.RecordCount
         FormMode = eFormMode.BrowseMode
-        dgParts.Focus()
+        FocusParts()
     End Sub
 
     Private Sub clsHeader_BindRow() Handles clsHeader.BindRow
@@ -306,7 +306,7 @@ Public Class frmPurchaseOrder
                     dgParts.DataSource = Nothing
                 ElseIf dgParts.Visible Then
                     dgParts.DataSource = clsDetail.DataTable
-                    dgParts.Focus()
+                    FocusParts()
                 Else
                     MainToolBar.Focus()
                 End If
@@ -476,7 +476,7 @@ Public Class frmPurchaseOrder
                 clsDetail.SaveRecord()
                 trnPO.Commit()
                 FormMode = eFormMode.BrowseMode
-                dgParts.Focus()
+                FocusParts()
             End If
         Catch SQLError As SqlException
             trnPO.Rollback()
@@ -652,6 +652,18 @@ Public Class frmPurchaseOrder
             numSalesTax.Text = "0"
         End If
         numItemTotal.Text = CStr(current + CSng(numSalesTax.Value) + CSng(numFreight.Value))
+    End Sub
+
+    ''' <summary>
+    ''' The grid takes the focus only when it shows lines: with none, or with no data source, Mono's
+    ''' DataGrid starts editing a row 0 it does not have and throws.
+    ''' </summary>
+    Private Sub FocusParts()
+        If clsDetail.RecordCount > 0 Then
+            dgParts.Focus()
+        Else
+            MainToolBar.Focus()
+        End If
     End Sub
 
     Private Sub GetDetail()

@@ -105,7 +105,7 @@ Public Class frmReceiveInventory
         RecordCount = clsDetail.RecordCount
         MainToolBar.RecordCount = clsDetail.RecordCount
         FormMode = eFormMode.BrowseMode
-        dgParts.Focus()
+        FocusParts()
     End Sub
 
     Private Sub clsHeader_BindRow() Handles clsHeader.BindRow
@@ -305,7 +305,7 @@ Public Class frmReceiveInventory
                     dgParts.DataSource = Nothing
                 ElseIf dgParts.Visible Then
                     dgParts.DataSource = clsDetail.DataTable
-                    dgParts.Focus()
+                    FocusParts()
                 Else
                     MainToolBar.Focus()
                 End If
@@ -320,6 +320,8 @@ Public Class frmReceiveInventory
         clsReports.TypeReport = FWReportClass.clsQuickReceiptInventoryReports.typeReceipt
         clsReports.FirstCode = clsHeader.fldIntReceiveInventoryHeaderID.ToString
         clsReports.LastCode = clsHeader.fldIntReceiveInventoryHeaderID.ToString
+        clsReports.FirstDate = clsHeader.fldDReceiptDate
+        clsReports.LastDate = clsHeader.fldDReceiptDate
 
         PrintReport(clsReports, cmdOutput)
     End Sub
@@ -486,7 +488,7 @@ Public Class frmReceiveInventory
 
                 CalculateFreightFactor()
                 CalculateSalesTax()
-                dgParts.Focus()
+                FocusParts()
             End If
         Catch SQLError As SqlException
             trnReceipt.Rollback()
@@ -722,6 +724,18 @@ Public Class frmReceiveInventory
         numFreight.Text = CStr(current * sngFreightFactor)
         numPartTotal.Text = current.ToString
         numItemTotal.Text = CStr(current + CSng(numSalesTax.Value) + CSng(numFreight.Value))
+    End Sub
+
+    ''' <summary>
+    ''' The grid takes the focus only when it shows lines: with none, or with no data source, Mono's
+    ''' DataGrid starts editing a row 0 it does not have and throws.
+    ''' </summary>
+    Private Sub FocusParts()
+        If clsDetail.RecordCount > 0 Then
+            dgParts.Focus()
+        Else
+            MainToolBar.Focus()
+        End If
     End Sub
 
     Private Sub GetDetail()

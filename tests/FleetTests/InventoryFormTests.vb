@@ -102,12 +102,15 @@ Public Class InventoryFormTests
                                        End Sub)
             Assert.True(strShown Is Nothing, strShown)
             Dim strHeaderID As String = CStr(Scalar("SELECT POHeaderID FROM POHeaderTable WHERE PONumber = 'PO-100'"))
-            Assert.Equal("OPEN|10|4|2|0", Scalar("SELECT ItemStatus + '|' + CAST(Quantity AS varchar) + '|' + CAST(PartCost AS varchar) + '|' + CAST(SalesTax AS varchar) + '|' + CAST(QtyOnHand AS varchar) FROM PODetailTable INNER JOIN InventoryMasterTable ON PODetailTable.InventoryID = InventoryMasterTable.InventoryID WHERE POHeaderID = " & strHeaderID & " AND PartID = " & intPart & " AND LocationID = " & intLocation))
+            Assert.Equal("OPEN|10|4|2|0", Scalar("SELECT ItemStatus + '|' + CAST(Quantity AS varchar) + '|' + CAST(PODetailTable.PartCost AS varchar) + '|' + CAST(SalesTax AS varchar) + '|' + CAST(QtyOnHand AS varchar) FROM PODetailTable INNER JOIN InventoryMasterTable ON PODetailTable.InventoryID = InventoryMasterTable.InventoryID WHERE POHeaderID = " & strHeaderID & " AND PartID = " & intPart & " AND LocationID = " & intLocation))
 
             strShown = Answered("Yes", Sub() TordaNoTests.ClickToolbar(tbMain, "cmdSpecial"))
             Assert.Contains("issued successfully", strShown)
             Assert.Equal("ISSUED|ISSUED", Scalar("SELECT Status + '|' + ItemStatus FROM POHeaderTable INNER JOIN PODetailTable ON POHeaderTable.POHeaderID = PODetailTable.POHeaderID WHERE POHeaderTable.POHeaderID = " & strHeaderID))
             ' An issued order is left to receiving: it is neither edited, deleted nor issued again.
+            Search(tbMain, "VENDOR CODE", "ACME PARTS")
+            Assert.Equal("PO-100", Field(frm, "txtPONumber").Text)
+            Assert.Equal("ISSUED", Field(frm, "txtStatus").Text)
             Assert.False(tbMain.EditButtonEnabled)
             Assert.False(tbMain.DeleteButtonEnabled)
             Assert.False(tbMain.SpecialButtonEnabled)
@@ -118,6 +121,211 @@ Public Class InventoryFormTests
             Dim strPrinted As String = File.ReadAllText(Directory.GetFiles(strFolder).Single())
             Assert.Contains("PO-100", strPrinted)
             Assert.Contains("BRAKE PAD", strPrinted)
+        Finally
+            Environment.SetEnvironmentVariable("CRYSTAL_PRINT_DIR", Nothing)
+            If Directory.Exists(strFolder) Then Directory.Delete(strFolder, True)
+            frmParent.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub AQuickReceiptRaisesStockAndAveragesItsCostWithTheTaxWhenPosted()
+        Dim intVendor As Integer = NewCode("VendorCodeTable", "VendorCode", "QUICK VENDOR", "PartsTaxRate", 0.1)
+        Dim intLocation As Integer = NewCode("LocationCodeTable", "LocationCode", "RECEIVING")
+        Dim intWiper As Integer = NewCode("PartCodeTable", "PartCode", "WIPER")
+        Dim intFuse As Integer = NewCode("PartCodeTable", "PartCode", "FUSE")
+        ' Ten wipers on hand at 2.00; no fuses stocked at this location yet.
+        Scalar("INSERT INTO InventoryMasterTable (SystemID, PartID, LocationID, QtyOnHand, PartCost) VALUES (1, " & intWiper & ", " & intLocation & ", 10, 2)")
+        Dim frmParent As Form = Nothing
+        Dim frm As TordaNo.frmStandard = OpenForm(New TordaNo.frmReceiveInventory, "Quick Receive Inventory", frmParent)
+        Dim strFolder As String = Path.Combine(Path.GetTempPath(), "printed_" & Guid.NewGuid().ToString("N"))
+        Dim strShown As String
+        Try
+            Dim tbMain As FWControls.FWToolbar = frm.FormToolBar
+            strShown = Answered("Yes", Sub()
+                                           TordaNoTests.ClickToolbar(tbMain, "cmdNew")
+                                           Field(frm, "txtPONumber").Text = "QR-7"
+                                           SetLookup(frm, "lookVendorCode", "QUICK VENDOR", intVendor)
+                                           SetLookup(frm, "lookLocationCode", "RECEIVING", intLocation)
+                                           TordaNoTests.ClickToolbar(tbMain, "cmdSave")
+
+                                           ' 5 wipers at 3.00, taxable at the vendor's 10%; 8 fuses at 1.10, not taxed.
+                                           CType(Field(frm, "btnPartInfo"), Button).PerformClick()
+                                           TordaNoTests.ClickToolbar(tbMain, "cmdNew")
+                                           SetLookup(frm, "lookPartCode", "WIPER", intWiper)
+                                           Field(frm, "numQuantity").Text = "5"
+                                           Field(frm, "numPartCost").Text = "3"
+                                           TordaNoTests.ClickToolbar(tbMain, "cmdSave")
+                                           TordaNoTests.ClickToolbar(tbMain, "cmdNew")
+                                           SetLookup(frm, "lookPartCode", "FUSE", intFuse)
+                                           Field(frm, "numQuantity").Text = "8"
+                                           Field(frm, "numPartCost").Text = "1.1"
+                                           CType(Field(frm, "chkTaxable"), CheckBox).Checked = False
+                                           TordaNoTests.ClickToolbar(tbMain, "cmdSave")
+                                           CType(Field(frm, "btnVendorInfo"), Button).PerformClick()
+                                           TordaNoTests.ClickToolbar(tbMain, "cmdSpecial")
+                                       End Sub)
+            Assert.Contains("posted successfully", strShown)
+            Assert.Equal("POSTED", Scalar("SELECT Status FROM ReceiveInventoryHeaderTable WHERE PONumber = 'QR-7'"))
+            ' (10 x 2.00 + 5 x 3.00 + 1.50 tax) / 15 = 2.4333; the fuses come in at their price.
+            Assert.Equal("15|2.4333", Scalar("SELECT CAST(QtyOnHand AS varchar) + '|' + CAST(PartCost AS varchar) FROM InventoryMasterTable WHERE PartID = " & intWiper & " AND LocationID = " & intLocation))
+            Assert.Equal("8|1.1", Scalar("SELECT CAST(QtyOnHand AS varchar) + '|' + CAST(PartCost AS varchar) FROM InventoryMasterTable WHERE PartID = " & intFuse & " AND LocationID = " & intLocation))
+            Assert.Equal("QUICK RECEIPT|5|1.5|QR-7", Scalar("SELECT Source + '|' + CAST(TranQty AS varchar) + '|' + CAST(TranTax AS varchar) + '|' + PONumber FROM InventoryTransactionTable INNER JOIN InventoryMasterTable ON InventoryTransactionTable.InventoryID = InventoryMasterTable.InventoryID WHERE PartID = " & intWiper))
+            Assert.False(tbMain.EditButtonEnabled)
+
+            ' A PO number already received is refused on the next receipt.
+            strShown = Answered("OK", Sub()
+                                          TordaNoTests.ClickToolbar(tbMain, "cmdNew")
+                                          Field(frm, "txtPONumber").Text = "QR-7"
+                                          TordaNoTests.ClickToolbar(tbMain, "cmdSave")
+                                      End Sub)
+            Assert.Contains("already been received", strShown)
+            Assert.Equal(FWShared.eFormMode.AddMode, CType(frm.FormMode, FWShared.eFormMode))
+            TordaNoTests.ClickToolbar(tbMain, "cmdUndo")
+            Assert.Equal(1, CInt(Scalar("SELECT COUNT(*) FROM ReceiveInventoryHeaderTable WHERE PONumber = 'QR-7'")))
+            ' Undo goes back to the receipt shown before, which is then printed.
+            Assert.Equal("QR-7", Field(frm, "txtPONumber").Text)
+
+            Environment.SetEnvironmentVariable("CRYSTAL_PRINT_DIR", strFolder)
+            strShown = Answered("OK", Sub() TordaNoTests.ClickToolbar(tbMain, "cmdPrint"))
+            Assert.True(strShown Is Nothing, strShown)
+            Dim strPrinted As String = File.ReadAllText(Directory.GetFiles(strFolder).Single())
+            Assert.Contains("QR-7", strPrinted)
+            Assert.Contains("FUSE", strPrinted)
+        Finally
+            Environment.SetEnvironmentVariable("CRYSTAL_PRINT_DIR", Nothing)
+            If Directory.Exists(strFolder) Then Directory.Delete(strFolder, True)
+            frmParent.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub InventoryTransactionsAreReviewedBySourceAndNeverChanged()
+        Dim intPart As Integer = NewCode("PartCodeTable", "PartCode", "GASKET")
+        Dim intLocation As Integer = NewCode("LocationCodeTable", "LocationCode", "EAST YARD")
+        ' Two movements of the gasket, posted as the posting forms post them.
+        Dim clsInvCommon As New GarroRo.clsInventoryCommonCommands
+        clsInvCommon.SQLConnection = Db()
+        clsInvCommon.SystemID = 1
+        clsInvCommon.InitializeClass()
+        clsInvCommon.SelectInventory(intLocation, intPart)
+        clsInvCommon.fldIntLocationID = intLocation
+        clsInvCommon.fldIntPartID = intPart
+        clsInvCommon.InsertInventory()
+        For Each strSource As String In New String() {"QUICK RECEIPT", "SUPPLIES"}
+            clsInvCommon.SelectInventoryByID(clsInvCommon.fldIntInventoryID)
+            clsInvCommon.fldIntVendorID = 1
+            clsInvCommon.fldIntEmployeeID = 1
+            clsInvCommon.fldStrSource = strSource
+            clsInvCommon.fldStrUserName = "TESTER"
+            clsInvCommon.fldStrPONumber = "T-" & strSource.Substring(0, 1)
+            clsInvCommon.fldSngTranQty = If(strSource = "SUPPLIES", 2, 6)
+            clsInvCommon.fldSngTranCost = 4
+            clsInvCommon.InsertTransaction()
+            clsInvCommon.UpdateInventory()
+        Next
+
+        Dim frmParent As Form = Nothing
+        Dim frm As TordaNo.frmStandard = OpenForm(New TordaNo.frmInventoryTransactionTable, "Inventory Transaction Table", frmParent)
+        Dim strFolder As String = Path.Combine(Path.GetTempPath(), "printed_" & Guid.NewGuid().ToString("N"))
+        Try
+            Dim tbMain As FWControls.FWToolbar = frm.FormToolBar
+            Search(tbMain, "PART CODE", "GASKET")
+            Assert.Equal("GASKET", Field(frm, "txtPartCode").Text)
+            Assert.Equal("EAST YARD", Field(frm, "txtLocationCode").Text)
+            Assert.Equal("QUICK RECEIPT", Field(frm, "txtSource").Text)
+            Assert.Equal(6D, Number(frm, "numTranQuantity"))
+            Assert.Equal(4D, Number(frm, "numCurrentQtyOnHand"))
+            TordaNoTests.ClickToolbar(tbMain, "cmdNext")
+            Assert.Equal("SUPPLIES", Field(frm, "txtSource").Text)
+            Assert.Equal(6D, Number(frm, "numOldQtyOnHand"))
+            Assert.Equal(4D, Number(frm, "numNewQtyOnHand"))
+
+            ' Found by its source too, and filtered to one source; nothing is added, edited or
+            ' deleted here.
+            Search(tbMain, "SOURCE", "SUPPLIES")
+            Assert.Equal("T-S", Field(frm, "txtPONumber").Text)
+            Environment.SetEnvironmentVariable("CRYSTAL_PRINT_DIR", strFolder)
+            Dim strShown As String = Answered("OK", Sub() TordaNoTests.ClickToolbar(tbMain, "cmdPrint"))
+            Assert.True(strShown Is Nothing, strShown)
+            Dim strPrinted As String = File.ReadAllText(Directory.GetFiles(strFolder).Single())
+            Assert.Contains("SUPPLIES TRANSACTION REPORT", strPrinted)
+            Assert.Contains("GASKET", strPrinted)
+            Search(tbMain, "PART CODE", "GASKET", "QUICK RECEIPT")
+            Assert.Equal("QUICK RECEIPT", Field(frm, "txtSource").Text)
+            Assert.Equal(1, CType(frm.objTable, GarroRo.clsInventoryTransactionTable).RecordCount)
+            Assert.False(tbMain.NewButtonEnabled)
+            Assert.False(tbMain.EditButtonEnabled)
+            Assert.False(tbMain.DeleteButtonEnabled)
+            Assert.False(Field(frm, "txtSource").Enabled)
+        Finally
+            Environment.SetEnvironmentVariable("CRYSTAL_PRINT_DIR", Nothing)
+            If Directory.Exists(strFolder) Then Directory.Delete(strFolder, True)
+            frmParent.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub TheInvoiceOfAReceivedPurchaseOrderIsShownWithItsLinesAndPrinted()
+        Dim intVendor As Integer = NewCode("VendorCodeTable", "VendorCode", "INVOICING VENDOR")
+        Dim intLocation As Integer = NewCode("LocationCodeTable", "LocationCode", "INVOICE SHOP")
+        Dim intPart As Integer = NewCode("PartCodeTable", "PartCode", "HOSE CLAMP")
+        Dim intInventory As Integer = CInt(Scalar("INSERT INTO InventoryMasterTable (SystemID, PartID, LocationID) VALUES (1, " & intPart & ", " & intLocation & "); SELECT @@IDENTITY"))
+        ' An issued order of 20 clamps at 0.75, received in full.
+        Dim intPO As Integer = CInt(Scalar("INSERT INTO POHeaderTable (SystemID, PONumber, Status, VendorID, LocationID, PODate) VALUES (1, 'PO-INV', 'ISSUED', " & intVendor & ", " & intLocation & ", '" & Today.ToString("MM/dd/yyyy") & "'); SELECT @@IDENTITY"))
+        Scalar("INSERT INTO PODetailTable (POHeaderID, ItemStatus, InventoryID, Quantity, PartCost) VALUES (" & intPO & ", 'ISSUED', " & intInventory & ", 20, 0.75)")
+        Dim intReceipt As Integer = CInt(Scalar("INSERT INTO ReceivePOHeaderTable (SystemID, POHeaderID, Status, ReceiptDate) VALUES (1, " & intPO & ", 'POSTED', '" & Today.ToString("MM/dd/yyyy") & "'); SELECT @@IDENTITY"))
+
+        ' The receipt's lines and its invoice, written as frmReceivePO writes them.
+        Dim clsRecPOCommon As New GarroRo.clsReceivePOCommon
+        clsRecPOCommon.SQLConnection = Db()
+        clsRecPOCommon.SystemID = 1
+        clsRecPOCommon.InitializeClass()
+        clsRecPOCommon.CreateDetail(intReceipt, intPO)
+        Dim clsInvoice As New GarroRo.clsInvoiceHeaderTable
+        clsInvoice.SQLConnection = Db()
+        clsInvoice.SystemID = 1
+        clsInvoice.InitializeClass()
+        clsInvoice.LoadRecordSet(3)
+        clsInvoice.NewRecord()
+        clsInvoice.fldIntPOHeaderID = intPO
+        clsInvoice.fldIntReceivePOHeaderID = intReceipt
+        clsInvoice.fldStrUserName = "TESTER"
+        clsInvoice.fldDInvoiceDate = Today
+        clsInvoice.fldDDueDate = Today.AddDays(30)
+        clsInvoice.fldStrVendorInvoiceNumber = "VI-5511"
+        clsInvoice.fldIntTermsID = 1
+        clsInvoice.SaveRecord()
+        clsRecPOCommon.AddInvoiceDetail(clsInvoice.fldIntInvoiceHeaderID, intReceipt)
+
+        Dim frmParent As Form = Nothing
+        Dim frm As TordaNo.frmStandard = OpenForm(New TordaNo.frmInvoicePO, "Invoice PO Table", frmParent)
+        Dim strFolder As String = Path.Combine(Path.GetTempPath(), "printed_" & Guid.NewGuid().ToString("N"))
+        Dim strShown As String
+        Try
+            Dim tbMain As FWControls.FWToolbar = frm.FormToolBar
+            Search(tbMain, "PO NUMBER", "PO-INV")
+            Assert.Equal("PO-INV", Field(frm, "txtPONumber").Text)
+            Assert.Equal("VI-5511", Field(frm, "txtVendorInvoiceNumber").Text)
+            Assert.Equal("INVOICING VENDOR", Field(frm, "txtVendorCode").Text)
+            ' Invoices are written by receiving: none is added, changed or deleted here.
+            Assert.False(tbMain.NewButtonEnabled)
+            Assert.False(tbMain.EditButtonEnabled)
+            Assert.False(tbMain.DeleteButtonEnabled)
+
+            CType(Field(frm, "btnPartInfo"), Button).PerformClick()
+            Dim dgParts As DataGrid = CType(Field(frm, "dgParts"), DataGrid)
+            Assert.Equal(1, CType(dgParts.DataSource, DataTable).Rows.Count)
+            Assert.Equal("HOSE CLAMP", Field(frm, "txtPartCode").Text)
+            Assert.Equal(20D, Number(frm, "numQuantity"))
+            CType(Field(frm, "btnVendorInfo"), Button).PerformClick()
+
+            Environment.SetEnvironmentVariable("CRYSTAL_PRINT_DIR", strFolder)
+            strShown = Answered("OK", Sub() TordaNoTests.ClickToolbar(tbMain, "cmdPrint"))
+            Assert.True(strShown Is Nothing, strShown)
+            Dim strPrinted As String = File.ReadAllText(Directory.GetFiles(strFolder).Single())
+            Assert.Contains("VI-5511", strPrinted)
+            Assert.Contains("HOSE CLAMP", strPrinted)
         Finally
             Environment.SetEnvironmentVariable("CRYSTAL_PRINT_DIR", Nothing)
             If Directory.Exists(strFolder) Then Directory.Delete(strFolder, True)
@@ -172,9 +380,12 @@ Public Class InventoryFormTests
         Return strShown
     End Function
 
-    ''' <summary>Picks a sort order on the toolbar, types the criteria and loads the records.</summary>
-    Private Shared Sub Search(ByVal tbMain As FWControls.FWToolbar, ByVal strSortOrder As String, ByVal strCriteria As String)
+    ''' <summary>Picks a sort order and filter on the toolbar (a form starts with those it closed
+    ''' with last), types the criteria and loads the records.</summary>
+    Private Shared Sub Search(ByVal tbMain As FWControls.FWToolbar, ByVal strSortOrder As String, ByVal strCriteria As String, _
+            Optional ByVal strFilter As String = "NO FILTER")
         CType(TordaNoTests.FindControl(tbMain, "cmbSortOrder"), ComboBox).SelectedItem = strSortOrder
+        CType(TordaNoTests.FindControl(tbMain, "cmbFilter"), ComboBox).SelectedItem = strFilter
         TordaNoTests.FindControl(tbMain, "txtCriteria").Text = strCriteria
         CType(TordaNoTests.FindControl(tbMain, "btnLoadSQL"), Button).PerformClick()
     End Sub
@@ -199,14 +410,21 @@ Public Class InventoryFormTests
     Private Function NewCode(ByVal strTable As String, ByVal strColumn As String, ByVal strCode As String, _
             Optional ByVal strMoreColumn As String = Nothing, Optional ByVal objMore As Object = Nothing) As Integer
         Dim cmd As New SqlCommand("INSERT INTO " & strTable & " (" & strColumn & If(strMoreColumn Is Nothing, "", ", " & strMoreColumn) & _
-            ") VALUES (@Code" & If(strMoreColumn Is Nothing, "", ", @More") & "); SELECT @@IDENTITY", cn)
+            ") VALUES (@Code" & If(strMoreColumn Is Nothing, "", ", @More") & "); SELECT @@IDENTITY", Db())
         cmd.Parameters.AddWithValue("@Code", strCode)
         If strMoreColumn IsNot Nothing Then cmd.Parameters.AddWithValue("@More", objMore)
         Return CInt(cmd.ExecuteScalar())
     End Function
 
+    ''' <summary>The test's connection, which the forms share: closing a form closes it, and it is
+    ''' opened again as the forms' SQLConnection does.</summary>
+    Private Function Db() As SqlConnection
+        If cn.State = ConnectionState.Closed Then cn.Open()
+        Return cn
+    End Function
+
     Private Function Scalar(ByVal strSQL As String) As Object
-        Return New SqlCommand(strSQL, cn).ExecuteScalar()
+        Return New SqlCommand(strSQL, Db()).ExecuteScalar()
     End Function
 #End Region
 
