@@ -356,28 +356,10 @@ Public Class InventoryFormTests
     ''' <summary>Runs the steps; each window they show modally (a message, a question, an error) is
     ''' answered with the button named, or closed, and its text is returned.</summary>
     Private Shared Function Answered(ByVal strButton As String, ByVal runSteps As Action) As String
-        Dim strShown As String = Nothing
-        Dim tmrWatch As New Timer With {.Interval = 300}
-        AddHandler tmrWatch.Tick, Sub()
-                                      For Each frmOpen As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Modal).ToList()
-                                          ' A message box draws its text; Mono keeps it in msgbox_text.
-                                          Dim fiText = frmOpen.GetType().GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
-                                          strShown &= frmOpen.Text & ": " & If(fiText Is Nothing, "", CStr(fiText.GetValue(frmOpen)) & " ") & String.Join(" ", (From c As Control In SharedTests.AllControls(frmOpen) Select c.Text).ToArray()) & vbLf
-                                          Dim btnAnswer As Button = SharedTests.AllControls(frmOpen).OfType(Of Button)().FirstOrDefault(Function(b) b.Text.Replace("&", "") = strButton)
-                                          If btnAnswer IsNot Nothing Then
-                                              btnAnswer.PerformClick()
-                                          Else
-                                              frmOpen.Close()
-                                          End If
-                                      Next
-                                  End Sub
-        tmrWatch.Start()
-        Try
+        Using watch As New ModalWatch With {.Answer = strButton}
             runSteps()
-        Finally
-            tmrWatch.Stop()
-        End Try
-        Return strShown
+            Return watch.Shown
+        End Using
     End Function
 
     ''' <summary>Picks a sort order and filter on the toolbar (a form starts with those it closed

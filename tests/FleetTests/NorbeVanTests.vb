@@ -43,6 +43,23 @@ Public Class NorbeVanTests
         Assert.True(intItems > 100, intItems & " items")
     End Sub
 
+    <Fact>
+    Public Sub TheInventoryMasterButtonOpensTheInventoryMasterTable()
+        Dim frmMain As NorbeVan.frmMain = ShowMainWindow()
+        Try
+            Using watch As New ModalWatch(frmMain)
+                Dim miClick = GetType(ToolBar).GetMethod("OnButtonClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+                Dim tbDisplay As ToolBar = SharedTests.AllControls(frmMain).OfType(Of ToolBar)().Single(Function(tb) tb.Buttons.Cast(Of ToolBarButton)().Any(Function(b) CStr(b.Tag) = "cmdInventory"))
+                Dim tbbInventory As ToolBarButton = tbDisplay.Buttons.Cast(Of ToolBarButton)().Single(Function(b) CStr(b.Tag) = "cmdInventory")
+                miClick.Invoke(tbDisplay, New Object() {New ToolBarButtonClickEventArgs(tbbInventory)})
+                Assert.True(watch.Shown Is Nothing, watch.Shown)
+            End Using
+            Assert.IsType(Of TordaNo.frmInventoryMasterTable)(frmMain.MdiChildren.Single(Function(f) f.Name = "Inventory Master Table"))
+        Finally
+            frmMain.Close()
+        End Try
+    End Sub
+
     ''' <summary>Signs on as modDemoProgram.SignOnServer does, then creates and shows the main window as
     ''' LoadMainForm does (Show rather than ShowDialog, so that a test can use it), with every module
     ''' a validated key can turn on.</summary>
