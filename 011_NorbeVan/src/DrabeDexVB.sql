@@ -272,6 +272,14 @@ CREATE TABLE InvoiceHeaderTable (
     Status nvarchar(10) NOT NULL DEFAULT ''
 )
 GO
+-- The invoice totals are kept by the database (012 clsInvoiceHeaderTable reads them; no insert or
+-- update of the program writes them): part cost and sales tax summed over the invoice's lines.
+CREATE TRIGGER InvoiceDetailTotals ON InvoiceDetailTable AFTER INSERT, UPDATE, DELETE AS
+UPDATE InvoiceHeaderTable SET
+    InvoiceTotalPartCost = ISNULL((SELECT SUM(InvoiceDetailTable.InvoiceQuantity * InvoiceDetailTable.InvoicePartCost) FROM InvoiceDetailTable WHERE InvoiceDetailTable.InvoiceHeaderID = InvoiceHeaderTable.InvoiceHeaderID), 0),
+    InvoiceTotalSalesTax = ISNULL((SELECT SUM(InvoiceDetailTable.InvoiceSalesTax) FROM InvoiceDetailTable WHERE InvoiceDetailTable.InvoiceHeaderID = InvoiceHeaderTable.InvoiceHeaderID), 0)
+WHERE InvoiceHeaderID IN (SELECT InvoiceHeaderID FROM inserted UNION SELECT InvoiceHeaderID FROM deleted)
+GO
 
 CREATE TABLE JobCodeTable (
     JobID int IDENTITY(1,1) NOT NULL PRIMARY KEY,
@@ -409,6 +417,14 @@ CREATE TABLE POHeaderTable (
     POSalesTax money NOT NULL DEFAULT 0
 )
 GO
+-- The purchase order totals are kept by the database (012 clsPOHeaderTable reads them; no insert
+-- or update of the program writes them): part cost (quantity x cost) and sales tax of the lines.
+CREATE TRIGGER PODetailTotals ON PODetailTable AFTER INSERT, UPDATE, DELETE AS
+UPDATE POHeaderTable SET
+    POPartCost = ISNULL((SELECT SUM(PODetailTable.Quantity * PODetailTable.PartCost) FROM PODetailTable WHERE PODetailTable.POHeaderID = POHeaderTable.POHeaderID), 0),
+    POSalesTax = ISNULL((SELECT SUM(PODetailTable.SalesTax) FROM PODetailTable WHERE PODetailTable.POHeaderID = POHeaderTable.POHeaderID), 0)
+WHERE POHeaderID IN (SELECT POHeaderID FROM inserted UNION SELECT POHeaderID FROM deleted)
+GO
 
 CREATE TABLE PostedFluidTicketTable (
     TicketID int IDENTITY(1,1) NOT NULL PRIMARY KEY,
@@ -498,6 +514,14 @@ CREATE TABLE ReceiveInventoryHeaderTable (
     TotalPartCost money NOT NULL DEFAULT 0,
     TotalSalesTax money NOT NULL DEFAULT 0
 )
+GO
+-- The quick receipt totals are kept by the database (012 clsReceiveInventoryHeaderTable reads them;
+-- 013 frmReceiveInventory spreads the freight by the part cost): sums over the receipt's lines.
+CREATE TRIGGER ReceiveInventoryDetailTotals ON ReceiveInventoryDetailTable AFTER INSERT, UPDATE, DELETE AS
+UPDATE ReceiveInventoryHeaderTable SET
+    TotalPartCost = ISNULL((SELECT SUM(ReceiveInventoryDetailTable.Quantity * ReceiveInventoryDetailTable.PartCost) FROM ReceiveInventoryDetailTable WHERE ReceiveInventoryDetailTable.ReceiveInventoryHeaderID = ReceiveInventoryHeaderTable.ReceiveInventoryHeaderID), 0),
+    TotalSalesTax = ISNULL((SELECT SUM(ReceiveInventoryDetailTable.SalesTax) FROM ReceiveInventoryDetailTable WHERE ReceiveInventoryDetailTable.ReceiveInventoryHeaderID = ReceiveInventoryHeaderTable.ReceiveInventoryHeaderID), 0)
+WHERE ReceiveInventoryHeaderID IN (SELECT ReceiveInventoryHeaderID FROM inserted UNION SELECT ReceiveInventoryHeaderID FROM deleted)
 GO
 
 CREATE TABLE ReceivePODetailTable (

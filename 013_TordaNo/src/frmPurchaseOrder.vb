@@ -3,8 +3,8 @@ Imports System.Data.SqlClient
 Imports FWShared
 ''' <summary>
 ''' Purchase order entry: a header panel for the order and a detail panel that toggles between the
-''' parts grid and the part entry fields. An OPEN order is issued through the special command, which
-''' makes it ready for frmReceivePO; an issued order is no longer changed here.
+''' parts grid and the part entry fields. The special command issues an OPEN order, which makes it
+''' ready for frmReceivePO, or voids it; after that the order is no longer changed here.
 ''' </summary>
 Public Class frmPurchaseOrder
     Inherits frmStandard
@@ -47,7 +47,7 @@ Public Class frmPurchaseOrder
         ActivePanel = panelVendorInformation.Name
         ' Detaches the detail grid so that header navigation does not move the detail binding.
         dgParts.DataSource = Nothing
-        MainToolBar.SpecialButtonToolTip = "Issue the Purchase Order - F5"
+        MainToolBar.SpecialButtonToolTip = "Change the Purchase Order Status - F5"
 
         objTable = clsHeader
 
@@ -397,7 +397,7 @@ Public Class frmPurchaseOrder
 
             CreateSQLLists(clsHeader)
 
-            MainToolBar.SpecialButtonToolTip = "Issue the Purchase Order - F5"
+            MainToolBar.SpecialButtonToolTip = "Change the Purchase Order Status - F5"
 
         Catch SQLError As SqlException
             Dim frmError As New frmDisplayError
@@ -474,6 +474,9 @@ Public Class frmPurchaseOrder
                 ' The line tax is stored from the vendor's rate.
                 clsDetail.fldSngPartsTaxRate = clsHeader.fldSngPartsTaxRate
                 clsDetail.SaveRecord()
+                ' Saving the header reads back the totals the database keeps over the lines.
+                clsHeader.Transaction = trnPO
+                clsHeader.SaveRecord()
                 trnPO.Commit()
                 FormMode = eFormMode.BrowseMode
                 FocusParts()
@@ -494,14 +497,15 @@ Public Class frmPurchaseOrder
     End Sub
 
     Private Sub frmPurchaseOrder_SpecialFunction() Handles Me.SpecialFunction
-        Dim intAnswer As Integer
+        Dim dlgStatus As frmPOStatus
         Beep()
-        ' Issuing is only offered from the header panel. The prompt defaults to No.
+        ' The status is changed only from the header panel, in the Change PO Status dialog (ISSUED
+        ' or VOID); Cancel leaves the order as it is.
         If ActivePanel = panelVendorInformation.Name Then
-            intAnswer = MessageBox.Show("Do you want to issue this Purchase Order?", "DrabeDex VB.Net", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2, MessageBoxOptions.DefaultDesktopOnly)
-            If intAnswer = DialogResult.Yes Then
+            dlgStatus = New frmPOStatus
+            If dlgStatus.ShowDialog() = DialogResult.OK Then
                 Refresh()
-                IssuePO()
+                ChangeStatus(dlgStatus.cmbNewStatus.Text)
             End If
         End If
     End Sub
@@ -593,10 +597,11 @@ Public Class frmPurchaseOrder
     End Sub
 
     ''' <summary>
-    ''' Issues the order: every line becomes ISSUED (clsInventoryCommonCommands.IssuePurchaseOrder)
-    ''' and the header ISSUED, in one SQL transaction. frmReceivePO then offers it for receiving.
+    ''' Gives the order its new status in one SQL transaction: ISSUED makes every line ISSUED
+    ''' (clsInventoryCommonCommands.IssuePurchaseOrder), so that frmReceivePO offers it for receiving;
+    ''' VOID makes every line VOID with nothing left on order (VoidPurchaseOrder).
     ''' </summary>
-    Private Sub IssuePO()
+    Private Sub ChangeStatus(ByVal strStatus As String)
         Dim trnPO As SqlTransaction
 
         Try
@@ -604,13 +609,17 @@ Public Class frmPurchaseOrder
             clsHeader.Transaction = trnPO
             clsInvCommon.Transaction = trnPO
 
-            clsInvCommon.IssuePurchaseOrder(clsHeader.fldIntPOHeaderID)
+            If strStatus = GarroRo.clsPODetailTable.statusVoid Then
+                clsInvCommon.VoidPurchaseOrder(clsHeader.fldIntPOHeaderID)
+            Else
+                clsInvCommon.IssuePurchaseOrder(clsHeader.fldIntPOHeaderID)
+            End If
             clsHeader.fldStrUserName = UserName
-            clsHeader.fldStrStatus = "ISSUED"
+            clsHeader.fldStrStatus = strStatus
             clsHeader.SaveRecord()
             trnPO.Commit()
 
-            MessageBox.Show("The Purchase Order was issued successfully!", "DrabeDexVB.NET", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, MessageBoxOptions.DefaultDesktopOnly)
+            MessageBox.Show("The Purchase Order is now " & strStatus & "!", "DrabeDexVB.NET", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, MessageBoxOptions.DefaultDesktopOnly)
 
             FormMode = eFormMode.BrowseMode
 

@@ -483,6 +483,9 @@ Public Class frmReceiveInventory
                 ' The line tax is stored from the vendor's rate.
                 clsDetail.fldSngPartsTaxRate = clsHeader.fldSngPartsTaxRate
                 clsDetail.SaveRecord()
+                ' Saving the header reads back the totals the database keeps over the lines.
+                clsHeader.Transaction = trnReceipt
+                clsHeader.SaveRecord()
                 trnReceipt.Commit()
                 FormMode = eFormMode.BrowseMode
 
@@ -625,6 +628,9 @@ Public Class frmReceiveInventory
             clsInvCommon.Transaction = trnReceipt
 
             GetDetail()
+            ' Saving the header first reads back its part total, by which the freight is spread.
+            clsHeader.fldStrUserName = UserName
+            clsHeader.SaveRecord()
             CalculateFreightFactor()
 
             clsDetail.MoveFirstRec()
@@ -661,7 +667,6 @@ Public Class frmReceiveInventory
             Next
             ' POSTED is set only after every line posted. Any status other than OPEN makes BindRow
             ' treat the receipt as posted.
-            clsHeader.fldStrUserName = UserName
             clsHeader.fldStrStatus = "POSTED"
             clsHeader.SaveRecord()
             trnReceipt.Commit()

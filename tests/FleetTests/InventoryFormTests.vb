@@ -101,11 +101,15 @@ Public Class InventoryFormTests
                                            CType(Field(frm, "btnVendorInfo"), Button).PerformClick()
                                        End Sub)
             Assert.True(strShown Is Nothing, strShown)
+            ' The order's totals the database keeps over its lines: 10 x 4.00 and 5% of it.
+            Assert.Equal(40D, Number(frm, "numPOPartCost"))
+            Assert.Equal(2D, Number(frm, "numPOSalesTax"))
             Dim strHeaderID As String = CStr(Scalar("SELECT POHeaderID FROM POHeaderTable WHERE PONumber = 'PO-100'"))
             Assert.Equal("OPEN|10|4|2|0", Scalar("SELECT ItemStatus + '|' + CAST(Quantity AS varchar) + '|' + CAST(PODetailTable.PartCost AS varchar) + '|' + CAST(SalesTax AS varchar) + '|' + CAST(QtyOnHand AS varchar) FROM PODetailTable INNER JOIN InventoryMasterTable ON PODetailTable.InventoryID = InventoryMasterTable.InventoryID WHERE POHeaderID = " & strHeaderID & " AND PartID = " & intPart & " AND LocationID = " & intLocation))
 
-            strShown = Answered("Yes", Sub() TordaNoTests.ClickToolbar(tbMain, "cmdSpecial"))
-            Assert.Contains("issued successfully", strShown)
+            ' Issued in the Change PO Status dialog, whose choice starts at ISSUED.
+            strShown = Answered("Update Status - F5", Sub() TordaNoTests.ClickToolbar(tbMain, "cmdSpecial"))
+            Assert.Contains("is now ISSUED", strShown)
             Assert.Equal("ISSUED|ISSUED", Scalar("SELECT Status + '|' + ItemStatus FROM POHeaderTable INNER JOIN PODetailTable ON POHeaderTable.POHeaderID = PODetailTable.POHeaderID WHERE POHeaderTable.POHeaderID = " & strHeaderID))
             ' An issued order is left to receiving: it is neither edited, deleted nor issued again.
             Search(tbMain, "VENDOR CODE", "ACME PARTS")
@@ -147,6 +151,7 @@ Public Class InventoryFormTests
                                            Field(frm, "txtPONumber").Text = "QR-7"
                                            SetLookup(frm, "lookVendorCode", "QUICK VENDOR", intVendor)
                                            SetLookup(frm, "lookLocationCode", "RECEIVING", intLocation)
+                                           Field(frm, "numTotalFreight").Text = "2.38"
                                            TordaNoTests.ClickToolbar(tbMain, "cmdSave")
 
                                            ' 5 wipers at 3.00, taxable at the vendor's 10%; 8 fuses at 1.10, not taxed.
@@ -163,13 +168,17 @@ Public Class InventoryFormTests
                                            CType(Field(frm, "chkTaxable"), CheckBox).Checked = False
                                            TordaNoTests.ClickToolbar(tbMain, "cmdSave")
                                            CType(Field(frm, "btnVendorInfo"), Button).PerformClick()
-                                           TordaNoTests.ClickToolbar(tbMain, "cmdSpecial")
                                        End Sub)
+            Assert.True(strShown Is Nothing, strShown)
+            ' The part total the database keeps over the lines: 5 x 3.00 + 8 x 1.10.
+            Assert.Equal(23.8D, Number(frm, "numTotalPartCost"))
+            strShown = Answered("Yes", Sub() TordaNoTests.ClickToolbar(tbMain, "cmdSpecial"))
             Assert.Contains("posted successfully", strShown)
             Assert.Equal("POSTED", Scalar("SELECT Status FROM ReceiveInventoryHeaderTable WHERE PONumber = 'QR-7'"))
-            ' (10 x 2.00 + 5 x 3.00 + 1.50 tax) / 15 = 2.4333; the fuses come in at their price.
-            Assert.Equal("15|2.4333", Scalar("SELECT CAST(QtyOnHand AS varchar) + '|' + CAST(PartCost AS varchar) FROM InventoryMasterTable WHERE PartID = " & intWiper & " AND LocationID = " & intLocation))
-            Assert.Equal("8|1.1", Scalar("SELECT CAST(QtyOnHand AS varchar) + '|' + CAST(PartCost AS varchar) FROM InventoryMasterTable WHERE PartID = " & intFuse & " AND LocationID = " & intLocation))
+            ' The freight, 2.38 over 23.80 of parts, adds a tenth of each line's cost:
+            ' (10 x 2.00 + 5 x 3.00 + 1.50 tax + 1.50 freight) / 15 = 2.5333, (8.80 + 0.88) / 8 = 1.21.
+            Assert.Equal("15|2.5333", Scalar("SELECT CAST(QtyOnHand AS varchar) + '|' + CAST(PartCost AS varchar) FROM InventoryMasterTable WHERE PartID = " & intWiper & " AND LocationID = " & intLocation))
+            Assert.Equal("8|1.21", Scalar("SELECT CAST(QtyOnHand AS varchar) + '|' + CAST(PartCost AS varchar) FROM InventoryMasterTable WHERE PartID = " & intFuse & " AND LocationID = " & intLocation))
             Assert.Equal("QUICK RECEIPT|5|1.5|QR-7", Scalar("SELECT Source + '|' + CAST(TranQty AS varchar) + '|' + CAST(TranTax AS varchar) + '|' + PONumber FROM InventoryTransactionTable INNER JOIN InventoryMasterTable ON InventoryTransactionTable.InventoryID = InventoryMasterTable.InventoryID WHERE PartID = " & intWiper))
             Assert.False(tbMain.EditButtonEnabled)
 
@@ -308,6 +317,8 @@ Public Class InventoryFormTests
             Assert.Equal("PO-INV", Field(frm, "txtPONumber").Text)
             Assert.Equal("VI-5511", Field(frm, "txtVendorInvoiceNumber").Text)
             Assert.Equal("INVOICING VENDOR", Field(frm, "txtVendorCode").Text)
+            ' The total the database keeps over the invoice's lines: 20 x 0.75.
+            Assert.Equal(15D, Number(frm, "numInvoicePartCost"))
             ' Invoices are written by receiving: none is added, changed or deleted here.
             Assert.False(tbMain.NewButtonEnabled)
             Assert.False(tbMain.EditButtonEnabled)
@@ -355,11 +366,29 @@ Public Class InventoryFormTests
 
     ''' <summary>Runs the steps; each window they show modally (a message, a question, an error) is
     ''' answered with the button named, or closed, and its text is returned.</summary>
-    Private Shared Function Answered(ByVal strButton As String, ByVal runSteps As Action) As String
-        Using watch As New ModalWatch With {.Answer = strButton}
+    Friend Shared Function Answered(ByVal strButton As String, ByVal runSteps As Action) As String
+        Dim strShown As String = Nothing
+        Dim tmrWatch As New Timer With {.Interval = 300}
+        AddHandler tmrWatch.Tick, Sub()
+                                      For Each frmOpen As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Modal).ToList()
+                                          ' A message box draws its text; Mono keeps it in msgbox_text.
+                                          Dim fiText = frmOpen.GetType().GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+                                          strShown &= frmOpen.Text & ": " & If(fiText Is Nothing, "", CStr(fiText.GetValue(frmOpen)) & " ") & String.Join(" ", (From c As Control In SharedTests.AllControls(frmOpen) Select c.Text).ToArray()) & vbLf
+                                          Dim btnAnswer As Button = SharedTests.AllControls(frmOpen).OfType(Of Button)().FirstOrDefault(Function(b) b.Text.Replace("&", "") = strButton)
+                                          If btnAnswer IsNot Nothing Then
+                                              btnAnswer.PerformClick()
+                                          Else
+                                              frmOpen.Close()
+                                          End If
+                                      Next
+                                  End Sub
+        tmrWatch.Start()
+        Try
             runSteps()
-            Return watch.Shown
-        End Using
+        Finally
+            tmrWatch.Stop()
+        End Try
+        Return strShown
     End Function
 
     ''' <summary>Picks a sort order and filter on the toolbar (a form starts with those it closed
@@ -372,16 +401,16 @@ Public Class InventoryFormTests
         CType(TordaNoTests.FindControl(tbMain, "btnLoadSQL"), Button).PerformClick()
     End Sub
 
-    Private Shared Function Field(ByVal frm As Form, ByVal strName As String) As Control
+    Friend Shared Function Field(ByVal frm As Form, ByVal strName As String) As Control
         Return TordaNoTests.FindControl(frm, strName)
     End Function
 
-    Private Shared Function Number(ByVal frm As Form, ByVal strName As String) As Decimal
+    Friend Shared Function Number(ByVal frm As Form, ByVal strName As String) As Decimal
         Return CType(Field(frm, strName), FWControls.FWNumber).Value
     End Function
 
     ''' <summary>Fills a lookup as choosing a code in it does: its text and the code's key.</summary>
-    Private Shared Sub SetLookup(ByVal frm As Form, ByVal strName As String, ByVal strCode As String, ByVal intID As Integer)
+    Friend Shared Sub SetLookup(ByVal frm As Form, ByVal strName As String, ByVal strCode As String, ByVal intID As Integer)
         Dim lookCode As FWControls.FWLookUp = CType(Field(frm, strName), FWControls.FWLookUp)
         lookCode.Text = strCode
         lookCode.PrimaryKey = intID
@@ -389,7 +418,7 @@ Public Class InventoryFormTests
 
     ''' <summary>Adds a code row (part, location, bin, vendor ...), with one more column if given, and
     ''' returns its ID.</summary>
-    Private Function NewCode(ByVal strTable As String, ByVal strColumn As String, ByVal strCode As String, _
+    Friend Function NewCode(ByVal strTable As String, ByVal strColumn As String, ByVal strCode As String, _
             Optional ByVal strMoreColumn As String = Nothing, Optional ByVal objMore As Object = Nothing) As Integer
         Dim cmd As New SqlCommand("INSERT INTO " & strTable & " (" & strColumn & If(strMoreColumn Is Nothing, "", ", " & strMoreColumn) & _
             ") VALUES (@Code" & If(strMoreColumn Is Nothing, "", ", @More") & "); SELECT @@IDENTITY", Db())
