@@ -334,19 +334,25 @@ Public Class frmStandard
     ''' <summary>
     ''' Validates the control being edited (a lookup resolves its code), as leaving it does, and
     ''' returns False when it refuses its value. Mono's ContainerControl.Validate validates nothing
-    ''' and returns True, so there the next field is made the active control, which runs the
-    ''' edited control's Validating and Validated; a refusal keeps it active.
+    ''' and returns True, so there the edited control and the containers around it within this form
+    ''' are sent their Validating and Validated as Windows sends them; the focus stays put.
     ''' </summary>
     Public Shadows Function Validate() As Boolean
+        If IsNothing(Type.GetType("Mono.Runtime")) Then Return MyBase.Validate()
         Dim ctlEdited As Control = ActiveControl
-        If IsNothing(Type.GetType("Mono.Runtime")) OrElse IsNothing(ctlEdited) Then Return MyBase.Validate()
-        Dim ctlNext As Control = GetNextControl(ctlEdited, True)
-        Do Until IsNothing(ctlNext) OrElse (ctlNext.CanSelect AndAlso Not ctlEdited.Contains(ctlNext))
-            ctlNext = GetNextControl(ctlNext, True)
+        Do While TypeOf ctlEdited Is ContainerControl AndAlso Not IsNothing(CType(ctlEdited, ContainerControl).ActiveControl)
+            ctlEdited = CType(ctlEdited, ContainerControl).ActiveControl
         Loop
-        If IsNothing(ctlNext) Then Return True
-        ActiveControl = ctlNext
-        Return ActiveControl Is ctlNext
+        Dim eValidating As New CancelEventArgs
+        Do Until IsNothing(ctlEdited) OrElse ctlEdited Is Me
+            If ctlEdited.CausesValidation Then
+                GetType(Control).GetMethod("OnValidating", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(ctlEdited, New Object() {eValidating})
+                If eValidating.Cancel Then Return False
+                GetType(Control).GetMethod("OnValidated", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(ctlEdited, New Object() {EventArgs.Empty})
+            End If
+            ctlEdited = ctlEdited.Parent
+        Loop
+        Return True
     End Function
 
     Public Sub New()

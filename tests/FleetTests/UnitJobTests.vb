@@ -518,25 +518,26 @@ Public Class UnitJobTests
     ''' </summary>
     Private Function ChangeUnitID(ByVal strOldCode As String, ByVal strNewCode As String) As List(Of String)
         Dim colShown As New List(Of String)
-        Dim colOthers As List(Of String) = jobs.RunJob(New TordaNo.frmUnitMasterTable, "Unit Master Table",
+        ' Started before the job's DialogAnswers, so that it meets the dialog first (Mono runs due
+        ' timers in the order they were started).
+        Using tmrDialog As New Timer With {.Interval = 50}
+            AddHandler tmrDialog.Tick, Sub()
+                                           Dim dlg As Form = Application.OpenForms.OfType(Of TordaNo.frmChangeUnitID)().FirstOrDefault()
+                                           If dlg Is Nothing Then Return
+                                           tmrDialog.Stop()
+                                           Field(dlg, "txtNewUnitID").Text = strNewCode
+                                           colShown.Add(dlg.Text & ": " & Field(dlg, "txtNewUnitID").Text)
+                                           CType(Field(dlg, "btnChangeID"), Button).PerformClick()
+                                           If Not dlg.IsDisposed Then dlg.Close()
+                                       End Sub
+            tmrDialog.Start()
+            colShown.AddRange(jobs.RunJob(New TordaNo.frmUnitMasterTable, "Unit Master Table",
                Sub(frm, tbMain)
                    Find(tbMain, strOldCode, "UNIT ID")
-                   Using tmrDialog As New Timer With {.Interval = 50}
-                       AddHandler tmrDialog.Tick, Sub()
-                                                      Dim dlg As Form = Application.OpenForms.OfType(Of TordaNo.frmChangeUnitID)().FirstOrDefault()
-                                                      If dlg Is Nothing Then Return
-                                                      tmrDialog.Stop()
-                                                      Field(dlg, "txtNewUnitID").Text = strNewCode
-                                                      colShown.Add(dlg.Text & ": " & Field(dlg, "txtNewUnitID").Text)
-                                                      CType(Field(dlg, "btnChangeID"), Button).PerformClick()
-                                                      If Not dlg.IsDisposed Then dlg.Close()
-                                                  End Sub
-                       tmrDialog.Start()
-                       ClickToolbar(tbMain, "cmdSpecial")
-                   End Using
+                   ClickToolbar(tbMain, "cmdSpecial")
                    Assert.Equal(If(strNewCode = "", strOldCode, strNewCode), Field(frm, "txtUnitID").Text)
-               End Sub, bOnlyDeleteQuestion:=False)
-        colShown.AddRange(colOthers)
+               End Sub, bOnlyDeleteQuestion:=False))
+        End Using
         Return colShown
     End Function
 
