@@ -82,7 +82,7 @@ Public Class clsUpdateDemo
 
     Private Sub SystemControl()
         Dim dtmToday As Date = Today
-        Dim dtmMonthStart As Date = CStr(Today.Month) & "\01\" & Today.Year
+        Dim dtmMonthStart As Date = CStr(Today.Month) & "/01/" & Today.Year
         Dim intEXE As Integer
         Dim intLen As Integer
         Dim strPicturePath As String

@@ -27,24 +27,23 @@ Public Class frmAboutDrabeDex
     strReportFormsVersion = Space(0)
     strSharedVersion = Space(0)
 
-    ' Uppercasing lets the Replace match however the path is cased, e.g.
-    ' "C:\Apps\NorbeVan.exe" becomes "C:\APPS\", the folder with its trailing backslash. If
-    ' the exe is renamed, nothing is removed and every lookup below fails.
-    x = x.ToUpper
-    x = x.Replace("NORBEVAN.EXE", "")
+    ' This leaves the folder with its trailing separator, e.g. "/opt/app/NorbeVan.exe" becomes
+    ' "/opt/app/". The names are written as the build makes them, since a file system may tell case
+    ' apart. If the exe is renamed, nothing is removed and every lookup below fails.
+    x = x.Replace("NorbeVan.exe", "")
     ' Each file must sit beside the exe. GetVersionInfo throws FileNotFoundException for a missing
     ' one, which ends Load before any label is set.
-    strVersion = FileVersionInfo.GetVersionInfo(x & "NorbeVan.EXE").FileVersion.ToString
-    strControlsVersion = FileVersionInfo.GetVersionInfo(x & "FWControls.DLL").FileVersion.ToString
-    strDataClassVersion = FileVersionInfo.GetVersionInfo(x & "GarroRo.DLL").FileVersion.ToString
-    strFormsVersion = FileVersionInfo.GetVersionInfo(x & "TordaNo.DLL").FileVersion.ToString
-    strReportClassVersion = FileVersionInfo.GetVersionInfo(x & "FWReportClass.DLL").FileVersion.ToString
-    strReportFormsVersion = FileVersionInfo.GetVersionInfo(x & "FWReportForms.DLL").FileVersion.ToString
-    strSharedVersion = FileVersionInfo.GetVersionInfo(x & "FWShared.DLL").FileVersion.ToString
+    strVersion = FileVersionInfo.GetVersionInfo(x & "NorbeVan.exe").FileVersion.ToString
+    strControlsVersion = FileVersionInfo.GetVersionInfo(x & "FWControls.dll").FileVersion.ToString
+    strDataClassVersion = FileVersionInfo.GetVersionInfo(x & "GarroRo.dll").FileVersion.ToString
+    strFormsVersion = FileVersionInfo.GetVersionInfo(x & "TordaNo.dll").FileVersion.ToString
+    strReportClassVersion = FileVersionInfo.GetVersionInfo(x & "FWReportClass.dll").FileVersion.ToString
+    strReportFormsVersion = FileVersionInfo.GetVersionInfo(x & "FWReportForms.dll").FileVersion.ToString
+    strSharedVersion = FileVersionInfo.GetVersionInfo(x & "FWShared.dll").FileVersion.ToString
 
-    ' Unlike x, this keeps the original case and the exe name.
+    ' Unlike x, this keeps the exe name.
     strAppPath = Assembly.GetExecutingAssembly.Location
-    strCopywrite = FileVersionInfo.GetVersionInfo(x & "NorbeVan.EXE").LegalCopyright
+    strCopywrite = FileVersionInfo.GetVersionInfo(x & "NorbeVan.exe").LegalCopyright
 
     lblVersion.Text = strVersion
     lblAppPath.Text = strAppPath

@@ -1,4 +1,4 @@
-Partial Class frmPleaseWait
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> Partial Class frmPleaseWait
     Inherits System.Windows.Forms.Form
 
     Friend WithEvents lblPleaseWait As System.Windows.Forms.Label

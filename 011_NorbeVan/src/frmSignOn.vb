@@ -508,7 +508,7 @@ Public Class frmSignOn
             'Reopen Connnection, so Server will be instanced properly
             cnLocal = New SqlClient.SqlConnection
             strConnectionString = "packet size=4096;user id=sa;password=<sa-password>;initial catalog=DrabeDexVB;data source=""ReplaceName"";" & _
-                                    "Connect Timeout=30;persist security info=False;"
+                                    "Connect Timeout=30;persist security info=True;"
 
             strConnectionString = strConnectionString.Replace("ReplaceName", strComputerName)
 
@@ -586,7 +586,7 @@ Public Class frmSignOn
             'Reopen Connnection, so Server will be instanced properly
             cnLocal = New SqlClient.SqlConnection
             strConnectionString = "user id=sa;password=<sa-password>;initial catalog=DrabeDexVB;" & _
-                                    "integrated security=False;persist security info=False;" & _
+                                    "integrated security=False;persist security info=True;" & _
                                     "packet size=4096"
 
             cnLocal.ConnectionString = strConnectionString

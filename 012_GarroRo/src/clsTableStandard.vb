@@ -205,9 +205,6 @@ Public MustInherit Class clsTableStandard
         ' Each call adds another table style to the grid.
         Dim objDGS As New DataGridTableStyle()
         dg.TableStyles.AddRange(New System.Windows.Forms.DataGridTableStyle() {objDGS})
-        ' SetDataGrid names this style and adds it again. Taking it out when it is named lets that
-        ' add through, where the grid would refuse the same mapping name twice.
-        AddHandler objDGS.MappingNameChanged, Sub() dg.TableStyles.Remove(objDGS)
         dg.AllowSorting = True
         dg.AllowNavigation = False
 
@@ -232,6 +229,15 @@ Public MustInherit Class clsTableStandard
             ' when its MappingName matches the bound table's name.
             If strTableName <> "NONE" Then .MappingName = strTableName
         End With
+        ' SetDataGrid fills this style with its columns and adds it to the grid again. Mono's grid
+        ' refuses a style whose mapping name it holds, even that same style (the .NET grid takes it),
+        ' so the style leaves the grid with its first column, and that add puts it back.
+        Dim hFirstColumn As System.ComponentModel.CollectionChangeEventHandler = Nothing
+        hFirstColumn = Sub()
+                           RemoveHandler objDGS.GridColumnStyles.CollectionChanged, hFirstColumn
+                           dg.TableStyles.Remove(objDGS)
+                       End Sub
+        AddHandler objDGS.GridColumnStyles.CollectionChanged, hFirstColumn
     End Sub
 
 

@@ -1,4 +1,4 @@
-Partial Class frmContractCodeTable
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> Partial Class frmContractCodeTable
 #Region "Windows Form Designer generated code "
 	<System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
         Me.numAllocation = New FWControls.FWNumber

@@ -303,6 +303,8 @@ Public Class frmMaintenanceHistory
 
             MaxRecords(strFormName) = CInt(numMaxUnits.Value)
 
+            ' The history class opened a connection of its own for this window; it closes with it.
+            clsHistory.SQLConnection.Close()
             clsHistory = Nothing
             Me.Dispose()
 

@@ -1,4 +1,4 @@
-Partial Class frmTimeTrackerTable
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> Partial Class frmTimeTrackerTable
     Inherits frmStandard
 
     'Form overrides dispose to clean up the component list.

@@ -219,6 +219,8 @@ Partial Public Class frmVendorHistory
             modWindowLocation.State(strWindowName) = WindowState
             modWindowLocation.MaxRecords(strWindowName) = numMaxUnits.Value
 
+            ' The history class opened a connection of its own for this window; it closes with it.
+            clsHistory.SQLConnection.Close()
             clsHistory = Nothing
             Me.Dispose()
         Catch SQLExcept As SqlException
@@ -238,7 +240,7 @@ Partial Public Class frmVendorHistory
         strWindowName = Me.Name
 
         Try
-            Text = "Maintenance History Review"
+            Text = "Vendor History Review"
 
             AcceptButton = btnSearch
 

@@ -41,7 +41,7 @@ Public Class frmJobCodeReports
 
 
         Me.SuspendLayout()
-        Me.Text = "Customer Code List"
+        Me.Text = "Job Code List"
         chkActiveOnly.Checked = True
 
         ' Load Report Type Combo

@@ -140,7 +140,7 @@ Public Class frmUnitTrackerReports
         Dim strType As String = Space(0)
 
         Me.SuspendLayout()
-        Me.Text = "Time Tracker Reports"
+        Me.Text = "Unit Tracker Reports"
 
         With cmbTypeReport
             ' This keeps clsRpt.TypeReports in its own order. Setting SelectedIndex to 0 fills the
