@@ -9,12 +9,14 @@ Imports Xunit
 ''' Reports stand-in.
 ''' </summary>
 Public Class TrackerSecurityFormTests
-    Implements IClassFixture(Of TestDatabase)
+    Implements IClassFixture(Of TestDatabase), IClassFixture(Of ProgramDatabase)
 
     Private ReadOnly cn As SqlConnection
+    Private ReadOnly cnProgram As SqlConnection
 
-    Public Sub New(ByVal db As TestDatabase)
+    Public Sub New(ByVal db As TestDatabase, ByVal dbProgram As ProgramDatabase)
         cn = db.Connection
+        cnProgram = dbProgram.Connection
     End Sub
 
     <Fact>
@@ -22,7 +24,7 @@ Public Class TrackerSecurityFormTests
         AddUnit("VAN 1")
         AddUnit("VAN 2")
         Dim frmParent As Form = Nothing
-        Using watch As New DialogWatch
+        Using watch As New ModalWatch
             Dim frm As TordaNo.frmStandard = OpenForm(New TordaNo.frmTrackerMasterTable, "Tracker Master Table", frmParent)
             Try
                 Dim tbMain As FWControls.FWToolbar = frm.FormToolBar
@@ -42,9 +44,10 @@ Public Class TrackerSecurityFormTests
                 ' Special without a new location: refused with its message, nothing written.
                 ClickToolbar(tbMain, "cmdSpecial", True)
                 Assert.Contains("You must enter a valid New Location!", watch.Shown)
-                Assert.Equal(0, CInt(Scalar("SELECT COUNT(*) FROM TrackerHistoryTable")))
+                Assert.Equal(0, CInt(Scalar("SELECT COUNT(*) FROM TrackerHistoryTable WHERE UnitID = " & UnitID("VAN 2"))))
 
-                Dim strPrinted As String = Print(tbMain)
+                ' Unit Tracker Reports, as its menu item opens it: where every unit is.
+                Dim strPrinted As String = PrintListReport(New FWReportForms.frmUnitTrackerReports, "Unit Tracker Reports", Sub(colChoices) Return)
                 Assert.Contains("SUMMARY TRACKER LOCATION LIST", strPrinted)
                 Assert.Contains("VAN 1", strPrinted)
                 Assert.Contains("VAN 2", strPrinted)
@@ -67,7 +70,7 @@ Public Class TrackerSecurityFormTests
         Exec("INSERT INTO LocationCodeTable (SystemID, LocationCode) VALUES (1, 'YARD')")
         Dim datOut As Date = Today.AddDays(1).AddHours(8)
         Dim frmParent As Form = Nothing
-        Using watch As New DialogWatch
+        Using watch As New ModalWatch
             Dim frm As TordaNo.frmStandard = OpenForm(New TordaNo.frmTrackerMasterTable, "Tracker Master Table", frmParent)
             Try
                 Dim tbMain As FWControls.FWToolbar = frm.FormToolBar
@@ -132,7 +135,7 @@ Public Class TrackerSecurityFormTests
         Next
 
         Dim frmParent As Form = Nothing
-        Using watch As New DialogWatch
+        Using watch As New ModalWatch
             Dim frm As TordaNo.frmStandard = OpenForm(New TordaNo.frmTrackerHistoryTable, "Tracker History Table", frmParent)
             Try
                 Dim tbMain As FWControls.FWToolbar = frm.FormToolBar
@@ -168,15 +171,14 @@ Public Class TrackerSecurityFormTests
     End Sub
 
     ''' <summary>
-    ''' A user added on the security screen gets every right; rights taken away on its grids are what
-    ''' frmMain then reads for the user: SetTableSecurity's rows (a menu item per row) and
-    ''' CreateForm's CheckIsReadOnly.
+    ''' A user added on the security screen gets every right, which its grids then change; the user
+    ''' and the rights are listed on the Security List and deleted together.
     ''' </summary>
     <Fact>
     Public Sub TheSecurityScreenGivesANewUserEveryRightAndTakesAwayTheOnesUnticked()
         Dim intClerk As Integer
         Dim frmParent As Form = Nothing
-        Using watch As New DialogWatch
+        Using watch As New ModalWatch
             Dim frm As TordaNo.frmStandard = OpenForm(New TordaNo.frmSecurityTable, "Security Master Table", frmParent)
             Try
                 Dim tbMain As FWControls.FWToolbar = frm.FormToolBar
@@ -196,11 +198,15 @@ Public Class TrackerSecurityFormTests
                 Next
                 intClerk = CInt(Scalar("SELECT SecurityID FROM SecurityCodeTable WHERE UserName = 'CLERK'"))
                 Dim intManager As Integer = CInt(Scalar("SELECT SecurityID FROM SecurityCodeTable WHERE UserName = 'MANAGER'"))
-                For Each strRights As String In {"SecurityPermissionTable", "SecurityReportsTable", "SecurityUtilitiesTable", "SecurityOtherTable"}
-                    Assert.Equal(0, CInt(Scalar("SELECT COUNT(*) FROM " & strRights & " WHERE SecurityID = " & intClerk & " AND Granted = 0")))
+                ' One granted row for each item each rights class lists.
+                For Each objRights In {New With {.Table = "SecurityPermissionTable", .Items = Listed(New GarroRo.clsSecurityPermissionTable, Function(c) c.colSecurityItems)},
+                                       New With {.Table = "SecurityReportsTable", .Items = Listed(New GarroRo.clsSecurityReportsTable, Function(c) c.colSecurityItems)},
+                                       New With {.Table = "SecurityUtilitiesTable", .Items = Listed(New GarroRo.clsSecurityUtilitiesTable, Function(c) c.colSecurityItems)},
+                                       New With {.Table = "SecurityOtherTable", .Items = Listed(New GarroRo.clsSecurityOtherTable, Function(c) c.colSecurityItems)}}
+                    Dim dtRights As DataTable = Table("SELECT SecurityItem, Granted FROM " & objRights.Table & " WHERE SecurityID = " & intClerk)
+                    Assert.Equal(objRights.Items, dtRights.Rows.Count)
+                    Assert.True(dtRights.Rows.Cast(Of DataRow)().All(Function(r) CBool(r("Granted"))))
                 Next
-                Assert.True(CInt(Scalar("SELECT COUNT(*) FROM SecurityPermissionTable WHERE SecurityID = " & intClerk)) > 60)
-                Assert.Equal(7, CInt(Scalar("SELECT COUNT(*) FROM SecurityUtilitiesTable WHERE SecurityID = " & intClerk)))
 
                 TordaNoTests.FindControl(tbMain, "txtCriteria").Text = "CLERK"
                 CType(TordaNoTests.FindControl(tbMain, "btnLoadSQL"), Button).PerformClick()
@@ -215,12 +221,18 @@ Public Class TrackerSecurityFormTests
                 ClickToolbar(tbMain, "cmdSave", True)
                 Assert.Equal(strRefused, watch.Shown)
 
-                Dim strPrinted As String = Print(tbMain)
-                Assert.Contains("CLERK", strPrinted)
-                Assert.Contains("MANAGER", strPrinted)
+                ' The Security List, as its menu item opens it, for the clerk: each right once.
+                Dim strPrinted As String = PrintListReport(New FWReportForms.frmMasterTableReports, "Security Master List", Sub(colChoices)
+                                                                                                                            colChoices.Single(Function(c) c.Name = "lookFirstCode").Text = "CLERK"
+                                                                                                                            colChoices.Single(Function(c) c.Name = "lookLastCode").Text = "CLERK"
+                                                                                                                        End Sub)
+                Assert.Contains("SECURITY CODE LIST", strPrinted)
+                Assert.Contains("Unit Tracker Reports", strPrinted)
+                Assert.DoesNotContain("MANAGER", strPrinted)
 
                 TordaNoTests.FindControl(tbMain, "txtCriteria").Text = "MANAGER"
                 CType(TordaNoTests.FindControl(tbMain, "btnLoadSQL"), Button).PerformClick()
+                watch.Answer = "Yes"
                 ClickToolbar(tbMain, "cmdDelete", True)
                 Assert.Equal(0, CInt(Scalar("SELECT COUNT(*) FROM SecurityCodeTable WHERE SecurityID = " & intManager)))
                 Assert.Equal(0, CInt(Scalar("SELECT COUNT(*) FROM SecurityPermissionTable WHERE SecurityID = " & intManager)))
@@ -229,24 +241,116 @@ Public Class TrackerSecurityFormTests
                 frmParent.Close()
             End Try
 
-            ' What frmMain reads for the clerk, by its own classes.
-            Dim clsPermission As New GarroRo.clsSecurityPermissionTable
-            clsPermission.SQLConnection = cn
-            clsPermission.InitializeClass()
-            clsPermission.Criteria = intClerk.ToString
-            clsPermission.LoadRecordSet(3)
-            Dim colGranted = clsPermission.DataTable.Rows.Cast(Of DataRow)().ToDictionary(Function(r) CStr(r("SecurityItem")), Function(r) CBool(r("Granted")))
-            Assert.False(colGranted("Unit Master Table"))
-            Assert.True(colGranted("Vendor Code Table"))
-            Assert.True(clsPermission.CheckIsReadOnly(intClerk, "Vendor Code Table"))
-            Assert.False(clsPermission.CheckIsReadOnly(intClerk, "Unit Component Table"))
-            Dim clsReports As New GarroRo.clsSecurityReportsTable
-            clsReports.SQLConnection = cn
-            clsReports.InitializeClass()
-            Assert.False(clsReports.CheckPermission(intClerk, "Unit Tracker Reports"))
-            Assert.True(clsReports.CheckPermission(intClerk, "Unit Master List"))
+            ' The clerk's rights as the grids left them.
+            Dim dtTables As DataTable = Table("SELECT SecurityItem, Granted, ReadOnly FROM SecurityPermissionTable WHERE SecurityID = " & intClerk & " AND (Granted = 0 OR ReadOnly = 1)")
+            Assert.Equal({"Unit Master Table/False/False", "Vendor Code Table/True/True"}, dtTables.Rows.Cast(Of DataRow)().Select(Function(r) r(0) & "/" & CBool(r(1)) & "/" & CBool(r(2))).OrderBy(Function(x) x).ToArray())
+            Assert.Equal("Unit Tracker Reports", Scalar("SELECT SecurityItem FROM SecurityReportsTable WHERE Granted = 0 AND SecurityID = " & intClerk))
         End Using
     End Sub
+
+    ''' <summary>
+    ''' The menu items frmMain enables for the signed-on user follow the user's rights rows
+    ''' (SetTableSecurity, which SetSecurity runs once the key is valid: the test starts behind the
+    ''' key), and a read-only row opens that screen read-only (CreateForm's CheckIsReadOnly).
+    ''' </summary>
+    <Fact>
+    Public Sub FrmMainEnablesAndOpensTheTablesAsTheUsersRightsRowsSay()
+        ' The user NorbeVanTests.ShowMainWindow signs on as, with every right as the security
+        ' screen's save gives it; then one table taken away and one made read-only.
+        Dim cmdUser As New SqlCommand("INSERT INTO SecurityCodeTable (SystemID, UserName, Password) VALUES (1, 'TESTER', ''); SELECT SecurityID FROM SecurityCodeTable WHERE UserName = 'TESTER'", cnProgram)
+        Dim intTester As Integer = CInt(cmdUser.ExecuteScalar())
+        Dim clsPermission As New GarroRo.clsSecurityPermissionTable
+        clsPermission.SQLConnection = cnProgram
+        clsPermission.InitializeClass()
+        clsPermission.CheckAllPermissionsExist(intTester)
+        Dim cmdRights As New SqlCommand("UPDATE SecurityPermissionTable SET Granted = 0 WHERE SecurityID = @ID AND SecurityItem = 'Tracker History Table'; " &
+                                        "UPDATE SecurityPermissionTable SET ReadOnly = 1 WHERE SecurityID = @ID AND SecurityItem = 'Tracker Master Table'", cnProgram)
+        cmdRights.Parameters.AddWithValue("@ID", intTester)
+        cmdRights.ExecuteNonQuery()
+
+        Dim frmMain As NorbeVan.frmMain = NorbeVanTests.ShowMainWindow()
+        Try
+            Assert.Equal(intTester, frmMain.SecurityID)
+            GetType(NorbeVan.frmMain).GetMethod("SetTableSecurity", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frmMain, Nothing)
+            Assert.False(MainMenuItem(frmMain, "mnuTrackerHistoryTable").Enabled)
+            Assert.True(MainMenuItem(frmMain, "mnuTrackerMasterTable").Enabled)
+            Assert.True(MainMenuItem(frmMain, "mnuSecurityTable").Enabled)
+
+            Using watch As New ModalWatch(frmMain)
+                MainMenuItem(frmMain, "mnuTrackerMasterTable").PerformClick()
+                Dim frmTracker As TordaNo.frmStandard = frmMain.MdiChildren.OfType(Of TordaNo.frmTrackerMasterTable)().Single()
+                CType(TordaNoTests.FindControl(frmTracker.FormToolBar, "btnLoadSQL"), Button).PerformClick()
+                Assert.True(watch.Shown Is Nothing, watch.Shown)
+                Assert.True(frmTracker.ReadOnlyForm)
+                Assert.False(frmTracker.FormToolBar.EditButtonEnabled)
+                Assert.False(TordaNoTests.FindControl(frmTracker, "grpChangeLocation").Enabled)
+            End Using
+        Finally
+            frmMain.Close()
+        End Try
+    End Sub
+
+    Private Shared Function MainMenuItem(ByVal frmMain As NorbeVan.frmMain, ByVal strName As String) As MenuItem
+        Return CType(GetType(NorbeVan.frmMain).GetProperty(strName, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(frmMain), MenuItem)
+    End Function
+
+    ''' <summary>
+    ''' The company's one settings row: edited and saved (an undone change is not), printed, and read
+    ''' back by the tracker's pricing, which bills a day once a period reaches the hours set here.
+    ''' </summary>
+    <Fact>
+    Public Sub TheSystemControlScreenSavesTheSettingsTheTrackerBillsBy()
+        Dim frmParent As Form = Nothing
+        Using watch As New ModalWatch
+            Dim frm As TordaNo.frmStandard = OpenForm(New TordaNo.frmSystemControlTable, "System Control Table", frmParent)
+            Try
+                Dim tbMain As FWControls.FWToolbar = frm.FormToolBar
+                Assert.Equal("DEFAULT COMPANY", TordaNoTests.FindControl(frm, "txtCompanyName").Text)
+                Assert.False(tbMain.NewButtonEnabled)
+                Assert.False(tbMain.DeleteButtonEnabled)
+
+                ClickToolbar(tbMain, "cmdEdit", True)
+                TordaNoTests.FindControl(frm, "txtCompanyName").Text = "WRONG COMPANY"
+                ClickToolbar(tbMain, "cmdUndo", True)
+                Assert.Equal("DEFAULT COMPANY", TordaNoTests.FindControl(frm, "txtCompanyName").Text)
+
+                ClickToolbar(tbMain, "cmdEdit", True)
+                TordaNoTests.FindControl(frm, "txtCompanyName").Text = "FLEET RENTALS"
+                TordaNoTests.FindControl(frm, "numHoursDailyRate").Text = "8"
+                TordaNoTests.FindControl(frm, "txtUserName1").Text = "Lease Number:"
+                ClickToolbar(tbMain, "cmdSave", True)
+                Assert.True(watch.Shown Is Nothing, watch.Shown)
+                Dim dtControl As DataTable = Table("SELECT CompanyName, HoursForDailyRate, UserName1, DaysForWeeklyRate FROM SystemControlTable WHERE SystemID = 1")
+                Assert.Equal("FLEET RENTALS", dtControl.Rows(0)("CompanyName"))
+                Assert.Equal(8, CInt(dtControl.Rows(0)("HoursForDailyRate")))
+                Assert.Equal("Lease Number:", dtControl.Rows(0)("UserName1"))
+                Assert.Equal(7, CInt(dtControl.Rows(0)("DaysForWeeklyRate")))
+
+                Dim strPrinted As String = Print(tbMain)
+                Assert.Contains("SYSTEM CONTROL REPORT", strPrinted)
+                Assert.Contains("FLEET RENTALS", strPrinted)
+            Finally
+                frmParent.Close()
+            End Try
+        End Using
+
+        ' Ten hours out, priced as the tracker master prices a period: a day at the new setting.
+        Dim clsTracker As New GarroRo.clsTrackerMasterTable
+        clsTracker.SQLConnection = cn
+        clsTracker.SystemID = 1
+        clsTracker.InitializeClass()
+        clsTracker.fldD_StartDateTime = Today.AddDays(1).AddHours(8)
+        clsTracker.CalculateTime(Today.AddDays(1).AddHours(18))
+        Assert.Equal(1, clsTracker.fldIntDays)
+        Assert.Equal(0, clsTracker.fldIntHours)
+    End Sub
+
+    ''' <summary>How many different items a rights class lists once initialized.</summary>
+    Private Function Listed(Of T As GarroRo.clsTableStandard)(ByVal clsRights As T, ByVal getItems As Func(Of T, ArrayList)) As Integer
+        clsRights.SQLConnection = cn
+        clsRights.InitializeClass()
+        Return getItems(clsRights).Cast(Of String)().Distinct().Count()
+    End Function
 
     ''' <summary>Highlights the row of a right on one of the security screen's grids.</summary>
     Private Shared Sub SelectRight(ByVal frm As Form, ByVal strGrid As String, ByVal strItem As String)
@@ -308,6 +412,29 @@ Public Class TrackerSecurityFormTests
         End Try
     End Function
 
+    ''' <summary>
+    ''' Opens a report form as frmMain.CreateReportForm does, lets the test make its choices on it,
+    ''' prints it through its toolbar; the text printed.
+    ''' </summary>
+    Private Function PrintListReport(ByVal frmReports As FWReportForms.frmRptStandard, ByVal strTitle As String, ByVal setChoices As Action(Of List(Of Control))) As String
+        Dim frmMdi As New Form With {.IsMdiContainer = True}
+        frmMdi.Show()
+        Try
+            frmReports.InitializeForm(cn, FWShared.conDefaultCompany)
+            frmReports.HasTracker = True
+            frmReports.SystemID = 1
+            frmReports.Name = strTitle
+            frmReports.MdiParent = frmMdi
+            frmReports.SecurityID = 0
+            frmReports.HelpPath = Space(0)
+            frmReports.Show()
+            setChoices(SharedTests.AllControls(frmReports))
+            Return Print(frmReports.FormToolBar)
+        Finally
+            frmMdi.Close()
+        End Try
+    End Function
+
     ''' <summary>A unit with the tracker row that frmUnitMasterTable's save adds for a new unit.</summary>
     Private Function AddUnit(ByVal strUnitCode As String) As Integer
         Dim clsUnit As New GarroRo.clsUnitMasterTable
@@ -330,49 +457,23 @@ Public Class TrackerSecurityFormTests
     End Function
 
     Private Function Scalar(ByVal strSQL As String) As Object
-        Return New SqlCommand(strSQL, cn).ExecuteScalar()
+        Return New SqlCommand(strSQL, Db()).ExecuteScalar()
     End Function
 
     Private Sub Exec(ByVal strSQL As String)
-        Call New SqlCommand(strSQL, cn).ExecuteNonQuery()
+        Call New SqlCommand(strSQL, Db()).ExecuteNonQuery()
     End Sub
 
     Private Function Table(ByVal strSQL As String) As DataTable
         Dim dt As New DataTable
-        Call New SqlDataAdapter(strSQL, cn).Fill(dt)
+        Call New SqlDataAdapter(strSQL, Db()).Fill(dt)
         Return dt
     End Function
 
-    ''' <summary>
-    ''' While a test drives a form, answers every modal window it opens: a Yes/No question with Yes,
-    ''' anything else (a message, the error window) by closing it, keeping what each showed.
-    ''' </summary>
-    Private Class DialogWatch
-        Implements IDisposable
-
-        Private WithEvents tmrWatch As New Timer With {.Interval = 300}
-        Public Shown As String = Nothing
-
-        Public Sub New()
-            tmrWatch.Start()
-        End Sub
-
-        Private Sub tmrWatch_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles tmrWatch.Tick
-            For Each frmOpen As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Modal).ToList()
-                Dim colControls As List(Of Control) = SharedTests.AllControls(frmOpen)
-                Shown &= frmOpen.Text & ": " & String.Join(" ", (From c As Control In colControls Select c.Text).ToArray())
-                ' Mono's message box draws its text from a field of its own, not from a control.
-                For Each fiText As Reflection.FieldInfo In frmOpen.GetType().GetFields(Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Where(Function(fi) fi.FieldType Is GetType(String) AndAlso fi.DeclaringType Is frmOpen.GetType())
-                    Shown &= " " & CStr(fiText.GetValue(frmOpen))
-                Next
-                Shown &= vbNewLine
-                Dim btnYes As Button = colControls.OfType(Of Button)().FirstOrDefault(Function(b) b.Text.Replace("&", "") = "Yes")
-                If btnYes IsNot Nothing Then btnYes.PerformClick() Else frmOpen.Close()
-            Next
-        End Sub
-
-        Public Sub Dispose() Implements IDisposable.Dispose
-            tmrWatch.Stop()
-        End Sub
-    End Class
+    ''' <summary>The test's connection, open: a screen closing closes the connection it was given,
+    ''' as it does frmMain's.</summary>
+    Private Function Db() As SqlConnection
+        If cn.State = ConnectionState.Closed Then cn.Open()
+        Return cn
+    End Function
 End Class
