@@ -19,8 +19,7 @@ Public Class NorbeVanTests
 
     <Fact>
     Public Sub EveryTablesReportsAndUtilitiesMenuItemOpensItsScreen()
-        Dim frmMain As NorbeVan.frmMain = SignOnMainWindow()
-        frmMain.Show()
+        Dim frmMain As NorbeVan.frmMain = ShowMainWindow()
         Dim colFailed As New List(Of String)
         ' Each item's screen by its title, so that an item opening another item's screen shows.
         Dim colScreens As New Dictionary(Of String, String)
@@ -63,8 +62,7 @@ Public Class NorbeVanTests
     ''' parts beside it.</summary>
     <Fact>
     Public Sub TheAboutBoxShowsTheVersionOfTheProgramAndOfEachOfItsParts()
-        Dim frmMain As NorbeVan.frmMain = SignOnMainWindow()
-        frmMain.Show()
+        Dim frmMain As NorbeVan.frmMain = ShowMainWindow()
         Dim frmAbout As Form
         Using watch As New ModalWatch(frmMain)
             Dim mnuHelp As MenuItem = frmMain.Menu.MenuItems.Cast(Of MenuItem)().Single(Function(m) m.Text = "Help")
@@ -111,12 +109,13 @@ Public Class NorbeVanTests
     ''' <summary>
     ''' The prompts frmMain's load shows for the flags modDemoProgram.StartUpOptions sets: the
     ''' recurring-charge window, the due-PM window, and one question for an overdue backup and
-    ''' shrink together or for either alone; none without a flag.
+    ''' shrink together or for either alone, whose Yes opens the Database Utility; none without a
+    ''' flag.
     ''' </summary>
     <Theory>
-    <InlineData(True, True, True, True, "Create Recurring Charges|Due PMs Table Menu Option|You should backup and shrink your database at the next opportunity")>
-    <InlineData(False, False, True, False, "You should backup your database at the next opportunity")>
-    <InlineData(False, False, False, True, "You should shrink your database at the next opportunity")>
+    <InlineData(True, True, True, True, "Create Recurring Charges|Due PMs Table Menu Option|You should backup and shrink your database at the next opportunity|Database Utilities")>
+    <InlineData(False, False, True, False, "You should backup your database at the next opportunity|Database Utilities")>
+    <InlineData(False, False, False, True, "You should shrink your database at the next opportunity|Database Utilities")>
     <InlineData(False, False, False, False, "")>
     Public Sub TheMainWindowsStartUpPromptsFollowTheStartUpFlags(ByVal bRecurring As Boolean, ByVal bDuePMs As Boolean, ByVal bBackup As Boolean, ByVal bShrink As Boolean, ByVal strPrompts As String)
         Dim frmMain As NorbeVan.frmMain = SignOnMainWindow()
@@ -124,7 +123,7 @@ Public Class NorbeVanTests
         frmMain.CheckDuePMs = bDuePMs
         frmMain.BackupDatabase = bBackup
         frmMain.ShrinkDatabase = bShrink
-        Using watch As New ModalWatch(frmMain)
+        Using watch As New ModalWatch(frmMain) With {.Answer = "Yes"}
             frmMain.Show()
             frmMain.Close()
             Assert.Equal(strPrompts, String.Join("|", Prompts(watch)))
@@ -139,9 +138,16 @@ Public Class NorbeVanTests
                 Select If(fiText Is Nothing, frmPrompt.Text, CStr(fiText.GetValue(frmPrompt)).Split({". "}, StringSplitOptions.None)(0))).ToArray()
     End Function
 
+    ''' <summary>Signs on and shows the main window (Show rather than ShowDialog, so that a test can use
+    ''' it), as SignOnMainWindow says.</summary>
+    Friend Shared Function ShowMainWindow() As NorbeVan.frmMain
+        Dim frmMain As NorbeVan.frmMain = SignOnMainWindow()
+        frmMain.Show()
+        Return frmMain
+    End Function
+
     ''' <summary>Signs on as modDemoProgram.SignOnServer does, then creates the main window as
-    ''' LoadMainForm does, with every module a validated key can turn on and no start-up flag; the
-    ''' caller shows it (Show rather than ShowDialog, so that a test can use it).</summary>
+    ''' LoadMainForm does, with every module a validated key can turn on and no start-up flag.</summary>
     Friend Shared Function SignOnMainWindow() As NorbeVan.frmMain
         Dim dlg As New NorbeVan.frmSignOn
         dlg.HelpPath = Space(0)
