@@ -58,6 +58,23 @@ Public Class NorbeVanTests
         Assert.True(intItems > 100, intItems & " items")
     End Sub
 
+    <Fact>
+    Public Sub TheInventoryMasterButtonOpensTheInventoryMasterTable()
+        Dim frmMain As NorbeVan.frmMain = ShowMainWindow()
+        Try
+            Using watch As New ModalWatch(frmMain)
+                Dim miClick = GetType(ToolBar).GetMethod("OnButtonClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+                Dim tbDisplay As ToolBar = SharedTests.AllControls(frmMain).OfType(Of ToolBar)().Single(Function(tb) tb.Buttons.Cast(Of ToolBarButton)().Any(Function(b) CStr(b.Tag) = "cmdInventory"))
+                Dim tbbInventory As ToolBarButton = tbDisplay.Buttons.Cast(Of ToolBarButton)().Single(Function(b) CStr(b.Tag) = "cmdInventory")
+                miClick.Invoke(tbDisplay, New Object() {New ToolBarButtonClickEventArgs(tbbInventory)})
+                Assert.True(watch.Shown Is Nothing, watch.Shown)
+            End Using
+            Assert.IsType(Of TordaNo.frmInventoryMasterTable)(frmMain.MdiChildren.Single(Function(f) f.Name = "Inventory Master Table"))
+        Finally
+            frmMain.Close()
+        End Try
+    End Sub
+
     ''' <summary>Help, About: the about box shows the file version of the program and of each of its
     ''' parts beside it.</summary>
     <Fact>
