@@ -36,21 +36,20 @@ Public Class frmAboutDrabeDex
         strAppPathAndName = Assembly.GetExecutingAssembly().Location
         ProductCopyright = Space(0)
 
-        ''Convert to all UPPER so we can just remove the Application Name and keep the PATH's desired.
-        strJustPath = AppPath.ToUpper
         ' Replace strips every occurrence, so this needs the executable to keep the name
-        ' FWCONDEMO.EXE; the upper-cased path still resolves because Windows paths ignore case.
-        strJustPath = strJustPath.Replace("FWCONDEMO.EXE", "")  'Remove application name
-        ProductCopyright = FileVersionInfo.GetVersionInfo(strJustPath & "FWCONDEMO.EXE").LegalCopyright
+        ' FWConDemo.exe. The names are written as the build makes them, since a file system may
+        ' tell case apart.
+        strJustPath = AppPath.Replace("FWConDemo.exe", "")  'Remove application name
+        ProductCopyright = FileVersionInfo.GetVersionInfo(strJustPath & "FWConDemo.exe").LegalCopyright
 
         ' GetVersionInfo throws if any of these files is missing, and the labels are set only
         ' after every read, so one absent library leaves all labels at their designer text.
-        ProductVersion = FileVersionInfo.GetVersionInfo(strJustPath & "FWCONDEMO.EXE").FileVersion.ToString
-        strControlsVersion = FileVersionInfo.GetVersionInfo(strJustPath & "FWRptControls.DLL").FileVersion.ToString
-        strDataClassVersion = FileVersionInfo.GetVersionInfo(strJustPath & "ObnoZa.DLL").FileVersion.ToString
-        strConClassVersion = FileVersionInfo.GetVersionInfo(strJustPath & "AlneTia.DLL").FileVersion.ToString
-        strConformsVersion = FileVersionInfo.GetVersionInfo(strJustPath & "FWRptConForms.DLL").FileVersion.ToString
-        strSharedVersion = FileVersionInfo.GetVersionInfo(strJustPath & "FWRptShared.DLL").FileVersion.ToString
+        ProductVersion = FileVersionInfo.GetVersionInfo(strJustPath & "FWConDemo.exe").FileVersion.ToString
+        strControlsVersion = FileVersionInfo.GetVersionInfo(strJustPath & "FWRptControls.dll").FileVersion.ToString
+        strDataClassVersion = FileVersionInfo.GetVersionInfo(strJustPath & "ObnoZa.dll").FileVersion.ToString
+        strConClassVersion = FileVersionInfo.GetVersionInfo(strJustPath & "AlneTia.dll").FileVersion.ToString
+        strConformsVersion = FileVersionInfo.GetVersionInfo(strJustPath & "FWRptConForms.dll").FileVersion.ToString
+        strSharedVersion = FileVersionInfo.GetVersionInfo(strJustPath & "FWRptShared.dll").FileVersion.ToString
         lblVersion.Text = ProductVersion
         lblAppPath.Text = strAppPathAndName
         lblCopywrite.Text = ProductCopyright

@@ -179,9 +179,6 @@ Public MustInherit Class clsTableStandard
 			.SelectionForeColor = Color.WhiteSmoke
 			.ReadOnly = True
 			.TableStyles.AddRange(New DataGridTableStyle() {dgs})
-			' SetDataGrid names this style and adds it again. Taking it out when it is named lets that
-			' add through, where the grid would refuse the same mapping name twice.
-			AddHandler dgs.MappingNameChanged, Sub() dg.TableStyles.Remove(dgs)
 			.AllowSorting = True
 			.AllowNavigation = False
 		End With
@@ -205,6 +202,15 @@ Public MustInherit Class clsTableStandard
 				.MappingName = strTableName
 			End If
 		End With
+		' SetDataGrid fills this style with its columns and adds it to the grid again. Mono's grid
+		' refuses a style whose mapping name it holds, even that same style (the .NET grid takes it),
+		' so the style leaves the grid with its first column, and that add puts it back.
+		Dim hFirstColumn As System.ComponentModel.CollectionChangeEventHandler = Nothing
+		hFirstColumn = Sub()
+						   RemoveHandler dgs.GridColumnStyles.CollectionChanged, hFirstColumn
+						   dg.TableStyles.Remove(dgs)
+					   End Sub
+		AddHandler dgs.GridColumnStyles.CollectionChanged, hFirstColumn
 	End Sub
 
 	Public ReadOnly Property DataSet() As DataSet

@@ -78,6 +78,21 @@ Public Class ConDemoTests
 
     ''' <summary>The main window as modStartUp.LoadMainForm makes it on the signed-on connection (no
     ''' module flags, as when the key check has not run), shown without a modal loop so a test can use
+    <Fact>
+    Public Sub TheAboutBoxShowsTheVersionOfTheProgramAndOfEachOfItsParts()
+        Dim frmAbout As New FWConDemo.frmAboutDrabeDex
+        Using watch As New ModalWatch()
+            frmAbout.Show()
+            Application.DoEvents()
+            Assert.True(watch.Shown Is Nothing, watch.Shown)
+        End Using
+        Dim colLabels As List(Of Control) = SharedTests.AllControls(frmAbout)
+        For Each strLabel As String In {"lblVersion", "lblControlsVersion", "lblDataClass", "lblReportClass", "lblReportForms", "lblShared"}
+            Assert.StartsWith("4.3.1.", colLabels.Single(Function(c) c.Name = strLabel).Text)
+        Next
+        frmAbout.Close()
+    End Sub
+
     ''' its menu.</summary>
     Friend Shared Function ShowMainWindow(ByVal cn As SqlConnection, ByVal intSecurityID As Integer, ByVal strUserName As String) As FWConDemo.frmMain
         Dim frmMain As New FWConDemo.frmMain
