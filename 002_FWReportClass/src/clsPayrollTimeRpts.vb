@@ -161,11 +161,9 @@ Public Class clsPayrollTimeRpts
                     ReportTitle = "DETAIL TIME TRACKER LIST BY EMPLOYEE CODE "
                 End If
 
-            Case sortBeginningDate
+            Case sortTrackDate
                 ReportName = "FW000192.rpt"
                 If ReportLevel = constSummaryRpt Then
-                    ' The beginning date order is reused for this list, and its title names the
-                    ' track date, which is the only date column this query selects.
                     ReportTitle = "SUMMARY TIME TRACKER LIST BY TRACK DATE "
                 Else
                     ReportTitle = "DETAIL TIME TRACKER LIST BY TRACK DATE "
@@ -418,9 +416,9 @@ Public Class clsPayrollTimeRpts
                 strSQL = strSQL & " Order by EmployeeMasterTable.EmployeeCode, " & _
                          "TimeTrackerTable.TrackDate"
 
-            ' This list is filtered and sorted by date under sortBeginningDate, the same constant
+            ' This list is filtered and sorted by date under sortTrackDate, the same constant
             ' GetTimeTrackerList uses to pick FW000192.rpt.
-            Case sortBeginningDate
+            Case sortTrackDate
                 ' The first part of the WHERE clause is the system ID.  This is required, so it is not checked.
                 strSQL = strSQL & _
                          " WHERE (TimeTrackerTable.SystemID = " & SystemID & ") "

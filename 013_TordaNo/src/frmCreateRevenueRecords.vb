@@ -92,9 +92,10 @@ Public Class frmCreateRevenueRecords
         dRevenueDate.Text = Today.ToShortDateString
         dRevenueTime.Text = Date.Now.ToShortTimeString
         ' The caller must set SQLConnection before the form loads. Otherwise the default
-        ' connection, which has no connection string, is handed on. It must also be set before
-        ' InitializeClass runs.
+        ' connection, which has no connection string, is handed on. It and the SystemID must also
+        ' be set before InitializeClass runs, which reads the company's billing rules.
         clsMaster.SQLConnection = SQLConnection()
+        clsMaster.SystemID = SystemID()
         clsMaster.InitializeClass()
 
     End Sub

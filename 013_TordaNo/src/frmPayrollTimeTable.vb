@@ -48,6 +48,7 @@ Partial Public Class frmPayrollTimeTable
     End Sub
     Private Sub frmPayrollTimeTable_GenerateReport(ByVal cmdOutput As String) Handles MyBase.GenerateReport
         Dim rptReport As New FWReportClass.clsPayrollTimeRpts
+        rptReport.SystemID = SystemID
         rptReport.TypeReport = "PAYROLL TIME LIST"
         ' An empty first code, a run of Z's as last code and dates from 1980 to today ask for a
         ' list that is not narrowed by code or date.

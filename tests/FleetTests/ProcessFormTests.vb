@@ -245,7 +245,7 @@ Public Class ProcessFormTests
     ''' inside its modal loop, where a click arrives, and returns the watch that closed the windows
     ''' it opened.
     ''' </summary>
-    Private Shared Function RunDialog(ByVal dlg As Form, ByVal frmOwner As Form, ByVal actDrive As Action(Of Form)) As ModalWatch
+    Friend Shared Function RunDialog(ByVal dlg As Form, ByVal frmOwner As Form, ByVal actDrive As Action(Of Form)) As ModalWatch
         Dim exDrive As Exception = Nothing
         AddHandler dlg.Shown, Sub() dlg.BeginInvoke(Sub()
                                                         Try
@@ -269,7 +269,7 @@ Public Class ProcessFormTests
 
     ''' <summary>The texts of the message boxes the watch closed. Mono's message box draws its text,
     ''' which it keeps in its field msgbox_text.</summary>
-    Private Shared Function Messages(ByVal watch As ModalWatch) As String()
+    Friend Shared Function Messages(ByVal watch As ModalWatch) As String()
         Return (From frmClosed As Form In watch.Closed
                 Let fiText = frmClosed.GetType().GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
                 Where fiText IsNot Nothing

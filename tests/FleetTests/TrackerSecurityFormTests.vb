@@ -400,7 +400,7 @@ Public Class TrackerSecurityFormTests
     End Sub
 
     ''' <summary>Prints through the toolbar into the Crystal stand-in's print folder; the text printed.</summary>
-    Private Shared Function Print(ByVal tbMain As FWControls.FWToolbar) As String
+    Friend Shared Function Print(ByVal tbMain As FWControls.FWToolbar) As String
         Dim strFolder As String = Path.Combine(Path.GetTempPath(), "printed_" & Guid.NewGuid().ToString("N"))
         Environment.SetEnvironmentVariable("CRYSTAL_PRINT_DIR", strFolder)
         Try
