@@ -269,7 +269,7 @@ Public Class ProcessFormTests
 
     ''' <summary>The texts of the message boxes the watch closed. Mono's message box draws its text,
     ''' which it keeps in its field msgbox_text.</summary>
-    Friend Shared Function Messages(ByVal watch As ModalWatch) As String()
+    Private Shared Function Messages(ByVal watch As ModalWatch) As String()
         Return (From frmClosed As Form In watch.Closed
                 Let fiText = frmClosed.GetType().GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
                 Where fiText IsNot Nothing
