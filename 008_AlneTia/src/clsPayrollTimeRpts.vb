@@ -134,7 +134,7 @@ Public Class clsPayrollTimeRpts
     End Sub
     Private Sub GetTimeTrackerList()
 
-        ' Only employee code and beginning date sorts are handled. Any level other than summary
+        ' Only employee code and track date sorts are handled. Any level other than summary
         ' gets the detail title.
         Select Case SortOrder
             Case sortEmployeeCode
@@ -144,7 +144,7 @@ Public Class clsPayrollTimeRpts
                 Else
                     ReportTitle = "DETAIL TIME TRACKER LIST BY EMPLOYEE CODE "
                 End If
-            Case sortBeginningDate
+            Case sortTrackDate
                 ReportName = "FWC00192.rpt"
                 If Me.ReportLevel = constSummaryRpt Then
                     ReportTitle = "SUMMARY TIME TRACKER LIST BY TRACK DATE "
@@ -325,8 +325,8 @@ Public Class clsPayrollTimeRpts
         strSQL = strSQL & " WHERE (SystemControlTable.SystemCode Between '" & _
                  SqlQuote(FirstCompany) & "' AND '" & SqlQuote(LastCompany) & "') "
 
-        ' Under sortBeginningDate this list is filtered and ordered by track date, and its title
-        ' says so. A sort order not listed gets only the company filter.
+        ' Under sortTrackDate this list is filtered and ordered by track date. A sort order not
+        ' listed gets only the company filter.
         Select Case SortOrder
             Case sortEmployeeCode
                 strSQL = strSQL & " AND EmployeeMasterTable.EmployeeCode Between '" & _
@@ -336,7 +336,7 @@ Public Class clsPayrollTimeRpts
                          LastDate.ToShortDateString & "' "
                 strSQL = strSQL & " Order by EmployeeMasterTable.EmployeeCode, " & _
                          "TimeTrackerTable.TrackDate"
-            Case sortBeginningDate
+            Case sortTrackDate
                 strSQL = strSQL & " AND EmployeeMasterTable.EmployeeCode Between '" & _
                          SqlQuote(FirstCode) & "' and '" & SqlQuote(LastCode) & "' "
                 strSQL = strSQL & " AND TimeTrackerTable.TrackDate Between '" & _

@@ -243,6 +243,22 @@ Public Class ConDemoReportTests
         AssertListsCompaniesInRange(PrintReport("&Employee Time && Productivity Reports"), "PT-")
     End Sub
 
+    <Fact>
+    Public Sub ATimeTrackerListByTrackDatePrintsTheTimeOfTheCompaniesInRange()
+        ForEachCompany("TT-", Sub(intSystemID, strCode)
+                                  Dim intEmployee As Integer = Add("EmployeeMasterTable", "SystemID", intSystemID, "EmployeeCode", strCode)
+                                  Add("TimeTrackerTable", "SystemID", intSystemID, "EmployeeID", intEmployee, "ReasonID", 1, "TrackDate", Today.AddDays(-1), "TrackTime", 2)
+                              End Sub)
+
+        Dim strPrinted As String = PrintReport("&Employee Time && Productivity Reports", Sub(ctl)
+                                                                                            Choose(ctl, "cmbTypeReport", "TIME TRACKER LIST")
+                                                                                            Choose(ctl, "cmbSortOrder", "TRACK DATE")
+                                                                                        End Sub)
+
+        Assert.Contains("TIME TRACKER LIST BY TRACK DATE", strPrinted)
+        AssertListsCompaniesInRange(strPrinted, "TT-")
+    End Sub
+
     ' ---- Inventory reports ----
 
     ''' <summary>The valuation by location ranges the bin/shelf codes, as the physical inventory does.</summary>
