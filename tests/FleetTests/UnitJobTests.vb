@@ -175,14 +175,15 @@ Public Class UnitJobTests
     Public Sub APictureIsReadFromTheCompanysPictureFolder()
         AddUnits("PI-1", "PI-2", "PI-9")
         AddCodes("AssemblyCodeTable", "AssemblyCode", "BODY", "CAB")
-        Dim strFolder As String = Path.Combine(Path.GetTempPath(), "FWPictures_" & Guid.NewGuid().ToString("N"))
+        ' The folder clsUpdateDemo names: FWPictures beside the program, with no separator at its end.
+        ' It stays: Mono's file dialog opens next time in the folder it last showed.
+        Dim strFolder As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "FWPictures")
         Directory.CreateDirectory(strFolder)
         For Each strFile As String In {"front.jpg", "side.jpg"}
             Using bmpPicture As New Drawing.Bitmap(4, 3)
                 bmpPicture.Save(Path.Combine(strFolder, strFile), Drawing.Imaging.ImageFormat.Jpeg)
             End Using
         Next
-        ' As clsUpdateDemo names it: a folder with no separator at its end.
         jobs.Execute("UPDATE SystemControlTable SET PictureFilePath = '" & strFolder & "' WHERE SystemID = 1")
         jobs.Execute("INSERT INTO UnitPictureTable (SystemID, UnitID, Description) SELECT 1, UnitID, 'OUT OF RANGE' FROM UnitMasterTable WHERE UnitCode = 'PI-9'")
         Using dlgFile As New FileChooser
@@ -208,7 +209,6 @@ Public Class UnitJobTests
                    Assert.Equal(New String() {"PI-1|BODY|DENTED DOOR|\front.jpg", "PI-9|UNKNOWN|OUT OF RANGE|"}, jobs.Rows("SELECT UnitCode, AssemblyCode, Description, FileName FROM UnitPictureTable INNER JOIN UnitMasterTable ON UnitPictureTable.UnitID = UnitMasterTable.UnitID INNER JOIN AssemblyCodeTable ON UnitPictureTable.AssemblyID = AssemblyCodeTable.AssemblyID WHERE UnitCode LIKE 'PI-%'"))
                End Sub)
         End Using
-        Directory.Delete(strFolder, True)
 
         Dim strPrinted As String = PrintList(New FWReportForms.frmUnitPictureReports, "Unit Picture Reports", "PI-1", "PI-2")
         Assert.Equal(New String() {"PI-1"}, ReportTests.Codes(strPrinted, "PI-"))
