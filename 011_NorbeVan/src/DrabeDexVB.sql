@@ -900,6 +900,15 @@ CREATE TABLE TireInventoryTable (
     RetreadCost money NOT NULL DEFAULT 0
 )
 GO
+-- A tire's flat and retread counts and costs are kept by the database (012 clsTireInventoryTable
+-- reads them, the tire form shows them and works its cost per mile from them, the tire cost
+-- analysis report adds them; no insert or update of the program writes them).
+CREATE TRIGGER TireFlatTotals ON TireFlatTable AFTER INSERT, UPDATE, DELETE AS
+UPDATE TireInventoryTable SET
+    NumberFlats = (SELECT COUNT(*) FROM TireFlatTable WHERE TireFlatTable.TireID = TireInventoryTable.TireID),
+    FlatCost = ISNULL((SELECT SUM(TireFlatTable.FlatCost) FROM TireFlatTable WHERE TireFlatTable.TireID = TireInventoryTable.TireID), 0)
+WHERE TireID IN (SELECT TireID FROM inserted UNION SELECT TireID FROM deleted)
+GO
 
 CREATE TABLE TireLocationTable (
     TireLocationID int IDENTITY(1,1) NOT NULL PRIMARY KEY,
@@ -927,6 +936,12 @@ CREATE TABLE TireRetreadTable (
     RetreadInvoice nvarchar(15) NOT NULL DEFAULT '',
     RetreadNote nvarchar(30) NOT NULL DEFAULT ''
 )
+GO
+CREATE TRIGGER TireRetreadTotals ON TireRetreadTable AFTER INSERT, UPDATE, DELETE AS
+UPDATE TireInventoryTable SET
+    NumberRetreads = (SELECT COUNT(*) FROM TireRetreadTable WHERE TireRetreadTable.TireID = TireInventoryTable.TireID),
+    RetreadCost = ISNULL((SELECT SUM(TireRetreadTable.RetreadCost) FROM TireRetreadTable WHERE TireRetreadTable.TireID = TireInventoryTable.TireID), 0)
+WHERE TireID IN (SELECT TireID FROM inserted UNION SELECT TireID FROM deleted)
 GO
 
 CREATE TABLE TrackerHistoryTable (

@@ -32,8 +32,9 @@ Partial Public Class frmTireFlatTable
         ' The check on Enabled skips the miles lookup while the form is in view mode.
         If lookTireCode.Enabled Then
             ' Miles are refreshed only when the tire differs from the one loaded, so an existing
-            ' record keeps its stored miles unless its tire is changed.
-            If lookTireCode.PrimaryKey <> lookTireCode.OriginalPrimaryKey Then
+            ' record keeps its stored miles unless its tire is changed. A new record has none
+            ' loaded (its key starts at 1, which may be a real tire).
+            If FormMode = eFormMode.AddMode OrElse lookTireCode.PrimaryKey <> lookTireCode.OriginalPrimaryKey Then
                 numFlatMiles.Text = clsTable.TireMiles(lookTireCode.PrimaryKey).ToString
             End If
         End If

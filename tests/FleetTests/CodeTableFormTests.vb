@@ -276,12 +276,12 @@ Public Class CodeTableFormTests
 
     ''' <summary>
     ''' Opens the form as CreateForm does, runs the job on it while the modal windows it raises are
-    ''' answered Yes, closes it, and returns what those windows said; unless told otherwise, the
+    ''' answered Yes (or strAnswer), closes it, and returns what those windows said; unless told otherwise, the
     ''' delete question must be the only one.
     ''' </summary>
-    Private Function RunJob(ByVal frm As TordaNo.frmStandard, ByVal strMenu As String, ByVal jobSteps As Action(Of TordaNo.frmStandard, FWControls.FWToolbar), Optional ByVal bOnlyDeleteQuestion As Boolean = True, Optional ByVal bHasInventory As Boolean = True) As List(Of String)
+    Friend Function RunJob(ByVal frm As TordaNo.frmStandard, ByVal strMenu As String, ByVal jobSteps As Action(Of TordaNo.frmStandard, FWControls.FWToolbar), Optional ByVal bOnlyDeleteQuestion As Boolean = True, Optional ByVal bHasInventory As Boolean = True, Optional ByVal strAnswer As String = "Yes") As List(Of String)
         Dim frmParent As Form = Nothing
-        Using dlgAnswers As New DialogAnswers("Yes")
+        Using dlgAnswers As New DialogAnswers(strAnswer)
             Try
                 OpenForm(frm, strMenu, frmParent, bHasInventory)
                 jobSteps(frm, frm.FormToolBar)
@@ -317,7 +317,7 @@ Public Class CodeTableFormTests
     ''' Opens a list report as frmMain.CreateReportForm does, lets setUp choose on it, prints it
     ''' through its toolbar into the Crystal Reports stand-in's print folder and returns the print.
     ''' </summary>
-    Private Function PrintList(ByVal frmReports As FWReportForms.frmRptStandard, ByVal strName As String, Optional ByVal setUp As Action(Of Form) = Nothing) As String
+    Friend Function PrintList(ByVal frmReports As FWReportForms.frmRptStandard, ByVal strName As String, Optional ByVal setUp As Action(Of Form) = Nothing) As String
         Dim frmParent As New Form With {.IsMdiContainer = True}
         Dim strFolder As String = Path.Combine(Path.GetTempPath(), "printed_" & Guid.NewGuid().ToString("N"))
         Environment.SetEnvironmentVariable("CRYSTAL_PRINT_DIR", strFolder)
@@ -347,7 +347,7 @@ Public Class CodeTableFormTests
     End Function
 
     ''' <summary>The values in the rows of a print (the lines whose fields are split by tabs).</summary>
-    Private Shared Function Listed(ByVal strPrinted As String) As String()
+    Friend Shared Function Listed(ByVal strPrinted As String) As String()
         Return (From strLine In strPrinted.Split(New Char() {ControlChars.Cr, ControlChars.Lf}) Where strLine.Contains(ControlChars.Tab) From strValue In strLine.Split(ControlChars.Tab) Select strValue).ToArray()
     End Function
 
@@ -360,21 +360,21 @@ Public Class CodeTableFormTests
     End Sub
 
     ''' <summary>Types the criteria into the toolbar, in the sort order given, and loads the records (Load SQL).</summary>
-    Private Shared Sub Find(ByVal tbMain As FWControls.FWToolbar, ByVal strCriteria As String, Optional ByVal strSortOrder As String = Nothing)
+    Friend Shared Sub Find(ByVal tbMain As FWControls.FWToolbar, ByVal strCriteria As String, Optional ByVal strSortOrder As String = Nothing)
         If strSortOrder IsNot Nothing Then CType(TordaNoTests.FindControl(tbMain, "cmbSortOrder"), ComboBox).SelectedItem = strSortOrder
         TordaNoTests.FindControl(tbMain, "txtCriteria").Text = strCriteria
         CType(TordaNoTests.FindControl(tbMain, "btnLoadSQL"), Button).PerformClick()
     End Sub
 
     ''' <summary>Enters a code in a lookup as a user does: into the box, then on to the next field.</summary>
-    Private Shared Sub Pick(ByVal frm As Form, ByVal strLookup As String, ByVal strCode As String)
+    Friend Shared Sub Pick(ByVal frm As Form, ByVal strLookup As String, ByVal strCode As String)
         Dim lookCode As Control = Field(frm, strLookup)
         lookCode.Focus()
         lookCode.Text = strCode
         frm.SelectNextControl(lookCode, True, True, True, True)
     End Sub
 
-    Private Sub Execute(ByVal strSQL As String)
+    Friend Sub Execute(ByVal strSQL As String)
         If cn.State <> ConnectionState.Open Then cn.Open()
         Call New SqlCommand(strSQL, cn).ExecuteNonQuery()
     End Sub
@@ -384,7 +384,7 @@ Public Class CodeTableFormTests
     ''' dates as MM/dd/yyyy, with the time when there is one). Closing a form closes the connection it was given, so it is opened
     ''' again here.
     ''' </summary>
-    Private Function Rows(ByVal strSQL As String) As String()
+    Friend Function Rows(ByVal strSQL As String) As String()
         Dim colRows As New List(Of String)
         If cn.State <> ConnectionState.Open Then cn.Open()
         Using rdr As SqlDataReader = New SqlCommand(strSQL, cn).ExecuteReader()
@@ -412,7 +412,7 @@ Public Class CodeTableFormTests
     ''' window): presses the button that reads the answer where there is one, else closes the
     ''' window, and keeps what each one said.
     ''' </summary>
-    Private NotInheritable Class DialogAnswers
+    Friend NotInheritable Class DialogAnswers
         Implements IDisposable
 
         Private WithEvents tmrWatch As New Timer With {.Interval = 200}
