@@ -74,7 +74,8 @@ Public Class frmCreateRecurringCharges
         If CreateRecurringCharges() Then
             Me.Cursor = Cursors.Default
             MessageBox.Show("Charges created sucessfully.", "DrabeDexVB.Net", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1, MessageBoxOptions.DefaultDesktopOnly)
-            Me.Dispose()
+            ' Closed, not disposed: Mono leaves the owner of a dialog disposed in its own loop disabled.
+            Me.Close()
         Else
             Me.Cursor = Cursors.Default
         End If

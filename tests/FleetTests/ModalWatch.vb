@@ -21,7 +21,9 @@ Public Class ModalWatch
     End Sub
 
     Private Sub tmrWatch_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles tmrWatch.Tick
-        For Each frmOpen As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Modal AndAlso Not colLeft.Contains(f)).ToList()
+        ' A window is answered once: its answer may run a job that opens windows of its own while
+        ' it is still open.
+        For Each frmOpen As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Modal AndAlso Not colLeft.Contains(f) AndAlso Not Closed.Contains(f)).ToList()
             Shown &= frmOpen.Text & ": " & String.Join(" ", (From c As Control In SharedTests.AllControls(frmOpen) Select c.Text).ToArray())
             ' Mono's message box draws its text from a field of its own, not from a control.
             For Each fiText As Reflection.FieldInfo In frmOpen.GetType().GetFields(Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Where(Function(fi) fi.FieldType Is GetType(String) AndAlso fi.DeclaringType Is frmOpen.GetType())
@@ -30,7 +32,9 @@ Public Class ModalWatch
             Shown &= vbNewLine
             Closed.Add(frmOpen)
             Dim btnAnswer As Button = SharedTests.AllControls(frmOpen).OfType(Of Button)().FirstOrDefault(Function(b) Answer IsNot Nothing AndAlso b.Text.Replace("&", "") = Answer)
-            If btnAnswer IsNot Nothing Then btnAnswer.PerformClick() Else frmOpen.Close()
+            ' Pressed after this tick, so that the windows its job opens are seen (Mono does not run
+            ' a timer's tick again while it is running).
+            If btnAnswer IsNot Nothing Then frmOpen.BeginInvoke(New MethodInvoker(AddressOf btnAnswer.PerformClick)) Else frmOpen.Close()
         Next
     End Sub
 
