@@ -74,7 +74,8 @@ Public Class frmCreateRecurringCharges
         If CreateRecurringCharges() Then
             Me.Cursor = Cursors.Default
             MessageBox.Show("Charges created sucessfully.", "DrabeDexVB.Net", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1, MessageBoxOptions.DefaultDesktopOnly)
-            ' Closed, not disposed: Mono leaves the owner of a dialog disposed in its own loop disabled.
+            ' Closed, not disposed: under Mono a dialog that disposes itself without a DialogResult
+            ' leaves its owner disabled.
             Me.Close()
         Else
             Me.Cursor = Cursors.Default

@@ -207,9 +207,9 @@ Public Class frmDatabaseUtility
     ' Cancel and Exit
     '******************************************************************************
     Private Sub btnCancel_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnCancel.Click
-        ' The connection in cnLocal stays with the caller. Closed, not disposed: Mono leaves the
-        ' owner of a dialog disposed in its own loop disabled.
-        Me.Close()
+        ' Disposing the form releases only the designer components. The connection in cnLocal
+        ' stays with the caller.
+        Me.Dispose()
     End Sub
     '******************************************************************************
     ' Form Load
