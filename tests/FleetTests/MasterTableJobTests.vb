@@ -71,73 +71,6 @@ Public Class MasterTableJobTests
     End Sub
 
     <Fact>
-    Public Sub AFlatTakesItsTiresMilesAndAddsToTheTiresCost()
-        jobs.Execute("INSERT INTO UnitMasterTable (SystemID, UnitCode) VALUES (1, 'TF-UNIT-A')")
-        jobs.Execute("INSERT INTO UnitMasterTable (SystemID, UnitCode) VALUES (1, 'TF-UNIT-B')")
-        jobs.Execute("INSERT INTO VendorCodeTable (VendorCode) VALUES ('TF-FIXIT')")
-        jobs.Execute("INSERT INTO VendorCodeTable (VendorCode) VALUES ('TF-ROADSIDE')")
-        jobs.Execute("INSERT INTO TireDefinitionCodeTable (TireDefinitionCode) VALUES ('TF-DEF')")
-        jobs.Execute("INSERT INTO TireInventoryTable (SystemID, TireCode, PurchasePrice, ActualMiles, TireDefinitionID) SELECT 1, 'TF-1', 300, 30000, TireDefinitionID FROM TireDefinitionCodeTable WHERE TireDefinitionCode = 'TF-DEF'")
-        jobs.Execute("INSERT INTO TireInventoryTable (SystemID, TireCode, PurchasePrice, ActualMiles, TireDefinitionID) SELECT 1, 'TF-2', 200, 12000, TireDefinitionID FROM TireDefinitionCodeTable WHERE TireDefinitionCode = 'TF-DEF'")
-        jobs.RunJob(New TordaNo.frmTireFlatTable, "Tire Flat Table",
-               Sub(frm, tbMain)
-                   For Each strFlat As String() In New String()() {New String() {"TF-1", "TF-UNIT-A", "TF-FIXIT", "45"}, New String() {"TF-2", "TF-UNIT-B", "TF-ROADSIDE", "30"}, New String() {"TF-1", "TF-UNIT-B", "TF-ROADSIDE", "20"}}
-                       ClickToolbar(tbMain, "cmdNew")
-                       Pick(frm, "lookTireCode", strFlat(0))
-                       Pick(frm, "lookUnit", strFlat(1))
-                       Pick(frm, "lookVendor", strFlat(2))
-                       Field(frm, "dFlatDate").Text = Today.ToShortDateString
-                       Field(frm, "numFlatCost").Text = strFlat(3)
-                       ClickToolbar(tbMain, "cmdSave")
-                   Next
-                   Find(tbMain, "TF-UNIT-A", "UNIT CODE")
-                   Assert.Equal("TF-1", Field(frm, "lookTireCode").Text)
-                   Assert.Equal("TF-FIXIT", Field(frm, "lookVendor").Text)
-                   ClickToolbar(tbMain, "cmdEdit")
-                   Field(frm, "numFlatCost").Text = "50"
-                   ClickToolbar(tbMain, "cmdSave")
-                   Find(tbMain, "TF-2", "TIRE CODE")
-                   Assert.Equal(12000D, CType(Field(frm, "numFlatMiles"), FWControls.FWNumber).Value)
-                   ClickToolbar(tbMain, "cmdDelete")
-                   Assert.Equal(New String() {"TF-1|TF-UNIT-A|TF-FIXIT|50|30000", "TF-1|TF-UNIT-B|TF-ROADSIDE|20|30000"},
-                                jobs.Rows("SELECT TireCode, UnitCode, VendorCode, TireFlatTable.FlatCost, FlatMiles FROM TireFlatTable INNER JOIN TireInventoryTable ON TireFlatTable.TireID = TireInventoryTable.TireID INNER JOIN UnitMasterTable ON TireFlatTable.UnitID = UnitMasterTable.UnitID INNER JOIN VendorCodeTable ON TireFlatTable.VendorID = VendorCodeTable.VendorID"))
-               End Sub)
-        Assert.Equal(New String() {"TF-1|2|70", "TF-2|0|0"}, jobs.Rows("SELECT TireCode, NumberFlats, FlatCost FROM TireInventoryTable WHERE TireCode LIKE 'TF-%'"))
-
-        Dim strPrinted As String = jobs.PrintList(New FWReportForms.frmTireInventoryReports, "Tire Inventory Reports",
-                                                  Sub(frmReports)
-                                                      CType(Field(frmReports, "cmbTypeReport"), ComboBox).SelectedItem = "TIRE FLAT REPORT"
-                                                      Field(frmReports, "lookFirstCode").Text = "TF-1"
-                                                      Field(frmReports, "lookLastCode").Text = "TF-2"
-                                                  End Sub)
-        Assert.Contains("SUMMARY TIRE FLAT REPORT BY TIRE ID", strPrinted)
-        Assert.Equal(New String() {"TF-FIXIT", "TF-ROADSIDE"}, ReportTests.Codes(strPrinted, "TF-FIXIT").Concat(ReportTests.Codes(strPrinted, "TF-ROADSIDE")).ToArray())
-        ' The cost analysis adds the flats to the purchase price: 300 + 70.
-        strPrinted = jobs.PrintList(New FWReportForms.frmTireInventoryReports, "Tire Inventory Reports",
-                                    Sub(frmReports)
-                                        CType(Field(frmReports, "cmbTypeReport"), ComboBox).SelectedItem = "TIRE COST ANALYSIS REPORT"
-                                        Field(frmReports, "lookFirstCode").Text = "TF-DEF"
-                                        Field(frmReports, "lookLastCode").Text = "TF-DEF"
-                                    End Sub)
-        Assert.Contains("SUMMARY TIRE COST ANALYSIS REPORT", strPrinted)
-        Assert.Contains(strPrinted.Split(New Char() {ControlChars.Cr, ControlChars.Lf}), Function(strLine) strLine.Contains("TF-1") AndAlso strLine.Contains("370"))
-    End Sub
-
-    <Fact>
-    Public Sub AFlatOnATireCodeThatIsNotKeptIsRefused()
-        jobs.RunJob(New TordaNo.frmTireFlatTable, "Tire Flat Table",
-               Sub(frm, tbMain)
-                   ClickToolbar(tbMain, "cmdNew")
-                   Pick(frm, "lookTireCode", "NO-SUCH-TIRE")
-                   Dim lookTire As FWControls.FWLookUp = CType(Field(frm, "lookTireCode"), FWControls.FWLookUp)
-                   Assert.Equal(Space(0), lookTire.Text)
-                   Assert.Equal(0, lookTire.PrimaryKey)
-                   Dim epLookup As ErrorProvider = CType(lookTire.GetType().GetProperty("ErrorProvider1", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(lookTire), ErrorProvider)
-                   Assert.Equal("You must enter a valid code", epLookup.GetError(lookTire))
-               End Sub)
-    End Sub
-
-    <Fact>
     Public Sub ATaxCodeKeepsItsLaborAndPartsRates()
         jobs.RunJob(New TordaNo.frmTaxCodeTable, "Tax Code Table",
                Sub(frm, tbMain)
@@ -382,6 +315,103 @@ Public Class MasterTableJobTests
                                   Field(frm, "lookLastCode").Text = strLast
                               End Sub)
     End Function
+
+    Private Shared Function Field(ByVal frm As Form, ByVal strName As String) As Control
+        Return TordaNoTests.FindControl(frm, strName)
+    End Function
+
+    Private Shared Sub ClickToolbar(ByVal tbMain As FWControls.FWToolbar, ByVal strCommand As String)
+        TordaNoTests.ClickToolbar(tbMain, strCommand)
+    End Sub
+
+    Private Shared Sub Find(ByVal tbMain As FWControls.FWToolbar, ByVal strCriteria As String, Optional ByVal strSortOrder As String = Nothing)
+        CodeTableFormTests.Find(tbMain, strCriteria, strSortOrder)
+    End Sub
+
+    Private Shared Sub Pick(ByVal frm As Form, ByVal strField As String, ByVal strCode As String)
+        CodeTableFormTests.Pick(frm, strField, strCode)
+    End Sub
+End Class
+
+''' <summary>
+''' The tire flat job on a database of its own, whose first tire is the one with key 1 (the key a
+''' new flat starts with).
+''' </summary>
+Public Class TireFlatJobTests
+    Implements IClassFixture(Of TestDatabase)
+
+    Private ReadOnly jobs As CodeTableFormTests
+
+    Public Sub New(ByVal db As TestDatabase)
+        jobs = New CodeTableFormTests(db)
+    End Sub
+
+    <Fact>
+    Public Sub AFlatTakesItsTiresMilesAndAddsToTheTiresCost()
+        jobs.Execute("INSERT INTO UnitMasterTable (SystemID, UnitCode) VALUES (1, 'TF-UNIT-A')")
+        jobs.Execute("INSERT INTO UnitMasterTable (SystemID, UnitCode) VALUES (1, 'TF-UNIT-B')")
+        jobs.Execute("INSERT INTO VendorCodeTable (VendorCode) VALUES ('TF-FIXIT')")
+        jobs.Execute("INSERT INTO VendorCodeTable (VendorCode) VALUES ('TF-ROADSIDE')")
+        jobs.Execute("INSERT INTO TireDefinitionCodeTable (TireDefinitionCode) VALUES ('TF-DEF')")
+        jobs.Execute("INSERT INTO TireInventoryTable (SystemID, TireCode, PurchasePrice, ActualMiles, TireDefinitionID) SELECT 1, 'TF-1', 300, 30000, TireDefinitionID FROM TireDefinitionCodeTable WHERE TireDefinitionCode = 'TF-DEF'")
+        jobs.Execute("INSERT INTO TireInventoryTable (SystemID, TireCode, PurchasePrice, ActualMiles, TireDefinitionID) SELECT 1, 'TF-2', 200, 12000, TireDefinitionID FROM TireDefinitionCodeTable WHERE TireDefinitionCode = 'TF-DEF'")
+        jobs.RunJob(New TordaNo.frmTireFlatTable, "Tire Flat Table",
+               Sub(frm, tbMain)
+                   For Each strFlat As String() In New String()() {New String() {"TF-1", "TF-UNIT-A", "TF-FIXIT", "45"}, New String() {"TF-2", "TF-UNIT-B", "TF-ROADSIDE", "30"}, New String() {"TF-1", "TF-UNIT-B", "TF-ROADSIDE", "20"}}
+                       ClickToolbar(tbMain, "cmdNew")
+                       Pick(frm, "lookTireCode", strFlat(0))
+                       Pick(frm, "lookUnit", strFlat(1))
+                       Pick(frm, "lookVendor", strFlat(2))
+                       Field(frm, "dFlatDate").Text = Today.ToShortDateString
+                       Field(frm, "numFlatCost").Text = strFlat(3)
+                       ClickToolbar(tbMain, "cmdSave")
+                   Next
+                   Find(tbMain, "TF-UNIT-A", "UNIT CODE")
+                   Assert.Equal("TF-1", Field(frm, "lookTireCode").Text)
+                   Assert.Equal("TF-FIXIT", Field(frm, "lookVendor").Text)
+                   ClickToolbar(tbMain, "cmdEdit")
+                   Field(frm, "numFlatCost").Text = "50"
+                   ClickToolbar(tbMain, "cmdSave")
+                   Find(tbMain, "TF-2", "TIRE CODE")
+                   Assert.Equal(12000D, CType(Field(frm, "numFlatMiles"), FWControls.FWNumber).Value)
+                   ClickToolbar(tbMain, "cmdDelete")
+                   Assert.Equal(New String() {"TF-1|TF-UNIT-A|TF-FIXIT|50|30000", "TF-1|TF-UNIT-B|TF-ROADSIDE|20|30000"},
+                                jobs.Rows("SELECT TireCode, UnitCode, VendorCode, TireFlatTable.FlatCost, FlatMiles FROM TireFlatTable INNER JOIN TireInventoryTable ON TireFlatTable.TireID = TireInventoryTable.TireID INNER JOIN UnitMasterTable ON TireFlatTable.UnitID = UnitMasterTable.UnitID INNER JOIN VendorCodeTable ON TireFlatTable.VendorID = VendorCodeTable.VendorID"))
+               End Sub)
+        Assert.Equal(New String() {"TF-1|2|70", "TF-2|0|0"}, jobs.Rows("SELECT TireCode, NumberFlats, FlatCost FROM TireInventoryTable WHERE TireCode LIKE 'TF-%'"))
+
+        Dim strPrinted As String = jobs.PrintList(New FWReportForms.frmTireInventoryReports, "Tire Inventory Reports",
+                                                  Sub(frmReports)
+                                                      CType(Field(frmReports, "cmbTypeReport"), ComboBox).SelectedItem = "TIRE FLAT REPORT"
+                                                      Field(frmReports, "lookFirstCode").Text = "TF-1"
+                                                      Field(frmReports, "lookLastCode").Text = "TF-2"
+                                                  End Sub)
+        Assert.Contains("SUMMARY TIRE FLAT REPORT BY TIRE ID", strPrinted)
+        Assert.Equal(New String() {"TF-FIXIT", "TF-ROADSIDE"}, ReportTests.Codes(strPrinted, "TF-FIXIT").Concat(ReportTests.Codes(strPrinted, "TF-ROADSIDE")).ToArray())
+        ' The cost analysis adds the flats to the purchase price: 300 + 70.
+        strPrinted = jobs.PrintList(New FWReportForms.frmTireInventoryReports, "Tire Inventory Reports",
+                                    Sub(frmReports)
+                                        CType(Field(frmReports, "cmbTypeReport"), ComboBox).SelectedItem = "TIRE COST ANALYSIS REPORT"
+                                        Field(frmReports, "lookFirstCode").Text = "TF-DEF"
+                                        Field(frmReports, "lookLastCode").Text = "TF-DEF"
+                                    End Sub)
+        Assert.Contains("SUMMARY TIRE COST ANALYSIS REPORT", strPrinted)
+        Assert.Contains(strPrinted.Split(New Char() {ControlChars.Cr, ControlChars.Lf}), Function(strLine) strLine.Contains("TF-1") AndAlso strLine.Contains("370"))
+    End Sub
+
+    <Fact>
+    Public Sub AFlatOnATireCodeThatIsNotKeptIsRefused()
+        jobs.RunJob(New TordaNo.frmTireFlatTable, "Tire Flat Table",
+               Sub(frm, tbMain)
+                   ClickToolbar(tbMain, "cmdNew")
+                   Pick(frm, "lookTireCode", "NO-SUCH-TIRE")
+                   Dim lookTire As FWControls.FWLookUp = CType(Field(frm, "lookTireCode"), FWControls.FWLookUp)
+                   Assert.Equal(Space(0), lookTire.Text)
+                   Assert.Equal(0, lookTire.PrimaryKey)
+                   Dim epLookup As ErrorProvider = CType(lookTire.GetType().GetProperty("ErrorProvider1", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(lookTire), ErrorProvider)
+                   Assert.Equal("You must enter a valid code", epLookup.GetError(lookTire))
+               End Sub)
+    End Sub
 
     Private Shared Function Field(ByVal frm As Form, ByVal strName As String) As Control
         Return TordaNoTests.FindControl(frm, strName)
