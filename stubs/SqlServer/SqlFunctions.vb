@@ -110,8 +110,26 @@ Public Module SqlFunctions
         Return la.CompareTo(lb)
     End Function
 
+    ''' <summary>A datetime or a number as SQL Server's datetime arithmetic takes it: days since 1900-01-01.</summary>
+    Private Function DayNumber(v As Object) As Double?
+        If IsNull(v) Then Return Nothing
+        If TypeOf v Is Long OrElse TypeOf v Is Double Then Return CDbl(v)
+        Dim dt As DateTime
+        If AsDate(v, dt) Then Return (dt - New DateTime(1900, 1, 1)).TotalDays
+        Dim n = ColumnType.ToDouble(v)
+        If n.HasValue Then Return n
+        Throw New ArgumentException("Conversion failed when converting date and/or time from character string.")
+    End Function
+
     Public Sub Register(c As SqliteConnection)
         c.CreateCollation("NOCASE", AddressOf CompareText)
+        ' datetime + n / n + datetime / datetime - n: n days (a fraction is part of a day)
+        c.CreateFunction(Of Object, Object, Object, Object)("TSQL_DATEPLUS",
+            Function(a, b, sign)
+                Dim x = DayNumber(a), y = DayNumber(b)
+                If Not x.HasValue OrElse Not y.HasValue Then Return Nothing
+                Return DateText.ToIso(New DateTime(1900, 1, 1).AddDays(x.Value + CLng(sign) * y.Value))
+            End Function, True)
         c.CreateFunction(Of Object, Object, Object, Object)("DATEADD", AddressOf DateAdd, True)
         c.CreateFunction(Of Object, Object, Object, Object)("DATEDIFF", AddressOf DateDiff, True)
         c.CreateFunction(Of Object, Object, Object)("DATEPART", AddressOf DatePart, True)

@@ -12,6 +12,7 @@
 '   CAST(x AS decimal(p,s))    -> ROUND(CAST(x AS REAL), s); AS int -> INTEGER; AS nchar(n) -> padded text;
 '                                 AS varchar/nvarchar -> text (a datetime as SQL Server writes it); AS datetime -> date
 '   a + b (a string operand)   -> a || b   (string literal, text parameter, text column or text function)
+'   d + n, n + d, d - n (d a datetime) -> TSQL_DATEPLUS(d, n, +1/-1): n days added (SQL Server's datetime arithmetic)
 '   'M/d/yyyy [h:mm:ss AM]'    -> 'yyyy-MM-dd HH:mm:ss.fff' (dates are stored in that form)
 '   datecol LIKE p             -> TSQL_DATESTR(datecol) LIKE p (SQL Server's datetime-to-text form)
 '   moneycol = @p              -> ROUND(moneycol, 4) = ROUND(@p, 4) (decimal/money columns are stored as REAL)
@@ -297,6 +298,21 @@ Public Class Translator
                 out.Add(New Tok(TokKind.Op, "||")) : i += 1 : Continue While
             End If
 
+            ' datetime + / - a number (either order): the days added as SQL Server adds them
+            If t.IsOp("+", "-") AndAlso out.Count > 0 AndAlso (out(out.Count - 1).Kind <> TokKind.Op OrElse out(out.Count - 1).IsOp(")")) AndAlso
+               (IsDateBefore(out) OrElse IsDateAfter(src, i + 1, i1)) Then
+                Dim start = TermStartBefore(out)
+                Dim e = TermEnd(src, i + 1, i1)
+                If start >= 0 AndAlso e > i + 1 Then
+                    Dim left = Emit(out.GetRange(start, out.Count - start))
+                    out.RemoveRange(start, out.Count - start)
+                    Dim right As New List(Of Tok)
+                    TranslateRange(src, i + 1, e, right)
+                    out.Add(Tok.MakeRaw("TSQL_DATEPLUS(" & left & ", " & Emit(right) & ", " & If(t.IsOp("+"), "1", "-1") & ")"))
+                    i = e : Continue While
+                End If
+            End If
+
             ' LIKE on a datetime column compares SQL Server's text form of the date
             If t.IsWord("like") OrElse (t.IsWord("not") AndAlso nxt IsNot Nothing AndAlso nxt.IsWord("like")) Then
                 Dim start = 0
@@ -415,6 +431,87 @@ Public Class Translator
         End If
         out.Add(Tok.MakeRaw(sql))
         Return close + 1
+    End Function
+
+    ''' <summary>True when the operand that ends the output list is a datetime.</summary>
+    Private Function IsDateBefore(out As List(Of Tok)) As Boolean
+        Dim last = out(out.Count - 1)
+        If last.Kind = TokKind.Raw Then Return last.Text.StartsWith("TSQL_DATE(") OrElse last.Text.StartsWith("TSQL_DATEPLUS(")
+        Dim start = PrimaryStartBefore(out, out.Count - 1)
+        If start < 0 Then Return False
+        Dim ty = InferType(out.GetRange(start, out.Count - start))
+        Return ty IsNot Nothing AndAlso ty.IsDate
+    End Function
+
+    Private Function IsDateAfter(src As List(Of Tok), j As Integer, i1 As Integer) As Boolean
+        Dim e = PrimaryEnd(src, j, i1)
+        If e < 0 Then Return False
+        Dim ty = InferType(src.GetRange(j, e - j))
+        Return ty IsNot Nothing AndAlso ty.IsDate
+    End Function
+
+    ''' <summary>Start of the left operand of a + or - that follows the output list: back over + - * / %, as they bind to the left.</summary>
+    Private Shared Function TermStartBefore(out As List(Of Tok)) As Integer
+        Dim k = out.Count - 1
+        Do
+            Dim s = PrimaryStartBefore(out, k)
+            If s < 0 Then Return -1
+            If s >= 1 AndAlso out(s - 1).IsOp("+", "-", "*", "/", "%") Then
+                If s = 1 OrElse (out(s - 2).Kind = TokKind.Op AndAlso Not out(s - 2).IsOp(")")) OrElse (out(s - 2).Kind = TokKind.Word AndAlso Tokenizer.IsReserved(out(s - 2).Text)) Then Return s - 1   ' unary
+                k = s - 2
+                Continue Do
+            End If
+            Return s
+        Loop
+    End Function
+
+    ''' <summary>Start of the operand (name, literal, call or parenthesis) that ends at out(e), or -1.</summary>
+    Private Shared Function PrimaryStartBefore(out As List(Of Tok), e As Integer) As Integer
+        If e < 0 Then Return -1
+        Dim t = out(e)
+        If t.IsOp(")") Then
+            Dim depth = 0
+            For k = e To 0 Step -1
+                If out(k).IsOp(")") Then depth += 1
+                If out(k).IsOp("(") Then
+                    depth -= 1
+                    If depth = 0 Then Return If(k > 0 AndAlso out(k - 1).Kind = TokKind.Word AndAlso Not Tokenizer.IsReserved(out(k - 1).Text), k - 1, k)
+                End If
+            Next
+            Return -1
+        End If
+        If t.IsName Then
+            Dim s = e
+            While s >= 2 AndAlso out(s - 1).IsOp(".") AndAlso out(s - 2).IsName : s -= 2 : End While
+            Return s
+        End If
+        If t.Kind = TokKind.Num OrElse t.Kind = TokKind.Str OrElse t.Kind = TokKind.Param OrElse t.Kind = TokKind.Raw Then Return e
+        Return -1
+    End Function
+
+    ''' <summary>End (exclusive) of the right operand of a + or - starting at src(j): over * / %, which bind tighter.</summary>
+    Private Shared Function TermEnd(src As List(Of Tok), j As Integer, i1 As Integer) As Integer
+        Dim e = PrimaryEnd(src, j, i1)
+        While e > 0 AndAlso e + 1 < i1 AndAlso src(e).IsOp("*", "/", "%")
+            e = PrimaryEnd(src, e + 1, i1)
+        End While
+        Return e
+    End Function
+
+    ''' <summary>End (exclusive) of the operand (name, literal, call or parenthesis, with a sign) at src(j), or -1.</summary>
+    Private Shared Function PrimaryEnd(src As List(Of Tok), j As Integer, i1 As Integer) As Integer
+        If j >= i1 Then Return -1
+        Dim t = src(j)
+        If t.IsOp("-", "+") Then Return PrimaryEnd(src, j + 1, i1)
+        If t.IsOp("(") Then Return MatchParen(src, j) + 1
+        If t.Kind = TokKind.Word AndAlso j + 1 < i1 AndAlso src(j + 1).IsOp("(") Then Return MatchParen(src, j + 1) + 1
+        If t.IsName Then
+            Dim e = j + 1
+            While e + 1 < i1 AndAlso src(e).IsOp(".") AndAlso src(e + 1).IsName : e += 2 : End While
+            Return e
+        End If
+        If t.Kind = TokKind.Num OrElse t.Kind = TokKind.Str OrElse t.Kind = TokKind.Param OrElse t.Kind = TokKind.SysVar OrElse t.Kind = TokKind.Raw Then Return j + 1
+        Return -1
     End Function
 
     ''' <summary>True when src(i) names a table of a FROM list (after FROM, JOIN, or a comma of that list).</summary>
