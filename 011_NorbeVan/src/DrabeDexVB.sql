@@ -676,6 +676,42 @@ CREATE TABLE ROVendorTable (
 )
 GO
 
+-- The repair order's amounts that 012 clsRODetailTable and clsROHeaderTable read but never write
+-- (RODetailLabor, RODetailParts; ROLabor, ROParts, ROOther): kept here from the lines under them,
+-- counted as the forms and clsRepairOrderRpts count a line (labor rate x time, vendor amount + tax;
+-- part qty x cost + tax, outside parts + freight).
+CREATE TRIGGER ROLaborTotals ON ROLaborTable AFTER INSERT, UPDATE, DELETE AS
+UPDATE RODetailTable SET RODetailLabor =
+    ISNULL((SELECT SUM(ROLaborTable.RORate * ROLaborTable.ROTime) FROM ROLaborTable WHERE ROLaborTable.RODetailID = RODetailTable.RODetailID), 0)
+    + ISNULL((SELECT SUM(ROVendorTable.VendorAmount + ROVendorTable.ROVendorTax) FROM ROVendorTable WHERE ROVendorTable.RODetailID = RODetailTable.RODetailID), 0)
+WHERE RODetailID IN (SELECT RODetailID FROM inserted UNION SELECT RODetailID FROM deleted)
+GO
+CREATE TRIGGER ROVendorTotals ON ROVendorTable AFTER INSERT, UPDATE, DELETE AS
+UPDATE RODetailTable SET RODetailLabor =
+    ISNULL((SELECT SUM(ROLaborTable.RORate * ROLaborTable.ROTime) FROM ROLaborTable WHERE ROLaborTable.RODetailID = RODetailTable.RODetailID), 0)
+    + ISNULL((SELECT SUM(ROVendorTable.VendorAmount + ROVendorTable.ROVendorTax) FROM ROVendorTable WHERE ROVendorTable.RODetailID = RODetailTable.RODetailID), 0)
+WHERE RODetailID IN (SELECT RODetailID FROM inserted UNION SELECT RODetailID FROM deleted)
+GO
+CREATE TRIGGER ROInventoryPartsTotals ON ROInventoryPartsTable AFTER INSERT, UPDATE, DELETE AS
+UPDATE RODetailTable SET RODetailParts =
+    ISNULL((SELECT SUM(ROInventoryPartsTable.ROQty * ROInventoryPartsTable.ROCost + ROInventoryPartsTable.ROTax) FROM ROInventoryPartsTable WHERE ROInventoryPartsTable.RODetailID = RODetailTable.RODetailID), 0)
+    + ISNULL((SELECT SUM(ROOutsidePartsTable.ROQty * ROOutsidePartsTable.ROCost + ROOutsidePartsTable.ROTax + ROOutsidePartsTable.ROFreight) FROM ROOutsidePartsTable WHERE ROOutsidePartsTable.RODetailID = RODetailTable.RODetailID), 0)
+WHERE RODetailID IN (SELECT RODetailID FROM inserted UNION SELECT RODetailID FROM deleted)
+GO
+CREATE TRIGGER ROOutsidePartsTotals ON ROOutsidePartsTable AFTER INSERT, UPDATE, DELETE AS
+UPDATE RODetailTable SET RODetailParts =
+    ISNULL((SELECT SUM(ROInventoryPartsTable.ROQty * ROInventoryPartsTable.ROCost + ROInventoryPartsTable.ROTax) FROM ROInventoryPartsTable WHERE ROInventoryPartsTable.RODetailID = RODetailTable.RODetailID), 0)
+    + ISNULL((SELECT SUM(ROOutsidePartsTable.ROQty * ROOutsidePartsTable.ROCost + ROOutsidePartsTable.ROTax + ROOutsidePartsTable.ROFreight) FROM ROOutsidePartsTable WHERE ROOutsidePartsTable.RODetailID = RODetailTable.RODetailID), 0)
+WHERE RODetailID IN (SELECT RODetailID FROM inserted UNION SELECT RODetailID FROM deleted)
+GO
+CREATE TRIGGER RODetailTotals ON RODetailTable AFTER INSERT, UPDATE, DELETE AS
+UPDATE ROHeaderTable SET
+    ROLabor = ISNULL((SELECT SUM(RODetailTable.RODetailLabor) FROM RODetailTable WHERE RODetailTable.ROHeaderID = ROHeaderTable.ROHeaderID), 0),
+    ROParts = ISNULL((SELECT SUM(RODetailTable.RODetailParts) FROM RODetailTable WHERE RODetailTable.ROHeaderID = ROHeaderTable.ROHeaderID), 0),
+    ROOther = ISNULL((SELECT SUM(RODetailTable.RODetailOther) FROM RODetailTable WHERE RODetailTable.ROHeaderID = ROHeaderTable.ROHeaderID), 0)
+WHERE ROHeaderID IN (SELECT ROHeaderID FROM inserted UNION SELECT ROHeaderID FROM deleted)
+GO
+
 CREATE TABLE SecurityCodeTable (
     SecurityID int IDENTITY(1,1) NOT NULL PRIMARY KEY,
     SystemID int NOT NULL DEFAULT 0,

@@ -40,6 +40,7 @@ Public MustInherit Class clsTableStandard
     Private intSystemID As Integer = 0
     Private intRelatedID As Integer = 0
     Private bLoadingRecordset As Boolean = False
+    Private ReadOnly colGrids As New List(Of DataGrid)
 
     'Is this a basic system, default is 0, full system, all other systems are Basic.
     Private bBasicSystem As Boolean = False
@@ -205,9 +206,6 @@ Public MustInherit Class clsTableStandard
         ' Each call adds another table style to the grid.
         Dim objDGS As New DataGridTableStyle()
         dg.TableStyles.AddRange(New System.Windows.Forms.DataGridTableStyle() {objDGS})
-        ' SetDataGrid names this style and adds it again. Taking it out when it is named lets that
-        ' add through, where the grid would refuse the same mapping name twice.
-        AddHandler objDGS.MappingNameChanged, Sub() dg.TableStyles.Remove(objDGS)
         dg.AllowSorting = True
         dg.AllowNavigation = False
 
@@ -232,6 +230,40 @@ Public MustInherit Class clsTableStandard
             ' when its MappingName matches the bound table's name.
             If strTableName <> "NONE" Then .MappingName = strTableName
         End With
+        ' SetDataGrid names this style (or takes it by the name given here), adds its columns and
+        ' adds it again. Taking it out at that step lets the add through, where the grid would
+        ' refuse the same mapping name twice.
+        If strTableName = "NONE" Then
+            AddHandler objDGS.MappingNameChanged, Sub() dg.TableStyles.Remove(objDGS)
+        Else
+            AddHandler objDGS.GridColumnStyles.CollectionChanged, Sub() dg.TableStyles.Remove(objDGS)
+        End If
+        ' Mono's DataGrid fails where .NET's does not: it edits its current cell as it takes the focus,
+        ' and read-only over a list with no rows that still takes new ones it has no cell (such a list
+        ' takes none from the grid; NewRecord lets it take one again); a row added under it leaves it
+        ' unable to move its current row (NewRecord takes the focus off it and adds the row with the
+        ' grid unbound); and it fails to give up the focus once unbound, so it gives it up when it is
+        ' hidden or disabled, as .NET's does at once.
+        colGrids.Add(dg)
+        AddHandler dg.Enter, Sub()
+                                 If dg.DataSource Is Nothing Then Return
+                                 Dim dvList As DataView = TryCast(CType(dg.BindingContext(dg.DataSource, dg.DataMember), CurrencyManager).List, DataView)
+                                 If dvList IsNot Nothing AndAlso dvList.Count = 0 Then dvList.AllowNew = False
+                             End Sub
+        AddHandler dg.VisibleChanged, Sub() If Not dg.Visible Then LeaveGrid(dg)
+        AddHandler dg.EnabledChanged, Sub() If Not dg.Enabled Then LeaveGrid(dg)
+    End Sub
+
+    ''' <summary>Moves the focus on from a grid that has it (see DataGridBasics), past the grid's own
+    ''' scroll bars and edit box.</summary>
+    Private Sub LeaveGrid(ByVal dg As DataGrid)
+        Dim ctlContainer As ContainerControl = TryCast(dg.GetContainerControl(), ContainerControl)
+        If ctlContainer Is Nothing Then Return
+        For intStep As Integer = 0 To dg.Controls.Count
+            Dim ctlActive As Control = ctlContainer.ActiveControl
+            If ctlActive Is Nothing OrElse Not (ctlActive Is dg OrElse dg.Contains(ctlActive)) Then Exit For
+            ctlContainer.SelectNextControl(ctlActive, True, False, True, True)
+        Next
     End Sub
 
 
@@ -734,7 +766,19 @@ Public MustInherit Class clsTableStandard
         ' Any pending edit on the current row is discarded before AddNew appends a blank row and
         ' moves the position onto it.
         dataBM.CancelCurrentEdit()
+        Dim colBound As New List(Of DataGrid)
+        For Each dg As DataGrid In colGrids
+            LeaveGrid(dg)
+            If dg.DataSource Is dtMaster Then
+                colBound.Add(dg)
+                dg.DataSource = Nothing
+            End If
+        Next
+        dtMaster.DefaultView.AllowNew = True
         dataBM.AddNew()
+        For Each dg As DataGrid In colBound
+            dg.DataSource = dtMaster
+        Next
         bAddMode = True
     End Sub
 

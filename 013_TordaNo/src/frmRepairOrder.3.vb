@@ -87,7 +87,7 @@ Partial Public Class frmRepairOrder
             clsParts.Transaction = sqlTrans
 
             ' Loads the detail lines of this header only.
-            clsDetail.Criteria = clsDetail.fldIntROHeaderID.ToString
+            clsDetail.Criteria = clsHeader.fldIntROHeaderID.ToString
             clsDetail.LoadRecordSet(3)
 
             ' The counter is not an index. MoveNextRec at the end of each pass advances the
@@ -121,6 +121,7 @@ Partial Public Class frmRepairOrder
                             ' of 4 posts a transaction quantity of -4.
                             clsInvCommon.fldSngTranQty = -clsParts.fldSngROQty
                             clsInvCommon.InsertTransaction()
+                            clsInvCommon.UpdateInventory()
 
                         End If
 
@@ -516,6 +517,7 @@ Partial Public Class frmRepairOrder
                             ' Same negated quantity as the order delete.
                             clsInvCommon.fldSngTranQty = -clsParts.fldSngROQty
                             clsInvCommon.InsertTransaction()
+                            clsInvCommon.UpdateInventory()
 
                         End If
 
@@ -767,6 +769,7 @@ Partial Public Class frmRepairOrder
                     ' Same negated quantity as the order delete.
                     clsInvCommon.fldSngTranQty = -clsParts.fldSngROQty
                     clsInvCommon.InsertTransaction()
+                    clsInvCommon.UpdateInventory()
                 End If
 
                 'Delete the current record and update the bindings.

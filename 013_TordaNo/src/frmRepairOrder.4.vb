@@ -264,8 +264,9 @@ Partial Public Class frmRepairOrder
                     .Enabled = True
                     .DataSource = clsDetail.DataTable
                     ' Set the row after binding the DataSource, so the grid reopens on the detail
-                    ' record the binding manager points at.
-                    .CurrentRowIndex = clsDetail.BindMgr.Position
+                    ' record the binding manager points at. An empty detail set has no row to
+                    ' select (Mono's grid fails on one), so the position is left alone.
+                    If clsDetail.RecordCount > 0 Then .CurrentRowIndex = clsDetail.BindMgr.Position
                     .Focus()
                 End With
 
@@ -346,7 +347,8 @@ Partial Public Class frmRepairOrder
     Private Sub dgRepairCodes_VisibleChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles dgRepairCodes.VisibleChanged
         If dgRepairCodes.Visible Then
             With dgRepairCodes
-                .Focus()
+                ' Not while it is still unbound: Mono's grid fails to take the focus then.
+                If .DataSource IsNot Nothing Then .Focus()
                 ' Shrinking and restoring each dimension by 2 pixels forces the grid to lay out
                 ' and repaint after it is shown again; its net size is unchanged.
                 .Width = .Width - 2

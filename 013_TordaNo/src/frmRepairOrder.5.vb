@@ -431,7 +431,8 @@ Partial Public Class frmRepairOrder
 	Private Sub dgLaborVendor_VisibleChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles dgLaborVendor.VisibleChanged
 		If dgLaborVendor.Visible Then
 			With dgLaborVendor
-				.Focus()
+				' Not while it is still unbound: Mono's grid fails to take the focus then.
+				If .DataSource IsNot Nothing Then .Focus()
 				' Shrinking and restoring the size by 2 pixels leaves the grid the same size
 				' but forces a resize and layout pass before Refresh, each time the grid
 				' becomes visible.
@@ -447,7 +448,8 @@ Partial Public Class frmRepairOrder
 	Private Sub dgParts_VisibleChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles dgParts.VisibleChanged
 		If dgParts.Visible Then
 			With dgParts
-				.Focus()
+				' Not while it is still unbound: Mono's grid fails to take the focus then.
+				If .DataSource IsNot Nothing Then .Focus()
 				' Same 2-pixel shrink and restore as the labor/vendor grid, forcing a layout
 				' pass before Refresh whenever the parts grid is shown.
 				.Width = .Width - 2
@@ -499,6 +501,8 @@ Partial Public Class frmRepairOrder
 			.BringToFront()
 			.Enabled = True
 			.Visible = True
+			' Mono's grid fails to give up the focus once unbound, so it gives it up first.
+			If ActiveControl Is dgParts Then SelectNextControl(dgParts, True, False, True, True)
 			.DataSource = Nothing
 		End With
 		With panelRepairCodes

@@ -537,6 +537,7 @@ Partial Public Class frmRepairOrder
 					' fldSngROQty is overwritten with the new quantity further down.
 					clsInvCommon.fldSngTranQty = CSng(numPartQty.Value) - clsParts.fldSngROQty
 					clsInvCommon.InsertTransaction()
+					clsInvCommon.UpdateInventory()
 				End If
 
 				'repair order detail for parts

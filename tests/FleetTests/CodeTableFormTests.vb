@@ -367,7 +367,7 @@ Public Class CodeTableFormTests
     End Sub
 
     ''' <summary>Enters a code in a lookup as a user does: into the box, then on to the next field.</summary>
-    Private Shared Sub Pick(ByVal frm As Form, ByVal strLookup As String, ByVal strCode As String)
+    Friend Shared Sub Pick(ByVal frm As Form, ByVal strLookup As String, ByVal strCode As String)
         Dim lookCode As Control = Field(frm, strLookup)
         lookCode.Focus()
         lookCode.Text = strCode

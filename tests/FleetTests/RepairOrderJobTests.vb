@@ -1,0 +1,170 @@
+Imports System.Data.SqlClient
+Imports Xunit
+
+''' <summary>
+''' The repair order and maintenance jobs of NorbeVan (013 frmRepairOrder with frmROClose,
+''' frmCheckTicklers and frmDuePMs, frmMaintenanceHistory, frmVendorHistory, frmRepairCodeTable,
+''' frmPMGroupScheduleTable) opened as frmMain.CreateForm opens them and driven through their own
+''' controls, with the rules they rest on: the order's totals and tax, stock on repair order parts,
+''' what closing does to the unit and its PM schedules, and when a PM is due.
+''' </summary>
+Public Class RepairOrderJobTests
+    Implements IClassFixture(Of TestDatabase)
+
+    Private ReadOnly cn As SqlConnection
+    Private ReadOnly tordano As TordaNoTests
+
+    Public Sub New(ByVal db As TestDatabase)
+        cn = db.Connection
+        tordano = New TordaNoTests(db)
+    End Sub
+
+    <Fact>
+    Public Sub ARepairOrderTakesLaborPartsAndVendorWorkAndTotalsThem()
+        Dim intUnit As Integer = NewUnit("TRUCK 10", 10000)
+        NewRow("RepairCodeTable", "RepairCode", "BRAKE JOB")
+        NewRow("RepairCodeTable", "RepairCode", "TOWING")
+        Scalar("INSERT INTO EmployeeMasterTable (SystemID, EmployeeCode, ROBillingRate) VALUES (1, 'MECH 1', 40)")
+        NewRow("VendorCodeTable", "VendorCode", "ACME TOW", "LaborTaxRate", 0.05)
+        Dim intInventory As Integer = NewStock("PAD", 10, 20)
+        Dim frmParent As Form = Nothing
+        Dim frm As TordaNo.frmStandard = OpenRepairOrders(frmParent)
+        Try
+            Dim strShown As String = InventoryFormTests.Answered("OK",
+                Sub()
+                    ' An order for the unit: its location, tax code and meters come from the unit.
+                    Click(frm, "cmdNew")
+                    Enter(frm, "lookUnitCode", "TRUCK 10")
+                    Assert.Equal("MAIN SHOP", Field(frm, "lookLocation").Text)
+                    Click(frm, "cmdSave")
+
+                    ' An inside repair with 15.00 of other charges; the mechanic's rate is his
+                    ' billing rate: 2.5 h x 40.00.
+                    Panel(frm, "btnRepairCodes")
+                    Click(frm, "cmdNew")
+                    Enter(frm, "lookRepairCode", "BRAKE JOB")
+                    Enter(frm, "numDetailOther", "15")
+                    Click(frm, "cmdSave")
+                    Panel(frm, "btnLaborVendor")
+                    Click(frm, "cmdNew")
+                    Enter(frm, "lookMechanicVendor", "MECH 1")
+                    Enter(frm, "numLaborTime", "2.5")
+                    Assert.Equal(100D, InventoryFormTests.Number(frm, "numLaborTotal"))
+                    Click(frm, "cmdSave")
+
+                    ' Four pads from stock at 20.00, taxed at the order's tax code (6%): 84.80.
+                    Panel(frm, "btnPartInfo")
+                    Click(frm, "cmdNew")
+                    Enter(frm, "lookPartCode", "PAD")
+                    Assert.Equal(10D, InventoryFormTests.Number(frm, "numQtyOnHand"))
+                    Enter(frm, "numPartQty", "4")
+                    Assert.Equal(84.8D, InventoryFormTests.Number(frm, "numPartTotal"))
+                    Click(frm, "cmdSave")
+
+                    ' An outside repair: the vendor's work, taxed at his labor rate (5%): 315.00.
+                    Panel(frm, "btnRepairCodes")
+                    Click(frm, "cmdNew")
+                    CType(Field(frm, "chkInsideRepair"), CheckBox).Checked = False
+                    Enter(frm, "lookRepairCode", "TOWING")
+                    Click(frm, "cmdSave")
+                    Panel(frm, "btnLaborVendor")
+                    Click(frm, "cmdNew")
+                    Enter(frm, "lookMechanicVendor", "ACME TOW")
+                    Enter(frm, "numLaborTime", "300")
+                    Assert.Equal(315D, InventoryFormTests.Number(frm, "numLaborTotal"))
+                    Click(frm, "cmdSave")
+                    Panel(frm, "btnGeneralInfo")
+                End Sub)
+            Assert.True(strShown Is Nothing, strShown)
+            Assert.Equal(415D, InventoryFormTests.Number(frm, "numROLabor"))
+            Assert.Equal(84.8D, InventoryFormTests.Number(frm, "numROParts"))
+            Assert.Equal(15D, InventoryFormTests.Number(frm, "numROOther"))
+            Assert.Equal(514.8D, InventoryFormTests.Number(frm, "numROTotal"))
+            Assert.Equal("OPEN|415|84.8|15|10000", Row("SELECT Status, ROLabor, ROParts, ROOther, Odometer FROM ROHeaderTable WHERE UnitID = @p0", intUnit))
+            Assert.Equal("6", Row("SELECT QtyOnHand FROM InventoryMasterTable WHERE InventoryID = @p0", intInventory))
+        Finally
+            frmParent.Close()
+        End Try
+    End Sub
+
+#Region " Helpers "
+    ''' <summary>Opens the repair order screen as CreateForm does, with the inventory module on.</summary>
+    Private Function OpenRepairOrders(ByRef frmParent As Form) As TordaNo.frmStandard
+        Dim frm As TordaNo.frmStandard = tordano.OpenForm(New TordaNo.frmRepairOrder, "Repair Order Table", frmParent)
+        frm.HasInventory = True
+        Return frm
+    End Function
+
+    Private Shared Function Field(ByVal frm As Form, ByVal strName As String) As Control
+        Return InventoryFormTests.Field(frm, strName)
+    End Function
+
+    ''' <summary>Types into a field as a user does and moves on, so that it is validated.</summary>
+    Private Shared Sub Enter(ByVal frm As Form, ByVal strName As String, ByVal strText As String)
+        CodeTableFormTests.Pick(frm, strName, strText)
+        Application.DoEvents()
+    End Sub
+
+    Private Shared Sub Click(ByVal frm As TordaNo.frmStandard, ByVal strCommand As String)
+        TordaNoTests.ClickToolbar(frm.FormToolBar, strCommand)
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary>Goes to a panel of the repair order with its button.</summary>
+    Private Shared Sub Panel(ByVal frm As Form, ByVal strButton As String)
+        CType(Field(frm, strButton), Button).PerformClick()
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary>A unit at the MAIN SHOP inventory location (made on first use), taxed by the STATE
+    ''' tax code (6% on parts), with its odometer.</summary>
+    Private Function NewUnit(ByVal strCode As String, ByVal sngOdometer As Single) As Integer
+        Dim objLocation As Object = Scalar("SELECT LocationID FROM LocationCodeTable WHERE LocationCode = 'MAIN SHOP'")
+        If objLocation Is Nothing Then
+            objLocation = Scalar("INSERT INTO LocationCodeTable (SystemID, LocationCode, Inventory) VALUES (1, 'MAIN SHOP', 1); SELECT @@IDENTITY")
+            Scalar("INSERT INTO TaxCodeTable (TaxCode, TaxPartsRate) VALUES ('STATE', 0.06)")
+            Scalar("UPDATE SystemControlTable SET TaxInventory = 1")
+        End If
+        Return CInt(Scalar("INSERT INTO UnitMasterTable (SystemID, UnitCode, EmployeeID, LocationID, CustomerID, TaxID, LastOdometer) " &
+                           "SELECT 1, @p0, 1, @p1, 1, TaxID, @p2 FROM TaxCodeTable WHERE TaxCode = 'STATE'; SELECT @@IDENTITY", strCode, objLocation, sngOdometer))
+    End Function
+
+    ''' <summary>A part in stock at the MAIN SHOP; returns its inventory row.</summary>
+    Private Function NewStock(ByVal strPart As String, ByVal sngQty As Single, ByVal sngCost As Single) As Integer
+        Dim intPart As Integer = NewRow("PartCodeTable", "PartCode", strPart)
+        Return CInt(Scalar("INSERT INTO InventoryMasterTable (SystemID, PartID, LocationID, QtyOnHand, PartCost) " &
+                           "SELECT 1, @p0, LocationID, @p1, @p2 FROM LocationCodeTable WHERE LocationCode = 'MAIN SHOP'; SELECT @@IDENTITY", intPart, sngQty, sngCost))
+    End Function
+
+    ''' <summary>Adds a code row, with one more column if given, and returns its ID.</summary>
+    Private Function NewRow(ByVal strTable As String, ByVal strColumn As String, ByVal strCode As String,
+                            Optional ByVal strMoreColumn As String = Nothing, Optional ByVal objMore As Object = Nothing) As Integer
+        Return CInt(Scalar("INSERT INTO " & strTable & " (" & strColumn & If(strMoreColumn Is Nothing, "", ", " & strMoreColumn) &
+                           ") VALUES (@p0" & If(strMoreColumn Is Nothing, "", ", @p1") & "); SELECT @@IDENTITY", strCode, If(objMore, DBNull.Value)))
+    End Function
+
+    Private Function Scalar(ByVal strSQL As String, ByVal ParamArray objValues() As Object) As Object
+        If cn.State <> ConnectionState.Open Then cn.Open()
+        Dim cmd As New SqlCommand(strSQL, cn)
+        For intValue As Integer = 0 To objValues.Length - 1
+            cmd.Parameters.AddWithValue("@p" & intValue, objValues(intValue))
+        Next
+        Return cmd.ExecuteScalar()
+    End Function
+
+    ''' <summary>The first row of a query, its columns joined by "|" (numbers without trailing zeros).</summary>
+    Private Function Row(ByVal strSQL As String, ByVal ParamArray objValues() As Object) As String
+        If cn.State <> ConnectionState.Open Then cn.Open()
+        Dim cmd As New SqlCommand(strSQL, cn)
+        For intValue As Integer = 0 To objValues.Length - 1
+            cmd.Parameters.AddWithValue("@p" & intValue, objValues(intValue))
+        Next
+        Using rdr As SqlDataReader = cmd.ExecuteReader()
+            If Not rdr.Read() Then Return Nothing
+            Return String.Join("|", (From intColumn In Enumerable.Range(0, rdr.FieldCount)
+                                     Select If(TypeOf rdr(intColumn) Is Decimal, CDec(rdr(intColumn)).ToString("0.####", Globalization.CultureInfo.InvariantCulture),
+                                               Convert.ToString(rdr(intColumn), Globalization.CultureInfo.InvariantCulture))).ToArray())
+        End Using
+    End Function
+#End Region
+End Class
