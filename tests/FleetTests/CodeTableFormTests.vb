@@ -360,7 +360,7 @@ Public Class CodeTableFormTests
     End Sub
 
     ''' <summary>Types the criteria into the toolbar, in the sort order given, and loads the records (Load SQL).</summary>
-    Private Shared Sub Find(ByVal tbMain As FWControls.FWToolbar, ByVal strCriteria As String, Optional ByVal strSortOrder As String = Nothing)
+    Friend Shared Sub Find(ByVal tbMain As FWControls.FWToolbar, ByVal strCriteria As String, Optional ByVal strSortOrder As String = Nothing)
         If strSortOrder IsNot Nothing Then CType(TordaNoTests.FindControl(tbMain, "cmbSortOrder"), ComboBox).SelectedItem = strSortOrder
         TordaNoTests.FindControl(tbMain, "txtCriteria").Text = strCriteria
         CType(TordaNoTests.FindControl(tbMain, "btnLoadSQL"), Button).PerformClick()
