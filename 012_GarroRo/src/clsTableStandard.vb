@@ -230,14 +230,15 @@ Public MustInherit Class clsTableStandard
             ' when its MappingName matches the bound table's name.
             If strTableName <> "NONE" Then .MappingName = strTableName
         End With
-        ' SetDataGrid names this style (or takes it by the name given here), adds its columns and
-        ' adds it again. Taking it out at that step lets the add through, where the grid would
-        ' refuse the same mapping name twice.
-        If strTableName = "NONE" Then
-            AddHandler objDGS.MappingNameChanged, Sub() dg.TableStyles.Remove(objDGS)
-        Else
-            AddHandler objDGS.GridColumnStyles.CollectionChanged, Sub() dg.TableStyles.Remove(objDGS)
-        End If
+        ' SetDataGrid fills this style with its columns and adds it to the grid again. Mono's grid
+        ' refuses a style whose mapping name it holds, even that same style (the .NET grid takes it),
+        ' so the style leaves the grid with its first column, and that add puts it back.
+        Dim hFirstColumn As System.ComponentModel.CollectionChangeEventHandler = Nothing
+        hFirstColumn = Sub()
+                           RemoveHandler objDGS.GridColumnStyles.CollectionChanged, hFirstColumn
+                           dg.TableStyles.Remove(objDGS)
+                       End Sub
+        AddHandler objDGS.GridColumnStyles.CollectionChanged, hFirstColumn
         ' Mono's DataGrid fails where .NET's does not: it edits its current cell as it takes the focus,
         ' and read-only over a list with no rows that still takes new ones it has no cell (such a list
         ' takes none from the grid; NewRecord lets it take one again); a row added under it leaves it
@@ -803,7 +804,9 @@ Public MustInherit Class clsTableStandard
         ' RejectChanges reverts every uncommitted change in the whole table and drops rows that
         ' were added but not saved, not just the current one.
         dtMaster.RejectChanges()
-        GetCurrentRow()
+        ' The row is read again from the binding: an undone new row has left the table, and the
+        ' record shown is the one the binding is back on.
+        GetRow()
         RaiseEvent BindRow()
         RaiseEvent RecordCountChanged(dtMaster.Rows.Count)
         intRecordCount = dtMaster.Rows.Count

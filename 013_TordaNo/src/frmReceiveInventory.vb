@@ -105,7 +105,7 @@ Public Class frmReceiveInventory
         RecordCount = clsDetail.RecordCount
         MainToolBar.RecordCount = clsDetail.RecordCount
         FormMode = eFormMode.BrowseMode
-        dgParts.Focus()
+        FocusParts()
     End Sub
 
     Private Sub clsHeader_BindRow() Handles clsHeader.BindRow
@@ -305,7 +305,7 @@ Public Class frmReceiveInventory
                     dgParts.DataSource = Nothing
                 ElseIf dgParts.Visible Then
                     dgParts.DataSource = clsDetail.DataTable
-                    dgParts.Focus()
+                    FocusParts()
                 Else
                     MainToolBar.Focus()
                 End If
@@ -320,6 +320,8 @@ Public Class frmReceiveInventory
         clsReports.TypeReport = FWReportClass.clsQuickReceiptInventoryReports.typeReceipt
         clsReports.FirstCode = clsHeader.fldIntReceiveInventoryHeaderID.ToString
         clsReports.LastCode = clsHeader.fldIntReceiveInventoryHeaderID.ToString
+        clsReports.FirstDate = clsHeader.fldDReceiptDate
+        clsReports.LastDate = clsHeader.fldDReceiptDate
 
         PrintReport(clsReports, cmdOutput)
     End Sub
@@ -481,12 +483,15 @@ Public Class frmReceiveInventory
                 ' The line tax is stored from the vendor's rate.
                 clsDetail.fldSngPartsTaxRate = clsHeader.fldSngPartsTaxRate
                 clsDetail.SaveRecord()
+                ' Saving the header reads back the totals the database keeps over the lines.
+                clsHeader.Transaction = trnReceipt
+                clsHeader.SaveRecord()
                 trnReceipt.Commit()
                 FormMode = eFormMode.BrowseMode
 
                 CalculateFreightFactor()
                 CalculateSalesTax()
-                dgParts.Focus()
+                FocusParts()
             End If
         Catch SQLError As SqlException
             trnReceipt.Rollback()
@@ -623,6 +628,9 @@ Public Class frmReceiveInventory
             clsInvCommon.Transaction = trnReceipt
 
             GetDetail()
+            ' Saving the header first reads back its part total, by which the freight is spread.
+            clsHeader.fldStrUserName = UserName
+            clsHeader.SaveRecord()
             CalculateFreightFactor()
 
             clsDetail.MoveFirstRec()
@@ -659,7 +667,6 @@ Public Class frmReceiveInventory
             Next
             ' POSTED is set only after every line posted. Any status other than OPEN makes BindRow
             ' treat the receipt as posted.
-            clsHeader.fldStrUserName = UserName
             clsHeader.fldStrStatus = "POSTED"
             clsHeader.SaveRecord()
             trnReceipt.Commit()
@@ -722,6 +729,18 @@ Public Class frmReceiveInventory
         numFreight.Text = CStr(current * sngFreightFactor)
         numPartTotal.Text = current.ToString
         numItemTotal.Text = CStr(current + CSng(numSalesTax.Value) + CSng(numFreight.Value))
+    End Sub
+
+    ''' <summary>
+    ''' The grid takes the focus only when it shows lines: with none, or with no data source, Mono's
+    ''' DataGrid starts editing a row 0 it does not have and throws.
+    ''' </summary>
+    Private Sub FocusParts()
+        If clsDetail.RecordCount > 0 Then
+            dgParts.Focus()
+        Else
+            MainToolBar.Focus()
+        End If
     End Sub
 
     Private Sub GetDetail()
