@@ -239,32 +239,34 @@ Public MustInherit Class clsTableStandard
                            dg.TableStyles.Remove(objDGS)
                        End Sub
         AddHandler objDGS.GridColumnStyles.CollectionChanged, hFirstColumn
-        ' Mono's DataGrid fails where .NET's does not: it edits its current cell as it takes the focus,
-        ' and read-only over a list with no rows that still takes new ones it has no cell (such a list
-        ' takes none from the grid; NewRecord lets it take one again); a row added under it leaves it
-        ' unable to move its current row (NewRecord takes the focus off it and adds the row with the
-        ' grid unbound); and it fails to give up the focus once unbound, so it gives it up when it is
-        ' hidden or disabled, as .NET's does at once.
+        ' Mono's DataGrid fails where .NET's does not: a row added under it leaves it unable to move
+        ' its current row (NewRecord adds the row with the grid unbound, and off the focus), and it
+        ' fails to give up the focus once unbound, so it gives it up when it is hidden or disabled,
+        ' as .NET's does at once.
         colGrids.Add(dg)
-        AddHandler dg.Enter, Sub()
-                                 If dg.DataSource Is Nothing Then Return
-                                 Dim dvList As DataView = TryCast(CType(dg.BindingContext(dg.DataSource, dg.DataMember), CurrencyManager).List, DataView)
-                                 If dvList IsNot Nothing AndAlso dvList.Count = 0 Then dvList.AllowNew = False
-                             End Sub
         AddHandler dg.VisibleChanged, Sub() If Not dg.Visible Then LeaveGrid(dg)
         AddHandler dg.EnabledChanged, Sub() If Not dg.Enabled Then LeaveGrid(dg)
     End Sub
 
-    ''' <summary>Moves the focus on from a grid that has it (see DataGridBasics), past the grid's own
-    ''' scroll bars and edit box.</summary>
+    ''' <summary>Moves the focus on from a grid that has it (see DataGridBasics) to the next control
+    ''' that is no grid (an empty one fails to take it) and not part of one.</summary>
     Private Sub LeaveGrid(ByVal dg As DataGrid)
         Dim ctlContainer As ContainerControl = TryCast(dg.GetContainerControl(), ContainerControl)
-        If ctlContainer Is Nothing Then Return
-        For intStep As Integer = 0 To dg.Controls.Count
-            Dim ctlActive As Control = ctlContainer.ActiveControl
-            If ctlActive Is Nothing OrElse Not (ctlActive Is dg OrElse dg.Contains(ctlActive)) Then Exit For
-            ctlContainer.SelectNextControl(ctlActive, True, False, True, True)
-        Next
+        If ctlContainer Is Nothing OrElse Not (ctlContainer.ActiveControl Is dg OrElse dg.Contains(ctlContainer.ActiveControl)) Then Return
+        Dim ctlNext As Control = ctlContainer.GetNextControl(dg, True)
+        Dim bWrapped As Boolean = False
+        Do Until ctlNext Is dg
+            If ctlNext Is Nothing Then
+                If bWrapped Then Return
+                bWrapped = True
+                ctlNext = ctlContainer.GetNextControl(Nothing, True)
+            ElseIf ctlNext.CanSelect AndAlso Not TypeOf ctlNext Is DataGrid AndAlso Not TypeOf ctlNext.Parent Is DataGrid Then
+                ctlNext.Select()
+                Return
+            Else
+                ctlNext = ctlContainer.GetNextControl(ctlNext, True)
+            End If
+        Loop
     End Sub
 
 
@@ -775,7 +777,6 @@ Public MustInherit Class clsTableStandard
                 dg.DataSource = Nothing
             End If
         Next
-        dtMaster.DefaultView.AllowNew = True
         dataBM.AddNew()
         For Each dg As DataGrid In colBound
             dg.DataSource = dtMaster

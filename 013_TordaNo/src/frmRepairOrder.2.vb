@@ -154,7 +154,7 @@ Partial Public Class frmRepairOrder
             ActivePanel = 1
             DetailLevel = True
             FormMode = eFormMode.BrowseMode
-            dgRepairCodes.Focus()
+            FocusGrid(dgRepairCodes)
         Catch SQLError As SqlException
             Dim frmE As New frmDisplayError
             frmE.SQLError = SQLError
@@ -248,7 +248,7 @@ Partial Public Class frmRepairOrder
             ActivePanel = 2
             DetailLevel = True
             FormMode = eFormMode.BrowseMode
-            dgLaborVendor.Focus()
+            FocusGrid(dgLaborVendor)
         Catch SQLError As SqlException
             Dim frmE As New frmDisplayError
             frmE.SQLError = SQLError
@@ -312,7 +312,7 @@ Partial Public Class frmRepairOrder
             ActivePanel = 3
             DetailLevel = True
             FormMode = eFormMode.BrowseMode
-            dgParts.Focus()
+            FocusGrid(dgParts)
         Catch SQLError As SqlException
             Dim frmE As New frmDisplayError
             frmE.SQLError = SQLError

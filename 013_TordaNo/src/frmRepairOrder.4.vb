@@ -267,8 +267,8 @@ Partial Public Class frmRepairOrder
                     ' record the binding manager points at. An empty detail set has no row to
                     ' select (Mono's grid fails on one), so the position is left alone.
                     If clsDetail.RecordCount > 0 Then .CurrentRowIndex = clsDetail.BindMgr.Position
-                    .Focus()
                 End With
+                FocusGrid(dgRepairCodes)
 
             End If
 
@@ -321,7 +321,7 @@ Partial Public Class frmRepairOrder
                 ' In view mode focus returns to the grid; in any other mode it goes to the
                 ' toolbar.
                 If FormMode = eFormMode.BrowseMode Then
-                    dgRepairCodes.Focus()
+                    FocusGrid(dgRepairCodes)
                 Else
                     MainToolBar.Focus()
                 End If
@@ -347,8 +347,7 @@ Partial Public Class frmRepairOrder
     Private Sub dgRepairCodes_VisibleChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles dgRepairCodes.VisibleChanged
         If dgRepairCodes.Visible Then
             With dgRepairCodes
-                ' Not while it is still unbound: Mono's grid fails to take the focus then.
-                If .DataSource IsNot Nothing Then .Focus()
+                FocusGrid(dgRepairCodes)
                 ' Shrinking and restoring each dimension by 2 pixels forces the grid to lay out
                 ' and repaint after it is shown again; its net size is unchanged.
                 .Width = .Width - 2
@@ -416,7 +415,7 @@ Partial Public Class frmRepairOrder
                 d_LaborDate.Focus()
             Else
                 If FormMode = eFormMode.BrowseMode Then
-                    dgLaborVendor.Focus()
+                    FocusGrid(dgLaborVendor)
                 Else
                     MainToolBar.Focus()
                 End If
@@ -496,7 +495,7 @@ Partial Public Class frmRepairOrder
                 d_LaborDate.Focus()
             Else
                 If FormMode = eFormMode.BrowseMode Then
-                    dgLaborVendor.Focus()
+                    FocusGrid(dgLaborVendor)
                 Else
                     MainToolBar.Focus()
                 End If
@@ -689,7 +688,7 @@ Partial Public Class frmRepairOrder
 
             Else
                 If FormMode = eFormMode.BrowseMode Then
-                    dgParts.Focus()
+                    FocusGrid(dgParts)
                 Else
                     MainToolBar.Focus()
                 End If

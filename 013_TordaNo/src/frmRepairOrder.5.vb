@@ -431,8 +431,7 @@ Partial Public Class frmRepairOrder
 	Private Sub dgLaborVendor_VisibleChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles dgLaborVendor.VisibleChanged
 		If dgLaborVendor.Visible Then
 			With dgLaborVendor
-				' Not while it is still unbound: Mono's grid fails to take the focus then.
-				If .DataSource IsNot Nothing Then .Focus()
+				FocusGrid(dgLaborVendor)
 				' Shrinking and restoring the size by 2 pixels leaves the grid the same size
 				' but forces a resize and layout pass before Refresh, each time the grid
 				' becomes visible.
@@ -448,8 +447,7 @@ Partial Public Class frmRepairOrder
 	Private Sub dgParts_VisibleChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles dgParts.VisibleChanged
 		If dgParts.Visible Then
 			With dgParts
-				' Not while it is still unbound: Mono's grid fails to take the focus then.
-				If .DataSource IsNot Nothing Then .Focus()
+				FocusGrid(dgParts)
 				' Same 2-pixel shrink and restore as the labor/vendor grid, forcing a layout
 				' pass before Refresh whenever the parts grid is shown.
 				.Width = .Width - 2
