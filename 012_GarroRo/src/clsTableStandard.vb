@@ -846,6 +846,10 @@ Public MustInherit Class clsTableStandard
         'Purpose: Removes the current record from the database.  Uses sqlDataAdapter rather than sqlRecordset.
         'Accepts: nothing.
         'Returns: nothing.
+        ' Off the focus first: Mono's grid fails to give it up once it shows no rows (DataGridBasics).
+        For Each dg As DataGrid In colGrids
+            LeaveGrid(dg)
+        Next
         dtMaster.Rows(dataBM.Position).Delete()
         daMaster.Update(dtMaster)
         dtMaster.AcceptChanges()

@@ -542,8 +542,9 @@ Partial Public Class frmRepairOrder
             FormMode = eFormMode.BrowseMode
 
             ' The delete moves the bind manager's position, so the grid selection is synced to it.
-            ' The same sync runs when the operator declines.
-            dgRepairCodes.CurrentRowIndex = clsDetail.BindMgr.Position
+            ' The same sync runs when the operator declines. With no line left there is no row to
+            ' select (Mono's grid fails on one).
+            If clsDetail.RecordCount > 0 Then dgRepairCodes.CurrentRowIndex = clsDetail.BindMgr.Position
 
         Catch eSQL As SqlClient.SqlException
 
@@ -789,8 +790,8 @@ Partial Public Class frmRepairOrder
             '  Save current mode of form
             FormMode = eFormMode.BrowseMode
 
-            ' Syncs the grid selection to the part row the bind manager moved to.
-            dgParts.CurrentRowIndex = clsParts.BindMgr.Position
+            ' Syncs the grid selection to the part row the bind manager moved to, if one is left.
+            If clsParts.RecordCount > 0 Then dgParts.CurrentRowIndex = clsParts.BindMgr.Position
 
         Catch eSQL As SqlClient.SqlException
 

@@ -87,7 +87,84 @@ Public Class RepairOrderJobTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub StockGoesDownByWhatAnOrderUsesAndComesBackWhenItsPartsOrTheOrderAreDeleted()
+        NewUnit("TRUCK 20", 500)
+        NewUnit("TRUCK 21", 700)
+        NewRow("RepairCodeTable", "RepairCode", "OIL CHANGE")
+        Dim intInventory As Integer = NewStock("FILTER", 10, 5)
+        Dim frmParent As Form = Nothing
+        Dim frm As TordaNo.frmStandard = OpenRepairOrders(frmParent)
+        Try
+            Dim strShown As String = InventoryFormTests.Answered("Yes",
+                Sub()
+                    For Each strUnit As String In {"TRUCK 20", "TRUCK 21"}
+                        Click(frm, "cmdNew")
+                        Enter(frm, "lookUnitCode", strUnit)
+                        Enter(frm, "txtAltRONumber", "A-" & strUnit.Substring(6))
+                        Click(frm, "cmdSave")
+                    Next
+                    ' Three filters go on the order of TRUCK 21, found by its unit.
+                    CodeTableFormTests.Find(frm.FormToolBar, "TRUCK 21", "UNIT ID")
+                    Assert.Equal("A-21", Field(frm, "txtAltRONumber").Text)
+                    Panel(frm, "btnRepairCodes")
+                    Click(frm, "cmdNew")
+                    Enter(frm, "lookRepairCode", "OIL CHANGE")
+                    Click(frm, "cmdSave")
+                    Panel(frm, "btnPartInfo")
+                    Click(frm, "cmdNew")
+                    Enter(frm, "lookPartCode", "FILTER")
+                    Enter(frm, "numPartQty", "3")
+                    Click(frm, "cmdSave")
+                    Assert.Equal("7", Stock(intInventory))
+                    ' Made five, the line takes two more; deleted, all five come back.
+                    Click(frm, "cmdEdit")
+                    Enter(frm, "numPartQty", "5")
+                    Click(frm, "cmdSave")
+                    Assert.Equal("5", Stock(intInventory))
+                    Click(frm, "cmdDelete")
+                    Assert.Equal("10", Stock(intInventory))
+                    Click(frm, "cmdNew")
+                    Enter(frm, "lookPartCode", "FILTER")
+                    Enter(frm, "numPartQty", "2")
+                    Click(frm, "cmdSave")
+                    Assert.Equal("8", Stock(intInventory))
+                    Panel(frm, "btnGeneralInfo")
+                End Sub)
+            Assert.True(strShown.Contains("Do you want to delete the current record?") AndAlso Not strShown.Contains("Error"), strShown)
+
+            ' The other order, found by its number, takes the same alternate number: the code
+            ' warns, and No keeps the order as it was.
+            strShown = InventoryFormTests.Answered("No",
+                Sub()
+                    CodeTableFormTests.Find(frm.FormToolBar, Row("SELECT ROHeaderID FROM ROHeaderTable WHERE AlternateRONumber = 'A-20'"), "RO NUMBER")
+                    Click(frm, "cmdEdit")
+                    Enter(frm, "txtAltRONumber", "A-21")
+                    Click(frm, "cmdSave")
+                End Sub)
+            Assert.Contains("This Alternate RO Number has already been entered on RO Number", strShown)
+            Click(frm, "cmdUndo")
+            Assert.Equal("A-20|A-21", Row("SELECT MIN(AlternateRONumber), MAX(AlternateRONumber) FROM ROHeaderTable WHERE AlternateRONumber LIKE 'A-%'"))
+
+            ' Deleting the order of TRUCK 21 puts its two filters back and takes its lines with it.
+            strShown = InventoryFormTests.Answered("Yes",
+                Sub()
+                    CodeTableFormTests.Find(frm.FormToolBar, "A-21", "ALT. RO NUMBER")
+                    Click(frm, "cmdDelete")
+                End Sub)
+            Assert.Equal("10", Stock(intInventory))
+            Assert.Equal("A-20|0|0", Row("SELECT MIN(AlternateRONumber), (SELECT COUNT(*) FROM RODetailTable INNER JOIN RepairCodeTable ON RODetailTable.RepairID = RepairCodeTable.RepairID WHERE RepairCode = 'OIL CHANGE'), " &
+                                         "(SELECT COUNT(*) FROM ROInventoryPartsTable WHERE InventoryID = @p0) FROM ROHeaderTable WHERE AlternateRONumber LIKE 'A-%'", intInventory))
+        Finally
+            frmParent.Close()
+        End Try
+    End Sub
+
 #Region " Helpers "
+    Private Function Stock(ByVal intInventory As Integer) As String
+        Return Row("SELECT QtyOnHand FROM InventoryMasterTable WHERE InventoryID = @p0", intInventory)
+    End Function
+
     ''' <summary>Opens the repair order screen as CreateForm does, with the inventory module on.</summary>
     Private Function OpenRepairOrders(ByRef frmParent As Form) As TordaNo.frmStandard
         Dim frm As TordaNo.frmStandard = tordano.OpenForm(New TordaNo.frmRepairOrder, "Repair Order Table", frmParent)
