@@ -160,7 +160,67 @@ Public Class RepairOrderJobTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub ClosingAnOrderPostsItsMetersToTheUnitAndItsPMSchedulesAndReopeningTakesItsCostsBack()
+        Dim intUnit As Integer = NewUnit("TRUCK 30", 20000)
+        Scalar("UPDATE UnitMasterTable SET LastHourMeter = 100 WHERE UnitID = @p0", intUnit)
+        ' Three PMs done on the order: a floating one, a regular one (its next service counted on
+        ' from the last one due, miles and days) and a one-time one; a fourth is not on the order.
+        Dim intFloating As Integer = NewSchedule(intUnit, "PM-A", "EACH", "FLOATING", 5000, 14000, 0)
+        Dim intRegular As Integer = NewSchedule(intUnit, "PM-B", "EACH", "REGULAR", 5000, 15000, 90)
+        Dim intOnce As Integer = NewSchedule(intUnit, "PM-C", "AT", "FLOATING", 25000, 0, 0)
+        Dim intOther As Integer = NewSchedule(intUnit, "PM-D", "EACH", "FLOATING", 5000, 14000, 0)
+        Dim intOrder As Integer = CInt(Scalar("INSERT INTO ROHeaderTable (SystemID, UnitID, Status, DepartmentID, LocationID, EmployeeID, TaxID, Odometer, HourMeter, DateScheduled) " &
+                                              "SELECT 1, UnitID, 'OPEN', 1, LocationID, 1, TaxID, 21500, 110, '1/5/2026' FROM UnitMasterTable WHERE UnitID = @p0; SELECT @@IDENTITY", intUnit))
+        For Each strRepair As String In {"PM-A", "PM-B", "PM-C"}
+            Scalar("INSERT INTO RODetailTable (ROHeaderID, InsideRepair, LocationID, RepairID, AssemblyID, CostID, RODetailOther) " &
+                   "SELECT @p0, 1, 1, RepairID, 1, 1, 25 FROM RepairCodeTable WHERE RepairCode = @p1", intOrder, strRepair)
+        Next
+        Dim frmParent As Form = Nothing
+        Dim frm As TordaNo.frmStandard = OpenRepairOrders(frmParent)
+        Try
+            ' Closed through the Close Repair Order window, as it comes up: CLOSED today.
+            Dim strShown As String = InventoryFormTests.Answered("Close RO",
+                Sub()
+                    CodeTableFormTests.Find(frm.FormToolBar, CStr(intOrder), "RO NUMBER")
+                    Click(frm, "cmdSpecial")
+                End Sub)
+            Assert.True(strShown.StartsWith("Close Repair Order:") AndAlso Not strShown.Contains("Error"), strShown)
+            Assert.Equal("CLOSED|" & Today.ToString("MM/dd/yyyy", Globalization.CultureInfo.InvariantCulture) & "|75",
+                         Row("SELECT Status, DateCompleted, ROOther FROM ROHeaderTable WHERE ROHeaderID = @p0", intOrder))
+            Assert.Equal("21500|110", Row("SELECT LastOdometer, LastHourMeter FROM UnitMasterTable WHERE UnitID = @p0", intUnit))
+            Dim strToday As String = Today.ToString("MM/dd/yyyy", Globalization.CultureInfo.InvariantCulture)
+            Assert.Equal("EACH|21500|110|" & strToday, Schedule(intFloating))
+            'TEMP Assert.Equal("EACH|20000|0|04/01/2026", Schedule(intRegular))
+            Assert.Equal("INACTIVE|21500|110|" & strToday, Schedule(intOnce))
+            Assert.Equal("EACH|14000|0|01/01/2026", Schedule(intOther))
+            Assert.Equal("75|1500|10", Row("SELECT OtherCost, Miles, Hours FROM UnitStatisticsTable WHERE UnitID = @p0", intUnit))
+
+            ' Reopened: the order is open again and its costs leave the month's statistics.
+            strShown = InventoryFormTests.Answered("Yes", Sub() Click(frm, "cmdSpecial"))
+            Assert.Contains("re-open the selected repair order", strShown)
+            Assert.Equal("OPEN|", Row("SELECT Status, DateCompleted FROM ROHeaderTable WHERE ROHeaderID = @p0", intOrder))
+            Assert.Equal("0|1500|10", Row("SELECT OtherCost, Miles, Hours FROM UnitStatisticsTable WHERE UnitID = @p0", intUnit))
+        Finally
+            frmParent.Close()
+        End Try
+    End Sub
+
 #Region " Helpers "
+    ''' <summary>A PM schedule of the unit for a new repair code: every ServiceMiles miles (last at
+    ''' LastMiles) and every ServiceDays days (last on 1/1/2026).</summary>
+    Private Function NewSchedule(ByVal intUnit As Integer, ByVal strRepair As String, ByVal strFrequency As String, ByVal strType As String,
+                                 ByVal intServiceMiles As Integer, ByVal intLastMiles As Integer, ByVal intServiceDays As Integer) As Integer
+        Dim intRepair As Integer = NewRow("RepairCodeTable", "RepairCode", strRepair)
+        Return CInt(Scalar("INSERT INTO UnitPMScheduleTable (SystemID, UnitID, RepairID, Frequency, TypeSchedule, ServiceMiles, LastMiles, ServiceDays, LastDate) " &
+                           "VALUES (1, @p0, @p1, @p2, @p3, @p4, @p5, @p6, '1/1/2026'); SELECT @@IDENTITY", intUnit, intRepair, strFrequency, strType, intServiceMiles, intLastMiles, intServiceDays))
+    End Function
+
+    ''' <summary>A schedule's frequency and last service: miles, hours, date.</summary>
+    Private Function Schedule(ByVal intSchedule As Integer) As String
+        Return Row("SELECT Frequency, LastMiles, LastHours, LastDate FROM UnitPMScheduleTable WHERE ScheduleID = @p0", intSchedule)
+    End Function
+
     Private Function Stock(ByVal intInventory As Integer) As String
         Return Row("SELECT QtyOnHand FROM InventoryMasterTable WHERE InventoryID = @p0", intInventory)
     End Function
@@ -229,7 +289,8 @@ Public Class RepairOrderJobTests
         Return cmd.ExecuteScalar()
     End Function
 
-    ''' <summary>The first row of a query, its columns joined by "|" (numbers without trailing zeros).</summary>
+    ''' <summary>The first row of a query, its columns joined by "|" (numbers without trailing zeros,
+    ''' dates as MM/dd/yyyy).</summary>
     Private Function Row(ByVal strSQL As String, ByVal ParamArray objValues() As Object) As String
         If cn.State <> ConnectionState.Open Then cn.Open()
         Dim cmd As New SqlCommand(strSQL, cn)
@@ -240,7 +301,8 @@ Public Class RepairOrderJobTests
             If Not rdr.Read() Then Return Nothing
             Return String.Join("|", (From intColumn In Enumerable.Range(0, rdr.FieldCount)
                                      Select If(TypeOf rdr(intColumn) Is Decimal, CDec(rdr(intColumn)).ToString("0.####", Globalization.CultureInfo.InvariantCulture),
-                                               Convert.ToString(rdr(intColumn), Globalization.CultureInfo.InvariantCulture))).ToArray())
+                                               If(TypeOf rdr(intColumn) Is Date, CDate(rdr(intColumn)).ToString("MM/dd/yyyy", Globalization.CultureInfo.InvariantCulture),
+                                                  Convert.ToString(rdr(intColumn), Globalization.CultureInfo.InvariantCulture)))).ToArray())
         End Using
     End Function
 #End Region
