@@ -208,9 +208,9 @@ Public Class clsDuePMs
     End Sub
 
     ''' <summary>
-    ''' This query has no due filter and no Frequency filter. AddPMForUnit applies the due tests in
-    ''' code. It orders by ServiceLevel so the level rules see each unit's levels in ascending
-    ''' order.
+    ''' This query has no due filter; AddPMForUnit applies the due tests in code. Like the due list,
+    ''' it leaves out INACTIVE schedules. It orders by ServiceLevel so the level rules see each unit's
+    ''' levels in ascending order.
     ''' </summary>
     Private Sub CreateAllSelectCommand()
 
@@ -259,7 +259,8 @@ Public Class clsDuePMs
         "	 INNER JOIN UnitStatusCodeTable ON " & _
         "	 UnitMasterTable.UnitStatusID = UnitStatusCodeTable.UnitStatusID " & _
                 " Where UnitPMScheduleTable.SystemID = " & SystemID & _
-                " AND UnitPMScheduleTable.UnitID = @UnitID ORDER BY UnitMasterTable.UnitCode, UnitPMScheduleTable.ServiceLevel, RepairCodeTable.RepairCode;"
+                " AND UnitPMScheduleTable.UnitID = @UnitID AND UnitPMScheduleTable.Frequency <> 'INACTIVE'" & _
+                " ORDER BY UnitMasterTable.UnitCode, UnitPMScheduleTable.ServiceLevel, RepairCodeTable.RepairCode;"
         With cmdAllSelect
             ' The value of @UnitID is set for each unit in AddPMForUnit before every fill.
             .Parameters.Add(New SqlParameter("@UnitID", SqlDbType.Int, 4, "UnitID"))

@@ -206,7 +206,122 @@ Public Class RepairOrderJobTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub APMIsDueByEachKindOfIntervalPlusItsBufferAndTheDuePMsMakeAnOrder()
+        Scalar("UPDATE SystemControlTable SET BufferMiles = 500")
+        Dim intUnit As Integer = NewUnit("TRUCK 40", 10000)
+        Scalar("UPDATE UnitMasterTable SET LastHourMeter = 500, LastFuelMeter = 1000, LastOtherMeter = 50 WHERE UnitID = @p0", intUnit)
+        ' Due by miles (9000), hours (450), days (30 after a date 40 days back), gallons (900),
+        ' other (40), and by miles within the 500 mile buffer (10400); not due at 10600, nor when
+        ' inactive.
+        NewSchedule(intUnit, "PM-MILES", "EACH", "FLOATING", 3000, 6000, 0)
+        Scalar("UPDATE UnitPMScheduleTable SET ServiceHours = 250, LastHours = 200 WHERE ScheduleID = @p0", NewSchedule(intUnit, "PM-HOURS", "EACH", "FLOATING", 0, 0, 0))
+        Scalar("UPDATE UnitPMScheduleTable SET LastDate = @p1 WHERE ScheduleID = @p0", NewSchedule(intUnit, "PM-DAYS", "EACH", "FLOATING", 0, 0, 30), Today.AddDays(-40))
+        Scalar("UPDATE UnitPMScheduleTable SET ServiceGallons = 500, LastGallons = 400 WHERE ScheduleID = @p0", NewSchedule(intUnit, "PM-GALLONS", "EACH", "FLOATING", 0, 0, 0))
+        Scalar("UPDATE UnitPMScheduleTable SET ServiceOther = 20, LastOther = 20 WHERE ScheduleID = @p0", NewSchedule(intUnit, "PM-OTHER", "EACH", "FLOATING", 0, 0, 0))
+        NewSchedule(intUnit, "PM-SOON", "EACH", "FLOATING", 3000, 7400, 0)
+        NewSchedule(intUnit, "PM-LATER", "EACH", "FLOATING", 3000, 7600, 0)
+        NewSchedule(intUnit, "PM-OFF", "INACTIVE", "FLOATING", 3000, 0, 0)
+        ' A unit whose status takes no PMs is not listed.
+        Dim intSold As Integer = NewUnit("TRUCK 41", 10000)
+        Scalar("UPDATE UnitMasterTable SET UnitStatusID = @p1 WHERE UnitID = @p0", intSold, Scalar("INSERT INTO UnitStatusCodeTable (UnitStatusCode, ActivePMs) VALUES ('SOLD', 0); SELECT @@IDENTITY"))
+        Scalar("INSERT INTO UnitPMScheduleTable (SystemID, UnitID, RepairID, ServiceMiles, LastMiles) SELECT 1, @p0, RepairID, 3000, 0 FROM RepairCodeTable WHERE RepairCode = 'PM-MILES'", intSold)
+
+        ' The Due PMs window as the Due PM's menu item opens it: its list, printed, and an order
+        ' made for the unit of the selected line.
+        Dim frmDue As New TordaNo.frmDuePMs
+        With frmDue
+            .SQLConnection = cn
+            .Name = "Due PMs Table Menu Option"
+            .SystemID = 1
+            .UserName = "TESTER"
+            .Company = FWShared.conDefaultCompany
+            .HelpPath = Space(0)
+            .StartPosition = FormStartPosition.CenterScreen
+            .ReadOnlyForm = False
+        End With
+        Dim colListed As New List(Of String)
+        Dim strPrinted As String = Nothing
+        Dim strShown As String = Nothing
+        AddHandler frmDue.Shown,
+            Sub()
+                Using watch As New ModalWatch(frmDue)
+                    watch.Answer = "OK"
+                    Dim dgDue As DataGrid = CType(Field(frmDue, "DataGrid1"), DataGrid)
+                    Dim dtDue As DataTable = CType(dgDue.DataSource, DataTable)
+                    colListed.AddRange(From drDue As DataRow In dtDue.Rows Where CStr(drDue("UnitCode")).StartsWith("TRUCK 4") Select CStr(drDue("UnitCode")) & " " & CStr(drDue("RepairCode")))
+                    strPrinted = ReportTests.Printed(Sub() CType(Field(frmDue, "btnPrint"), Button).PerformClick())
+                    dgDue.CurrentRowIndex = dtDue.Rows.IndexOf(dtDue.Rows.Cast(Of DataRow)().First(Function(dr) CStr(dr("UnitCode")) = "TRUCK 40"))
+                    CType(Field(frmDue, "btnSelectedUnit"), Button).PerformClick()
+                    strShown = watch.Shown
+                End Using
+                frmDue.Close()
+            End Sub
+        frmDue.ShowDialog()
+
+        Assert.Equal(New String() {"TRUCK 40 PM-DAYS", "TRUCK 40 PM-GALLONS", "TRUCK 40 PM-HOURS", "TRUCK 40 PM-MILES", "TRUCK 40 PM-OTHER", "TRUCK 40 PM-SOON"}, colListed.ToArray())
+        Assert.Contains("PM-GALLONS", strPrinted)
+        Assert.DoesNotContain("PM-LATER", strPrinted)
+        Assert.True(strShown.Contains("The Repair Order was created for the selected Unit.") AndAlso Not strShown.Contains("Error"), strShown)
+        ' The order holds the six due PMs, which now count from the unit's meters.
+        Assert.Equal("OPEN|6", Row("SELECT Status, (SELECT COUNT(*) FROM RODetailTable WHERE RODetailTable.ROHeaderID = ROHeaderTable.ROHeaderID) FROM ROHeaderTable WHERE UnitID = @p0", intUnit))
+        Assert.Equal("10000|500", Row("SELECT LastMiles, LastHours FROM UnitPMScheduleTable INNER JOIN RepairCodeTable ON UnitPMScheduleTable.RepairID = RepairCodeTable.RepairID WHERE UnitID = @p0 AND RepairCode = 'PM-MILES'", intUnit))
+    End Sub
+
+    <Fact>
+    Public Sub AnOrderTakesItsUnitsDuePMsAndTicklersWhenItsRepairCodesAreOpened()
+        Dim intUnit As Integer = NewUnit("TRUCK 50", 9000)
+        NewSchedule(intUnit, "PM-GREASE", "EACH", "FLOATING", 3000, 5000, 0)
+        Scalar("INSERT INTO UnitTicklerTable (SystemID, UnitID, RepairID, EnteredDate, ScheduledDate, Notes) " &
+               "VALUES (1, @p0, @p1, @p2, @p2, 'CHECK MIRROR')", intUnit, NewRow("RepairCodeTable", "RepairCode", "MIRROR"), Today)
+        Dim frmParent As Form = Nothing
+        Dim frm As TordaNo.frmStandard = OpenRepairOrders(frmParent)
+        Try
+            ' Both offers are taken: every due PM, then every tickler, goes on the order.
+            Dim strShown As String = Answering(Sub()
+                                                   Click(frm, "cmdNew")
+                                                   Enter(frm, "lookUnitCode", "TRUCK 50")
+                                                   Click(frm, "cmdSave")
+                                                   Panel(frm, "btnRepairCodes")
+                                               End Sub, "OK", "Add all PM's to Repair Order", "Add All Ticklers to RO")
+            Assert.True(strShown.Contains("There are PM's due on this vehicle.") AndAlso strShown.Contains("There are Ticklers due on this vehicle.") AndAlso Not strShown.Contains("Error"), strShown)
+            Dim dtLines As DataTable = CType(CType(Field(frm, "dgRepairCodes"), DataGrid).DataSource, DataTable)
+            Assert.Equal(New String() {"MIRROR", "PM-GREASE"}, (From drLine As DataRow In dtLines.Rows Select CStr(drLine("RepairCode"))).OrderBy(Function(strCode) strCode).ToArray())
+            Assert.Equal("0|9000", Row("SELECT (SELECT COUNT(*) FROM UnitTicklerTable WHERE UnitID = @p0), LastMiles FROM UnitPMScheduleTable WHERE UnitID = @p0", intUnit))
+        Finally
+            frmParent.Close()
+        End Try
+    End Sub
+
 #Region " Helpers "
+    ''' <summary>Runs the steps; each window they show modally is answered once with the first of the
+    ''' buttons named that it has, or closed. The button is pressed after the watch returns, so that
+    ''' a window it opens in turn is answered too. Returns what the windows showed.</summary>
+    Private Shared Function Answering(ByVal runSteps As Action, ByVal ParamArray strButtons() As String) As String
+        Dim strShown As String = Nothing
+        Dim colAnswered As New List(Of Form)
+        Dim tmrWatch As New Timer With {.Interval = 300}
+        AddHandler tmrWatch.Tick,
+            Sub()
+                For Each frmOpen As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Modal AndAlso Not colAnswered.Contains(f)).ToList()
+                    colAnswered.Add(frmOpen)
+                    Dim fiText = frmOpen.GetType().GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+                    strShown &= frmOpen.Text & ": " & If(fiText Is Nothing, "", CStr(fiText.GetValue(frmOpen)) & " ") & String.Join(" ", (From c As Control In SharedTests.AllControls(frmOpen) Select c.Text).ToArray()) & vbLf
+                    Dim colButtons As List(Of Button) = SharedTests.AllControls(frmOpen).OfType(Of Button)().ToList()
+                    Dim btnAnswer As Button = (From strButton In strButtons From btn In colButtons Where btn.Text.Replace("&", "") = strButton Select btn).FirstOrDefault()
+                    If btnAnswer IsNot Nothing Then frmOpen.BeginInvoke(New Action(AddressOf btnAnswer.PerformClick)) Else frmOpen.Close()
+                Next
+            End Sub
+        tmrWatch.Start()
+        Try
+            runSteps()
+        Finally
+            tmrWatch.Stop()
+        End Try
+        Return strShown
+    End Function
+
+
     ''' <summary>A PM schedule of the unit for a new repair code: every ServiceMiles miles (last at
     ''' LastMiles) and every ServiceDays days (last on 1/1/2026).</summary>
     Private Function NewSchedule(ByVal intUnit As Integer, ByVal strRepair As String, ByVal strFrequency As String, ByVal strType As String,
