@@ -293,7 +293,135 @@ Public Class RepairOrderJobTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub TheMaintenanceHistoryShowsAUnitsOrdersWithTheirLinesAndTotalsByUnitAndCode()
+        Dim intUnit As Integer = NewUnit("TRUCK 60", 1000)
+        NewUnit("TRUCK 61", 1000)
+        Dim intBrakes As Integer = NewRow("RepairCodeTable", "RepairCode", "BRAKES 60")
+        Dim intTow As Integer = NewRow("RepairCodeTable", "RepairCode", "TOW 60")
+        Dim intEmployee As Integer = CInt(Scalar("INSERT INTO EmployeeMasterTable (SystemID, EmployeeCode) VALUES (1, 'MECH 60'); SELECT @@IDENTITY"))
+        Dim intVendor As Integer = NewRow("VendorCodeTable", "VendorCode", "TOWER 60")
+        Dim intPart As Integer = NewRow("PartCodeTable", "PartCode", "SHOE 60")
+        ' The first order: 2 h at 50.00 and two outside brake shoes at 10.00 with 1.00 tax and 2.00
+        ' freight; the second: an outside tow of 200.00 with 10.00 tax; the other unit's order.
+        Dim intFirst As Integer = NewOrder("TRUCK 60", "CLOSED")
+        Dim intLine As Integer = NewLine(intFirst, intBrakes, True)
+        Scalar("INSERT INTO ROLaborTable (RODetailID, EmployeeID, RORate, ROTime, LaborDate) VALUES (@p0, @p1, 50, 2, @p2)", intLine, intEmployee, Today)
+        Scalar("INSERT INTO ROOutsidePartsTable (RODetailID, PartID, VendorID, ROQty, ROCost, ROTax, ROFreight, PartDate) VALUES (@p0, @p1, @p2, 2, 10, 1, 2, @p3)", intLine, intPart, intVendor, Today)
+        Dim intSecond As Integer = NewOrder("TRUCK 60", "CLOSED")
+        Scalar("INSERT INTO ROVendorTable (RODetailID, VendorID, VendorAmount, ROVendorTax, VendorDate) VALUES (@p0, @p1, 200, 10, @p2)", NewLine(intSecond, intTow, False), intVendor, Today)
+        Dim intThird As Integer = NewOrder("TRUCK 61", "CLOSED")
+        NewLine(intThird, intBrakes, True)
+
+        Dim frmHistory As New TordaNo.frmMaintenanceHistory
+        With frmHistory
+            .Name = "Maintenance History Review"
+            .SystemID = 1
+            ' The sign-on's connection string, which keeps its password.
+            .SQLConnectionString = TestDatabase.ServerConnectionString() & "Initial Catalog=" & cn.Database
+            .SecurityID = 0
+            .HelpPath = Space(0)
+        End With
+        Try
+            Dim strShown As String = InventoryFormTests.Answered("OK",
+                Sub()
+                    frmHistory.Show()
+                    Field(frmHistory, "numMaxUnits").Text = "100"
+                    Field(frmHistory, "lookUnitID").Text = "TRUCK 60"
+                    CType(Field(frmHistory, "btnSearch"), Button).PerformClick()
+                End Sub)
+            Assert.True(strShown Is Nothing, strShown)
+            ' The unit's orders, newest first, each with its labor, parts and other totals.
+            Assert.Equal(New String() {intSecond & "|210|0|210", intFirst & "|100|23|123"}, Listed(frmHistory, "dgHeader", "ROHeaderID", "ROLabor", "ROParts", "ROTotal"))
+            Assert.StartsWith("Count:  2", Field(frmHistory, "lblRecordCount").Text)
+            Assert.Equal(New String() {"TOW 60|210"}, Listed(frmHistory, "dgDetail", "RepairCode", "RODetailTotal"))
+            Assert.Equal(New String() {"TOWER 60|210"}, Listed(frmHistory, "dgLaborVendor", "VendorCode", "ROVendorTotal"))
+
+            ' The first order's line: its mechanic and its parts.
+            CType(Field(frmHistory, "dgHeader"), DataGrid).CurrentRowIndex = 1
+            Assert.Equal(New String() {"MECH 60|100"}, Listed(frmHistory, "dgLaborVendor", "EmployeeCode", "ROTotal"))
+            Assert.Equal(New String() {"SHOE 60|TOWER 60|23"}, Listed(frmHistory, "dgParts", "PartCode", "LocationVendor", "ROTotal"))
+
+            ' Every unit's orders of one repair code.
+            InventoryFormTests.Answered("OK",
+                Sub()
+                    CType(Field(frmHistory, "chkAllUnits"), CheckBox).Checked = True
+                    CType(Field(frmHistory, "chkAllCodes"), CheckBox).Checked = False
+                    InventoryFormTests.SetLookup(frmHistory, "lookCode", "BRAKES 60", intBrakes)
+                    CType(Field(frmHistory, "btnSearch"), Button).PerformClick()
+                End Sub)
+            Assert.Equal(New String() {"TRUCK 60|" & intFirst, "TRUCK 61|" & intThird}, Listed(frmHistory, "dgHeader", "UnitCode", "ROHeaderID"))
+        Finally
+            frmHistory.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub TheVendorHistoryShowsTheOutsideRepairsOfVendorsFromAPostalCodeOrOfACode()
+        NewUnit("TRUCK 70", 1000)
+        Dim intRepair As Integer = NewRow("RepairCodeTable", "RepairCode", "GLASS 70")
+        Dim intNear As Integer = NewRow("VendorCodeTable", "VendorCode", "GLASS NEAR", "PostalCode", "70100")
+        Dim intFar As Integer = NewRow("VendorCodeTable", "VendorCode", "GLASS FAR", "PostalCode", "90100")
+        Dim intFirst As Integer = NewOrder("TRUCK 70", "CLOSED")
+        Scalar("INSERT INTO ROVendorTable (RODetailID, VendorID, VendorAmount, ROVendorTax) VALUES (@p0, @p1, 80, 4)", NewLine(intFirst, intRepair, False), intNear)
+        Dim intSecond As Integer = NewOrder("TRUCK 70", "CLOSED")
+        Scalar("INSERT INTO ROVendorTable (RODetailID, VendorID, VendorAmount, ROVendorTax) VALUES (@p0, @p1, 300, 15)", NewLine(intSecond, NewRow("RepairCodeTable", "RepairCode", "DOOR 70"), False), intFar)
+
+        Dim frmHistory As New TordaNo.frmVendorHistory
+        With frmHistory
+            .Name = "Vendor History Table"
+            .SystemID = 1
+            ' The sign-on's connection string, which keeps its password.
+            .SQLConnectionString = TestDatabase.ServerConnectionString() & "Initial Catalog=" & cn.Database
+            .SecurityID = 0
+            .HelpPath = Space(0)
+        End With
+        Try
+            Dim strShown As String = InventoryFormTests.Answered("OK",
+                Sub()
+                    frmHistory.Show()
+                    Field(frmHistory, "numMaxUnits").Text = "100"
+                    Field(frmHistory, "txtPostalCode").Text = "90000"
+                    CType(Field(frmHistory, "btnSearch"), Button).PerformClick()
+                End Sub)
+            Assert.True(strShown Is Nothing, strShown)
+            ' From postal code 90000 up: the far vendor only, with the repair's total.
+            Assert.Equal(New String() {"GLASS FAR|90100|" & intSecond & "|DOOR 70|315"}, Listed(frmHistory, "dgHeader", "VendorCode", "PostalCode", "ROHeaderID", "RepairCode", "RODetailTotal").Where(Function(s) s.StartsWith("GLASS")).ToArray())
+            ' Every postal code, one repair code: the near vendor's glass work.
+            InventoryFormTests.Answered("OK",
+                Sub()
+                    Field(frmHistory, "txtPostalCode").Text = ""
+                    CType(Field(frmHistory, "chkAllCodes"), CheckBox).Checked = False
+                    InventoryFormTests.SetLookup(frmHistory, "lookCode", "GLASS 70", intRepair)
+                    CType(Field(frmHistory, "btnSearch"), Button).PerformClick()
+                End Sub)
+            Assert.Equal(New String() {"GLASS NEAR|" & intFirst & "|84"}, Listed(frmHistory, "dgHeader", "VendorCode", "ROHeaderID", "RODetailTotal"))
+        Finally
+            frmHistory.Close()
+        End Try
+    End Sub
+
 #Region " Helpers "
+    ''' <summary>An order of the unit in the status given; returns its number.</summary>
+    Private Function NewOrder(ByVal strUnit As String, ByVal strStatus As String) As Integer
+        Return CInt(Scalar("INSERT INTO ROHeaderTable (SystemID, UnitID, Status, DepartmentID, LocationID, EmployeeID, TaxID, DateScheduled, DateCompleted) " &
+                           "SELECT 1, UnitID, @p1, 1, LocationID, 1, TaxID, @p2, @p2 FROM UnitMasterTable WHERE UnitCode = @p0; SELECT @@IDENTITY", strUnit, strStatus, Today))
+    End Function
+
+    ''' <summary>A repair line of the order, inside or outside; returns its ID.</summary>
+    Private Function NewLine(ByVal intOrder As Integer, ByVal intRepair As Integer, ByVal bInside As Boolean) As Integer
+        Return CInt(Scalar("INSERT INTO RODetailTable (ROHeaderID, InsideRepair, LocationID, RepairID, AssemblyID, CostID) VALUES (@p0, @p1, 1, @p2, 1, 1); SELECT @@IDENTITY", intOrder, bInside, intRepair))
+    End Function
+
+    ''' <summary>The rows a grid of the form shows, in its order, each the columns named joined by "|".</summary>
+    Private Shared Function Listed(ByVal frm As Form, ByVal strGrid As String, ByVal ParamArray strColumns() As String) As String()
+        Dim dtShown As DataTable = CType(CType(Field(frm, strGrid), DataGrid).DataSource, DataTable)
+        Return (From drShown As DataRow In dtShown.Rows
+                Select String.Join("|", (From strColumn In strColumns
+                                         Select If(TypeOf drShown(strColumn) Is Decimal, CDec(drShown(strColumn)).ToString("0.####", Globalization.CultureInfo.InvariantCulture),
+                                                   Convert.ToString(drShown(strColumn), Globalization.CultureInfo.InvariantCulture))).ToArray())).ToArray()
+    End Function
+
     ''' <summary>Runs the steps; each window they show modally is answered once with the first of the
     ''' buttons named that it has, or closed. The button is pressed after the watch returns, so that
     ''' a window it opens in turn is answered too. Returns what the windows showed.</summary>
