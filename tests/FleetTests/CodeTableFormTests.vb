@@ -317,7 +317,7 @@ Public Class CodeTableFormTests
     ''' Opens a list report as frmMain.CreateReportForm does, lets setUp choose on it, prints it
     ''' through its toolbar into the Crystal Reports stand-in's print folder and returns the print.
     ''' </summary>
-    Private Function PrintList(ByVal frmReports As FWReportForms.frmRptStandard, ByVal strName As String, Optional ByVal setUp As Action(Of Form) = Nothing) As String
+    Friend Function PrintList(ByVal frmReports As FWReportForms.frmRptStandard, ByVal strName As String, Optional ByVal setUp As Action(Of Form) = Nothing) As String
         Dim frmParent As New Form With {.IsMdiContainer = True}
         Dim strFolder As String = Path.Combine(Path.GetTempPath(), "printed_" & Guid.NewGuid().ToString("N"))
         Environment.SetEnvironmentVariable("CRYSTAL_PRINT_DIR", strFolder)
@@ -347,7 +347,7 @@ Public Class CodeTableFormTests
     End Function
 
     ''' <summary>The values in the rows of a print (the lines whose fields are split by tabs).</summary>
-    Private Shared Function Listed(ByVal strPrinted As String) As String()
+    Friend Shared Function Listed(ByVal strPrinted As String) As String()
         Return (From strLine In strPrinted.Split(New Char() {ControlChars.Cr, ControlChars.Lf}) Where strLine.Contains(ControlChars.Tab) From strValue In strLine.Split(ControlChars.Tab) Select strValue).ToArray()
     End Function
 

@@ -13,10 +13,12 @@ Public Class RepairOrderJobTests
 
     Private ReadOnly cn As SqlConnection
     Private ReadOnly tordano As TordaNoTests
+    Private ReadOnly codetables As CodeTableFormTests
 
     Public Sub New(ByVal db As TestDatabase)
         cn = db.Connection
         tordano = New TordaNoTests(db)
+        codetables = New CodeTableFormTests(db)
     End Sub
 
     <Fact>
@@ -332,15 +334,15 @@ Public Class RepairOrderJobTests
                 End Sub)
             Assert.True(strShown Is Nothing, strShown)
             ' The unit's orders, newest first, each with its labor, parts and other totals.
-            Assert.Equal(New String() {intSecond & "|210|0|210", intFirst & "|100|23|123"}, Listed(frmHistory, "dgHeader", "ROHeaderID", "ROLabor", "ROParts", "ROTotal"))
+            Assert.Equal(New String() {intSecond & "|210|0|210", intFirst & "|100|23|123"}, GridRows(frmHistory, "dgHeader", "ROHeaderID", "ROLabor", "ROParts", "ROTotal"))
             Assert.StartsWith("Count:  2", Field(frmHistory, "lblRecordCount").Text)
-            Assert.Equal(New String() {"TOW 60|210"}, Listed(frmHistory, "dgDetail", "RepairCode", "RODetailTotal"))
-            Assert.Equal(New String() {"TOWER 60|210"}, Listed(frmHistory, "dgLaborVendor", "VendorCode", "ROVendorTotal"))
+            Assert.Equal(New String() {"TOW 60|210"}, GridRows(frmHistory, "dgDetail", "RepairCode", "RODetailTotal"))
+            Assert.Equal(New String() {"TOWER 60|210"}, GridRows(frmHistory, "dgLaborVendor", "VendorCode", "ROVendorTotal"))
 
             ' The first order's line: its mechanic and its parts.
             CType(Field(frmHistory, "dgHeader"), DataGrid).CurrentRowIndex = 1
-            Assert.Equal(New String() {"MECH 60|100"}, Listed(frmHistory, "dgLaborVendor", "EmployeeCode", "ROTotal"))
-            Assert.Equal(New String() {"SHOE 60|TOWER 60|23"}, Listed(frmHistory, "dgParts", "PartCode", "LocationVendor", "ROTotal"))
+            Assert.Equal(New String() {"MECH 60|100"}, GridRows(frmHistory, "dgLaborVendor", "EmployeeCode", "ROTotal"))
+            Assert.Equal(New String() {"SHOE 60|TOWER 60|23"}, GridRows(frmHistory, "dgParts", "PartCode", "LocationVendor", "ROTotal"))
 
             ' Every unit's orders of one repair code.
             InventoryFormTests.Answered("OK",
@@ -350,7 +352,7 @@ Public Class RepairOrderJobTests
                     InventoryFormTests.SetLookup(frmHistory, "lookCode", "BRAKES 60", intBrakes)
                     CType(Field(frmHistory, "btnSearch"), Button).PerformClick()
                 End Sub)
-            Assert.Equal(New String() {"TRUCK 60|" & intFirst, "TRUCK 61|" & intThird}, Listed(frmHistory, "dgHeader", "UnitCode", "ROHeaderID"))
+            Assert.Equal(New String() {"TRUCK 60|" & intFirst, "TRUCK 61|" & intThird}, GridRows(frmHistory, "dgHeader", "UnitCode", "ROHeaderID"))
         Finally
             frmHistory.Close()
         End Try
@@ -386,7 +388,7 @@ Public Class RepairOrderJobTests
                 End Sub)
             Assert.True(strShown Is Nothing, strShown)
             ' From postal code 90000 up: the far vendor only, with the repair's total.
-            Assert.Equal(New String() {"GLASS FAR|90100|" & intSecond & "|DOOR 70|315"}, Listed(frmHistory, "dgHeader", "VendorCode", "PostalCode", "ROHeaderID", "RepairCode", "RODetailTotal").Where(Function(s) s.StartsWith("GLASS")).ToArray())
+            Assert.Equal(New String() {"GLASS FAR|90100|" & intSecond & "|DOOR 70|315"}, GridRows(frmHistory, "dgHeader", "VendorCode", "PostalCode", "ROHeaderID", "RepairCode", "RODetailTotal").Where(Function(s) s.StartsWith("GLASS")).ToArray())
             ' Every postal code, one repair code: the near vendor's glass work.
             InventoryFormTests.Answered("OK",
                 Sub()
@@ -395,10 +397,107 @@ Public Class RepairOrderJobTests
                     InventoryFormTests.SetLookup(frmHistory, "lookCode", "GLASS 70", intRepair)
                     CType(Field(frmHistory, "btnSearch"), Button).PerformClick()
                 End Sub)
-            Assert.Equal(New String() {"GLASS NEAR|" & intFirst & "|84"}, Listed(frmHistory, "dgHeader", "VendorCode", "ROHeaderID", "RODetailTotal"))
+            Assert.Equal(New String() {"GLASS NEAR|" & intFirst & "|84"}, GridRows(frmHistory, "dgHeader", "VendorCode", "ROHeaderID", "RODetailTotal"))
         Finally
             frmHistory.Close()
         End Try
+    End Sub
+
+    <Fact>
+    Public Sub RepairCodesAreAddedFoundEditedDeletedAndListedButUnknownStays()
+        NewRow("CostCodeTable", "CostCode", "TIRES 80")
+        NewRow("AssemblyCodeTable", "AssemblyCode", "WHEELS 80")
+        Dim frmParent As Form = Nothing
+        Dim frm As TordaNo.frmStandard = tordano.OpenForm(New TordaNo.frmRepairCodeTable, "Repair Code Table", frmParent)
+        Try
+            Dim strShown As String = InventoryFormTests.Answered("Yes",
+                Sub()
+                    For Each strCode As String In {"ROTATE 80", "ALIGN 80"}
+                        Click(frm, "cmdNew")
+                        Enter(frm, "txtRepairCode", strCode)
+                        Enter(frm, "lookCostCode", "TIRES 80")
+                        Enter(frm, "lookAssemblyCode", "WHEELS 80")
+                        Enter(frm, "numStandardTime", "1.5")
+                        Click(frm, "cmdSave")
+                    Next
+                    ' Found by its code, and by its cost code: 2 hours, a tire procedure.
+                    CodeTableFormTests.Find(frm.FormToolBar, "ROTATE", GarroRo.clsRepairCodeTable.sortRepairCode)
+                    Click(frm, "cmdEdit")
+                    Enter(frm, "numStandardTime", "2")
+                    CType(Field(frm, "chkTireProcedure"), CheckBox).Checked = True
+                    Click(frm, "cmdSave")
+                    CodeTableFormTests.Find(frm.FormToolBar, "TIRES 80", GarroRo.clsRepairCodeTable.sortCostCode)
+                    Assert.Equal("TIRES 80", Field(frm, "lookCostCode").Text)
+                    CodeTableFormTests.Find(frm.FormToolBar, "ALIGN 80", GarroRo.clsRepairCodeTable.sortRepairCode)
+                    Click(frm, "cmdDelete")
+                End Sub)
+            Assert.True(strShown.Contains("Do you want to delete the current record?") AndAlso Not strShown.Contains("Error"), strShown)
+            Assert.Equal("TIRES 80|WHEELS 80|2|True|0", Row("SELECT CostCode, AssemblyCode, StandardTime, TireProcedure, (SELECT COUNT(*) FROM RepairCodeTable WHERE RepairCode = 'ALIGN 80') " &
+                                                            "FROM RepairCodeTable INNER JOIN CostCodeTable ON RepairCodeTable.CostID = CostCodeTable.CostID " &
+                                                            "INNER JOIN AssemblyCodeTable ON RepairCodeTable.AssemblyID = AssemblyCodeTable.AssemblyID WHERE RepairCode = 'ROTATE 80'"))
+            ' The UNKNOWN code that new records point at is refused.
+            strShown = InventoryFormTests.Answered("Yes",
+                Sub()
+                    CodeTableFormTests.Find(frm.FormToolBar, "UNKNOWN", GarroRo.clsRepairCodeTable.sortRepairCode)
+                    Click(frm, "cmdDelete")
+                End Sub)
+            Assert.Contains("You can not delete the system constant UNKNOWN code.", strShown)
+            Assert.Equal("UNKNOWN", Row("SELECT RepairCode FROM RepairCodeTable WHERE RepairID = 1"))
+        Finally
+            frmParent.Close()
+        End Try
+        Dim colListed As String() = CodeTableFormTests.Listed(codetables.PrintList(New FWReportForms.frmRepairCodeReports, "Repair Code List"))
+        Assert.Contains("ROTATE 80", colListed)
+        Assert.DoesNotContain("ALIGN 80", colListed)
+    End Sub
+
+    <Fact>
+    Public Sub APMGroupsSchedulesAreKeptListedAndGivenToItsUnits()
+        Dim intGroup As Integer = NewRow("PMGroupCodeTable", "PMGroupCode", "FLEET 90")
+        NewRow("RepairCodeTable", "RepairCode", "LUBE 90")
+        NewRow("RepairCodeTable", "RepairCode", "FILTERS 90")
+        Dim intUnit As Integer = NewUnit("TRUCK 90", 1000)
+        Scalar("UPDATE UnitMasterTable SET PMGroupID = @p1 WHERE UnitID = @p0", intUnit, intGroup)
+        Dim frmParent As Form = Nothing
+        Dim frm As TordaNo.frmStandard = tordano.OpenForm(New TordaNo.frmPMGroupScheduleTable, "PM Group Schedule Table", frmParent)
+        Try
+            ' A schedule with no days is questioned; Cancel keeps it open for them.
+            Dim strShown As String = InventoryFormTests.Answered("Cancel",
+                Sub()
+                    Click(frm, "cmdNew")
+                    Enter(frm, "lookPMGroupCode", "FLEET 90")
+                    Enter(frm, "lookRepairCode", "LUBE 90")
+                    Enter(frm, "numServiceMiles", "5000")
+                    Click(frm, "cmdSave")
+                End Sub)
+            Assert.Contains("It is highly recommend that you schedule all preventive maintenance items by DAYS.", strShown)
+            Assert.Equal(FWShared.eFormMode.AddMode, CType(frm.FormMode, FWShared.eFormMode))
+            strShown = InventoryFormTests.Answered("OK",
+                Sub()
+                    Enter(frm, "numServiceDays", "90")
+                    Click(frm, "cmdSave")
+                    Click(frm, "cmdNew")
+                    Enter(frm, "lookPMGroupCode", "FLEET 90")
+                    Enter(frm, "lookRepairCode", "FILTERS 90")
+                    Enter(frm, "numServiceDays", "180")
+                    CType(Field(frm, "cmbTypeSchedule"), ComboBox).SelectedItem = "REGULAR"
+                    Click(frm, "cmdSave")
+                    CodeTableFormTests.Find(frm.FormToolBar, "LUBE 90", GarroRo.clsPMGroupScheduleTable.sortRepairCode)
+                    Click(frm, "cmdEdit")
+                    Enter(frm, "numServiceMiles", "6000")
+                    Click(frm, "cmdSave")
+                    ' The group's schedules become the schedules of its units.
+                    Click(frm, "cmdSpecial")
+                End Sub)
+            Assert.True(strShown.Contains("Do you want to update the Unit PM Schedule Table?") AndAlso Not strShown.Contains("Error"), strShown)
+            Assert.Equal("FILTERS 90|REGULAR|180|0;LUBE 90|FLOATING|90|6000", String.Join(";", {Row("SELECT RepairCode, TypeSchedule, ServiceDays, ServiceMiles FROM UnitPMScheduleTable INNER JOIN RepairCodeTable ON UnitPMScheduleTable.RepairID = RepairCodeTable.RepairID WHERE UnitID = @p0 AND RepairCode = 'FILTERS 90'", intUnit),
+                                                                                            Row("SELECT RepairCode, TypeSchedule, ServiceDays, ServiceMiles FROM UnitPMScheduleTable INNER JOIN RepairCodeTable ON UnitPMScheduleTable.RepairID = RepairCodeTable.RepairID WHERE UnitID = @p0 AND RepairCode = 'LUBE 90'", intUnit)}))
+        Finally
+            frmParent.Close()
+        End Try
+        Dim colListed As String() = CodeTableFormTests.Listed(codetables.PrintList(New FWReportForms.frmMasterTableReports, "PM Group Schedule List"))
+        Assert.Contains("LUBE 90", colListed)
+        Assert.Contains("FLEET 90", CodeTableFormTests.Listed(codetables.PrintList(New FWReportForms.frmMasterTableReports, "PM Group Code List")))
     End Sub
 
 #Region " Helpers "
@@ -414,7 +513,7 @@ Public Class RepairOrderJobTests
     End Function
 
     ''' <summary>The rows a grid of the form shows, in its order, each the columns named joined by "|".</summary>
-    Private Shared Function Listed(ByVal frm As Form, ByVal strGrid As String, ByVal ParamArray strColumns() As String) As String()
+    Private Shared Function GridRows(ByVal frm As Form, ByVal strGrid As String, ByVal ParamArray strColumns() As String) As String()
         Dim dtShown As DataTable = CType(CType(Field(frm, strGrid), DataGrid).DataSource, DataTable)
         Return (From drShown As DataRow In dtShown.Rows
                 Select String.Join("|", (From strColumn In strColumns
