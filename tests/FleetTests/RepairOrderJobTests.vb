@@ -500,7 +500,37 @@ Public Class RepairOrderJobTests
         Assert.Contains("FLEET 90", CodeTableFormTests.Listed(codetables.PrintList(New FWReportForms.frmMasterTableReports, "PM Group Code List")))
     End Sub
 
+    <Fact>
+    Public Sub RepairOrderReportsPrintTheOrdersOfTheirNumberRangeAndStatus()
+        NewUnit("TRUCK 95", 1000)
+        Dim intRepair As Integer = NewRow("RepairCodeTable", "RepairCode", "HOSES 95")
+        Dim intClosed As Integer = NewOrder("TRUCK 95", "CLOSED")
+        NewLine(intClosed, intRepair, True)
+        Dim intOpen As Integer = NewOrder("TRUCK 95", "OPEN")
+        NewLine(intOpen, intRepair, True)
+        Dim intAfter As Integer = NewOrder("TRUCK 95", "CLOSED")
+        Dim SetRange = Sub(frmReports As Form, strType As String, strFilter As String)
+                           CType(Field(frmReports, "cmbTypeReport"), ComboBox).Text = strType
+                           CType(Field(frmReports, "cmbFilter"), ComboBox).Text = strFilter
+                           Field(frmReports, "lookFirst").Text = CStr(intClosed)
+                           Field(frmReports, "lookLast").Text = CStr(intOpen)
+                       End Sub
+        ' The closed orders of the range; then every order of the range printed with its lines.
+        Dim strPrinted As String = codetables.PrintList(New FWReportForms.frmRepairOrderReports, "Repair Order Reports", Sub(f) SetRange(f, "SUMMARY RO LIST", "CLOSED"))
+        Assert.Equal(New String() {CStr(intClosed)}, PrintedColumn(strPrinted, "ROHeaderID"))
+        strPrinted = codetables.PrintList(New FWReportForms.frmRepairOrderReports, "Repair Order Reports", Sub(f) SetRange(f, "PRINT REPAIR ORDERS", "NO FILTER"))
+        Assert.Equal(New String() {CStr(intClosed), CStr(intOpen)}, PrintedColumn(strPrinted, "ROHeaderID").Distinct().ToArray())
+        Assert.Contains("HOSES 95", strPrinted)
+    End Sub
+
 #Region " Helpers "
+    ''' <summary>The values a print shows in the column of this name (its rows follow their header
+    ''' line, fields split by tabs).</summary>
+    Private Shared Function PrintedColumn(ByVal strPrinted As String, ByVal strColumn As String) As String()
+        Dim colLines As List(Of String()) = (From strLine In strPrinted.Split(New Char() {ControlChars.Cr, ControlChars.Lf}) Where strLine.Contains(ControlChars.Tab) Select strLine.Split(ControlChars.Tab)).ToList()
+        Dim intColumn As Integer = Array.IndexOf(colLines(0), strColumn)
+        Return (From strFields In colLines.Skip(1) Select strFields(intColumn)).ToArray()
+    End Function
     ''' <summary>An order of the unit in the status given; returns its number.</summary>
     Private Function NewOrder(ByVal strUnit As String, ByVal strStatus As String) As Integer
         Return CInt(Scalar("INSERT INTO ROHeaderTable (SystemID, UnitID, Status, DepartmentID, LocationID, EmployeeID, TaxID, DateScheduled, DateCompleted) " &
