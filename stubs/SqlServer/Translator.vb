@@ -12,6 +12,7 @@
 '   CAST(x AS decimal(p,s))    -> ROUND(CAST(x AS REAL), s); AS int -> INTEGER; AS nchar(n) -> padded text;
 '                                 AS varchar/nvarchar -> text (a datetime as SQL Server writes it); AS datetime -> date
 '   a + b (a string operand)   -> a || b   (string literal, text parameter, text column or text function)
+'   datecol + numcol (or back) -> DATEADD('day', numcol, datecol)
 '   'M/d/yyyy [h:mm:ss AM]'    -> 'yyyy-MM-dd HH:mm:ss.fff' (dates are stored in that form)
 '   datecol LIKE p             -> TSQL_DATESTR(datecol) LIKE p (SQL Server's datetime-to-text form)
 '   moneycol = @p              -> ROUND(moneycol, 4) = ROUND(@p, 4) (decimal/money columns are stored as REAL)
@@ -290,6 +291,20 @@ Public Class Translator
                 out.Add(t)
                 out.Add(New Tok(TokKind.Word, If(nxt.Text.IndexOf("_CS", StringComparison.OrdinalIgnoreCase) >= 0 OrElse nxt.Text.IndexOf("BIN", StringComparison.OrdinalIgnoreCase) >= 0, "BINARY", "NOCASE")))
                 i += 2 : Continue While
+            End If
+
+            ' datetime column + number column (either order): that many days on, as SQL Server adds them
+            If t.IsOp("+") AndAlso out.Count > 0 Then
+                Dim start = 0, after = 0
+                Dim cLeft = ColumnBefore(out, start)
+                Dim cRight = ColumnAt(src, i + 1, i1, after)
+                If cLeft IsNot Nothing AndAlso cRight IsNot Nothing AndAlso cLeft.Type IsNot Nothing AndAlso cRight.Type IsNot Nothing AndAlso (cLeft.Type.IsDate Xor cRight.Type.IsDate) Then
+                    Dim strLeft = Emit(out.GetRange(start, out.Count - start))
+                    Dim strRight = Emit(src.GetRange(i + 1, after - i - 1))
+                    out.RemoveRange(start, out.Count - start)
+                    out.Add(Tok.MakeRaw("DATEADD('day', " & If(cLeft.Type.IsDate, strRight & ", " & strLeft, strLeft & ", " & strRight) & ")"))
+                    i = after : Continue While
+                End If
             End If
 
             ' string concatenation

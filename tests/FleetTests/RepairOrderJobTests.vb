@@ -193,7 +193,7 @@ Public Class RepairOrderJobTests
             Assert.Equal("21500|110", Row("SELECT LastOdometer, LastHourMeter FROM UnitMasterTable WHERE UnitID = @p0", intUnit))
             Dim strToday As String = Today.ToString("MM/dd/yyyy", Globalization.CultureInfo.InvariantCulture)
             Assert.Equal("EACH|21500|110|" & strToday, Schedule(intFloating))
-            'TEMP Assert.Equal("EACH|20000|0|04/01/2026", Schedule(intRegular))
+            Assert.Equal("EACH|20000|0|04/01/2026", Schedule(intRegular))
             Assert.Equal("INACTIVE|21500|110|" & strToday, Schedule(intOnce))
             Assert.Equal("EACH|14000|0|01/01/2026", Schedule(intOther))
             Assert.Equal("75|1500|10", Row("SELECT OtherCost, Miles, Hours FROM UnitStatisticsTable WHERE UnitID = @p0", intUnit))
