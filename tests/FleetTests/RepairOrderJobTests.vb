@@ -84,7 +84,64 @@ Public Class RepairOrderJobTests
             Assert.Equal(514.8D, InventoryFormTests.Number(frm, "numROTotal"))
             Assert.Equal("OPEN|415|84.8|15|10000", Row("SELECT Status, ROLabor, ROParts, ROOther, Odometer FROM ROHeaderTable WHERE UnitID = @p0", intUnit))
             Assert.Equal("6", Row("SELECT QtyOnHand FROM InventoryMasterTable WHERE InventoryID = @p0", intInventory))
+            ' Printed from the screen: the order with its repairs.
+            Dim strPrinted As String = ReportTests.Printed(Sub() Click(frm, "cmdPrint"))
+            Assert.Contains("TRUCK 10", strPrinted)
+            Assert.Equal(New String() {"BRAKE JOB", "TOWING"}, PrintedColumn(strPrinted, "RepairCode").Distinct().OrderBy(Function(strCode) strCode).ToArray())
         Finally
+            frmParent.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub PartsAreTaxedAtTheUnitsRateWhereTheCompanySaysSoAndOutsidePartsAtTheVendorsWithFreight()
+        NewUnit("TRUCK 12", 100)
+        NewRow("TaxCodeTable", "TaxCode", "CITY 12", "TaxPartsRate", 0.02)
+        NewRow("RepairCodeTable", "RepairCode", "BRAKE JOB 12")
+        NewRow("VendorCodeTable", "VendorCode", "PARTS CO 12", "PartsTaxRate", 0.07)
+        NewRow("PartCodeTable", "PartCode", "HOSE 12")
+        NewStock("PAD 12", 5, 20)
+        Scalar("UPDATE SystemControlTable SET UseUnitTaxRate = 1")
+        Dim frmParent As Form = Nothing
+        Dim frm As TordaNo.frmStandard = OpenRepairOrders(frmParent)
+        Try
+            Dim strShown As String = InventoryFormTests.Answered("OK",
+                Sub()
+                    ' The order is taxed by the city's code, the unit by the state's (6%).
+                    Click(frm, "cmdNew")
+                    Enter(frm, "lookUnitCode", "TRUCK 12")
+                    Enter(frm, "lookTaxCode", "CITY 12")
+                    Click(frm, "cmdSave")
+                    Panel(frm, "btnRepairCodes")
+                    Click(frm, "cmdNew")
+                    Enter(frm, "lookRepairCode", "BRAKE JOB 12")
+                    Click(frm, "cmdSave")
+                    ' A pad from stock at the unit's rate: 20.00 + 1.20.
+                    Panel(frm, "btnPartInfo")
+                    Click(frm, "cmdNew")
+                    Enter(frm, "lookPartCode", "PAD 12")
+                    Enter(frm, "numPartQty", "1")
+                    Assert.Equal(1.2D, InventoryFormTests.Number(frm, "numPartTax"))
+                    Click(frm, "cmdSave")
+                    ' Two hoses bought from a vendor at 10.00, his rate (7%) and 3.00 freight: 24.40.
+                    Click(frm, "cmdNew")
+                    Dim chkFromInventory As CheckBox = CType(Field(frm, "chkFromInventory"), CheckBox)
+                    GetType(CheckBox).GetMethod("OnClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(chkFromInventory, New Object() {EventArgs.Empty})
+                    Assert.False(chkFromInventory.Checked)
+                    Enter(frm, "lookPartCode", "HOSE 12")
+                    Enter(frm, "lookPartVendor", "PARTS CO 12")
+                    Enter(frm, "numPartCost", "10")
+                    Enter(frm, "numPartFreight", "3")
+                    Enter(frm, "numPartQty", "2")
+                    Assert.Equal(24.4D, InventoryFormTests.Number(frm, "numPartTotal"))
+                    Click(frm, "cmdSave")
+                    Panel(frm, "btnGeneralInfo")
+                End Sub)
+            Assert.True(strShown Is Nothing, strShown)
+            Assert.Equal(45.6D, InventoryFormTests.Number(frm, "numROParts"))
+            Assert.Equal("2|10|1.4|3", Row("SELECT ROQty, ROCost, ROTax, ROFreight FROM ROOutsidePartsTable INNER JOIN PartCodeTable ON ROOutsidePartsTable.PartID = PartCodeTable.PartID WHERE PartCode = 'HOSE 12'"))
+        Finally
+            Scalar("UPDATE SystemControlTable SET UseUnitTaxRate = 0")
             frmParent.Close()
         End Try
     End Sub
