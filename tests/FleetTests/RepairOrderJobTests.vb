@@ -260,6 +260,12 @@ Public Class RepairOrderJobTests
             Assert.Contains("re-open the selected repair order", strShown)
             Assert.Equal("OPEN|", Row("SELECT Status, DateCompleted FROM ROHeaderTable WHERE ROHeaderID = @p0", intOrder))
             Assert.Equal("0|1500|10", Row("SELECT OtherCost, Miles, Hours FROM UnitStatisticsTable WHERE UnitID = @p0", intUnit))
+
+            ' Closed again as CANCELLED: its lines lose their amounts and nothing is posted.
+            strShown = Answering(Sub() Click(frm, "cmdSpecial"), Sub(frmOpen) CType(Field(frmOpen, "cmbStatus"), ComboBox).Text = FWShared.filterROCancelled, "Close RO")
+            Assert.True(strShown.StartsWith("Close Repair Order:") AndAlso Not strShown.Contains("Error"), strShown)
+            Assert.Equal("CANCELLED|0|0", Row("SELECT Status, ROOther, (SELECT SUM(RODetailOther) FROM RODetailTable WHERE ROHeaderID = @p0) FROM ROHeaderTable WHERE ROHeaderID = @p0", intOrder))
+            Assert.Equal("0|1500|10", Row("SELECT OtherCost, Miles, Hours FROM UnitStatisticsTable WHERE UnitID = @p0", intUnit))
         Finally
             frmParent.Close()
         End Try
@@ -612,6 +618,11 @@ Public Class RepairOrderJobTests
     ''' buttons named that it has, or closed. The button is pressed after the watch returns, so that
     ''' a window it opens in turn is answered too. Returns what the windows showed.</summary>
     Private Shared Function Answering(ByVal runSteps As Action, ByVal ParamArray strButtons() As String) As String
+        Return Answering(runSteps, Nothing, strButtons)
+    End Function
+
+    ''' <summary>As Answering, filling each window with fillIn before it is answered.</summary>
+    Private Shared Function Answering(ByVal runSteps As Action, ByVal fillIn As Action(Of Form), ByVal ParamArray strButtons() As String) As String
         Dim strShown As String = Nothing
         Dim colAnswered As New List(Of Form)
         Dim tmrWatch As New Timer With {.Interval = 300}
@@ -619,6 +630,7 @@ Public Class RepairOrderJobTests
             Sub()
                 For Each frmOpen As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Modal AndAlso Not colAnswered.Contains(f)).ToList()
                     colAnswered.Add(frmOpen)
+                    If fillIn IsNot Nothing Then fillIn(frmOpen)
                     Dim fiText = frmOpen.GetType().GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
                     strShown &= frmOpen.Text & ": " & If(fiText Is Nothing, "", CStr(fiText.GetValue(frmOpen)) & " ") & String.Join(" ", (From c As Control In SharedTests.AllControls(frmOpen) Select c.Text).ToArray()) & vbLf
                     Dim colButtons As List(Of Button) = SharedTests.AllControls(frmOpen).OfType(Of Button)().ToList()
