@@ -276,12 +276,12 @@ Public Class CodeTableFormTests
 
     ''' <summary>
     ''' Opens the form as CreateForm does, runs the job on it while the modal windows it raises are
-    ''' answered Yes, closes it, and returns what those windows said; unless told otherwise, the
+    ''' answered Yes (or strAnswer), closes it, and returns what those windows said; unless told otherwise, the
     ''' delete question must be the only one.
     ''' </summary>
-    Private Function RunJob(ByVal frm As TordaNo.frmStandard, ByVal strMenu As String, ByVal jobSteps As Action(Of TordaNo.frmStandard, FWControls.FWToolbar), Optional ByVal bOnlyDeleteQuestion As Boolean = True, Optional ByVal bHasInventory As Boolean = True) As List(Of String)
+    Friend Function RunJob(ByVal frm As TordaNo.frmStandard, ByVal strMenu As String, ByVal jobSteps As Action(Of TordaNo.frmStandard, FWControls.FWToolbar), Optional ByVal bOnlyDeleteQuestion As Boolean = True, Optional ByVal bHasInventory As Boolean = True, Optional ByVal strAnswer As String = "Yes") As List(Of String)
         Dim frmParent As Form = Nothing
-        Using dlgAnswers As New DialogAnswers("Yes")
+        Using dlgAnswers As New DialogAnswers(strAnswer)
             Try
                 OpenForm(frm, strMenu, frmParent, bHasInventory)
                 jobSteps(frm, frm.FormToolBar)
@@ -374,7 +374,7 @@ Public Class CodeTableFormTests
         frm.SelectNextControl(lookCode, True, True, True, True)
     End Sub
 
-    Private Sub Execute(ByVal strSQL As String)
+    Friend Sub Execute(ByVal strSQL As String)
         If cn.State <> ConnectionState.Open Then cn.Open()
         Call New SqlCommand(strSQL, cn).ExecuteNonQuery()
     End Sub
@@ -384,7 +384,7 @@ Public Class CodeTableFormTests
     ''' dates as MM/dd/yyyy, with the time when there is one). Closing a form closes the connection it was given, so it is opened
     ''' again here.
     ''' </summary>
-    Private Function Rows(ByVal strSQL As String) As String()
+    Friend Function Rows(ByVal strSQL As String) As String()
         Dim colRows As New List(Of String)
         If cn.State <> ConnectionState.Open Then cn.Open()
         Using rdr As SqlDataReader = New SqlCommand(strSQL, cn).ExecuteReader()
@@ -412,7 +412,7 @@ Public Class CodeTableFormTests
     ''' window): presses the button that reads the answer where there is one, else closes the
     ''' window, and keeps what each one said.
     ''' </summary>
-    Private NotInheritable Class DialogAnswers
+    Friend NotInheritable Class DialogAnswers
         Implements IDisposable
 
         Private WithEvents tmrWatch As New Timer With {.Interval = 200}

@@ -245,7 +245,7 @@ Public Class ProcessFormTests
     ''' inside its modal loop, where a click arrives, and returns the watch that closed the windows
     ''' it opened.
     ''' </summary>
-    Private Shared Function RunDialog(ByVal dlg As Form, ByVal frmOwner As Form, ByVal actDrive As Action(Of Form)) As ModalWatch
+    Friend Shared Function RunDialog(ByVal dlg As Form, ByVal frmOwner As Form, ByVal actDrive As Action(Of Form)) As ModalWatch
         Dim exDrive As Exception = Nothing
         AddHandler dlg.Shown, Sub() dlg.BeginInvoke(Sub()
                                                         Try
