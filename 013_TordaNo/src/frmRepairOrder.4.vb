@@ -264,10 +264,11 @@ Partial Public Class frmRepairOrder
                     .Enabled = True
                     .DataSource = clsDetail.DataTable
                     ' Set the row after binding the DataSource, so the grid reopens on the detail
-                    ' record the binding manager points at.
-                    .CurrentRowIndex = clsDetail.BindMgr.Position
-                    .Focus()
+                    ' record the binding manager points at. An empty detail set has no row to
+                    ' select (Mono's grid fails on one), so the position is left alone.
+                    If clsDetail.RecordCount > 0 Then .CurrentRowIndex = clsDetail.BindMgr.Position
                 End With
+                FocusGrid(dgRepairCodes)
 
             End If
 
@@ -320,7 +321,7 @@ Partial Public Class frmRepairOrder
                 ' In view mode focus returns to the grid; in any other mode it goes to the
                 ' toolbar.
                 If FormMode = eFormMode.BrowseMode Then
-                    dgRepairCodes.Focus()
+                    FocusGrid(dgRepairCodes)
                 Else
                     MainToolBar.Focus()
                 End If
@@ -346,7 +347,7 @@ Partial Public Class frmRepairOrder
     Private Sub dgRepairCodes_VisibleChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles dgRepairCodes.VisibleChanged
         If dgRepairCodes.Visible Then
             With dgRepairCodes
-                .Focus()
+                FocusGrid(dgRepairCodes)
                 ' Shrinking and restoring each dimension by 2 pixels forces the grid to lay out
                 ' and repaint after it is shown again; its net size is unchanged.
                 .Width = .Width - 2
@@ -414,7 +415,7 @@ Partial Public Class frmRepairOrder
                 d_LaborDate.Focus()
             Else
                 If FormMode = eFormMode.BrowseMode Then
-                    dgLaborVendor.Focus()
+                    FocusGrid(dgLaborVendor)
                 Else
                     MainToolBar.Focus()
                 End If
@@ -494,7 +495,7 @@ Partial Public Class frmRepairOrder
                 d_LaborDate.Focus()
             Else
                 If FormMode = eFormMode.BrowseMode Then
-                    dgLaborVendor.Focus()
+                    FocusGrid(dgLaborVendor)
                 Else
                     MainToolBar.Focus()
                 End If
@@ -687,7 +688,7 @@ Partial Public Class frmRepairOrder
 
             Else
                 If FormMode = eFormMode.BrowseMode Then
-                    dgParts.Focus()
+                    FocusGrid(dgParts)
                 Else
                     MainToolBar.Focus()
                 End If
