@@ -317,7 +317,9 @@ Public Class clsAutomatedPurchaseOrder
 
         aColument = New DataGridTextBoxColumn()
         With aColument
-            .Format = "d0"
+            ' LowLevel is money (a Decimal), which has no "d" format; "N0" shows it as
+            ' clsInventoryMasterTable's grid does.
+            .Format = "N0"
             .FormatInfo = Nothing
             .Alignment = System.Windows.Forms.HorizontalAlignment.Right
             .MappingName = "LowLevel"

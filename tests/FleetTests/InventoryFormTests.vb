@@ -147,7 +147,7 @@ Public Class InventoryFormTests
 
     ''' <summary>Runs the steps; each window they show modally (a message, a question, an error) is
     ''' answered with the button named, or closed, and its text is returned.</summary>
-    Private Shared Function Answered(ByVal strButton As String, ByVal runSteps As Action) As String
+    Friend Shared Function Answered(ByVal strButton As String, ByVal runSteps As Action) As String
         Dim strShown As String = Nothing
         Dim tmrWatch As New Timer With {.Interval = 300}
         AddHandler tmrWatch.Tick, Sub()
@@ -179,16 +179,16 @@ Public Class InventoryFormTests
         CType(TordaNoTests.FindControl(tbMain, "btnLoadSQL"), Button).PerformClick()
     End Sub
 
-    Private Shared Function Field(ByVal frm As Form, ByVal strName As String) As Control
+    Friend Shared Function Field(ByVal frm As Form, ByVal strName As String) As Control
         Return TordaNoTests.FindControl(frm, strName)
     End Function
 
-    Private Shared Function Number(ByVal frm As Form, ByVal strName As String) As Decimal
+    Friend Shared Function Number(ByVal frm As Form, ByVal strName As String) As Decimal
         Return CType(Field(frm, strName), FWControls.FWNumber).Value
     End Function
 
     ''' <summary>Fills a lookup as choosing a code in it does: its text and the code's key.</summary>
-    Private Shared Sub SetLookup(ByVal frm As Form, ByVal strName As String, ByVal strCode As String, ByVal intID As Integer)
+    Friend Shared Sub SetLookup(ByVal frm As Form, ByVal strName As String, ByVal strCode As String, ByVal intID As Integer)
         Dim lookCode As FWControls.FWLookUp = CType(Field(frm, strName), FWControls.FWLookUp)
         lookCode.Text = strCode
         lookCode.PrimaryKey = intID
@@ -196,7 +196,7 @@ Public Class InventoryFormTests
 
     ''' <summary>Adds a code row (part, location, bin, vendor ...), with one more column if given, and
     ''' returns its ID.</summary>
-    Private Function NewCode(ByVal strTable As String, ByVal strColumn As String, ByVal strCode As String, _
+    Friend Function NewCode(ByVal strTable As String, ByVal strColumn As String, ByVal strCode As String, _
             Optional ByVal strMoreColumn As String = Nothing, Optional ByVal objMore As Object = Nothing) As Integer
         Dim cmd As New SqlCommand("INSERT INTO " & strTable & " (" & strColumn & If(strMoreColumn Is Nothing, "", ", " & strMoreColumn) & _
             ") VALUES (@Code" & If(strMoreColumn Is Nothing, "", ", @More") & "); SELECT @@IDENTITY", cn)

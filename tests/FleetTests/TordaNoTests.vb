@@ -127,7 +127,7 @@ Public Class TordaNoTests
     End Sub
 
     ''' <summary>Sets what frmMain.CreateForm sets on a standard screen, then shows it as an MDI child.</summary>
-    Private Function OpenForm(ByVal frm As TordaNo.frmStandard, ByVal strFormName As String, ByRef frmParent As Form) As TordaNo.frmStandard
+    Friend Function OpenForm(ByVal frm As TordaNo.frmStandard, ByVal strFormName As String, ByRef frmParent As Form) As TordaNo.frmStandard
         frmParent = New Form
         frmParent.IsMdiContainer = True
         frmParent.Show()

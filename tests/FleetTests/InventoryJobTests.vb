@@ -1,0 +1,218 @@
+Imports System.Data.SqlClient
+Imports Xunit
+
+''' <summary>
+''' NorbeVan's inventory and purchasing jobs (issue 12): the automated purchase order, receiving a
+''' purchase order, adjustments, returns, supplies and transfers, part codes and the inventory
+''' reports, each opened as frmMain.CreateForm / CreateReportForm opens it and driven through its
+''' own buttons and toolbar; then the stock and cost rules they rest on.
+''' </summary>
+Public Class InventoryJobTests
+    Implements IClassFixture(Of TestDatabase)
+
+    Private ReadOnly cn As SqlConnection
+    Private ReadOnly forms As TordaNoTests
+    Private ReadOnly codes As InventoryFormTests
+
+    Public Sub New(ByVal db As TestDatabase)
+        cn = db.Connection
+        forms = New TordaNoTests(db)
+        codes = New InventoryFormTests(db)
+    End Sub
+
+    <Fact>
+    Public Sub TheAutomatedPurchaseOrderOrdersTheLowPartsUpToTheirHighLevelByVendorAndLocation()
+        Dim intNorth As Integer = NewCode("LocationCodeTable", "LocationCode", "APO-NORTH")
+        Dim intSouth As Integer = NewCode("LocationCodeTable", "LocationCode", "APO-SOUTH")
+        Dim intAcme As Integer = NewCode("VendorCodeTable", "VendorCode", "APO-ACME", "PartsTaxRate", 0.1)
+        Dim intBolt As Integer = NewCode("VendorCodeTable", "VendorCode", "APO-BOLT")
+        ' Below their low level: a belt (2 of 5, up to 10) and a hose (none, up to 6, 2 on order)
+        ' from Acme in the north shop, a clamp (1 of 3, up to 5) from Bolt in the south shop.
+        Dim intBelt As Integer = Stock("LOW-BELT", intNorth, intAcme, 2, 3, 5, 10)
+        Dim intHose As Integer = Stock("LOW-HOSE", intNorth, intAcme, 0, 1, 4, 6)
+        Dim intClamp As Integer = Stock("LOW-CLAMP", intSouth, intBolt, 1, 2, 3, 5)
+        Dim intHeader As Integer = IssuedPO("APO-OLD", intAcme, intNorth, intHose, 2, 1)
+        Dim frmParent As New Form With {.IsMdiContainer = True}
+        frmParent.Show()
+        Dim frm As New TordaNo.frmAutomatedPO
+        Try
+            ' As frmMain.CreateForm opens "Automated Purchase Order".
+            frm.SystemID = 1
+            frm.SQLConnection = Db()
+            frm.Name = "Automated Purchase Order"
+            frm.MdiParent = frmParent
+            frm.UserName = "TESTER"
+            frm.Company = "DEFAULT COMPANY"
+            frm.HelpPath = Space(0)
+            frm.ReadOnlyForm = False
+            frm.Show()
+            Dim dgLow As DataGrid = CType(Field(frm, "DataGrid1"), DataGrid)
+            Assert.Equal(New String() {"LOW-BELT|8", "LOW-HOSE|4", "LOW-CLAMP|4"}, LowRows(dgLow))
+
+            Dim strPrinted As String = ReportTests.Printed(Sub() CType(Field(frm, "btnPrint"), Button).PerformClick())
+            Assert.Contains("LOW STOCK REPORT BY LOCATION CODE", strPrinted)
+            Assert.Equal(New String() {"LOW-BELT", "LOW-HOSE", "LOW-CLAMP"}, ReportTests.Codes(strPrinted, "LOW-"))
+
+            ' Cancel on the question creates nothing.
+            InventoryFormTests.Answered("Cancel", Sub() CType(Field(frm, "btnSelectedVendor"), Button).PerformClick())
+            Assert.Equal(1, CInt(Scalar("SELECT COUNT(*) FROM POHeaderTable")))
+
+            ' The clamp's vendor and location alone; the list then leaves it out, as it is on order.
+            dgLow.CurrentRowIndex = 2
+            Dim strShown As String = InventoryFormTests.Answered("OK", Sub() CType(Field(frm, "btnSelectedVendor"), Button).PerformClick())
+            Assert.Contains("created for the selected location/vendor", strShown)
+            Assert.Equal(New String() {"OPEN|" & intClamp & "|4|2|0"}, Rows("SELECT ItemStatus, InventoryID, Quantity, PODetailTable.PartCost, SalesTax FROM PODetailTable INNER JOIN POHeaderTable ON PODetailTable.POHeaderID = POHeaderTable.POHeaderID WHERE VendorID = " & intBolt & " AND LocationID = " & intSouth))
+            Assert.Equal(New String() {"LOW-BELT|8", "LOW-HOSE|4"}, LowRows(dgLow))
+
+            ' All the rest: one order for Acme's north-shop parts, taxed at Acme's rate.
+            strShown = InventoryFormTests.Answered("OK", Sub() CType(Field(frm, "btnAllVendors"), Button).PerformClick())
+            Assert.Contains("created for all low stock items", strShown)
+            Assert.Equal(New String() {intBelt & "|8|3|2.4", intHose & "|4|1|0.4"}, Rows("SELECT InventoryID, Quantity, PODetailTable.PartCost, SalesTax FROM PODetailTable INNER JOIN POHeaderTable ON PODetailTable.POHeaderID = POHeaderTable.POHeaderID WHERE VendorID = " & intAcme & " AND LocationID = " & intNorth & " AND POHeaderTable.POHeaderID <> " & intHeader & " ORDER BY PODetailID"))
+        Finally
+            frmParent.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ReceivingAPurchaseOrderRaisesStockAveragesCostWithFreightAndTaxAndClosesTheOrder()
+        Dim intYard As Integer = NewCode("LocationCodeTable", "LocationCode", "RCV-YARD", "SystemID", 1)
+        Dim intVendor As Integer = NewCode("VendorCodeTable", "VendorCode", "RCV-VENDOR", "PartsTaxRate", 0.1)
+        ' 10 pumps at 2.00 in stock; none of the seals.
+        Dim intPump As Integer = Stock("RCV-PUMP", intYard, intVendor, 10, 2, 0, 0)
+        Dim intSeal As Integer = Stock("RCV-SEAL", intYard, intVendor, 0, 0, 0, 0)
+        ' The order: 10 pumps at 3.00 (taxable), 4 seals at 1.50 (not taxable).
+        Dim intPO As Integer = IssuedPO("RCV-1", intVendor, intYard, intPump, 10, 3)
+        Scalar("INSERT INTO PODetailTable (POHeaderID, ItemStatus, InventoryID, Quantity, PartCost, Taxable) VALUES (" & intPO & ", 'ISSUED', " & intSeal & ", 4, 1.5, 0)")
+        Dim frmParent As Form = Nothing
+        Dim frm As TordaNo.frmStandard = forms.OpenForm(New TordaNo.frmReceivePO, "Receive PO Table", frmParent)
+        Try
+            Dim tbMain As FWControls.FWToolbar = frm.FormToolBar
+            ' A receipt of the order with 5.00 freight takes its open lines.
+            Dim strShown As String = InventoryFormTests.Answered("OK", Sub()
+                                                                              TordaNoTests.ClickToolbar(tbMain, "cmdNew")
+                                                                              InventoryFormTests.SetLookup(frm, "lookPurchaseOrders", "RCV-1", intPO)
+                                                                              Field(frm, "numRecTotalFreight").Text = "5"
+                                                                              TordaNoTests.ClickToolbar(tbMain, "cmdSave")
+                                                                              CType(Field(frm, "btnPartInfo"), Button).PerformClick()
+                                                                          End Sub)
+            Assert.True(strShown Is Nothing, strShown)
+            Assert.Equal(New String() {"RCV-PUMP|10|0", "RCV-SEAL|4|0"}, Rows("SELECT PartCode, RecQuantity, QtyBackOrdered FROM ReceivePODetailTable INNER JOIN PODetailTable ON ReceivePODetailTable.PODetailID = PODetailTable.PODetailID INNER JOIN InventoryMasterTable ON PODetailTable.InventoryID = InventoryMasterTable.InventoryID INNER JOIN PartCodeTable ON InventoryMasterTable.PartID = PartCodeTable.PartID WHERE POHeaderID = " & intPO & " ORDER BY PartCode"))
+
+            ' 12 pumps are more than the order holds: refused and set back to the 10 on order. Six
+            ' come, four stay on back order.
+            strShown = InventoryFormTests.Answered("OK", Sub() TordaNoTests.ClickToolbar(tbMain, "cmdEdit"))
+            Assert.True(strShown Is Nothing, strShown)
+            strShown = InventoryFormTests.Answered("OK", Sub() Typed(frm, "numRecQuantity", "12"))
+            Assert.Contains("more than the quantity on order", strShown)
+            Assert.Equal(10D, InventoryFormTests.Number(frm, "numRecQuantity"))
+            Typed(frm, "numRecQuantity", "6")
+            Assert.Equal(4D, InventoryFormTests.Number(frm, "numQtyBackOrdered"))
+            TordaNoTests.ClickToolbar(tbMain, "cmdSave")
+            CType(Field(frm, "btnVendorInfo"), Button).PerformClick()
+
+            strShown = InventoryFormTests.Answered("Post Receipt - F5", Sub() TordaNoTests.ClickToolbar(tbMain, "cmdSpecial"))
+            Assert.Contains("posted successfully", strShown)
+            ' Freight 5.00 over 24.00 of parts: 3.75 on the pumps, 1.25 on the seals; tax 10% on
+            ' the pumps. Pumps (20 + 18 + 3.75 + 1.80) / 16, seals (6 + 1.25) / 4.
+            Assert.Equal(New String() {"16|2.7219", "4|1.8125"}, Rows("SELECT QtyOnHand, PartCost FROM InventoryMasterTable WHERE InventoryID IN (" & intPump & ", " & intSeal & ") ORDER BY InventoryID"))
+            Assert.Equal(New String() {"ISSUED|6", "RECEIVED|4", "ISSUED"}, Rows("SELECT ItemStatus, QtyReceived FROM PODetailTable WHERE POHeaderID = " & intPO & " ORDER BY PODetailID").Concat(Rows("SELECT Status FROM POHeaderTable WHERE POHeaderID = " & intPO)).ToArray())
+            Assert.Equal(New String() {"PURCHASE ORDER|RCV-1|10|2|6|3|3.75|1.8"}, Rows("SELECT Source, PONumber, OldQtyOnHand, OldPartCost, TranQty, TranCost, TranFreight, TranTax FROM InventoryTransactionTable WHERE InventoryID = " & intPump))
+            Assert.Equal("POSTED", Field(frm, "txtStatus").Text)
+
+            ' The four on back order come in a second receipt, which closes the order.
+            strShown = InventoryFormTests.Answered("Post Receipt - F5", Sub()
+                                                                            TordaNoTests.ClickToolbar(tbMain, "cmdNew")
+                                                                            InventoryFormTests.SetLookup(frm, "lookPurchaseOrders", "RCV-1", intPO)
+                                                                            TordaNoTests.ClickToolbar(tbMain, "cmdSave")
+                                                                            TordaNoTests.ClickToolbar(tbMain, "cmdSpecial")
+                                                                        End Sub)
+            Assert.Contains("posted successfully", strShown)
+            Assert.Equal(New String() {"RECEIVED|10", "RECEIVED|4", "CLOSED"}, Rows("SELECT ItemStatus, QtyReceived FROM PODetailTable WHERE POHeaderID = " & intPO & " ORDER BY PODetailID").Concat(Rows("SELECT Status FROM POHeaderTable WHERE POHeaderID = " & intPO)).ToArray())
+            Assert.Equal("20", Rows("SELECT QtyOnHand FROM InventoryMasterTable WHERE InventoryID = " & intPump)(0))
+
+            Dim strPrinted As String = ReportTests.Printed(Sub() TordaNoTests.ClickToolbar(tbMain, "cmdPrint"))
+            Assert.Contains("RCV-1", strPrinted)
+            Assert.Contains("RCV-PUMP", strPrinted)
+        Finally
+            frmParent.Close()
+        End Try
+    End Sub
+
+#Region " Helpers "
+    ''' <summary>The part code and quantity to order of each row the automated PO lists.</summary>
+    Private Shared Function LowRows(ByVal dgLow As DataGrid) As String()
+        Return (From drLow As DataRow In CType(dgLow.DataSource, DataTable).Rows Select CStr(drLow("PartCode")) & "|" & CDec(drLow("QtyToOrder")).ToString("0.##")).ToArray()
+    End Function
+
+    ''' <summary>A part in stock at a location: quantity, cost, low and high level, primary vendor; returns
+    ''' its inventory ID.</summary>
+    Private Function Stock(ByVal strPart As String, ByVal intLocation As Integer, ByVal intVendor As Integer, ByVal decQty As Decimal, _
+            ByVal decCost As Decimal, ByVal decLow As Decimal, ByVal decHigh As Decimal) As Integer
+        Dim intPart As Integer = NewCode("PartCodeTable", "PartCode", strPart)
+        Dim cmd As New SqlCommand("INSERT INTO InventoryMasterTable (SystemID, PartID, LocationID, PrimaryVendorID, QtyOnHand, PartCost, LowLevel, HighLevel) " & _
+            "VALUES (1, @PartID, @LocationID, @VendorID, @Qty, @Cost, @Low, @High); SELECT @@IDENTITY", Db())
+        cmd.Parameters.AddWithValue("@PartID", intPart)
+        cmd.Parameters.AddWithValue("@LocationID", intLocation)
+        cmd.Parameters.AddWithValue("@VendorID", intVendor)
+        cmd.Parameters.AddWithValue("@Qty", decQty)
+        cmd.Parameters.AddWithValue("@Cost", decCost)
+        cmd.Parameters.AddWithValue("@Low", decLow)
+        cmd.Parameters.AddWithValue("@High", decHigh)
+        Return CInt(cmd.ExecuteScalar())
+    End Function
+
+    ''' <summary>An issued purchase order with one line; returns its header ID.</summary>
+    Private Function IssuedPO(ByVal strPONumber As String, ByVal intVendor As Integer, ByVal intLocation As Integer, ByVal intInventory As Integer, _
+            ByVal decQty As Decimal, ByVal decCost As Decimal) As Integer
+        Dim cmd As New SqlCommand("INSERT INTO POHeaderTable (SystemID, PONumber, Status, VendorID, LocationID, PODate) VALUES (1, @PONumber, 'ISSUED', @VendorID, @LocationID, @Today); SELECT @@IDENTITY", Db())
+        cmd.Parameters.AddWithValue("@PONumber", strPONumber)
+        cmd.Parameters.AddWithValue("@VendorID", intVendor)
+        cmd.Parameters.AddWithValue("@LocationID", intLocation)
+        cmd.Parameters.AddWithValue("@Today", Today)
+        Dim intHeader As Integer = CInt(cmd.ExecuteScalar())
+        cmd = New SqlCommand("INSERT INTO PODetailTable (POHeaderID, ItemStatus, InventoryID, Quantity, PartCost) VALUES (@Header, 'ISSUED', @InventoryID, @Qty, @Cost)", Db())
+        cmd.Parameters.AddWithValue("@Header", intHeader)
+        cmd.Parameters.AddWithValue("@InventoryID", intInventory)
+        cmd.Parameters.AddWithValue("@Qty", decQty)
+        cmd.Parameters.AddWithValue("@Cost", decCost)
+        cmd.ExecuteNonQuery()
+        Return intHeader
+    End Function
+
+    ' A code row (InventoryFormTests.NewCode) on the open test connection.
+    Private Function NewCode(ByVal strTable As String, ByVal strColumn As String, ByVal strCode As String, _
+            Optional ByVal strMoreColumn As String = Nothing, Optional ByVal objMore As Object = Nothing) As Integer
+        Db()
+        Return codes.NewCode(strTable, strColumn, strCode, strMoreColumn, objMore)
+    End Function
+
+    Private Shared Function Field(ByVal frm As Form, ByVal strName As String) As Control
+        Return TordaNoTests.FindControl(frm, strName)
+    End Function
+
+    ''' <summary>The test's connection, which the forms share (closing a form closes it).</summary>
+    Private Function Db() As SqlConnection
+        If cn.State = ConnectionState.Closed Then cn.Open()
+        Return cn
+    End Function
+
+    ''' <summary>The rows the query returns, each as its values joined by |.</summary>
+    Private Function Rows(ByVal strSQL As String) As String()
+        Dim dtRows As New DataTable
+        Call New SqlDataAdapter(strSQL, Db()).Fill(dtRows)
+        Return (From drRow As DataRow In dtRows.Rows Select String.Join("|", (From objValue In drRow.ItemArray Select If(TypeOf objValue Is Decimal OrElse TypeOf objValue Is Double, CDec(objValue).ToString("0.####"), CStr(objValue))).ToArray())).ToArray()
+    End Function
+
+    ''' <summary>Types a value into a box and leaves it, so that its Validating handler runs.</summary>
+    Private Shared Sub Typed(ByVal frm As Form, ByVal strName As String, ByVal strValue As String)
+        Dim ctlBox As Control = Field(frm, strName)
+        ctlBox.Text = strValue
+        GetType(Control).GetMethod("OnValidating", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(ctlBox, New Object() {New System.ComponentModel.CancelEventArgs})
+    End Sub
+
+    Private Function Scalar(ByVal strSQL As String) As Object
+        Return New SqlCommand(strSQL, Db()).ExecuteScalar()
+    End Function
+#End Region
+
+End Class
