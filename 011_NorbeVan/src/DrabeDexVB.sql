@@ -554,6 +554,15 @@ CREATE TABLE ReceivePOHeaderTable (
     RecTotalSalesTax money NOT NULL DEFAULT 0
 )
 GO
+-- The receipt totals are kept by the database (012 clsReceivePOHeaderTable reads them; no insert or
+-- update of the program writes them; 013 frmReceivePO spreads the freight by the part cost): part
+-- cost (quantity x cost) and sales tax of the receipt's lines.
+CREATE TRIGGER ReceivePODetailTotals ON ReceivePODetailTable AFTER INSERT, UPDATE, DELETE AS
+UPDATE ReceivePOHeaderTable SET
+    RecTotalPartCost = ISNULL((SELECT SUM(ReceivePODetailTable.RecQuantity * ReceivePODetailTable.RecPartCost) FROM ReceivePODetailTable WHERE ReceivePODetailTable.ReceivePOHeaderID = ReceivePOHeaderTable.ReceivePOHeaderID), 0),
+    RecTotalSalesTax = ISNULL((SELECT SUM(ReceivePODetailTable.RecSalesTax) FROM ReceivePODetailTable WHERE ReceivePODetailTable.ReceivePOHeaderID = ReceivePOHeaderTable.ReceivePOHeaderID), 0)
+WHERE ReceivePOHeaderID IN (SELECT ReceivePOHeaderID FROM inserted UNION SELECT ReceivePOHeaderID FROM deleted)
+GO
 
 CREATE TABLE RepairCodeTable (
     RepairID int IDENTITY(1,1) NOT NULL PRIMARY KEY,
@@ -593,6 +602,15 @@ CREATE TABLE ReturnHeaderTable (
     ReturnPartCost money NOT NULL DEFAULT 0,
     ReturnSalesTax money NOT NULL DEFAULT 0
 )
+GO
+-- The return totals are kept by the database (012 clsReturnHeaderTable reads them; no insert or
+-- update of the program writes them; 013 frmReturnInventory spreads the freight by the part cost):
+-- part cost (quantity x cost) and sales tax of the return's lines.
+CREATE TRIGGER ReturnDetailTotals ON ReturnDetailTable AFTER INSERT, UPDATE, DELETE AS
+UPDATE ReturnHeaderTable SET
+    ReturnPartCost = ISNULL((SELECT SUM(ReturnDetailTable.Quantity * ReturnDetailTable.PartCost) FROM ReturnDetailTable WHERE ReturnDetailTable.ReturnHeaderID = ReturnHeaderTable.ReturnHeaderID), 0),
+    ReturnSalesTax = ISNULL((SELECT SUM(ReturnDetailTable.SalesTax) FROM ReturnDetailTable WHERE ReturnDetailTable.ReturnHeaderID = ReturnHeaderTable.ReturnHeaderID), 0)
+WHERE ReturnHeaderID IN (SELECT ReturnHeaderID FROM inserted UNION SELECT ReturnHeaderID FROM deleted)
 GO
 
 CREATE TABLE RODetailTable (

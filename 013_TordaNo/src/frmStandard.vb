@@ -638,6 +638,17 @@ Public Class frmStandard
         ' At this level fields are enabled in every non-browse mode regardless of ReadOnlyForm or
         ' Posted; Save is what those flags restrict.
         If Not intMode = eFormMode.BrowseMode Then
+            ' A lines grid that has the focus passes it back to the control before it while still
+            ' bound: the form unbinds the grid to edit a line, and Mono's DataGrid, leaving the
+            ' focus without a list, throws.
+            Dim ctlGrid As Control = ActiveControl
+            If TypeOf ctlGrid Is DataGrid Then
+                Dim ctlPrevious As Control = GetNextControl(ctlGrid, False)
+                Do Until ctlPrevious Is Nothing OrElse ctlPrevious.CanSelect
+                    ctlPrevious = GetNextControl(ctlPrevious, False)
+                Loop
+                If ctlPrevious IsNot Nothing Then ctlPrevious.Select()
+            End If
             RaiseEvent EnableFields(True)
         Else
             RaiseEvent EnableFields(False)
