@@ -113,7 +113,7 @@ Partial Public Class frmAdjustmentEntry
         MainToolBar.RecordCount = clsDetail.RecordCount
 
         FormMode = eFormMode.BrowseMode
-        dgParts.Focus()
+        FocusGrid(dgParts)
     End Sub
 
 #End Region
@@ -312,7 +312,7 @@ Partial Public Class frmAdjustmentEntry
                 If lookPartCode.Enabled = True Then
                     lookPartCode.Focus()
                 Else
-                    dgParts.Focus()
+                    FocusGrid(dgParts)
                 End If
 
                 btnLocationInfo.Enabled = True
@@ -517,7 +517,7 @@ Partial Public Class frmAdjustmentEntry
                     transAdjust.Commit()
 
                     FormMode = eFormMode.BrowseMode
-                    dgParts.Focus()
+                    FocusGrid(dgParts)
             End Select
 
         Catch SQLException As SqlException

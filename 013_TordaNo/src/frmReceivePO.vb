@@ -143,7 +143,7 @@ Public Class frmReceivePO
         MainToolBar.NewButtonEnabled = False
         mnuNew.Enabled = False
 
-        dgParts.Focus()
+        FocusGrid(dgParts)
 
     End Sub
 
@@ -309,7 +309,7 @@ Public Class frmReceivePO
 
         'Set focus logic
         If ActivePanel = panelPartBrowse.Name Then
-            dgParts.Focus()
+            FocusGrid(dgParts)
         ElseIf numRecQuantity.Enabled Then
             numRecQuantity.Focus()
         Else
@@ -723,7 +723,7 @@ Public Class frmReceivePO
                 MainToolBar.NewButtonEnabled = False
                 mnuNew.Enabled = False
 
-                dgParts.Focus()
+                FocusGrid(dgParts)
             End If
 
         Catch SQLex As SqlClient.SqlException

@@ -111,7 +111,7 @@ Public Class frmReturnInventory
 		RecordCount = clsDetail.RecordCount
 		MainToolBar.RecordCount = clsDetail.RecordCount
 		FormMode = 0
-		dgParts.Focus()
+		FocusGrid(dgParts)
 	End Sub
 
     Private Sub clsHeader_BindRow() Handles clsHeader.BindRow
@@ -342,7 +342,7 @@ Public Class frmReturnInventory
 				Else
 					'If form is disable, prepare datagrid to be focused if user wants to add or edit record.
 					If CBool(dgParts.Visible) = True Then
-						dgParts.Focus()
+						FocusGrid(dgParts)
 						dgParts.Refresh()
 						dgParts.DataSource = clsDetail.DataTable
 					Else
@@ -547,7 +547,7 @@ Public Class frmReturnInventory
 				' this save.
 				CalculateFreightFactor()
 				CalculateSalesTax()
-				dgParts.Focus()
+				FocusGrid(dgParts)
 			End If
 		Catch SQLError As SqlException
 			trnReturn.Rollback()

@@ -1276,6 +1276,14 @@ Public Class frmStandard
         End If
     End Sub
 
+    ''' <summary>
+    ''' Gives a lines grid the focus only while it shows lines: Mono's DataGrid, taking the focus
+    ''' with none (or with no data source), starts editing a row 0 it does not have and throws.
+    ''' </summary>
+    Protected Sub FocusGrid(ByVal dgLines As DataGrid)
+        If dgLines.DataSource IsNot Nothing AndAlso dgLines.BindingContext(dgLines.DataSource, dgLines.DataMember).Count > 0 Then dgLines.Focus()
+    End Sub
+
     Protected Sub PrintReport(ByVal clsRpt As FWReportClass.clsStandardReport, _
             ByVal cmdOutPut As String)
         Try

@@ -213,7 +213,7 @@ Public Class frmSuppliesEntry
                 trnFleet.Commit() 'Commit SQL Transaction 
 
                 FormMode = 0 'Set form mode 
-                dgParts.Focus() 'Set focus on datagrid control 
+                FocusGrid(dgParts) 'Set focus on datagrid control 
             End If
         Catch ex As SqlClient.SqlException
             trnFleet.Rollback()
@@ -394,7 +394,7 @@ Public Class frmSuppliesEntry
             ElseIf ReadOnlyForm Then 'Set focus accordingly 
                 MainToolBar.Focus()
             Else
-                dgParts.Focus() 'Set focus on datagrid control 
+                FocusGrid(dgParts) 'Set focus on datagrid control 
             End If
         End If
 
@@ -642,7 +642,7 @@ Public Class frmSuppliesEntry
         RecordCount = clsDetail.RecordCount
         MainToolBar.RecordCount = clsDetail.RecordCount 'Set record count 
         FormMode = 0 'Set form mode 
-        dgParts.Focus() 'Set focus on datagrid control 
+        FocusGrid(dgParts) 'Set focus on datagrid control 
     End Sub
 
     ''' <summary>

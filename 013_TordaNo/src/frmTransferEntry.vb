@@ -107,7 +107,7 @@ Public Class frmTransferEntry
 		Me.MainToolBar.RecordCount = Me.clsDetail.RecordCount
 
 		Me.FormMode = eFormMode.BrowseMode
-		Me.dgParts.Focus()
+		FocusGrid(Me.dgParts)
 
 	End Sub
 
@@ -365,7 +365,7 @@ Public Class frmTransferEntry
 
 			Else
 
-				Me.dgParts.Focus()
+				FocusGrid(Me.dgParts)
 
 			End If
 
@@ -582,7 +582,7 @@ Public Class frmTransferEntry
 				tnsSave.Commit()
 
 				Me.FormMode = eFormMode.BrowseMode
-				Me.dgParts.Focus()
+				FocusGrid(Me.dgParts)
 
 			End If
 

@@ -138,6 +138,57 @@ Public Class InventoryJobTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub AnAdjustmentSetsTheCountedQuantityOrANewCostWhenPosted()
+        Dim intShop As Integer = NewCode("LocationCodeTable", "LocationCode", "ADJ-SHOP", "SystemID", 1)
+        Dim intFilter As Integer = Stock("ADJ-FILTER", intShop, 1, 10, 2.5, 0, 0)
+        Dim intBelt As Integer = Stock("ADJ-BELT", intShop, 1, 40, 2.5, 0, 0)
+        Dim frmParent As Form = Nothing
+        Dim frm As TordaNo.frmStandard = forms.OpenForm(New TordaNo.frmAdjustmentEntry, "Adjustment Entry Table", frmParent)
+        Try
+            Dim tbMain As FWControls.FWToolbar = frm.FormToolBar
+            ' 7 filters counted; the belts' cost goes to 3.00, and while it is a cost adjustment
+            ' the quantity stays closed.
+            Dim strShown As String = InventoryFormTests.Answered("OK", Sub()
+                                                                              TordaNoTests.ClickToolbar(tbMain, "cmdNew")
+                                                                              InventoryFormTests.SetLookup(frm, "lookLocationCode", "ADJ-SHOP", intShop)
+                                                                              TordaNoTests.ClickToolbar(tbMain, "cmdSave")
+                                                                              CType(Field(frm, "btnPartInfo"), Button).PerformClick()
+                                                                              TordaNoTests.ClickToolbar(tbMain, "cmdNew")
+                                                                              PartChosen(frm, "ADJ-FILTER", PartID(intFilter))
+                                                                              Field(frm, "numNewQuantity").Text = "7"
+                                                                              TordaNoTests.ClickToolbar(tbMain, "cmdSave")
+                                                                              TordaNoTests.ClickToolbar(tbMain, "cmdNew")
+                                                                              PartChosen(frm, "ADJ-BELT", PartID(intBelt))
+                                                                              CType(Field(frm, "rbPartCost"), RadioButton).Checked = True
+                                                                              Assert.False(Field(frm, "numNewQuantity").Enabled)
+                                                                              Field(frm, "numNewPartCost").Text = "3"
+                                                                              TordaNoTests.ClickToolbar(tbMain, "cmdSave")
+                                                                          End Sub)
+            Assert.True(strShown Is Nothing, strShown)
+            Assert.Equal(New String() {"ADJ-BELT|False|40|3", "ADJ-FILTER|True|7|2.5"}, Rows("SELECT PartCode, QuantityAdjustment, NewQuantity, NewPartCost FROM AdjustmentDetailTable INNER JOIN InventoryMasterTable ON AdjustmentDetailTable.InventoryID = InventoryMasterTable.InventoryID INNER JOIN PartCodeTable ON InventoryMasterTable.PartID = PartCodeTable.PartID WHERE LocationID = " & intShop & " ORDER BY PartCode"))
+
+            strShown = InventoryFormTests.Answered("Yes", Sub()
+                                                              CType(Field(frm, "btnLocationInfo"), Button).PerformClick()
+                                                              TordaNoTests.ClickToolbar(tbMain, "cmdSpecial")
+                                                          End Sub)
+            Assert.Contains("posted successfully", strShown)
+            Assert.Equal(New String() {"7|2.5", "40|3"}, Rows("SELECT QtyOnHand, PartCost FROM InventoryMasterTable WHERE InventoryID IN (" & intFilter & ", " & intBelt & ") ORDER BY InventoryID"))
+            ' The filters' transaction is the 3 short at the old cost; the belts' is all 40 at the
+            ' 0.50 the cost rose.
+            Assert.Equal(New String() {"ADJUSTMENT|10|2.5|7|2.5|-3|2.5", "ADJUSTMENT|40|2.5|40|3|40|0.5"}, Rows("SELECT Source, OldQtyOnHand, OldPartCost, NewQtyOnHand, NewPartCost, TranQty, TranCost FROM InventoryTransactionTable WHERE InventoryID IN (" & intFilter & ", " & intBelt & ") ORDER BY InventoryID"))
+            ' Posted: closed, neither posted again nor deleted.
+            Assert.Equal("CLOSED", Field(frm, "txtStatus").Text)
+            Assert.False(tbMain.SpecialButtonEnabled)
+            Assert.False(tbMain.DeleteButtonEnabled)
+
+            Dim strPrinted As String = ReportTests.Printed(Sub() TordaNoTests.ClickToolbar(tbMain, "cmdPrint"))
+            Assert.Equal(New String() {"ADJ-BELT", "ADJ-FILTER"}, ReportTests.Codes(strPrinted, "ADJ-").Where(Function(c) c <> "ADJ-SHOP").ToArray())
+        Finally
+            frmParent.Close()
+        End Try
+    End Sub
+
 #Region " Helpers "
     ''' <summary>The part code and quantity to order of each row the automated PO lists.</summary>
     Private Shared Function LowRows(ByVal dgLow As DataGrid) As String()
@@ -209,6 +260,16 @@ Public Class InventoryJobTests
         ctlBox.Text = strValue
         GetType(Control).GetMethod("OnValidating", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(ctlBox, New Object() {New System.ComponentModel.CancelEventArgs})
     End Sub
+
+    ''' <summary>Chooses a part in the line's part lookup, as picking it and leaving the lookup does.</summary>
+    Private Shared Sub PartChosen(ByVal frm As Form, ByVal strPart As String, ByVal intPartID As Integer)
+        InventoryFormTests.SetLookup(frm, "lookPartCode", strPart, intPartID)
+        GetType(Control).GetMethod("OnValidated", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(Field(frm, "lookPartCode"), New Object() {EventArgs.Empty})
+    End Sub
+
+    Private Function PartID(ByVal intInventoryID As Integer) As Integer
+        Return CInt(Scalar("SELECT PartID FROM InventoryMasterTable WHERE InventoryID = " & intInventoryID))
+    End Function
 
     Private Function Scalar(ByVal strSQL As String) As Object
         Return New SqlCommand(strSQL, Db()).ExecuteScalar()
