@@ -189,17 +189,145 @@ Public Class InventoryJobTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub AReturnToTheVendorTakesOutStockWithItsCostFreightAndTax()
+        Dim intYard As Integer = NewCode("LocationCodeTable", "LocationCode", "RET-YARD", "SystemID", 1)
+        Dim intVendor As Integer = NewCode("VendorCodeTable", "VendorCode", "RET-VENDOR", "PartsTaxRate", 0.1)
+        Dim intHose As Integer = Stock("RET-HOSE", intYard, intVendor, 10, 2, 0, 0)
+        Dim intCap As Integer = Stock("RET-CAP", intYard, intVendor, 5, 1, 0, 0)
+        Dim frmParent As Form = Nothing
+        Dim frm As TordaNo.frmStandard = forms.OpenForm(New TordaNo.frmReturnInventory, "Return Inventory Table", frmParent)
+        Try
+            Dim tbMain As FWControls.FWToolbar = frm.FormToolBar
+            ' 2 hoses at 3.00 (taxable) and a cap at 1.00 (not) go back with 1.40 freight.
+            Dim strShown As String = InventoryFormTests.Answered("Yes", Sub()
+                                                                               TordaNoTests.ClickToolbar(tbMain, "cmdNew")
+                                                                               Field(frm, "txtPONumber").Text = "RET-9"
+                                                                               InventoryFormTests.SetLookup(frm, "lookVendorCode", "RET-VENDOR", intVendor)
+                                                                               InventoryFormTests.SetLookup(frm, "lookLocationCode", "RET-YARD", intYard)
+                                                                               Field(frm, "numReturnFreight").Text = "1.4"
+                                                                               TordaNoTests.ClickToolbar(tbMain, "cmdSave")
+                                                                               CType(Field(frm, "btnPartInfo"), Button).PerformClick()
+                                                                               TordaNoTests.ClickToolbar(tbMain, "cmdNew")
+                                                                               PartChosen(frm, "RET-HOSE", PartID(intHose))
+                                                                               Field(frm, "numQuantity").Text = "2"
+                                                                               Field(frm, "numPartCost").Text = "3"
+                                                                               TordaNoTests.ClickToolbar(tbMain, "cmdSave")
+                                                                               TordaNoTests.ClickToolbar(tbMain, "cmdNew")
+                                                                               PartChosen(frm, "RET-CAP", PartID(intCap))
+                                                                               Field(frm, "numQuantity").Text = "1"
+                                                                               Field(frm, "numPartCost").Text = "1"
+                                                                               CType(Field(frm, "chkTaxable"), CheckBox).Checked = False
+                                                                               TordaNoTests.ClickToolbar(tbMain, "cmdSave")
+                                                                               CType(Field(frm, "btnVendorInfo"), Button).PerformClick()
+                                                                               TordaNoTests.ClickToolbar(tbMain, "cmdSpecial")
+                                                                           End Sub)
+            Assert.Contains("posted successfully", strShown)
+            ' Freight 1.40 over 7.00 of parts: 1.20 on the hoses, 0.20 on the cap; tax 0.60 on the
+            ' hoses. Hoses (20 - 6 - 1.20 - 0.60) / 8, cap (5 - 1 - 0.20) / 4.
+            Assert.Equal(New String() {"8|1.525", "4|0.95"}, Rows("SELECT QtyOnHand, PartCost FROM InventoryMasterTable WHERE InventoryID IN (" & intHose & ", " & intCap & ") ORDER BY InventoryID"))
+            Assert.Equal(New String() {"RETURN|RET-9|" & intVendor & "|2|3|1.2|0.6"}, Rows("SELECT Source, PONumber, VendorID, TranQty, TranCost, TranFreight, TranTax FROM InventoryTransactionTable WHERE InventoryID = " & intHose))
+            Assert.Equal("CLOSED", Field(frm, "txtStatus").Text)
+            Assert.False(tbMain.DeleteButtonEnabled)
+
+            Dim strPrinted As String = ReportTests.Printed(Sub() TordaNoTests.ClickToolbar(tbMain, "cmdPrint"))
+            Assert.Equal(New String() {"RET-CAP", "RET-HOSE"}, ReportTests.Codes(strPrinted, "RET-").Where(Function(c) c <> "RET-9" AndAlso c <> "RET-YARD" AndAlso c <> "RET-VENDOR").OrderBy(Function(c) c).ToArray())
+        Finally
+            frmParent.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub SuppliesIssuedTakeStockOutAtItsCost()
+        Dim intShop As Integer = NewCode("LocationCodeTable", "LocationCode", "SUP-SHOP", "SystemID", 1)
+        Dim intRag As Integer = Stock("SUP-RAG", intShop, 1, 20, 0.5, 0, 0)
+        Dim intGlove As Integer = Stock("SUP-GLOVE", intShop, 1, 4, 2, 0, 0)
+        Dim frmParent As Form = Nothing
+        Dim frm As TordaNo.frmStandard = forms.OpenForm(New TordaNo.frmSuppliesEntry, "Supplies Table", frmParent)
+        Try
+            Dim tbMain As FWControls.FWToolbar = frm.FormToolBar
+            Dim strShown As String = InventoryFormTests.Answered("Yes", Sub()
+                                                                               TordaNoTests.ClickToolbar(tbMain, "cmdNew")
+                                                                               InventoryFormTests.SetLookup(frm, "lookLocationCode", "SUP-SHOP", intShop)
+                                                                               InventoryFormTests.SetLookup(frm, "lookEmployeeCode", "UNKNOWN", 1)
+                                                                               TordaNoTests.ClickToolbar(tbMain, "cmdSave")
+                                                                               CType(Field(frm, "btnPartInfo"), Button).PerformClick()
+                                                                               TordaNoTests.ClickToolbar(tbMain, "cmdNew")
+                                                                               PartChosen(frm, "SUP-RAG", PartID(intRag))
+                                                                               Field(frm, "numQuantity").Text = "3"
+                                                                               TordaNoTests.ClickToolbar(tbMain, "cmdSave")
+                                                                               TordaNoTests.ClickToolbar(tbMain, "cmdNew")
+                                                                               PartChosen(frm, "SUP-GLOVE", PartID(intGlove))
+                                                                               Field(frm, "numQuantity").Text = "1"
+                                                                               TordaNoTests.ClickToolbar(tbMain, "cmdSave")
+                                                                               CType(Field(frm, "btnLocationInfo"), Button).PerformClick()
+                                                                               TordaNoTests.ClickToolbar(tbMain, "cmdSpecial")
+                                                                           End Sub)
+            Assert.Contains("posted successfully", strShown)
+            Assert.Equal(New String() {"17|0.5", "3|2"}, Rows("SELECT QtyOnHand, PartCost FROM InventoryMasterTable WHERE InventoryID IN (" & intRag & ", " & intGlove & ") ORDER BY InventoryID"))
+            Assert.Equal(New String() {"SUPPLIES|20|17|3|0.5"}, Rows("SELECT Source, OldQtyOnHand, NewQtyOnHand, TranQty, TranCost FROM InventoryTransactionTable WHERE InventoryID = " & intRag))
+            Assert.Equal("CLOSED", Field(frm, "txtStatus").Text)
+
+            Dim strPrinted As String = ReportTests.Printed(Sub() TordaNoTests.ClickToolbar(tbMain, "cmdPrint"))
+            Assert.Equal(New String() {"SUP-GLOVE", "SUP-RAG"}, ReportTests.Codes(strPrinted, "SUP-").Where(Function(c) c <> "SUP-SHOP").ToArray())
+        Finally
+            frmParent.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ATransferMovesStockAndAveragesItsCostIntoTheOtherLocation()
+        Dim intNorth As Integer = NewCode("LocationCodeTable", "LocationCode", "TRF-NORTH", "SystemID", 1)
+        Dim intSouth As Integer = NewCode("LocationCodeTable", "LocationCode", "TRF-SOUTH", "SystemID", 1)
+        Dim intBrake As Integer = Stock("TRF-BRAKE", intNorth, 1, 10, 4, 0, 0)
+        Dim intSouthBrake As Integer = Stock("TRF-BRAKE", intSouth, 1, 4, 5, 0, 0, PartID(intBrake))
+        Dim intLamp As Integer = Stock("TRF-LAMP", intNorth, 1, 5, 1, 0, 0)
+        Dim frmParent As Form = Nothing
+        Dim frm As TordaNo.frmStandard = forms.OpenForm(New TordaNo.frmTransferEntry, "Transfer Inventory Table", frmParent)
+        Try
+            Dim tbMain As FWControls.FWToolbar = frm.FormToolBar
+            ' 4 brakes and 2 lamps go south, where there are no lamps yet.
+            Dim strShown As String = InventoryFormTests.Answered("Yes", Sub()
+                                                                               TordaNoTests.ClickToolbar(tbMain, "cmdNew")
+                                                                               InventoryFormTests.SetLookup(frm, "lookFromLocation", "TRF-NORTH", intNorth)
+                                                                               InventoryFormTests.SetLookup(frm, "lookToLocation", "TRF-SOUTH", intSouth)
+                                                                               TordaNoTests.ClickToolbar(tbMain, "cmdSave")
+                                                                               CType(Field(frm, "btnPartInfo"), Button).PerformClick()
+                                                                               TordaNoTests.ClickToolbar(tbMain, "cmdNew")
+                                                                               PartChosen(frm, "TRF-BRAKE", PartID(intBrake))
+                                                                               Field(frm, "numQuantity").Text = "4"
+                                                                               TordaNoTests.ClickToolbar(tbMain, "cmdSave")
+                                                                               TordaNoTests.ClickToolbar(tbMain, "cmdNew")
+                                                                               PartChosen(frm, "TRF-LAMP", PartID(intLamp))
+                                                                               Field(frm, "numQuantity").Text = "2"
+                                                                               TordaNoTests.ClickToolbar(tbMain, "cmdSave")
+                                                                               CType(Field(frm, "btnLocationInfo"), Button).PerformClick()
+                                                                               TordaNoTests.ClickToolbar(tbMain, "cmdSpecial")
+                                                                           End Sub)
+            Assert.Contains("posted successfully", strShown)
+            ' Brakes: 6 left north at 4.00; south (4 x 5.00 + 4 x 4.00) / 8. Lamps: 3 north, 2 south at 1.00.
+            Assert.Equal(New String() {"TRF-NORTH|TRF-BRAKE|6|4", "TRF-NORTH|TRF-LAMP|3|1", "TRF-SOUTH|TRF-BRAKE|8|4.5", "TRF-SOUTH|TRF-LAMP|2|1"}, Rows("SELECT LocationCode, PartCode, QtyOnHand, PartCost FROM InventoryMasterTable INNER JOIN LocationCodeTable ON InventoryMasterTable.LocationID = LocationCodeTable.LocationID INNER JOIN PartCodeTable ON InventoryMasterTable.PartID = PartCodeTable.PartID WHERE PartCode LIKE 'TRF-%' ORDER BY LocationCode, PartCode"))
+            Assert.Equal(New String() {"TRANSFER OUT|4|4", "TRANSFER IN|4|4"}, Rows("SELECT Source, TranQty, TranCost FROM InventoryTransactionTable WHERE InventoryID IN (" & intBrake & ", " & intSouthBrake & ") ORDER BY TransactionID"))
+            Assert.Equal("CLOSED", Field(frm, "txtStatus").Text)
+
+            Dim strPrinted As String = ReportTests.Printed(Sub() TordaNoTests.ClickToolbar(tbMain, "cmdPrint"))
+            Assert.Equal(New String() {"TRF-BRAKE", "TRF-LAMP"}, ReportTests.Codes(strPrinted, "TRF-").Where(Function(c) Not c.Contains("NORTH") AndAlso Not c.Contains("SOUTH")).Distinct().ToArray())
+        Finally
+            frmParent.Close()
+        End Try
+    End Sub
+
 #Region " Helpers "
     ''' <summary>The part code and quantity to order of each row the automated PO lists.</summary>
     Private Shared Function LowRows(ByVal dgLow As DataGrid) As String()
         Return (From drLow As DataRow In CType(dgLow.DataSource, DataTable).Rows Select CStr(drLow("PartCode")) & "|" & CDec(drLow("QtyToOrder")).ToString("0.##")).ToArray()
     End Function
 
-    ''' <summary>A part in stock at a location: quantity, cost, low and high level, primary vendor; returns
-    ''' its inventory ID.</summary>
+    ''' <summary>A part (a new code, or the one given) in stock at a location: quantity, cost, low and high
+    ''' level, primary vendor; returns its inventory ID.</summary>
     Private Function Stock(ByVal strPart As String, ByVal intLocation As Integer, ByVal intVendor As Integer, ByVal decQty As Decimal, _
-            ByVal decCost As Decimal, ByVal decLow As Decimal, ByVal decHigh As Decimal) As Integer
-        Dim intPart As Integer = NewCode("PartCodeTable", "PartCode", strPart)
+            ByVal decCost As Decimal, ByVal decLow As Decimal, ByVal decHigh As Decimal, Optional ByVal intPart As Integer = 0) As Integer
+        If intPart = 0 Then intPart = NewCode("PartCodeTable", "PartCode", strPart)
         Dim cmd As New SqlCommand("INSERT INTO InventoryMasterTable (SystemID, PartID, LocationID, PrimaryVendorID, QtyOnHand, PartCost, LowLevel, HighLevel) " & _
             "VALUES (1, @PartID, @LocationID, @VendorID, @Qty, @Cost, @Low, @High); SELECT @@IDENTITY", Db())
         cmd.Parameters.AddWithValue("@PartID", intPart)
