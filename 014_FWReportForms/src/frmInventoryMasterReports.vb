@@ -137,7 +137,11 @@ Partial Public Class frmInventoryMasterReports
     End Sub
 
     Private Sub cmbSortOrder_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbSortOrder.SelectedIndexChanged
-        Select Case cmbSortOrder.Text
+        ' Under the location code sort clsInventoryMasterRpts ranges bin/shelf codes in the
+        ' valuation reports and part codes in the usage report; the part lookups follow that.
+        Dim strSortOrder As String = cmbSortOrder.Text
+        If strSortOrder = "LOCATION CODE" Then strSortOrder = If(cmbSelectReport.Text = "INVENTORY USSAGE REPORT", "PART CODE", "BIN/SHELF CODE")
+        Select Case strSortOrder
             Case "PART CODE"
                 lookFirstPart.InitializeLookup(SQLConnection, "PartCodeTable", Me, SecurityID, SystemID, "NONE")
                 ' The part lookups are reused for bin/shelf codes: full width (412) for part

@@ -393,7 +393,7 @@ Public Class InventoryFormTests
 
     ''' <summary>Picks a sort order and filter on the toolbar (a form starts with those it closed
     ''' with last), types the criteria and loads the records.</summary>
-    Private Shared Sub Search(ByVal tbMain As FWControls.FWToolbar, ByVal strSortOrder As String, ByVal strCriteria As String, _
+    Friend Shared Sub Search(ByVal tbMain As FWControls.FWToolbar, ByVal strSortOrder As String, ByVal strCriteria As String, _
             Optional ByVal strFilter As String = "NO FILTER")
         CType(TordaNoTests.FindControl(tbMain, "cmbSortOrder"), ComboBox).SelectedItem = strSortOrder
         CType(TordaNoTests.FindControl(tbMain, "cmbFilter"), ComboBox).SelectedItem = strFilter

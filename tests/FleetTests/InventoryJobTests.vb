@@ -317,6 +317,53 @@ Public Class InventoryJobTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub PartCodesAreAddedFoundEditedDeletedAndListedButUnknownStays()
+        Dim frmParent As Form = Nothing
+        Dim frm As TordaNo.frmStandard = forms.OpenForm(New TordaNo.frmPartTable, "Part Code Table", frmParent)
+        Try
+            Dim tbMain As FWControls.FWToolbar = frm.FormToolBar
+            Dim strShown As String = InventoryFormTests.Answered("OK", Sub()
+                                                                              For Each strPart As String In {"PRT-WIPER", "PRT-AXLE"}
+                                                                                  TordaNoTests.ClickToolbar(tbMain, "cmdNew")
+                                                                                  Field(frm, "txtPartCode").Text = strPart
+                                                                                  Field(frm, "txtDescription").Text = strPart & " PART"
+                                                                                  Field(frm, "numWarrantyDays").Text = "90"
+                                                                                  CType(Field(frm, "chkActive"), CheckBox).Checked = (strPart = "PRT-WIPER")
+                                                                                  InventoryFormTests.SetLookup(frm, "lookCategoryCode", "UNKNOWN", 1)
+                                                                                  TordaNoTests.ClickToolbar(tbMain, "cmdSave")
+                                                                              Next
+                                                                          End Sub)
+            Assert.True(strShown Is Nothing, strShown)
+            Assert.Equal(New String() {"PRT-AXLE|PRT-AXLE PART|False|90", "PRT-WIPER|PRT-WIPER PART|True|90"}, Rows("SELECT PartCode, Description, Active, WarrantyDays FROM PartCodeTable WHERE PartCode LIKE 'PRT-%' ORDER BY PartCode"))
+
+            ' Found by description; edited.
+            InventoryFormTests.Search(tbMain, GarroRo.clsPartTable.sortDescription, "PRT-WIPER", "NO FILTER")
+            Assert.Equal("PRT-WIPER", Field(frm, "txtPartCode").Text)
+            TordaNoTests.ClickToolbar(tbMain, "cmdEdit")
+            Field(frm, "txtDescription").Text = "WIPER BLADE"
+            TordaNoTests.ClickToolbar(tbMain, "cmdSave")
+            Assert.Equal("WIPER BLADE", Scalar("SELECT Description FROM PartCodeTable WHERE PartCode = 'PRT-WIPER'"))
+
+            ' The list of the range's active codes.
+            Dim strPrinted As String = ReportPrinted(New FWReportForms.frmPartReports, "Part Code List", Sub(frmReports)
+                                                                                                             Field(frmReports, "lookFirstCode").Text = "PRT-A"
+                                                                                                             Field(frmReports, "lookLastCode").Text = "PRT-Z"
+                                                                                                         End Sub)
+            Assert.Equal(New String() {"PRT-WIPER"}, ReportTests.Codes(strPrinted, "PRT-"))
+
+            ' The UNKNOWN code is not deleted; another is.
+            InventoryFormTests.Search(tbMain, GarroRo.clsPartTable.sortPartCode, "UNKNOWN", "NO FILTER")
+            strShown = InventoryFormTests.Answered("Yes", Sub() TordaNoTests.ClickToolbar(tbMain, "cmdDelete"))
+            Assert.Contains("can not delete the system constant UNKNOWN code", strShown)
+            InventoryFormTests.Search(tbMain, GarroRo.clsPartTable.sortPartCode, "PRT-AXLE", "NO FILTER")
+            InventoryFormTests.Answered("Yes", Sub() TordaNoTests.ClickToolbar(tbMain, "cmdDelete"))
+            Assert.Equal(New String() {"PRT-WIPER", "UNKNOWN"}, Rows("SELECT PartCode FROM PartCodeTable WHERE PartCode LIKE 'PRT-%' OR PartID = 1 ORDER BY PartCode"))
+        Finally
+            frmParent.Close()
+        End Try
+    End Sub
+
 #Region " Helpers "
     ''' <summary>The part code and quantity to order of each row the automated PO lists.</summary>
     Private Shared Function LowRows(ByVal dgLow As DataGrid) As String()
@@ -373,6 +420,27 @@ Public Class InventoryJobTests
     Private Function Db() As SqlConnection
         If cn.State = ConnectionState.Closed Then cn.Open()
         Return cn
+    End Function
+
+    ''' <summary>Opens a report form as frmMain.CreateReportForm does, lets the steps make the choices on
+    ''' it, prints it through its toolbar and returns the text printed.</summary>
+    Private Function ReportPrinted(ByVal frmReports As FWReportForms.frmRptStandard, ByVal strName As String, ByVal chooseOn As Action(Of Form)) As String
+        Dim frmMdi As New Form With {.IsMdiContainer = True}
+        frmMdi.Show()
+        Try
+            frmReports.InitializeForm(Db(), "DEFAULT COMPANY")
+            frmReports.HasTracker = False
+            frmReports.SystemID = 1
+            frmReports.Name = strName
+            frmReports.MdiParent = frmMdi
+            frmReports.SecurityID = 0
+            frmReports.HelpPath = Space(0)
+            frmReports.Show()
+            chooseOn(frmReports)
+            Return ReportTests.Printed(Sub() TordaNoTests.ClickToolbar(frmReports.FormToolBar, "cmdPrint"))
+        Finally
+            frmMdi.Close()
+        End Try
     End Function
 
     ''' <summary>The rows the query returns, each as its values joined by |.</summary>
