@@ -1,4 +1,4 @@
-Partial Class frmTransferInventoryReports
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> Partial Class frmTransferInventoryReports
 	Inherits FWReportForms.frmRptStandard
 
 	Protected Overrides Sub Dispose(ByVal disposing As Boolean)

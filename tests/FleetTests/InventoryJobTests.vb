@@ -63,6 +63,14 @@ Public Class InventoryJobTests
             Assert.Contains("created for the selected location/vendor", strShown)
             Assert.Equal(New String() {"OPEN|" & intClamp & "|4|2|0"}, Rows("SELECT ItemStatus, InventoryID, Quantity, PODetailTable.PartCost, SalesTax FROM PODetailTable INNER JOIN POHeaderTable ON PODetailTable.POHeaderID = POHeaderTable.POHeaderID WHERE VendorID = " & intBolt & " AND LocationID = " & intSouth))
             Assert.Equal(New String() {"LOW-BELT|8", "LOW-HOSE|4"}, LowRows(dgLow))
+            ' Purchase Order Reports: Bolt's open orders.
+            strPrinted = ReportPrinted(New FWReportForms.frmPurchaseOrderReports, "Purchase Order Reports", Sub(frmReports)
+                                                                                                             Field(frmReports, "cmbSelectReport").Text = "PURCHASE ORDER REPORT"
+                                                                                                             Field(frmReports, "cmbSortOrder").Text = "VENDOR CODE"
+                                                                                                             Chosen(frmReports, "APO-BOLT", "APO-BOLT", "OPEN")
+                                                                                                         End Sub)
+            Assert.Contains("APO-BOLT", strPrinted)
+            Assert.DoesNotContain("APO-ACME", strPrinted)
 
             ' All the rest: one order for Acme's north-shop parts, taxed at Acme's rate.
             strShown = InventoryFormTests.Answered("OK", Sub() CType(Field(frm, "btnAllVendors"), Button).PerformClick())
@@ -133,6 +141,10 @@ Public Class InventoryJobTests
             Dim strPrinted As String = ReportTests.Printed(Sub() TordaNoTests.ClickToolbar(tbMain, "cmdPrint"))
             Assert.Contains("RCV-1", strPrinted)
             Assert.Contains("RCV-PUMP", strPrinted)
+            ' Each posting made a vendor invoice; Invoice Reports prints the first.
+            Dim strInvoice As String = CStr(Scalar("SELECT MIN(InvoiceHeaderID) FROM InvoiceHeaderTable WHERE POHeaderID = " & intPO))
+            strPrinted = ReportPrinted(New FWReportForms.frmInvoiceReports, "Invoice Reports", Sub(frmReports) Chosen(frmReports, strInvoice, strInvoice, Nothing))
+            Assert.Equal(New String() {"RCV-PUMP", "RCV-SEAL"}, ReportTests.Codes(strPrinted, "RCV-P").Concat(ReportTests.Codes(strPrinted, "RCV-S")).ToArray())
         Finally
             frmParent.Close()
         End Try
@@ -184,6 +196,12 @@ Public Class InventoryJobTests
 
             Dim strPrinted As String = ReportTests.Printed(Sub() TordaNoTests.ClickToolbar(tbMain, "cmdPrint"))
             Assert.Equal(New String() {"ADJ-BELT", "ADJ-FILTER"}, ReportTests.Codes(strPrinted, "ADJ-").Where(Function(c) c <> "ADJ-SHOP").ToArray())
+            ' Adjustment Reports: the closed adjustments of the range.
+            Dim strNumber As String = Field(frm, "numTranNo").Text
+            strPrinted = ReportPrinted(New FWReportForms.frmAdjustmentReports, "Adjustment Reports", Sub(frmReports) Chosen(frmReports, strNumber, strNumber, "CLOSED"))
+            Assert.Equal(New String() {"ADJ-BELT", "ADJ-FILTER"}, ReportTests.Codes(strPrinted, "ADJ-").Where(Function(c) c <> "ADJ-SHOP").ToArray())
+            strPrinted = ReportPrinted(New FWReportForms.frmAdjustmentReports, "Adjustment Reports", Sub(frmReports) Chosen(frmReports, strNumber, strNumber, "OPEN"))
+            Assert.Empty(ReportTests.Codes(strPrinted, "ADJ-"))
         Finally
             frmParent.Close()
         End Try
@@ -232,6 +250,9 @@ Public Class InventoryJobTests
 
             Dim strPrinted As String = ReportTests.Printed(Sub() TordaNoTests.ClickToolbar(tbMain, "cmdPrint"))
             Assert.Equal(New String() {"RET-CAP", "RET-HOSE"}, ReportTests.Codes(strPrinted, "RET-").Where(Function(c) c <> "RET-9" AndAlso c <> "RET-YARD" AndAlso c <> "RET-VENDOR").OrderBy(Function(c) c).ToArray())
+            Dim strNumber As String = Field(frm, "numTranNo").Text
+            strPrinted = ReportPrinted(New FWReportForms.frmReturnInventoryReports, "Return Inventory Reports", Sub(frmReports) Chosen(frmReports, strNumber, strNumber, "CLOSED"))
+            Assert.Equal(New String() {"RET-CAP", "RET-HOSE"}, ReportTests.Codes(strPrinted, "RET-").Where(Function(c) c <> "RET-9" AndAlso c <> "RET-YARD" AndAlso c <> "RET-VENDOR").OrderBy(Function(c) c).ToArray())
         Finally
             frmParent.Close()
         End Try
@@ -269,6 +290,9 @@ Public Class InventoryJobTests
             Assert.Equal("CLOSED", Field(frm, "txtStatus").Text)
 
             Dim strPrinted As String = ReportTests.Printed(Sub() TordaNoTests.ClickToolbar(tbMain, "cmdPrint"))
+            Assert.Equal(New String() {"SUP-GLOVE", "SUP-RAG"}, ReportTests.Codes(strPrinted, "SUP-").Where(Function(c) c <> "SUP-SHOP").ToArray())
+            Dim strNumber As String = Field(frm, "numTranNo").Text
+            strPrinted = ReportPrinted(New FWReportForms.frmSuppliesInventoryReports, "Supplies Report", Sub(frmReports) Chosen(frmReports, strNumber, strNumber, "CLOSED"))
             Assert.Equal(New String() {"SUP-GLOVE", "SUP-RAG"}, ReportTests.Codes(strPrinted, "SUP-").Where(Function(c) c <> "SUP-SHOP").ToArray())
         Finally
             frmParent.Close()
@@ -312,6 +336,13 @@ Public Class InventoryJobTests
 
             Dim strPrinted As String = ReportTests.Printed(Sub() TordaNoTests.ClickToolbar(tbMain, "cmdPrint"))
             Assert.Equal(New String() {"TRF-BRAKE", "TRF-LAMP"}, ReportTests.Codes(strPrinted, "TRF-").Where(Function(c) Not c.Contains("NORTH") AndAlso Not c.Contains("SOUTH")).Distinct().ToArray())
+            Dim strNumber As String = Field(frm, "numTranNo").Text
+            strPrinted = ReportPrinted(New FWReportForms.frmTransferInventoryReports, "Transfer Inventory Reports", Sub(frmReports) Chosen(frmReports, strNumber, strNumber, "CLOSED"))
+            Assert.Equal(New String() {"TRF-BRAKE", "TRF-LAMP"}, ReportTests.Codes(strPrinted, "TRF-").Where(Function(c) Not c.Contains("NORTH") AndAlso Not c.Contains("SOUTH")).Distinct().ToArray())
+            ' Inventory Transaction Reports: each part's movement out and in (the list has a date
+            ' range only).
+            strPrinted = ReportPrinted(New FWReportForms.frmInventoryTransactionReports, "Inventory Transaction Reports", Sub(frmReports) Field(frmReports, "cmbSelectReport").Text = "TRANSFER TRANSACTION LIST")
+            Assert.Equal(New String() {"TRF-BRAKE", "TRF-BRAKE", "TRF-LAMP", "TRF-LAMP"}, ReportTests.Codes(strPrinted, "TRF-").Where(Function(c) Not c.Contains("NORTH") AndAlso Not c.Contains("SOUTH")).OrderBy(Function(c) c).ToArray())
         Finally
             frmParent.Close()
         End Try
@@ -442,6 +473,13 @@ Public Class InventoryJobTests
             frmMdi.Close()
         End Try
     End Function
+
+    ''' <summary>Chooses a report's range in its two code lookups and, when given, its filter.</summary>
+    Private Shared Sub Chosen(ByVal frmReports As Form, ByVal strFirst As String, ByVal strLast As String, ByVal strFilter As String)
+        Field(frmReports, "lookFirst").Text = strFirst
+        Field(frmReports, "lookLast").Text = strLast
+        If strFilter IsNot Nothing Then Field(frmReports, "cmbFilter").Text = strFilter
+    End Sub
 
     ''' <summary>The rows the query returns, each as its values joined by |.</summary>
     Private Function Rows(ByVal strSQL As String) As String()
