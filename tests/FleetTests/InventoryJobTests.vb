@@ -395,6 +395,112 @@ Public Class InventoryJobTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub InventoryMasterReportsRangeTheBinShelfCodesUnderTheLocationSortOfTheValuation()
+        Dim intEast As Integer = NewCode("LocationCodeTable", "LocationCode", "IMR-EAST", "SystemID", 1)
+        ' Bin codes that sort after every part code, so that a part code range leaves them out.
+        Dim intBin1 As Integer = NewCode("BinShelfCodeTable", "BinShelfCode", "ZZ-BIN-1")
+        Dim intBin2 As Integer = NewCode("BinShelfCodeTable", "BinShelfCode", "ZZ-BIN-2")
+        Scalar("UPDATE InventoryMasterTable SET BinShelfID = " & intBin1 & " WHERE InventoryID = " & Stock("IMR-OIL", intEast, 1, 5, 10, 0, 0))
+        Scalar("UPDATE InventoryMasterTable SET BinShelfID = " & intBin2 & " WHERE InventoryID IN (" & Stock("IMR-GREASE", intEast, 1, 10, 3, 0, 0) & ", " & Stock("IMR-RAG", intEast, 1, 0, 1, 0, 0) & ")")
+
+        ' The valuation by location, over the bins the form offers by default: stock of the
+        ' location by value, 50.00 of oil before 30.00 of grease; none of the rags, out of stock.
+        Dim strPrinted As String = ReportPrinted(New FWReportForms.frmInventoryMasterReports, "Inventory Master Reports", Sub(frmReports)
+                                                                                                                           Field(frmReports, "cmbSelectReport").Text = "INVENTORY VALUATION REPORT"
+                                                                                                                           Field(frmReports, "cmbSortOrder").Text = "LOCATION CODE"
+                                                                                                                           Field(frmReports, "lookFirstLocation").Text = "IMR-EAST"
+                                                                                                                           Field(frmReports, "lookLastLocation").Text = "IMR-EAST"
+                                                                                                                       End Sub)
+        Assert.Contains("INVENTORY VALUATION REPORT", strPrinted)
+        Assert.Equal(New String() {"IMR-OIL", "IMR-GREASE"}, ReportTests.Codes(strPrinted, "IMR-").Where(Function(c) c <> "IMR-EAST").ToArray())
+
+        ' The master list of a part code range, in part code order.
+        strPrinted = ReportPrinted(New FWReportForms.frmInventoryMasterReports, "Inventory Master Reports", Sub(frmReports)
+                                                                                                                 Field(frmReports, "lookFirstLocation").Text = "IMR-EAST"
+                                                                                                                 Field(frmReports, "lookLastLocation").Text = "IMR-EAST"
+                                                                                                                 Field(frmReports, "lookFirstPart").Text = "IMR-GREASE"
+                                                                                                                 Field(frmReports, "lookLastPart").Text = "IMR-OIL"
+                                                                                                             End Sub)
+        Assert.Equal(New String() {"IMR-GREASE", "IMR-OIL"}, ReportTests.Codes(strPrinted, "IMR-").Where(Function(c) c <> "IMR-EAST").ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub QuickReceiptReportsListTheReceiptsOfAVendorRangeAndPrintAReceiptsParts()
+        Dim intLocation As Integer = NewCode("LocationCodeTable", "LocationCode", "QRL-DOCK", "SystemID", 1)
+        Dim intFuse As Integer = Stock("QRL-FUSE", intLocation, 1, 0, 0, 0, 0)
+        Dim strReceipt As String = Nothing
+        For Each strVendor As String In {"QRV-ONE", "QRV-TWO"}
+            Dim cmd As New SqlCommand("INSERT INTO ReceiveInventoryHeaderTable (SystemID, PONumber, Status, VendorID, LocationID, ReceiptDate) VALUES (1, @PONumber, 'POSTED', @VendorID, @LocationID, @Today); SELECT @@IDENTITY", Db())
+            cmd.Parameters.AddWithValue("@PONumber", strVendor.Replace("QRV", "QRN"))
+            cmd.Parameters.AddWithValue("@VendorID", NewCode("VendorCodeTable", "VendorCode", strVendor))
+            cmd.Parameters.AddWithValue("@LocationID", intLocation)
+            cmd.Parameters.AddWithValue("@Today", Today)
+            If strReceipt Is Nothing Then strReceipt = CStr(cmd.ExecuteScalar()) Else cmd.ExecuteNonQuery()
+        Next
+        Scalar("INSERT INTO ReceiveInventoryDetailTable (ReceiveInventoryHeaderID, InventoryID, Quantity, PartCost) VALUES (" & strReceipt & ", " & intFuse & ", 8, 1.1)")
+
+        Dim strPrinted As String = ReportPrinted(New FWReportForms.frmQuickReceiveInventoryReports, "Quick Receive Inventory Reports", Sub(frmReports)
+                                                                                                                                         Field(frmReports, "cmbSelectRpt").Text = "QUICK RECEIVE LIST"
+                                                                                                                                         Field(frmReports, "cmbSortOrder").Text = "VENDOR CODE"
+                                                                                                                                         Chosen(frmReports, "QRV-ONE", "QRV-ONE", Nothing)
+                                                                                                                                     End Sub)
+        Assert.Equal(New String() {"QRN-ONE"}, ReportTests.Codes(strPrinted, "QRN-"))
+
+        strPrinted = ReportPrinted(New FWReportForms.frmQuickReceiveInventoryReports, "Quick Receive Inventory Reports", Sub(frmReports) Chosen(frmReports, strReceipt, strReceipt, Nothing))
+        Assert.Equal(New String() {"QRN-ONE"}, ReportTests.Codes(strPrinted, "QRN-"))
+        Assert.Equal(New String() {"QRL-FUSE"}, ReportTests.Codes(strPrinted, "QRL-F"))
+    End Sub
+
+    <Fact>
+    Public Sub TheReorderListLeavesOutInactiveUnleveledCoveredAndOtherCompanysParts()
+        Dim intYard As Integer = NewCode("LocationCodeTable", "LocationCode", "ROP-YARD", "SystemID", 1)
+        Dim intVendor As Integer = NewCode("VendorCodeTable", "VendorCode", "ROP-VENDOR")
+        ' Listed: 1 of 5 with 3 received and 1 void on older orders (neither counts as on order).
+        Dim intListed As Integer = Stock("ROP-LISTED", intYard, intVendor, 1, 1, 5, 9)
+        Scalar("INSERT INTO PODetailTable (POHeaderID, ItemStatus, InventoryID, Quantity, QtyReceived) VALUES (0, 'RECEIVED', " & intListed & ", 3, 3)")
+        Scalar("INSERT INTO PODetailTable (POHeaderID, ItemStatus, InventoryID, Quantity) VALUES (0, 'VOID', " & intListed & ", 1)")
+        ' Left out: inactive; no low level; at its low level; covered by 3 still to come of 5 on
+        ' order; another company's.
+        Scalar("UPDATE InventoryMasterTable SET Active = 0 WHERE InventoryID = " & Stock("ROP-INACTIVE", intYard, intVendor, 0, 1, 5, 9))
+        Stock("ROP-NOLEVEL", intYard, intVendor, 0, 1, 0, 9)
+        Stock("ROP-ATLEVEL", intYard, intVendor, 5, 1, 5, 9)
+        Scalar("INSERT INTO PODetailTable (POHeaderID, ItemStatus, InventoryID, Quantity, QtyReceived) VALUES (0, 'ISSUED', " & Stock("ROP-COVERED", intYard, intVendor, 2, 1, 5, 9) & ", 5, 2)")
+        Dim intOther As Integer = Stock("ROP-OTHER", intYard, intVendor, 0, 1, 5, 9)
+        ' The list is the second company's (the first company's is the automated PO job's).
+        Scalar("UPDATE InventoryMasterTable SET SystemID = 2 WHERE PartID IN (SELECT PartID FROM PartCodeTable WHERE PartCode LIKE 'ROP-%')")
+        Scalar("UPDATE InventoryMasterTable SET SystemID = 3 WHERE InventoryID = " & intOther)
+
+        Dim clsAuto As New GarroRo.clsAutomatedPurchaseOrder
+        clsAuto.SQLConnection = Db()
+        clsAuto.SystemID = 2
+        clsAuto.InitializeClass()
+
+        Assert.Equal(New String() {"ROP-LISTED|0|8|8"}, (From drLow As DataRow In clsAuto.DataTable.Rows Where CStr(drLow("PartCode")).StartsWith("ROP-")
+                                                         Select CStr(drLow("PartCode")) & "|" & CDec(drLow("QtyOnOrder")).ToString("0.##") & "|" & CDec(drLow("QtyToOrder")).ToString("0.##") & "|" & CDec(drLow("CostToOrder")).ToString("0.##")).ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub StockThatGoesToNothingKeepsNoCost()
+        Dim intYard As Integer = NewCode("LocationCodeTable", "LocationCode", "ZERO-YARD", "SystemID", 1)
+        Dim intPart As Integer = Stock("ZERO-PART", intYard, 1, 4, 2.5, 0, 0)
+        Dim clsInvCommon As New GarroRo.clsInventoryCommonCommands
+        clsInvCommon.SQLConnection = Db()
+        clsInvCommon.SystemID = 1
+        clsInvCommon.InitializeClass()
+
+        ' All four go back to the vendor: no stock left, and its cost is 0, not a division by zero.
+        clsInvCommon.SelectInventoryByID(intPart)
+        clsInvCommon.fldStrSource = "RETURN"
+        clsInvCommon.fldSngTranQty = 4
+        clsInvCommon.fldSngTranCost = 2.5
+        clsInvCommon.InsertTransaction()
+        clsInvCommon.UpdateInventory()
+
+        Assert.Equal(New String() {"0|0"}, Rows("SELECT QtyOnHand, PartCost FROM InventoryMasterTable WHERE InventoryID = " & intPart))
+        Assert.Equal(New String() {"RETURN|4|2.5|0|0"}, Rows("SELECT Source, OldQtyOnHand, OldPartCost, NewQtyOnHand, NewPartCost FROM InventoryTransactionTable WHERE InventoryID = " & intPart))
+    End Sub
+
 #Region " Helpers "
     ''' <summary>The part code and quantity to order of each row the automated PO lists.</summary>
     Private Shared Function LowRows(ByVal dgLow As DataGrid) As String()
