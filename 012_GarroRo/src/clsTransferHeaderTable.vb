@@ -127,7 +127,7 @@ Public Class clsTransferHeaderTable
         ' column being sorted on.
         Select Case strSortOrder
             Case sortTransferDate
-                strOrderBy = "TransferHeaderTable.TransferDate, LocationCodeTable.LocationCode"
+                strOrderBy = "TransferHeaderTable.TransferDate, FromLocationCodeTable.LocationCode"
                 ' "FIND FIRST", the default search added in InitializeClass, has no case here and
                 ' goes through Case Else.
                 Select Case strTypeSearch
@@ -143,14 +143,14 @@ Public Class clsTransferHeaderTable
                 End Select
 
             Case sortFromLocationCode
-                strOrderBy = "LocationCodeTable.FromLocationCode, TransferHeaderTable.TransferDate"
+                strOrderBy = "FromLocationCodeTable.LocationCode, TransferHeaderTable.TransferDate"
                 Select Case strTypeSearch
                     Case "EXACT"
-                        strWhere = " Where LocationCodeTable.FromLocationCode  = '" & Replace(Criteria, "'", "''") & "' "
+                        strWhere = " Where FromLocationCodeTable.LocationCode  = '" & Replace(Criteria, "'", "''") & "' "
                     Case "CONTAINS"
-                        strWhere = " Where LocationCodeTable.FromLocationCode Like '%" & Replace(Criteria, "'", "''") & "%' "
+                        strWhere = " Where FromLocationCodeTable.LocationCode Like '%" & Replace(Criteria, "'", "''") & "%' "
                     Case Else
-                        strWhere = " Where LocationCodeTable.FromLocationCode  >= '" & Replace(Criteria, "'", "''") & "' "
+                        strWhere = " Where FromLocationCodeTable.LocationCode  >= '" & Replace(Criteria, "'", "''") & "' "
                 End Select
 
             Case Else

@@ -155,19 +155,32 @@ Public Class InventoryJobTests
         Dim intShop As Integer = NewCode("LocationCodeTable", "LocationCode", "ADJ-SHOP", "SystemID", 1)
         Dim intFilter As Integer = Stock("ADJ-FILTER", intShop, 1, 10, 2.5, 0, 0)
         Dim intBelt As Integer = Stock("ADJ-BELT", intShop, 1, 40, 2.5, 0, 0)
+        Dim intClamp As Integer = Stock("ADJ-CLAMP", intShop, 1, 3, 1, 0, 0)
         Dim frmParent As Form = Nothing
         Dim frm As TordaNo.frmStandard = forms.OpenForm(New TordaNo.frmAdjustmentEntry, "Adjustment Entry Table", frmParent)
         Try
             Dim tbMain As FWControls.FWToolbar = frm.FormToolBar
             ' 7 filters counted; the belts' cost goes to 3.00, and while it is a cost adjustment
             ' the quantity stays closed.
-            Dim strShown As String = InventoryFormTests.Answered("OK", Sub()
+            Dim strShown As String = InventoryFormTests.Answered("Yes", Sub()
                                                                               TordaNoTests.ClickToolbar(tbMain, "cmdNew")
                                                                               InventoryFormTests.SetLookup(frm, "lookLocationCode", "ADJ-SHOP", intShop)
                                                                               TordaNoTests.ClickToolbar(tbMain, "cmdSave")
                                                                               CType(Field(frm, "btnPartInfo"), Button).PerformClick()
                                                                               TordaNoTests.ClickToolbar(tbMain, "cmdNew")
                                                                               PartChosen(frm, "ADJ-FILTER", PartID(intFilter))
+                                                                              Field(frm, "numNewQuantity").Text = "8"
+                                                                              TordaNoTests.ClickToolbar(tbMain, "cmdSave")
+                                                                              TordaNoTests.ClickToolbar(tbMain, "cmdNew")
+                                                                              PartChosen(frm, "ADJ-CLAMP", PartID(intClamp))
+                                                                              Field(frm, "numNewQuantity").Text = "2"
+                                                                              TordaNoTests.ClickToolbar(tbMain, "cmdSave")
+                                                                              ' Lines in part code order: the clamps' is taken out again, the
+                                                                              ' filters' corrected to 7.
+                                                                              CType(Field(frm, "dgParts"), DataGrid).CurrentRowIndex = 0
+                                                                              TordaNoTests.ClickToolbar(tbMain, "cmdDelete")
+                                                                              CType(Field(frm, "dgParts"), DataGrid).CurrentRowIndex = 0
+                                                                              TordaNoTests.ClickToolbar(tbMain, "cmdEdit")
                                                                               Field(frm, "numNewQuantity").Text = "7"
                                                                               TordaNoTests.ClickToolbar(tbMain, "cmdSave")
                                                                               TordaNoTests.ClickToolbar(tbMain, "cmdNew")
@@ -177,7 +190,7 @@ Public Class InventoryJobTests
                                                                               Field(frm, "numNewPartCost").Text = "3"
                                                                               TordaNoTests.ClickToolbar(tbMain, "cmdSave")
                                                                           End Sub)
-            Assert.True(strShown Is Nothing, strShown)
+            Assert.Contains("delete the current record", strShown)
             Assert.Equal(New String() {"ADJ-BELT|False|40|3", "ADJ-FILTER|True|7|2.5"}, Rows("SELECT PartCode, QuantityAdjustment, NewQuantity, NewPartCost FROM AdjustmentDetailTable INNER JOIN InventoryMasterTable ON AdjustmentDetailTable.InventoryID = InventoryMasterTable.InventoryID INNER JOIN PartCodeTable ON InventoryMasterTable.PartID = PartCodeTable.PartID WHERE LocationID = " & intShop & " ORDER BY PartCode"))
 
             strShown = InventoryFormTests.Answered("Yes", Sub()
@@ -189,7 +202,9 @@ Public Class InventoryJobTests
             ' The filters' transaction is the 3 short at the old cost; the belts' is all 40 at the
             ' 0.50 the cost rose.
             Assert.Equal(New String() {"ADJUSTMENT|10|2.5|7|2.5|-3|2.5", "ADJUSTMENT|40|2.5|40|3|40|0.5"}, Rows("SELECT Source, OldQtyOnHand, OldPartCost, NewQtyOnHand, NewPartCost, TranQty, TranCost FROM InventoryTransactionTable WHERE InventoryID IN (" & intFilter & ", " & intBelt & ") ORDER BY InventoryID"))
-            ' Posted: closed, neither posted again nor deleted.
+            ' Posted: closed, neither posted again nor deleted; found by its location.
+            Found(tbMain, "LOCATION CODE", "ADJ-SHOP")
+            Assert.Equal("ADJ-SHOP", Field(frm, "lookLocationCode").Text)
             Assert.Equal("CLOSED", Field(frm, "txtStatus").Text)
             Assert.False(tbMain.SpecialButtonEnabled)
             Assert.False(tbMain.DeleteButtonEnabled)
@@ -245,6 +260,8 @@ Public Class InventoryJobTests
             ' hoses. Hoses (20 - 6 - 1.20 - 0.60) / 8, cap (5 - 1 - 0.20) / 4.
             Assert.Equal(New String() {"8|1.525", "4|0.95"}, Rows("SELECT QtyOnHand, PartCost FROM InventoryMasterTable WHERE InventoryID IN (" & intHose & ", " & intCap & ") ORDER BY InventoryID"))
             Assert.Equal(New String() {"RETURN|RET-9|" & intVendor & "|2|3|1.2|0.6"}, Rows("SELECT Source, PONumber, VendorID, TranQty, TranCost, TranFreight, TranTax FROM InventoryTransactionTable WHERE InventoryID = " & intHose))
+            Found(tbMain, "VENDOR CODE", "RET-VENDOR")
+            Assert.Equal("RET-9", Field(frm, "txtPONumber").Text)
             Assert.Equal("CLOSED", Field(frm, "txtStatus").Text)
             Assert.False(tbMain.DeleteButtonEnabled)
 
@@ -288,10 +305,28 @@ Public Class InventoryJobTests
             Assert.Equal(New String() {"17|0.5", "3|2"}, Rows("SELECT QtyOnHand, PartCost FROM InventoryMasterTable WHERE InventoryID IN (" & intRag & ", " & intGlove & ") ORDER BY InventoryID"))
             Assert.Equal(New String() {"SUPPLIES|20|17|3|0.5"}, Rows("SELECT Source, OldQtyOnHand, NewQtyOnHand, TranQty, TranCost FROM InventoryTransactionTable WHERE InventoryID = " & intRag))
             Assert.Equal("CLOSED", Field(frm, "txtStatus").Text)
+            Dim strNumber As String = Field(frm, "numTranNo").Text
+
+            ' A second issue, still open, is deleted with its line.
+            InventoryFormTests.Answered("Yes", Sub()
+                                                   TordaNoTests.ClickToolbar(tbMain, "cmdNew")
+                                                   InventoryFormTests.SetLookup(frm, "lookLocationCode", "SUP-SHOP", intShop)
+                                                   InventoryFormTests.SetLookup(frm, "lookEmployeeCode", "UNKNOWN", 1)
+                                                   TordaNoTests.ClickToolbar(tbMain, "cmdSave")
+                                                   CType(Field(frm, "btnPartInfo"), Button).PerformClick()
+                                                   TordaNoTests.ClickToolbar(tbMain, "cmdNew")
+                                                   PartChosen(frm, "SUP-RAG", PartID(intRag))
+                                                   Field(frm, "numQuantity").Text = "5"
+                                                   TordaNoTests.ClickToolbar(tbMain, "cmdSave")
+                                                   CType(Field(frm, "btnLocationInfo"), Button).PerformClick()
+                                                   TordaNoTests.ClickToolbar(tbMain, "cmdDelete")
+                                               End Sub)
+            Assert.Equal(New String() {strNumber & "|3"}, Rows("SELECT SuppliesHeaderTable.SuppliesHeaderID, Quantity FROM SuppliesHeaderTable INNER JOIN SuppliesDetailTable ON SuppliesHeaderTable.SuppliesHeaderID = SuppliesDetailTable.SuppliesHeaderID WHERE InventoryID = " & intRag))
+            Found(tbMain, "EMPLOYEE CODE", "UNKNOWN")
+            Assert.Equal(strNumber, Field(frm, "numTranNo").Text)
 
             Dim strPrinted As String = ReportTests.Printed(Sub() TordaNoTests.ClickToolbar(tbMain, "cmdPrint"))
             Assert.Equal(New String() {"SUP-GLOVE", "SUP-RAG"}, ReportTests.Codes(strPrinted, "SUP-").Where(Function(c) c <> "SUP-SHOP").ToArray())
-            Dim strNumber As String = Field(frm, "numTranNo").Text
             strPrinted = ReportPrinted(New FWReportForms.frmSuppliesInventoryReports, "Supplies Report", Sub(frmReports) Chosen(frmReports, strNumber, strNumber, "CLOSED"))
             Assert.Equal(New String() {"SUP-GLOVE", "SUP-RAG"}, ReportTests.Codes(strPrinted, "SUP-").Where(Function(c) c <> "SUP-SHOP").ToArray())
         Finally
@@ -332,6 +367,8 @@ Public Class InventoryJobTests
             ' Brakes: 6 left north at 4.00; south (4 x 5.00 + 4 x 4.00) / 8. Lamps: 3 north, 2 south at 1.00.
             Assert.Equal(New String() {"TRF-NORTH|TRF-BRAKE|6|4", "TRF-NORTH|TRF-LAMP|3|1", "TRF-SOUTH|TRF-BRAKE|8|4.5", "TRF-SOUTH|TRF-LAMP|2|1"}, Rows("SELECT LocationCode, PartCode, QtyOnHand, PartCost FROM InventoryMasterTable INNER JOIN LocationCodeTable ON InventoryMasterTable.LocationID = LocationCodeTable.LocationID INNER JOIN PartCodeTable ON InventoryMasterTable.PartID = PartCodeTable.PartID WHERE PartCode LIKE 'TRF-%' ORDER BY LocationCode, PartCode"))
             Assert.Equal(New String() {"TRANSFER OUT|4|4", "TRANSFER IN|4|4"}, Rows("SELECT Source, TranQty, TranCost FROM InventoryTransactionTable WHERE InventoryID IN (" & intBrake & ", " & intSouthBrake & ") ORDER BY TransactionID"))
+            Found(tbMain, "FROM LOCATION", "TRF-NORTH")
+            Assert.Equal("TRF-SOUTH", Field(frm, "lookToLocation").Text)
             Assert.Equal("CLOSED", Field(frm, "txtStatus").Text)
 
             Dim strPrinted As String = ReportTests.Printed(Sub() TordaNoTests.ClickToolbar(tbMain, "cmdPrint"))
@@ -369,7 +406,7 @@ Public Class InventoryJobTests
             Assert.Equal(New String() {"PRT-AXLE|PRT-AXLE PART|False|90", "PRT-WIPER|PRT-WIPER PART|True|90"}, Rows("SELECT PartCode, Description, Active, WarrantyDays FROM PartCodeTable WHERE PartCode LIKE 'PRT-%' ORDER BY PartCode"))
 
             ' Found by description; edited.
-            InventoryFormTests.Search(tbMain, GarroRo.clsPartTable.sortDescription, "PRT-WIPER", "NO FILTER")
+            Found(tbMain, GarroRo.clsPartTable.sortDescription, "PRT-WIPER", "NO FILTER")
             Assert.Equal("PRT-WIPER", Field(frm, "txtPartCode").Text)
             TordaNoTests.ClickToolbar(tbMain, "cmdEdit")
             Field(frm, "txtDescription").Text = "WIPER BLADE"
@@ -384,10 +421,10 @@ Public Class InventoryJobTests
             Assert.Equal(New String() {"PRT-WIPER"}, ReportTests.Codes(strPrinted, "PRT-"))
 
             ' The UNKNOWN code is not deleted; another is.
-            InventoryFormTests.Search(tbMain, GarroRo.clsPartTable.sortPartCode, "UNKNOWN", "NO FILTER")
+            Found(tbMain, GarroRo.clsPartTable.sortPartCode, "UNKNOWN", "NO FILTER")
             strShown = InventoryFormTests.Answered("Yes", Sub() TordaNoTests.ClickToolbar(tbMain, "cmdDelete"))
             Assert.Contains("can not delete the system constant UNKNOWN code", strShown)
-            InventoryFormTests.Search(tbMain, GarroRo.clsPartTable.sortPartCode, "PRT-AXLE", "NO FILTER")
+            Found(tbMain, GarroRo.clsPartTable.sortPartCode, "PRT-AXLE", "NO FILTER")
             InventoryFormTests.Answered("Yes", Sub() TordaNoTests.ClickToolbar(tbMain, "cmdDelete"))
             Assert.Equal(New String() {"PRT-WIPER", "UNKNOWN"}, Rows("SELECT PartCode FROM PartCodeTable WHERE PartCode LIKE 'PRT-%' OR PartID = 1 ORDER BY PartCode"))
         Finally
@@ -579,6 +616,12 @@ Public Class InventoryJobTests
             frmMdi.Close()
         End Try
     End Function
+
+    ''' <summary>Searches the form's records (InventoryFormTests.Search); no message may show.</summary>
+    Private Shared Sub Found(ByVal tbMain As FWControls.FWToolbar, ByVal strSortOrder As String, ByVal strCriteria As String, Optional ByVal strFilter As String = "NO FILTER")
+        Dim strShown As String = InventoryFormTests.Answered("OK", Sub() InventoryFormTests.Search(tbMain, strSortOrder, strCriteria, strFilter))
+        Assert.True(strShown Is Nothing, strShown)
+    End Sub
 
     ''' <summary>Chooses a report's range in its two code lookups and, when given, its filter.</summary>
     Private Shared Sub Chosen(ByVal frmReports As Form, ByVal strFirst As String, ByVal strLast As String, ByVal strFilter As String)
