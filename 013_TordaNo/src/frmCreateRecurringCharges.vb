@@ -74,7 +74,9 @@ Public Class frmCreateRecurringCharges
         If CreateRecurringCharges() Then
             Me.Cursor = Cursors.Default
             MessageBox.Show("Charges created sucessfully.", "DrabeDexVB.Net", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1, MessageBoxOptions.DefaultDesktopOnly)
-            Me.Dispose()
+            ' Closed, not disposed: under Mono a dialog that disposes itself without a DialogResult
+            ' leaves its owner disabled.
+            Me.Close()
         Else
             Me.Cursor = Cursors.Default
         End If
