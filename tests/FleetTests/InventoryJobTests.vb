@@ -52,6 +52,8 @@ Public Class InventoryJobTests
             Dim strPrinted As String = ReportTests.Printed(Sub() CType(Field(frm, "btnPrint"), Button).PerformClick())
             Assert.Contains("LOW STOCK REPORT BY LOCATION CODE", strPrinted)
             Assert.Equal(New String() {"LOW-BELT", "LOW-HOSE", "LOW-CLAMP"}, ReportTests.Codes(strPrinted, "LOW-"))
+            Dim strShownReport As String = ReportTests.Previewed(Of FWReportClass.frmReportViewer)(Sub() CType(Field(frm, "btnPreview"), Button).PerformClick())
+            Assert.Equal(New String() {"LOW-BELT", "LOW-HOSE", "LOW-CLAMP"}, ReportTests.Codes(strShownReport, "LOW-"))
 
             ' Cancel on the question creates nothing.
             InventoryFormTests.Answered("Cancel", Sub() CType(Field(frm, "btnSelectedVendor"), Button).PerformClick())
