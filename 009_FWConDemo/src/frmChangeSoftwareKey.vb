@@ -15,6 +15,7 @@ Public Class frmChangeSoftwareKey
         If clsKey.ValidateKey Then
             ' Only a key that passed ValidateKey reaches the settings file.
             clsKey.WriteINI()
+            Me.Close()
             Me.Dispose()
         Else
             MessageBox.Show("You must enter a valid software key!", "DrabeDexVB.Net - Consolidated Reporting", MessageBoxButtons.OK, MessageBoxIcon.Stop, MessageBoxDefaultButton.Button1, MessageBoxOptions.DefaultDesktopOnly)
@@ -23,6 +24,7 @@ Public Class frmChangeSoftwareKey
         End If
     End Sub
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
+        Me.Close()
         Me.Dispose()
     End Sub
     Private Sub frmChangeSoftwareKey_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load

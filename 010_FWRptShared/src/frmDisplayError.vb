@@ -44,8 +44,11 @@ Public Class frmDisplayError
 
     ''' <summary>
     ''' Disposes rather than hides, so this instance cannot be shown again after OK.
+    ''' Closed first: a modal window disposed while it is open leaves its owner disabled under
+    ''' Mono.
     ''' </summary>
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
+        Me.Close()
         Me.Dispose()
     End Sub
 

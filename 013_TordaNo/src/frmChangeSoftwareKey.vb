@@ -22,6 +22,7 @@ Public Class frmChangeSoftwareKey : Inherits System.Windows.Forms.Form
         If clsKey.ValidateKey("DrabeDexVB.Net") Then
             ' The settings file is written only after the key passes validation.
             clsKey.WriteINI()
+            Me.Close()
             Me.Dispose()
         Else
             MessageBox.Show("You must enter a valid software key!", "DrabeDexVB.Net", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1, MessageBoxOptions.DefaultDesktopOnly)
@@ -31,6 +32,7 @@ Public Class frmChangeSoftwareKey : Inherits System.Windows.Forms.Form
 	End Sub
 	
 	Private Sub btnCancel_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btnCancel.Click
+		Me.Close()
 		Me.Dispose()
 	End Sub
 	

@@ -15,6 +15,7 @@ Public Class frmChangeUnitID : Inherits System.Windows.Forms.Form
 	Dim strHelpPath As String = Space(0)
 	
 	Private Sub btnCancel_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btnCancel.Click
+        Me.Close()
         Me.Dispose()
 	End Sub
 	
@@ -36,6 +37,7 @@ Public Class frmChangeUnitID : Inherits System.Windows.Forms.Form
                 clsTable.SaveRecord()
                 SQLTransaction.Commit()
                 Me.Refresh()
+                Me.Close()
                 Me.Dispose()
             Catch SQLErr As SqlException
                 SQLTransaction.Rollback()

@@ -125,6 +125,7 @@ Public Class frmCheckTicklers
 
             ' This runs whether or not the user confirmed, so the dialog goes away on OK and on
             ' Cancel. It is skipped when an error is caught.
+            Me.Close()
             Me.Dispose()
         Catch SQLexc As SqlClient.SqlException
             Dim fwError As New FWShared.frmDisplayError

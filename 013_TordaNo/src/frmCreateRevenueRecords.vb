@@ -77,6 +77,7 @@ Public Class frmCreateRevenueRecords
             Cursor = Cursors.Default
             ' The form is disposed whether creation succeeded or failed. ShowDialog blocks, so any
             ' error window is closed before this runs.
+            Me.Close()
             Me.Dispose()
         End Try
 

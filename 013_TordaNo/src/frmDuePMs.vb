@@ -119,6 +119,7 @@ Partial Public Class frmDuePMs
 
             ' On success the form is disposed right after the commit, so the grid is not reloaded
             ' here as it is in the selected-unit handler.
+            Me.Close()
             Me.Dispose()
 
         Catch SQLExcept As SqlException

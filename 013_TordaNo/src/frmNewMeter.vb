@@ -117,6 +117,7 @@ Public Class frmNewMeter : Inherits System.Windows.Forms.Form
     End Sub
 
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
+        Me.Close()
         Me.Dispose()
     End Sub
 
@@ -185,6 +186,7 @@ Public Class frmNewMeter : Inherits System.Windows.Forms.Form
             clsUnit.SaveRecord()
 
             SQLTransaction.Commit()
+            Me.Close()
             Me.Dispose()
         Catch SQLErr As SqlException
             If Not IsNothing(SQLTransaction) Then SQLTransaction.Rollback()

@@ -61,6 +61,7 @@ Public Class frmPurgeTables
     End Sub
 
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
+        Me.Close()
         Me.Dispose()
     End Sub
 
@@ -96,6 +97,7 @@ Public Class frmPurgeTables
             frmErr.ShowDialog()
         Finally
             Me.Cursor = Cursors.Default
+            Me.Close()
             Me.Dispose()
         End Try
 

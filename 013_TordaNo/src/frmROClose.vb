@@ -17,6 +17,7 @@ Public Class frmROClose : Inherits System.Windows.Forms.Form
     Dim strHelpPath As String = Space(0)
 
     Private Sub btnCancel_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btnCancel.Click
+        Me.Close()
         Me.Dispose()
     End Sub
 

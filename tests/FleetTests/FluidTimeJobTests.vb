@@ -379,6 +379,7 @@ Public Class FluidTimeJobTests
 
         Assert.True(watch.Shown Is Nothing, watch.Shown)
         Assert.True(dlg.IsDisposed)
+        Assert.True(frmMain.Enabled)
         Dim strUnits As String = intRented & ", " & intParked
         Assert.Equal(New String() {"RV-1|CUSTOMER|True|02/01/2024 08:00:00|03/01/2024 08:00:00|7000|8000|1|0|0|0", "RV-2|GARAGE|False|02/01/2024 08:00:00|03/01/2024 08:00:00|3000|3000|1|0|0|0"},
                      jobs.Rows("SELECT UnitCode, LocationType, OnRent, StartDateTime, StopDateTime, StartOdometer, StopOdometer, TotalMonths, TotalWeeks, TotalDays, TotalHours FROM TrackerHistoryTable INNER JOIN UnitMasterTable ON TrackerHistoryTable.UnitID = UnitMasterTable.UnitID WHERE TrackerHistoryTable.UnitID IN (" & strUnits & ")"))

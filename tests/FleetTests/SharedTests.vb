@@ -20,6 +20,23 @@ Public Class SharedTests
         Assert.Contains("Unit code is required", strShown)
     End Sub
 
+    <Fact>
+    Public Sub OKOnTheErrorWindowGivesTheWindowBehindItBack()
+        Dim frmOwner As New Form
+        frmOwner.Show()
+        Dim frmError As New FWShared.frmDisplayError
+        frmError.ErrorText = "Unit code is required"
+        Dim tmrClick As New Timer With {.Interval = 300}
+        AddHandler tmrClick.Tick, Sub()
+                                      tmrClick.Stop()
+                                      CType(AllControls(frmError).Single(Function(c) c.Name = "btnOK"), Button).PerformClick()
+                                  End Sub
+        tmrClick.Start()
+        frmError.ShowDialog(frmOwner)
+        Assert.True(frmOwner.Enabled)
+        frmOwner.Close()
+    End Sub
+
     Friend Shared Function AllControls(ByVal ctlParent As Control) As List(Of Control)
         Dim colAll As New List(Of Control)
         For Each ctlChild As Control In ctlParent.Controls
