@@ -554,6 +554,15 @@ CREATE TABLE ReceivePOHeaderTable (
     RecTotalSalesTax money NOT NULL DEFAULT 0
 )
 GO
+-- The receipt totals are kept by the database (012 clsReceivePOHeaderTable reads them; no insert or
+-- update of the program writes them; 013 frmReceivePO spreads the freight by the part cost): part
+-- cost (quantity x cost) and sales tax of the receipt's lines.
+CREATE TRIGGER ReceivePODetailTotals ON ReceivePODetailTable AFTER INSERT, UPDATE, DELETE AS
+UPDATE ReceivePOHeaderTable SET
+    RecTotalPartCost = ISNULL((SELECT SUM(ReceivePODetailTable.RecQuantity * ReceivePODetailTable.RecPartCost) FROM ReceivePODetailTable WHERE ReceivePODetailTable.ReceivePOHeaderID = ReceivePOHeaderTable.ReceivePOHeaderID), 0),
+    RecTotalSalesTax = ISNULL((SELECT SUM(ReceivePODetailTable.RecSalesTax) FROM ReceivePODetailTable WHERE ReceivePODetailTable.ReceivePOHeaderID = ReceivePOHeaderTable.ReceivePOHeaderID), 0)
+WHERE ReceivePOHeaderID IN (SELECT ReceivePOHeaderID FROM inserted UNION SELECT ReceivePOHeaderID FROM deleted)
+GO
 
 CREATE TABLE RepairCodeTable (
     RepairID int IDENTITY(1,1) NOT NULL PRIMARY KEY,
@@ -593,6 +602,15 @@ CREATE TABLE ReturnHeaderTable (
     ReturnPartCost money NOT NULL DEFAULT 0,
     ReturnSalesTax money NOT NULL DEFAULT 0
 )
+GO
+-- The return totals are kept by the database (012 clsReturnHeaderTable reads them; no insert or
+-- update of the program writes them; 013 frmReturnInventory spreads the freight by the part cost):
+-- part cost (quantity x cost) and sales tax of the return's lines.
+CREATE TRIGGER ReturnDetailTotals ON ReturnDetailTable AFTER INSERT, UPDATE, DELETE AS
+UPDATE ReturnHeaderTable SET
+    ReturnPartCost = ISNULL((SELECT SUM(ReturnDetailTable.Quantity * ReturnDetailTable.PartCost) FROM ReturnDetailTable WHERE ReturnDetailTable.ReturnHeaderID = ReturnHeaderTable.ReturnHeaderID), 0),
+    ReturnSalesTax = ISNULL((SELECT SUM(ReturnDetailTable.SalesTax) FROM ReturnDetailTable WHERE ReturnDetailTable.ReturnHeaderID = ReturnHeaderTable.ReturnHeaderID), 0)
+WHERE ReturnHeaderID IN (SELECT ReturnHeaderID FROM inserted UNION SELECT ReturnHeaderID FROM deleted)
 GO
 
 CREATE TABLE RODetailTable (
@@ -698,6 +716,42 @@ CREATE TABLE ROVendorTable (
     Taxable bit NOT NULL DEFAULT 1,
     ROVendorTax money NOT NULL DEFAULT 0
 )
+GO
+
+-- The repair order's amounts that 012 clsRODetailTable and clsROHeaderTable read but never write
+-- (RODetailLabor, RODetailParts; ROLabor, ROParts, ROOther): kept here from the lines under them,
+-- counted as the forms and clsRepairOrderRpts count a line (labor rate x time, vendor amount + tax;
+-- part qty x cost + tax, outside parts + freight).
+CREATE TRIGGER ROLaborTotals ON ROLaborTable AFTER INSERT, UPDATE, DELETE AS
+UPDATE RODetailTable SET RODetailLabor =
+    ISNULL((SELECT SUM(ROLaborTable.RORate * ROLaborTable.ROTime) FROM ROLaborTable WHERE ROLaborTable.RODetailID = RODetailTable.RODetailID), 0)
+    + ISNULL((SELECT SUM(ROVendorTable.VendorAmount + ROVendorTable.ROVendorTax) FROM ROVendorTable WHERE ROVendorTable.RODetailID = RODetailTable.RODetailID), 0)
+WHERE RODetailID IN (SELECT RODetailID FROM inserted UNION SELECT RODetailID FROM deleted)
+GO
+CREATE TRIGGER ROVendorTotals ON ROVendorTable AFTER INSERT, UPDATE, DELETE AS
+UPDATE RODetailTable SET RODetailLabor =
+    ISNULL((SELECT SUM(ROLaborTable.RORate * ROLaborTable.ROTime) FROM ROLaborTable WHERE ROLaborTable.RODetailID = RODetailTable.RODetailID), 0)
+    + ISNULL((SELECT SUM(ROVendorTable.VendorAmount + ROVendorTable.ROVendorTax) FROM ROVendorTable WHERE ROVendorTable.RODetailID = RODetailTable.RODetailID), 0)
+WHERE RODetailID IN (SELECT RODetailID FROM inserted UNION SELECT RODetailID FROM deleted)
+GO
+CREATE TRIGGER ROInventoryPartsTotals ON ROInventoryPartsTable AFTER INSERT, UPDATE, DELETE AS
+UPDATE RODetailTable SET RODetailParts =
+    ISNULL((SELECT SUM(ROInventoryPartsTable.ROQty * ROInventoryPartsTable.ROCost + ROInventoryPartsTable.ROTax) FROM ROInventoryPartsTable WHERE ROInventoryPartsTable.RODetailID = RODetailTable.RODetailID), 0)
+    + ISNULL((SELECT SUM(ROOutsidePartsTable.ROQty * ROOutsidePartsTable.ROCost + ROOutsidePartsTable.ROTax + ROOutsidePartsTable.ROFreight) FROM ROOutsidePartsTable WHERE ROOutsidePartsTable.RODetailID = RODetailTable.RODetailID), 0)
+WHERE RODetailID IN (SELECT RODetailID FROM inserted UNION SELECT RODetailID FROM deleted)
+GO
+CREATE TRIGGER ROOutsidePartsTotals ON ROOutsidePartsTable AFTER INSERT, UPDATE, DELETE AS
+UPDATE RODetailTable SET RODetailParts =
+    ISNULL((SELECT SUM(ROInventoryPartsTable.ROQty * ROInventoryPartsTable.ROCost + ROInventoryPartsTable.ROTax) FROM ROInventoryPartsTable WHERE ROInventoryPartsTable.RODetailID = RODetailTable.RODetailID), 0)
+    + ISNULL((SELECT SUM(ROOutsidePartsTable.ROQty * ROOutsidePartsTable.ROCost + ROOutsidePartsTable.ROTax + ROOutsidePartsTable.ROFreight) FROM ROOutsidePartsTable WHERE ROOutsidePartsTable.RODetailID = RODetailTable.RODetailID), 0)
+WHERE RODetailID IN (SELECT RODetailID FROM inserted UNION SELECT RODetailID FROM deleted)
+GO
+CREATE TRIGGER RODetailTotals ON RODetailTable AFTER INSERT, UPDATE, DELETE AS
+UPDATE ROHeaderTable SET
+    ROLabor = ISNULL((SELECT SUM(RODetailTable.RODetailLabor) FROM RODetailTable WHERE RODetailTable.ROHeaderID = ROHeaderTable.ROHeaderID), 0),
+    ROParts = ISNULL((SELECT SUM(RODetailTable.RODetailParts) FROM RODetailTable WHERE RODetailTable.ROHeaderID = ROHeaderTable.ROHeaderID), 0),
+    ROOther = ISNULL((SELECT SUM(RODetailTable.RODetailOther) FROM RODetailTable WHERE RODetailTable.ROHeaderID = ROHeaderTable.ROHeaderID), 0)
+WHERE ROHeaderID IN (SELECT ROHeaderID FROM inserted UNION SELECT ROHeaderID FROM deleted)
 GO
 
 CREATE TABLE SecurityCodeTable (
@@ -900,6 +954,15 @@ CREATE TABLE TireInventoryTable (
     RetreadCost money NOT NULL DEFAULT 0
 )
 GO
+-- A tire's flat and retread counts and costs are kept by the database (012 clsTireInventoryTable
+-- reads them, the tire form shows them and works its cost per mile from them, the tire cost
+-- analysis report adds them; no insert or update of the program writes them).
+CREATE TRIGGER TireFlatTotals ON TireFlatTable AFTER INSERT, UPDATE, DELETE AS
+UPDATE TireInventoryTable SET
+    NumberFlats = (SELECT COUNT(*) FROM TireFlatTable WHERE TireFlatTable.TireID = TireInventoryTable.TireID),
+    FlatCost = ISNULL((SELECT SUM(TireFlatTable.FlatCost) FROM TireFlatTable WHERE TireFlatTable.TireID = TireInventoryTable.TireID), 0)
+WHERE TireID IN (SELECT TireID FROM inserted UNION SELECT TireID FROM deleted)
+GO
 
 CREATE TABLE TireLocationTable (
     TireLocationID int IDENTITY(1,1) NOT NULL PRIMARY KEY,
@@ -927,6 +990,12 @@ CREATE TABLE TireRetreadTable (
     RetreadInvoice nvarchar(15) NOT NULL DEFAULT '',
     RetreadNote nvarchar(30) NOT NULL DEFAULT ''
 )
+GO
+CREATE TRIGGER TireRetreadTotals ON TireRetreadTable AFTER INSERT, UPDATE, DELETE AS
+UPDATE TireInventoryTable SET
+    NumberRetreads = (SELECT COUNT(*) FROM TireRetreadTable WHERE TireRetreadTable.TireID = TireInventoryTable.TireID),
+    RetreadCost = ISNULL((SELECT SUM(TireRetreadTable.RetreadCost) FROM TireRetreadTable WHERE TireRetreadTable.TireID = TireInventoryTable.TireID), 0)
+WHERE TireID IN (SELECT TireID FROM inserted UNION SELECT TireID FROM deleted)
 GO
 
 CREATE TABLE TrackerHistoryTable (

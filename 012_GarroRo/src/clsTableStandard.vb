@@ -40,6 +40,7 @@ Public MustInherit Class clsTableStandard
     Private intSystemID As Integer = 0
     Private intRelatedID As Integer = 0
     Private bLoadingRecordset As Boolean = False
+    Private ReadOnly colGrids As New List(Of DataGrid)
 
     'Is this a basic system, default is 0, full system, all other systems are Basic.
     Private bBasicSystem As Boolean = False
@@ -238,6 +239,34 @@ Public MustInherit Class clsTableStandard
                            dg.TableStyles.Remove(objDGS)
                        End Sub
         AddHandler objDGS.GridColumnStyles.CollectionChanged, hFirstColumn
+        ' Mono's DataGrid fails where .NET's does not: a row added under it leaves it unable to move
+        ' its current row (NewRecord adds the row with the grid unbound, and off the focus), and it
+        ' fails to give up the focus once unbound, so it gives it up when it is hidden or disabled,
+        ' as .NET's does at once.
+        colGrids.Add(dg)
+        AddHandler dg.VisibleChanged, Sub() If Not dg.Visible Then LeaveGrid(dg)
+        AddHandler dg.EnabledChanged, Sub() If Not dg.Enabled Then LeaveGrid(dg)
+    End Sub
+
+    ''' <summary>Moves the focus on from a grid that has it (see DataGridBasics) to the next control
+    ''' that is no grid (an empty one fails to take it) and not part of one.</summary>
+    Private Sub LeaveGrid(ByVal dg As DataGrid)
+        Dim ctlContainer As ContainerControl = TryCast(dg.GetContainerControl(), ContainerControl)
+        If ctlContainer Is Nothing OrElse Not (ctlContainer.ActiveControl Is dg OrElse dg.Contains(ctlContainer.ActiveControl)) Then Return
+        Dim ctlNext As Control = ctlContainer.GetNextControl(dg, True)
+        Dim bWrapped As Boolean = False
+        Do Until ctlNext Is dg
+            If ctlNext Is Nothing Then
+                If bWrapped Then Return
+                bWrapped = True
+                ctlNext = ctlContainer.GetNextControl(Nothing, True)
+            ElseIf ctlNext.CanSelect AndAlso Not TypeOf ctlNext Is DataGrid AndAlso Not TypeOf ctlNext.Parent Is DataGrid Then
+                ctlNext.Select()
+                Return
+            Else
+                ctlNext = ctlContainer.GetNextControl(ctlNext, True)
+            End If
+        Loop
     End Sub
 
 
@@ -740,7 +769,18 @@ Public MustInherit Class clsTableStandard
         ' Any pending edit on the current row is discarded before AddNew appends a blank row and
         ' moves the position onto it.
         dataBM.CancelCurrentEdit()
+        Dim colBound As New List(Of DataGrid)
+        For Each dg As DataGrid In colGrids
+            LeaveGrid(dg)
+            If dg.DataSource Is dtMaster Then
+                colBound.Add(dg)
+                dg.DataSource = Nothing
+            End If
+        Next
         dataBM.AddNew()
+        For Each dg As DataGrid In colBound
+            dg.DataSource = dtMaster
+        Next
         bAddMode = True
     End Sub
 
@@ -806,6 +846,10 @@ Public MustInherit Class clsTableStandard
         'Purpose: Removes the current record from the database.  Uses sqlDataAdapter rather than sqlRecordset.
         'Accepts: nothing.
         'Returns: nothing.
+        ' Off the focus first: Mono's grid fails to give it up once it shows no rows (DataGridBasics).
+        For Each dg As DataGrid In colGrids
+            LeaveGrid(dg)
+        Next
         dtMaster.Rows(dataBM.Position).Delete()
         daMaster.Update(dtMaster)
         dtMaster.AcceptChanges()

@@ -87,7 +87,7 @@ Partial Public Class frmRepairOrder
             clsParts.Transaction = sqlTrans
 
             ' Loads the detail lines of this header only.
-            clsDetail.Criteria = clsDetail.fldIntROHeaderID.ToString
+            clsDetail.Criteria = clsHeader.fldIntROHeaderID.ToString
             clsDetail.LoadRecordSet(3)
 
             ' The counter is not an index. MoveNextRec at the end of each pass advances the
@@ -121,6 +121,7 @@ Partial Public Class frmRepairOrder
                             ' of 4 posts a transaction quantity of -4.
                             clsInvCommon.fldSngTranQty = -clsParts.fldSngROQty
                             clsInvCommon.InsertTransaction()
+                            clsInvCommon.UpdateInventory()
 
                         End If
 
@@ -516,6 +517,7 @@ Partial Public Class frmRepairOrder
                             ' Same negated quantity as the order delete.
                             clsInvCommon.fldSngTranQty = -clsParts.fldSngROQty
                             clsInvCommon.InsertTransaction()
+                            clsInvCommon.UpdateInventory()
 
                         End If
 
@@ -540,8 +542,9 @@ Partial Public Class frmRepairOrder
             FormMode = eFormMode.BrowseMode
 
             ' The delete moves the bind manager's position, so the grid selection is synced to it.
-            ' The same sync runs when the operator declines.
-            dgRepairCodes.CurrentRowIndex = clsDetail.BindMgr.Position
+            ' The same sync runs when the operator declines. With no line left there is no row to
+            ' select (Mono's grid fails on one).
+            If clsDetail.RecordCount > 0 Then dgRepairCodes.CurrentRowIndex = clsDetail.BindMgr.Position
 
         Catch eSQL As SqlClient.SqlException
 
@@ -767,6 +770,7 @@ Partial Public Class frmRepairOrder
                     ' Same negated quantity as the order delete.
                     clsInvCommon.fldSngTranQty = -clsParts.fldSngROQty
                     clsInvCommon.InsertTransaction()
+                    clsInvCommon.UpdateInventory()
                 End If
 
                 'Delete the current record and update the bindings.
@@ -786,8 +790,8 @@ Partial Public Class frmRepairOrder
             '  Save current mode of form
             FormMode = eFormMode.BrowseMode
 
-            ' Syncs the grid selection to the part row the bind manager moved to.
-            dgParts.CurrentRowIndex = clsParts.BindMgr.Position
+            ' Syncs the grid selection to the part row the bind manager moved to, if one is left.
+            If clsParts.RecordCount > 0 Then dgParts.CurrentRowIndex = clsParts.BindMgr.Position
 
         Catch eSQL As SqlClient.SqlException
 

@@ -662,6 +662,17 @@ Public Class frmStandard
         ' At this level fields are enabled in every non-browse mode regardless of ReadOnlyForm or
         ' Posted; Save is what those flags restrict.
         If Not intMode = eFormMode.BrowseMode Then
+            ' A lines grid that has the focus passes it back to the control before it while still
+            ' bound: the form unbinds the grid to edit a line, and Mono's DataGrid, leaving the
+            ' focus without a list, throws.
+            Dim ctlGrid As Control = ActiveControl
+            If TypeOf ctlGrid Is DataGrid Then
+                Dim ctlPrevious As Control = GetNextControl(ctlGrid, False)
+                Do Until ctlPrevious Is Nothing OrElse ctlPrevious.CanSelect
+                    ctlPrevious = GetNextControl(ctlPrevious, False)
+                Loop
+                If ctlPrevious IsNot Nothing Then ctlPrevious.Select()
+            End If
             RaiseEvent EnableFields(True)
         Else
             RaiseEvent EnableFields(False)
@@ -1287,6 +1298,14 @@ Public Class frmStandard
         Else
             MainToolBar.MaxRecords = objTable.MaxRecords
         End If
+    End Sub
+
+    ''' <summary>
+    ''' Gives a lines grid the focus only while it shows lines: Mono's DataGrid, taking the focus
+    ''' with none (or with no data source), starts editing a row 0 it does not have and throws.
+    ''' </summary>
+    Protected Sub FocusGrid(ByVal dgLines As DataGrid)
+        If dgLines.DataSource IsNot Nothing AndAlso dgLines.BindingContext(dgLines.DataSource, dgLines.DataMember).Count > 0 Then dgLines.Focus()
     End Sub
 
     Protected Sub PrintReport(ByVal clsRpt As FWReportClass.clsStandardReport, _
