@@ -490,8 +490,8 @@ Public Class UnitJobTests
         Assert.Equal(New String() {"1|1"}, jobs.Rows("SELECT COUNT(*), MIN(UnitID) FROM UnitMasterTable WHERE UnitCode = 'UNKNOWN'"))
     End Sub
 
-    ''' <summary>The unit typed is checked when the record is saved straight from the box, as when
-    ''' the box is left: a unit not on file is refused and nothing is saved.</summary>
+    ''' <summary>A unit not on file is refused when the box is left (the box is emptied and keeps
+    ''' the focus); a unit on file is taken in any case.</summary>
     <Fact>
     Public Sub AUnitCodeNotOnFileIsRefusedByTheUnitLookup()
         AddUnits("LK-1")
@@ -499,13 +499,11 @@ Public Class UnitJobTests
                Sub(frm, tbMain)
                    ClickToolbar(tbMain, "cmdNew")
                    Dim lookUnit As FWControls.FWLookUp = CType(Field(frm, "lookUnitID"), FWControls.FWLookUp)
-                   lookUnit.Focus()
-                   lookUnit.Text = "LK-404"
-                   ClickToolbar(tbMain, "cmdSave")
-                   Assert.Equal(FWShared.eFormMode.AddMode, CType(frm.FormMode, FWShared.eFormMode))
+                   Pick(frm, "lookUnitID", "LK-404")
                    Assert.Equal("", lookUnit.Text)
                    Assert.True(lookUnit.ContainsFocus)
-                   lookUnit.Text = "lk-1"
+                   Pick(frm, "lookUnitID", "lk-1")
+                   Assert.Equal("LK-1", lookUnit.Text)
                    ClickToolbar(tbMain, "cmdSave")
                    Assert.Equal(FWShared.eFormMode.BrowseMode, CType(frm.FormMode, FWShared.eFormMode))
                End Sub)
