@@ -331,6 +331,30 @@ Public Class frmStandard
     End Sub
 #End Region
 
+    ''' <summary>
+    ''' Validates the control being edited (a lookup resolves its code), as leaving it does, and
+    ''' returns False when it refuses its value. Mono's ContainerControl.Validate validates nothing
+    ''' and returns True, so there the edited control and the containers around it within this form
+    ''' are sent their Validating and Validated as Windows sends them; the focus stays put.
+    ''' </summary>
+    Public Shadows Function Validate() As Boolean
+        If IsNothing(Type.GetType("Mono.Runtime")) Then Return MyBase.Validate()
+        Dim ctlEdited As Control = ActiveControl
+        Do While TypeOf ctlEdited Is ContainerControl AndAlso Not IsNothing(CType(ctlEdited, ContainerControl).ActiveControl)
+            ctlEdited = CType(ctlEdited, ContainerControl).ActiveControl
+        Loop
+        Dim eValidating As New CancelEventArgs
+        Do Until IsNothing(ctlEdited) OrElse ctlEdited Is Me
+            If ctlEdited.CausesValidation Then
+                GetType(Control).GetMethod("OnValidating", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(ctlEdited, New Object() {eValidating})
+                If eValidating.Cancel Then Return False
+                GetType(Control).GetMethod("OnValidated", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(ctlEdited, New Object() {EventArgs.Empty})
+            End If
+            ctlEdited = ctlEdited.Parent
+        Loop
+        Return True
+    End Function
+
     Public Sub New()
         MyBase.New()
 

@@ -363,7 +363,6 @@ Partial Class frmSystemControlTable
         '
         'txtPictureFilePath
         '
-        Me.txtPictureFilePath.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
         Me.txtPictureFilePath.Location = New System.Drawing.Point(160, 240)
         Me.txtPictureFilePath.Name = "txtPictureFilePath"
         Me.txtPictureFilePath.Size = New System.Drawing.Size(380, 20)

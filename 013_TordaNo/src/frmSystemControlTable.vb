@@ -184,8 +184,6 @@ Public Class frmSystemControlTable
             End With
 
             txtDefaultRONote.CharacterCasing = CharacterCasing.Upper
-            ' The path is kept as typed: folder names on a file server may be case-sensitive.
-            txtPictureFilePath.CharacterCasing = CharacterCasing.Normal
             For Each txtUser As FWControls.FWTextBox In New FWControls.FWTextBox() {txtUserName1, txtUserName2, _
                     txtUserName3, txtUserName4, txtUserName5, txtUserName6, txtUserName7, txtUserName8, txtUserName9}
                 ' The user field captions appear on the unit master screen as typed.

@@ -20,7 +20,7 @@ Public Class InventoryFormTests
     <Fact>
     Public Sub AStockItemIsAddedFoundEditedAndKeptOncePerPartAndLocation()
         Dim intPart As Integer = NewCode("PartCodeTable", "PartCode", "FILTER-OIL")
-        Dim intLocation As Integer = NewCode("LocationCodeTable", "LocationCode", "NORTH SHOP")
+        Dim intLocation As Integer = NewCode("LocationCodeTable", "LocationCode", "NORTH SHOP", "SystemID", 1)
         Dim intBin As Integer = NewCode("BinShelfCodeTable", "BinShelfCode", "A-12")
         Dim frmParent As Form = Nothing
         Dim strShown As String = Nothing
@@ -76,7 +76,7 @@ Public Class InventoryFormTests
     <Fact>
     Public Sub APurchaseOrderWithItsLinesIsIssuedAndThenNoLongerChanged()
         Dim intVendor As Integer = NewCode("VendorCodeTable", "VendorCode", "ACME PARTS", "PartsTaxRate", 0.05)
-        Dim intLocation As Integer = NewCode("LocationCodeTable", "LocationCode", "PO SHOP")
+        Dim intLocation As Integer = NewCode("LocationCodeTable", "LocationCode", "PO SHOP", "SystemID", 1)
         Dim intPart As Integer = NewCode("PartCodeTable", "PartCode", "BRAKE PAD")
         Dim frmParent As Form = Nothing
         Dim frm As TordaNo.frmStandard = OpenForm(New TordaNo.frmPurchaseOrder, "Purchase Order", frmParent)
@@ -135,7 +135,7 @@ Public Class InventoryFormTests
     <Fact>
     Public Sub AQuickReceiptRaisesStockAndAveragesItsCostWithTheTaxWhenPosted()
         Dim intVendor As Integer = NewCode("VendorCodeTable", "VendorCode", "QUICK VENDOR", "PartsTaxRate", 0.1)
-        Dim intLocation As Integer = NewCode("LocationCodeTable", "LocationCode", "RECEIVING")
+        Dim intLocation As Integer = NewCode("LocationCodeTable", "LocationCode", "RECEIVING", "SystemID", 1)
         Dim intWiper As Integer = NewCode("PartCodeTable", "PartCode", "WIPER")
         Dim intFuse As Integer = NewCode("PartCodeTable", "PartCode", "FUSE")
         ' Ten wipers on hand at 2.00; no fuses stocked at this location yet.
@@ -409,11 +409,11 @@ Public Class InventoryFormTests
         Return CType(Field(frm, strName), FWControls.FWNumber).Value
     End Function
 
-    ''' <summary>Fills a lookup as choosing a code in it does: its text and the code's key.</summary>
+    ''' <summary>Enters a code in a lookup as a user does (into the box, then on to the next field), so that
+    ''' the lookup finds the code's key.</summary>
     Friend Shared Sub SetLookup(ByVal frm As Form, ByVal strName As String, ByVal strCode As String, ByVal intID As Integer)
-        Dim lookCode As FWControls.FWLookUp = CType(Field(frm, strName), FWControls.FWLookUp)
-        lookCode.Text = strCode
-        lookCode.PrimaryKey = intID
+        CodeTableFormTests.Pick(frm, strName, strCode)
+        Assert.Equal(intID, CType(Field(frm, strName), FWControls.FWLookUp).PrimaryKey)
     End Sub
 
     ''' <summary>Adds a code row (part, location, bin, vendor ...), with one more column if given, and

@@ -646,10 +646,9 @@ Public Class InventoryJobTests
         GetType(Control).GetMethod("OnValidating", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(ctlBox, New Object() {New System.ComponentModel.CancelEventArgs})
     End Sub
 
-    ''' <summary>Chooses a part in the line's part lookup, as picking it and leaving the lookup does.</summary>
+    ''' <summary>Chooses a part in the line's part lookup, as entering it and leaving the lookup does.</summary>
     Private Shared Sub PartChosen(ByVal frm As Form, ByVal strPart As String, ByVal intPartID As Integer)
         InventoryFormTests.SetLookup(frm, "lookPartCode", strPart, intPartID)
-        GetType(Control).GetMethod("OnValidated", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(Field(frm, "lookPartCode"), New Object() {EventArgs.Empty})
     End Sub
 
     Private Function PartID(ByVal intInventoryID As Integer) As Integer

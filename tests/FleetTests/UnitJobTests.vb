@@ -491,7 +491,8 @@ Public Class UnitJobTests
     End Sub
 
     ''' <summary>A unit not on file is refused when the box is left (the box is emptied and keeps
-    ''' the focus); a unit on file is taken in any case.</summary>
+    ''' the focus); a unit on file typed then is taken when the record is saved straight from the
+    ''' box, as Save validates the box being edited.</summary>
     <Fact>
     Public Sub AUnitCodeNotOnFileIsRefusedByTheUnitLookup()
         AddUnits("LK-1")
@@ -502,8 +503,7 @@ Public Class UnitJobTests
                    Pick(frm, "lookUnitID", "LK-404")
                    Assert.Equal("", lookUnit.Text)
                    Assert.True(lookUnit.ContainsFocus)
-                   Pick(frm, "lookUnitID", "lk-1")
-                   Assert.Equal("LK-1", lookUnit.Text)
+                   lookUnit.Text = "lk-1"
                    ClickToolbar(tbMain, "cmdSave")
                    Assert.Equal(FWShared.eFormMode.BrowseMode, CType(frm.FormMode, FWShared.eFormMode))
                End Sub)
