@@ -218,16 +218,17 @@ Public Class clsIniFile
                     strLine = objStreamReader.ReadLine
 
                     ' A tag may appear anywhere in the line, and the first tag that matches in
-                    ' this order wins. Tags need the two spaces after the colon. All values are
-                    ' stored uppercased.
+                    ' this order wins. Tags need the two spaces after the colon. All values but
+                    ' the locations, paths whose case a file system may tell apart, are stored
+                    ' uppercased.
                     If InStr(strLine, conKeyCode) > 0 Then
                         strSoftwareKey = strLine.Replace(conKeyCode, "").ToUpper
                     ElseIf InStr(strLine, conReportLocation) > 0 Then
-                        strReportLocation = strLine.Replace(conReportLocation, "").ToUpper
+                        strReportLocation = strLine.Replace(conReportLocation, "")
                     ElseIf InStr(strLine, conConsolidatedLocation) > 0 Then
-                        strConsolidatedLocation = strLine.Replace(conConsolidatedLocation, "").ToUpper
+                        strConsolidatedLocation = strLine.Replace(conConsolidatedLocation, "")
                     ElseIf InStr(strLine, conFuelFileLocation) > 0 Then
-                        strFuelFileLocation = strLine.Replace(conFuelFileLocation, "").ToUpper
+                        strFuelFileLocation = strLine.Replace(conFuelFileLocation, "")
                     ElseIf InStr(strLine, conActiveCompany) > 0 Then
                         strActiveCompany = strLine.Replace(conActiveCompany, "").ToUpper
                     ElseIf InStr(strLine, conActiveServer) > 0 Then
@@ -278,9 +279,9 @@ Public Class clsIniFile
             objStreamWriter = File.CreateText(strtemp)
 
             objStreamWriter.WriteLine(conKeyCode & strSoftwareKey.ToUpper)
-            objStreamWriter.WriteLine(conConsolidatedLocation & strConsolidatedLocation.ToUpper)
-            objStreamWriter.WriteLine(conReportLocation & strReportLocation.ToUpper)
-            objStreamWriter.WriteLine(conFuelFileLocation & strFuelFileLocation.ToUpper)
+            objStreamWriter.WriteLine(conConsolidatedLocation & strConsolidatedLocation)
+            objStreamWriter.WriteLine(conReportLocation & strReportLocation)
+            objStreamWriter.WriteLine(conFuelFileLocation & strFuelFileLocation)
             objStreamWriter.WriteLine(conActiveCompany & strActiveCompany.ToUpper)
             objStreamWriter.WriteLine(conActiveServer & strActiveServer.ToUpper)
 

@@ -13,6 +13,20 @@ Public Class SharedTests
     End Sub
 
     <Fact>
+    Public Sub TheSettingsFileKeepsAFolderAsItIsWritten()
+        Dim clsSettings As New FWShared.clsIniFile
+        Dim strKept As String = clsSettings.FuelFileLocation
+        Try
+            clsSettings.FuelFileLocation = "/tmp/Pump Files/"
+            clsSettings.WriteINI()
+            Assert.Equal("/tmp/Pump Files/", New FWShared.clsIniFile().FuelFileLocation)
+        Finally
+            clsSettings.FuelFileLocation = strKept
+            clsSettings.WriteINI()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub TheErrorWindowShowsTheMessageOfTheError()
         Dim frmError As New FWShared.frmDisplayError
         frmError.SystemError = New InvalidOperationException("Unit code is required")
