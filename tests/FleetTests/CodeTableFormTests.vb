@@ -283,7 +283,7 @@ Public Class CodeTableFormTests
         Dim frmParent As Form = Nothing
         Using dlgAnswers As New DialogAnswers(strAnswer)
             Try
-                OpenForm(frm, strMenu, frmParent, bHasInventory)
+                OpenForm(cn, frm, strMenu, frmParent, bHasInventory)
                 jobSteps(frm, frm.FormToolBar)
             Finally
                 frmParent.Close()
@@ -292,26 +292,6 @@ Public Class CodeTableFormTests
             Return dlgAnswers.Shown
         End Using
     End Function
-
-    ''' <summary>Sets what frmMain.CreateForm sets on a standard screen, then shows it as an MDI child.</summary>
-    Private Sub OpenForm(ByVal frm As TordaNo.frmStandard, ByVal strFormName As String, ByRef frmParent As Form, ByVal bHasInventory As Boolean)
-        frmParent = New Form
-        frmParent.IsMdiContainer = True
-        frmParent.Show()
-        frm.Name = strFormName
-        frm.InitializeForm(cn, FWShared.conDefaultCompany)
-        frm.SecurityID = 0
-        frm.SystemID = 1
-        frm.UserName = "TESTER"
-        frm.ReadOnlyForm = False
-        frm.HelpPath = Space(0)
-        frm.HasMultiCompany = False
-        frm.HasInventory = bHasInventory
-        frm.HasTracker = False
-        frm.BasicSystem = True
-        frm.MdiParent = frmParent
-        frm.Show()
-    End Sub
 
     ''' <summary>
     ''' Opens a list report as frmMain.CreateReportForm does, lets setUp choose on it, prints it
@@ -350,29 +330,6 @@ Public Class CodeTableFormTests
     Friend Shared Function Listed(ByVal strPrinted As String) As String()
         Return (From strLine In strPrinted.Split(New Char() {ControlChars.Cr, ControlChars.Lf}) Where strLine.Contains(ControlChars.Tab) From strValue In strLine.Split(ControlChars.Tab) Select strValue).ToArray()
     End Function
-
-    Private Shared Function Field(ByVal frm As Form, ByVal strName As String) As Control
-        Return TordaNoTests.FindControl(frm, strName)
-    End Function
-
-    Private Shared Sub ClickToolbar(ByVal tbMain As FWControls.FWToolbar, ByVal strCommand As String)
-        TordaNoTests.ClickToolbar(tbMain, strCommand)
-    End Sub
-
-    ''' <summary>Types the criteria into the toolbar, in the sort order given, and loads the records (Load SQL).</summary>
-    Friend Shared Sub Find(ByVal tbMain As FWControls.FWToolbar, ByVal strCriteria As String, Optional ByVal strSortOrder As String = Nothing)
-        If strSortOrder IsNot Nothing Then CType(TordaNoTests.FindControl(tbMain, "cmbSortOrder"), ComboBox).SelectedItem = strSortOrder
-        TordaNoTests.FindControl(tbMain, "txtCriteria").Text = strCriteria
-        CType(TordaNoTests.FindControl(tbMain, "btnLoadSQL"), Button).PerformClick()
-    End Sub
-
-    ''' <summary>Enters a code in a lookup as a user does: into the box, then on to the next field.</summary>
-    Friend Shared Sub Pick(ByVal frm As Form, ByVal strLookup As String, ByVal strCode As String)
-        Dim lookCode As Control = Field(frm, strLookup)
-        lookCode.Focus()
-        lookCode.Text = strCode
-        frm.SelectNextControl(lookCode, True, True, True, True)
-    End Sub
 
     Friend Sub Execute(ByVal strSQL As String)
         If cn.State <> ConnectionState.Open Then cn.Open()

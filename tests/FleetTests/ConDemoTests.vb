@@ -110,19 +110,7 @@ Public Class ConDemoTests
 
     ''' <summary>The items of the main window's Reports menu that open a report.</summary>
     Friend Shared Function ReportMenuItems(ByVal frmMain As FWConDemo.frmMain) As List(Of MenuItem)
-        Return MenuLeaves(frmMain.Menu.MenuItems.Cast(Of MenuItem)().Single(Function(m) m.Text = "&Reports Menu"))
-    End Function
-
-    Private Shared Function MenuLeaves(ByVal mnuParent As MenuItem) As List(Of MenuItem)
-        Dim colLeaves As New List(Of MenuItem)
-        For Each mnuChild As MenuItem In mnuParent.MenuItems
-            If mnuChild.MenuItems.Count > 0 Then
-                colLeaves.AddRange(MenuLeaves(mnuChild))
-            ElseIf mnuChild.Text <> "-" Then
-                colLeaves.Add(mnuChild)
-            End If
-        Next
-        Return colLeaves
+        Return NorbeVanTests.MenuLeaves(frmMain.Menu.MenuItems.Cast(Of MenuItem)().Single(Function(m) m.Text = "&Reports Menu"))
     End Function
 
     ''' <summary>Runs a command about the database named DrabeDexVB on master: an attach (with a file),

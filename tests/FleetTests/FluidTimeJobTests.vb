@@ -33,34 +33,34 @@ Public Class FluidTimeJobTests
         jobs.RunJob(New TordaNo.frmFluidTicketEntryForm, "Fluid Ticket Entry Table",
                Sub(frm, tbMain)
                    ClickToolbar(tbMain, "cmdNew")
-                   CodeTableFormTests.Pick(frm, "lookUnitID", "FT-1")
-                   CodeTableFormTests.Pick(frm, "lookTankVendor", "DIESEL TANK")
+                   Pick(frm, "lookUnitID", "FT-1")
+                   Pick(frm, "lookTankVendor", "DIESEL TANK")
                    Field(frm, "numQuantity").Text = "20"
-                   CodeTableFormTests.Pick(frm, "numNewReading", "1200")
+                   Pick(frm, "numNewReading", "1200")
                    Assert.False(Field(frm, "panelError").Visible)
                    ClickToolbar(tbMain, "cmdSave")
                    ' Bought outside: the vendor and the fluid are looked up, the price typed.
                    ClickToolbar(tbMain, "cmdNew")
-                   CodeTableFormTests.Pick(frm, "lookUnitID", "FT-2")
+                   Pick(frm, "lookUnitID", "FT-2")
                    CType(Field(frm, "chkOutsidePurchase"), CheckBox).Checked = True
-                   CodeTableFormTests.Pick(frm, "lookTankVendor", "FUEL STOP")
-                   CodeTableFormTests.Pick(frm, "lookTypeFluid", "DIESEL")
+                   Pick(frm, "lookTankVendor", "FUEL STOP")
+                   Pick(frm, "lookTypeFluid", "DIESEL")
                    Field(frm, "numQuantity").Text = "30"
                    Field(frm, "numUnitCost").Text = "3.5"
-                   CodeTableFormTests.Pick(frm, "numNewReading", "5300")
+                   Pick(frm, "numNewReading", "5300")
                    ClickToolbar(tbMain, "cmdSave")
                    Assert.Equal(New String() {"FT-1|DIESEL TANK|UNKNOWN|DIESEL|FUEL|UNKNOWN|20|3|60|1200|1000|200", "FT-2|UNKNOWN|FUEL STOP|DIESEL|FUEL|CITY|30|3.5|105|5300|5000|300"}, jobs.Rows(strTickets))
 
                    ' A reading below the unit's last one is shown as a mistake before it is saved.
                    ClickToolbar(tbMain, "cmdNew")
-                   CodeTableFormTests.Pick(frm, "lookUnitID", "FT-2")
-                   CodeTableFormTests.Pick(frm, "lookTankVendor", "DIESEL TANK")
-                   CodeTableFormTests.Pick(frm, "numNewReading", "4900")
+                   Pick(frm, "lookUnitID", "FT-2")
+                   Pick(frm, "lookTankVendor", "DIESEL TANK")
+                   Pick(frm, "numNewReading", "4900")
                    Assert.True(Field(frm, "panelError").Visible)
                    Assert.Equal("The new reading is less than the highest recorded reading of 5000!", Field(frm, "lblError").Text.Trim())
                    ClickToolbar(tbMain, "cmdUndo")
 
-                   CodeTableFormTests.Find(tbMain, "FT-2", "UNIT ID")
+                   Find(tbMain, "FT-2", "UNIT ID")
                    Assert.Equal("FT-2", Field(frm, "lookUnitID").Text)
                    Assert.Equal(5000D, CType(Field(frm, "numLastReading"), FWControls.FWNumber).Value)
                    ClickToolbar(tbMain, "cmdEdit")
@@ -75,7 +75,7 @@ Public Class FluidTimeJobTests
                                                    Field(frmReports, "lookFirst").Text = "FT-2"
                                                    Field(frmReports, "lookLast").Text = "FT-2"
                                                End Sub)
-                   CodeTableFormTests.Find(tbMain, jobs.Rows("SELECT TicketID FROM FluidTicketEntryTable INNER JOIN UnitMasterTable ON FluidTicketEntryTable.UnitID = UnitMasterTable.UnitID WHERE UnitCode = 'FT-1'")(0), "TICKET ID")
+                   Find(tbMain, jobs.Rows("SELECT TicketID FROM FluidTicketEntryTable INNER JOIN UnitMasterTable ON FluidTicketEntryTable.UnitID = UnitMasterTable.UnitID WHERE UnitCode = 'FT-1'")(0), "TICKET ID")
                    Assert.Equal("FT-1", Field(frm, "lookUnitID").Text)
                    ClickToolbar(tbMain, "cmdDelete")
                    Assert.Equal(New String() {"FT-2|UNKNOWN|FUEL STOP|DIESEL|FUEL|CITY|25|3.5|87.5|5300|5000|300"}, jobs.Rows(strTickets))
@@ -127,12 +127,12 @@ Public Class FluidTimeJobTests
         Dim colShown As List(Of String) =
             jobs.RunJob(New TordaNo.frmPostedFluidTicketForm, "Posted Fluid Ticket Table",
                    Sub(frm, tbMain)
-                       CodeTableFormTests.Find(tbMain, intTicket.ToString, "TICKET ID")
+                       Find(tbMain, intTicket.ToString, "TICKET ID")
                        Assert.Equal("PT-2", Field(frm, "txtUnitID").Text)
                        Assert.Equal("GAS TANK", Field(frm, "txtTankVendor").Text)
                        Assert.False(tbMain.NewButtonEnabled)
                        Assert.False(tbMain.DeleteButtonEnabled)
-                       CodeTableFormTests.Find(tbMain, "PT-1", "UNIT ID")
+                       Find(tbMain, "PT-1", "UNIT ID")
                        ClickToolbar(tbMain, "cmdEdit")
                        Field(frm, "numQuantity").Text = "25"
                        ClickToolbar(tbMain, "cmdSave")
@@ -143,7 +143,7 @@ Public Class FluidTimeJobTests
 
         jobs.RunJob(New TordaNo.frmPostedFluidTicketForm, "Posted Fluid Ticket Table",
                Sub(frm, tbMain)
-                   CodeTableFormTests.Find(tbMain, "PT-2", "UNIT ID")
+                   Find(tbMain, "PT-2", "UNIT ID")
                    ClickToolbar(tbMain, "cmdEdit")
                    Field(frm, "numQuantity").Text = "35"
                    ClickToolbar(tbMain, "cmdSave")
@@ -175,14 +175,14 @@ Public Class FluidTimeJobTests
                            Field(frm, "txtNotes").Text = "STATE FUEL"
                            ClickToolbar(tbMain, "cmdSave")
                        Next
-                       CodeTableFormTests.Find(tbMain, "K-W")
+                       Find(tbMain, "K-W")
                        Assert.Equal("K-WEST", Field(frm, "txtContractCode").Text)
                        ClickToolbar(tbMain, "cmdEdit")
                        Field(frm, "numAllocation").Text = "1500.5"
                        ClickToolbar(tbMain, "cmdSave")
-                       CodeTableFormTests.Find(tbMain, "K-EAST")
+                       Find(tbMain, "K-EAST")
                        ClickToolbar(tbMain, "cmdDelete")
-                       CodeTableFormTests.Find(tbMain, "UNKNOWN")
+                       Find(tbMain, "UNKNOWN")
                        ClickToolbar(tbMain, "cmdDelete")
                        Assert.Equal(New String() {"K-WEST|1500.5|STATE FUEL", "UNKNOWN|0|"}, jobs.Rows("SELECT ContractCode, Allocation, Notes FROM ContractCodeTable WHERE ContractCode LIKE 'K-%' OR ContractCode = 'UNKNOWN'"))
                    End Sub, bOnlyDeleteQuestion:=False)
@@ -206,14 +206,14 @@ Public Class FluidTimeJobTests
                        CType(Field(frm, "chkFuelTaxRpt"), CheckBox).Checked = False
                        ClickToolbar(tbMain, "cmdSave")
                    Next
-                   CodeTableFormTests.Find(tbMain, "MOTOR", "FLUID CATEGORY CODE")
+                   Find(tbMain, "MOTOR", "FLUID CATEGORY CODE")
                    Assert.Equal("TF-OIL", Field(frm, "txtTypeFluidCode").Text)
                    ClickToolbar(tbMain, "cmdEdit")
                    CType(Field(frm, "chkFluidConsumptionRpt"), CheckBox).Checked = False
                    ClickToolbar(tbMain, "cmdSave")
-                   CodeTableFormTests.Find(tbMain, "TF-DEF", "TYPE FLUID CODE")
+                   Find(tbMain, "TF-DEF", "TYPE FLUID CODE")
                    ClickToolbar(tbMain, "cmdDelete")
-                   CodeTableFormTests.Find(tbMain, "UNKNOWN", "TYPE FLUID CODE")
+                   Find(tbMain, "UNKNOWN", "TYPE FLUID CODE")
                    ClickToolbar(tbMain, "cmdDelete")
                    Assert.Equal(New String() {"TF-OIL|MOTOR OIL|QUARTS|False|False", "UNKNOWN|FUEL|GALLONS|True|True"}, jobs.Rows("SELECT TypeFluidCode, FluidCategory, UnitOfMeasure, FuelTaxReport, FuelConsumptionReport FROM TypeFluidCodeTable WHERE TypeFluidCode LIKE 'TF-%' OR TypeFluidCode = 'UNKNOWN'"))
                End Sub, bOnlyDeleteQuestion:=False)
@@ -233,22 +233,22 @@ Public Class FluidTimeJobTests
                Sub(frm, tbMain)
                    For Each strEntry As String() In New String()() {New String() {"PR-SMITH", "3/4/2024", "3/10/2024"}, New String() {"PR-JONES", "3/11/2024", "3/17/2024"}}
                        ClickToolbar(tbMain, "cmdNew")
-                       CodeTableFormTests.Pick(frm, "lookEmployeeCode", strEntry(0))
+                       Pick(frm, "lookEmployeeCode", strEntry(0))
                        Field(frm, "dBeginningDate").Text = strEntry(1)
                        Field(frm, "dEndingDate").Text = strEntry(2)
                        Field(frm, "numSngHours").Text = "40"
                        Field(frm, "txtComments").Text = "REGULAR WEEK"
                        ClickToolbar(tbMain, "cmdSave")
                    Next
-                   CodeTableFormTests.Find(tbMain, "PR-J", "EMPLOYEE CODE")
+                   Find(tbMain, "PR-J", "EMPLOYEE CODE")
                    Assert.Equal("PR-JONES", Field(frm, "lookEmployeeCode").Text)
-                   CodeTableFormTests.Find(tbMain, "3/5/2024", "BEGINNING DATE")
+                   Find(tbMain, "3/5/2024", "BEGINNING DATE")
                    Assert.Equal("PR-JONES", Field(frm, "lookEmployeeCode").Text)
                    ClickToolbar(tbMain, "cmdEdit")
                    Field(frm, "numSngHours").Text = "38.5"
                    ClickToolbar(tbMain, "cmdSave")
                    strPrinted = Print(tbMain)
-                   CodeTableFormTests.Find(tbMain, "PR-SMITH", "EMPLOYEE CODE")
+                   Find(tbMain, "PR-SMITH", "EMPLOYEE CODE")
                    ClickToolbar(tbMain, "cmdDelete")
                    Assert.Equal(New String() {"PR-JONES|03/11/2024|03/17/2024|38.5|REGULAR WEEK"}, jobs.Rows(strPayroll))
                End Sub)
@@ -264,7 +264,7 @@ Public Class FluidTimeJobTests
             jobs.RunJob(New TordaNo.frmPayrollTimeTable, "Payroll Entry Table",
                    Sub(frm, tbMain)
                        ClickToolbar(tbMain, "cmdNew")
-                       CodeTableFormTests.Pick(frm, "lookEmployeeCode", "NOBODY")
+                       Pick(frm, "lookEmployeeCode", "NOBODY")
                        Dim lookEmployee As FWControls.FWLookUp = CType(Field(frm, "lookEmployeeCode"), FWControls.FWLookUp)
                        Assert.Same(lookEmployee, frm.ActiveControl)
                        Assert.Equal(0, lookEmployee.PrimaryKey)
@@ -289,17 +289,17 @@ Public Class FluidTimeJobTests
                    Sub(frm, tbMain)
                        For Each strEntry As String() In New String()() {New String() {"TT-SMITH", "3/5/2024", "TRAINING", "2.5"}, New String() {"TT-JONES", "3/6/2024", "SHOP CLEANUP", "1.25"}}
                            ClickToolbar(tbMain, "cmdNew")
-                           CodeTableFormTests.Pick(frm, "lookEmployeeCode", strEntry(0))
+                           Pick(frm, "lookEmployeeCode", strEntry(0))
                            Field(frm, "dTrackDate").Text = strEntry(1)
-                           CodeTableFormTests.Pick(frm, "lookReasonCode", strEntry(2))
+                           Pick(frm, "lookReasonCode", strEntry(2))
                            Field(frm, "numSngTrackTime").Text = strEntry(3)
                            Field(frm, "txtNotes").Text = "AWAY FROM BAY"
                            ClickToolbar(tbMain, "cmdSave")
                        Next
-                       CodeTableFormTests.Find(tbMain, "3/6/2024", "TRACK DATE")
+                       Find(tbMain, "3/6/2024", "TRACK DATE")
                        Assert.Equal("TT-JONES", Field(frm, "lookEmployeeCode").Text)
                        Assert.Equal("SHOP CLEANUP", Field(frm, "lookReasonCode").Text)
-                       CodeTableFormTests.Find(tbMain, "TT-S", "EMPLOYEE CODE")
+                       Find(tbMain, "TT-S", "EMPLOYEE CODE")
                        ClickToolbar(tbMain, "cmdEdit")
                        Field(frm, "numSngTrackTime").Text = "3"
                        ClickToolbar(tbMain, "cmdSave")
@@ -310,7 +310,7 @@ Public Class FluidTimeJobTests
                                                        Field(frmReports, "dFirstDate").Text = "3/6/2024"
                                                        Field(frmReports, "dLastDate").Text = "3/6/2024"
                                                    End Sub)
-                       CodeTableFormTests.Find(tbMain, "TT-JONES", "EMPLOYEE CODE")
+                       Find(tbMain, "TT-JONES", "EMPLOYEE CODE")
                        ClickToolbar(tbMain, "cmdDelete")
                        Assert.Equal(New String() {"TT-SMITH|03/05/2024|TRAINING|3|AWAY FROM BAY"}, jobs.Rows(strTracked))
                    End Sub, bOnlyDeleteQuestion:=False)
@@ -400,14 +400,14 @@ Public Class FluidTimeJobTests
                        For Each strJob As String() In New String()() {New String() {"JB-BRIDGE", "JC-BETA", "DAYTON"}, New String() {"JB-ROAD", "JC-ACME", "TOLEDO"}}
                            ClickToolbar(tbMain, "cmdNew")
                            Field(frm, "txtJobCode").Text = strJob(0)
-                           CodeTableFormTests.Pick(frm, "lookCustomerCode", strJob(1))
+                           Pick(frm, "lookCustomerCode", strJob(1))
                            Field(frm, "txtCity").Text = strJob(2)
                            Field(frm, "numDiscount").Text = "0.05"
                            ClickToolbar(tbMain, "cmdSave")
                        Next
-                       CodeTableFormTests.Find(tbMain, "JC-ACME", "CUSTOMER CODE")
+                       Find(tbMain, "JC-ACME", "CUSTOMER CODE")
                        Assert.Equal("JB-ROAD", Field(frm, "txtJobCode").Text)
-                       CodeTableFormTests.Find(tbMain, "JB-B", "JOB CODE")
+                       Find(tbMain, "JB-B", "JOB CODE")
                        Assert.Equal("JC-BETA", Field(frm, "lookCustomerCode").Text)
                        ClickToolbar(tbMain, "cmdEdit")
                        Field(frm, "txtCity").Text = "XENIA"
@@ -418,9 +418,9 @@ Public Class FluidTimeJobTests
                                                        Field(frmList, "lookFirstCode").Text = "JC-BETA"
                                                        Field(frmList, "lookLastCode").Text = "JC-BETA"
                                                    End Sub)
-                       CodeTableFormTests.Find(tbMain, "JB-ROAD", "JOB CODE")
+                       Find(tbMain, "JB-ROAD", "JOB CODE")
                        ClickToolbar(tbMain, "cmdDelete")
-                       CodeTableFormTests.Find(tbMain, "UNKNOWN", "JOB CODE")
+                       Find(tbMain, "UNKNOWN", "JOB CODE")
                        ClickToolbar(tbMain, "cmdDelete")
                        Assert.Equal(New String() {"JB-BRIDGE|JC-BETA|XENIA|0.05|True", "UNKNOWN|UNKNOWN||0|True"}, jobs.Rows(strJobs))
                    End Sub, bOnlyDeleteQuestion:=False)
@@ -463,11 +463,4 @@ Public Class FluidTimeJobTests
                 Select String.Join("|", intColumns.Select(Function(i) If(IsNumeric(strCells(i)), CDec(strCells(i)).ToString("0.####"), strCells(i))))).ToArray()
     End Function
 
-    Private Shared Function Field(ByVal frm As Form, ByVal strName As String) As Control
-        Return TordaNoTests.FindControl(frm, strName)
-    End Function
-
-    Private Shared Sub ClickToolbar(ByVal tbMain As FWControls.FWToolbar, ByVal strCommand As String)
-        TordaNoTests.ClickToolbar(tbMain, strCommand)
-    End Sub
 End Class

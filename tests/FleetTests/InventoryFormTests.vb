@@ -24,12 +24,12 @@ Public Class InventoryFormTests
         Dim intBin As Integer = NewCode("BinShelfCodeTable", "BinShelfCode", "A-12")
         Dim frmParent As Form = Nothing
         Dim strShown As String = Nothing
-        Dim frm As TordaNo.frmStandard = OpenForm(New TordaNo.frmInventoryMasterTable, "Inventory Master Table", frmParent)
+        Dim frm As TordaNo.frmStandard = OpenForm(cn, New TordaNo.frmInventoryMasterTable, "Inventory Master Table", frmParent, True)
         Try
             Dim tbMain As FWControls.FWToolbar = frm.FormToolBar
             strShown = Answered("Yes", Sub()
                                             ' Opening stock: 12 filters at 3.25 in bin A-12, reorder below 4 up to 20.
-                                            TordaNoTests.ClickToolbar(tbMain, "cmdNew")
+                                            ClickToolbar(tbMain, "cmdNew")
                                             SetLookup(frm, "lookPartCode", "FILTER-OIL", intPart)
                                             SetLookup(frm, "lookLocationCode", "NORTH SHOP", intLocation)
                                             SetLookup(frm, "lookBinShelfCode", "A-12", intBin)
@@ -37,7 +37,7 @@ Public Class InventoryFormTests
                                             Field(frm, "numPartCost").Text = "3.25"
                                             Field(frm, "numLowLevel").Text = "4"
                                             Field(frm, "numHighLevel").Text = "20"
-                                            TordaNoTests.ClickToolbar(tbMain, "cmdSave")
+                                            ClickToolbar(tbMain, "cmdSave")
                                         End Sub)
             Assert.True(strShown Is Nothing, strShown)
             Assert.Equal(FWShared.eFormMode.BrowseMode, CType(frm.FormMode, FWShared.eFormMode))
@@ -45,28 +45,28 @@ Public Class InventoryFormTests
 
             ' The same part at the same location again is refused, and nothing is added.
             strShown = Answered("OK", Sub()
-                                          TordaNoTests.ClickToolbar(tbMain, "cmdNew")
+                                          ClickToolbar(tbMain, "cmdNew")
                                           SetLookup(frm, "lookPartCode", "FILTER-OIL", intPart)
                                           SetLookup(frm, "lookLocationCode", "NORTH SHOP", intLocation)
-                                          TordaNoTests.ClickToolbar(tbMain, "cmdSave")
+                                          ClickToolbar(tbMain, "cmdSave")
                                       End Sub)
             Assert.Contains("already in inventory at this location", strShown)
             Assert.Equal(FWShared.eFormMode.AddMode, CType(frm.FormMode, FWShared.eFormMode))
-            TordaNoTests.ClickToolbar(tbMain, "cmdUndo")
+            ClickToolbar(tbMain, "cmdUndo")
             Assert.Equal(1, CInt(Scalar("SELECT COUNT(*) FROM InventoryMasterTable WHERE PartID = " & intPart)))
 
             ' Found by location; editing changes the levels but never the stock on hand.
             Search(tbMain, GarroRo.clsInventoryMasterTable.sortLocationCode, "NORTH")
             Assert.Equal("FILTER-OIL", Field(frm, "lookPartCode").Text)
             Assert.Equal(39D, Number(frm, "numTotalCost"))
-            TordaNoTests.ClickToolbar(tbMain, "cmdEdit")
+            ClickToolbar(tbMain, "cmdEdit")
             Assert.False(Field(frm, "numQtyOnHand").Enabled)
             Assert.False(Field(frm, "lookPartCode").Enabled)
             Field(frm, "numLowLevel").Text = "6"
-            TordaNoTests.ClickToolbar(tbMain, "cmdSave")
+            ClickToolbar(tbMain, "cmdSave")
             Assert.Equal("6|12", Scalar("SELECT CAST(LowLevel AS varchar) + '|' + CAST(QtyOnHand AS varchar) FROM InventoryMasterTable WHERE PartID = " & intPart))
 
-            strShown = Answered("Yes", Sub() TordaNoTests.ClickToolbar(tbMain, "cmdDelete"))
+            strShown = Answered("Yes", Sub() ClickToolbar(tbMain, "cmdDelete"))
             Assert.Equal(0, CInt(Scalar("SELECT COUNT(*) FROM InventoryMasterTable WHERE PartID = " & intPart)))
         Finally
             frmParent.Close()
@@ -79,25 +79,25 @@ Public Class InventoryFormTests
         Dim intLocation As Integer = NewCode("LocationCodeTable", "LocationCode", "PO SHOP", "SystemID", 1)
         Dim intPart As Integer = NewCode("PartCodeTable", "PartCode", "BRAKE PAD")
         Dim frmParent As Form = Nothing
-        Dim frm As TordaNo.frmStandard = OpenForm(New TordaNo.frmPurchaseOrder, "Purchase Order", frmParent)
+        Dim frm As TordaNo.frmStandard = OpenForm(cn, New TordaNo.frmPurchaseOrder, "Purchase Order", frmParent, True)
         Dim strFolder As String = Path.Combine(Path.GetTempPath(), "printed_" & Guid.NewGuid().ToString("N"))
         Dim strShown As String
         Try
             Dim tbMain As FWControls.FWToolbar = frm.FormToolBar
             strShown = Answered("Yes", Sub()
-                                           TordaNoTests.ClickToolbar(tbMain, "cmdNew")
+                                           ClickToolbar(tbMain, "cmdNew")
                                            Field(frm, "txtPONumber").Text = "PO-100"
                                            SetLookup(frm, "lookVendorCode", "ACME PARTS", intVendor)
                                            SetLookup(frm, "lookLocationCode", "PO SHOP", intLocation)
-                                           TordaNoTests.ClickToolbar(tbMain, "cmdSave")
+                                           ClickToolbar(tbMain, "cmdSave")
 
                                            ' Ten pads at 4.00, taxable at the vendor's 5%.
                                            CType(Field(frm, "btnPartInfo"), Button).PerformClick()
-                                           TordaNoTests.ClickToolbar(tbMain, "cmdNew")
+                                           ClickToolbar(tbMain, "cmdNew")
                                            SetLookup(frm, "lookPartCode", "BRAKE PAD", intPart)
                                            Field(frm, "numQuantity").Text = "10"
                                            Field(frm, "numPartCost").Text = "4"
-                                           TordaNoTests.ClickToolbar(tbMain, "cmdSave")
+                                           ClickToolbar(tbMain, "cmdSave")
                                            CType(Field(frm, "btnVendorInfo"), Button).PerformClick()
                                        End Sub)
             Assert.True(strShown Is Nothing, strShown)
@@ -108,7 +108,7 @@ Public Class InventoryFormTests
             Assert.Equal("OPEN|10|4|2|0", Scalar("SELECT ItemStatus + '|' + CAST(Quantity AS varchar) + '|' + CAST(PODetailTable.PartCost AS varchar) + '|' + CAST(SalesTax AS varchar) + '|' + CAST(QtyOnHand AS varchar) FROM PODetailTable INNER JOIN InventoryMasterTable ON PODetailTable.InventoryID = InventoryMasterTable.InventoryID WHERE POHeaderID = " & strHeaderID & " AND PartID = " & intPart & " AND LocationID = " & intLocation))
 
             ' Issued in the Change PO Status dialog, whose choice starts at ISSUED.
-            strShown = Answered("Update Status - F5", Sub() TordaNoTests.ClickToolbar(tbMain, "cmdSpecial"))
+            strShown = Answered("Update Status - F5", Sub() ClickToolbar(tbMain, "cmdSpecial"))
             Assert.Contains("is now ISSUED", strShown)
             Assert.Equal("ISSUED|ISSUED", Scalar("SELECT Status + '|' + ItemStatus FROM POHeaderTable INNER JOIN PODetailTable ON POHeaderTable.POHeaderID = PODetailTable.POHeaderID WHERE POHeaderTable.POHeaderID = " & strHeaderID))
             ' An issued order is left to receiving: it is neither edited, deleted nor issued again.
@@ -120,7 +120,7 @@ Public Class InventoryFormTests
             Assert.False(tbMain.SpecialButtonEnabled)
 
             Environment.SetEnvironmentVariable("CRYSTAL_PRINT_DIR", strFolder)
-            strShown = Answered("OK", Sub() TordaNoTests.ClickToolbar(tbMain, "cmdPrint"))
+            strShown = Answered("OK", Sub() ClickToolbar(tbMain, "cmdPrint"))
             Assert.True(strShown Is Nothing, strShown)
             Dim strPrinted As String = File.ReadAllText(Directory.GetFiles(strFolder).Single())
             Assert.Contains("PO-100", strPrinted)
@@ -141,38 +141,38 @@ Public Class InventoryFormTests
         ' Ten wipers on hand at 2.00; no fuses stocked at this location yet.
         Scalar("INSERT INTO InventoryMasterTable (SystemID, PartID, LocationID, QtyOnHand, PartCost) VALUES (1, " & intWiper & ", " & intLocation & ", 10, 2)")
         Dim frmParent As Form = Nothing
-        Dim frm As TordaNo.frmStandard = OpenForm(New TordaNo.frmReceiveInventory, "Quick Receive Inventory", frmParent)
+        Dim frm As TordaNo.frmStandard = OpenForm(cn, New TordaNo.frmReceiveInventory, "Quick Receive Inventory", frmParent, True)
         Dim strFolder As String = Path.Combine(Path.GetTempPath(), "printed_" & Guid.NewGuid().ToString("N"))
         Dim strShown As String
         Try
             Dim tbMain As FWControls.FWToolbar = frm.FormToolBar
             strShown = Answered("Yes", Sub()
-                                           TordaNoTests.ClickToolbar(tbMain, "cmdNew")
+                                           ClickToolbar(tbMain, "cmdNew")
                                            Field(frm, "txtPONumber").Text = "QR-7"
                                            SetLookup(frm, "lookVendorCode", "QUICK VENDOR", intVendor)
                                            SetLookup(frm, "lookLocationCode", "RECEIVING", intLocation)
                                            Field(frm, "numTotalFreight").Text = "2.38"
-                                           TordaNoTests.ClickToolbar(tbMain, "cmdSave")
+                                           ClickToolbar(tbMain, "cmdSave")
 
                                            ' 5 wipers at 3.00, taxable at the vendor's 10%; 8 fuses at 1.10, not taxed.
                                            CType(Field(frm, "btnPartInfo"), Button).PerformClick()
-                                           TordaNoTests.ClickToolbar(tbMain, "cmdNew")
+                                           ClickToolbar(tbMain, "cmdNew")
                                            SetLookup(frm, "lookPartCode", "WIPER", intWiper)
                                            Field(frm, "numQuantity").Text = "5"
                                            Field(frm, "numPartCost").Text = "3"
-                                           TordaNoTests.ClickToolbar(tbMain, "cmdSave")
-                                           TordaNoTests.ClickToolbar(tbMain, "cmdNew")
+                                           ClickToolbar(tbMain, "cmdSave")
+                                           ClickToolbar(tbMain, "cmdNew")
                                            SetLookup(frm, "lookPartCode", "FUSE", intFuse)
                                            Field(frm, "numQuantity").Text = "8"
                                            Field(frm, "numPartCost").Text = "1.1"
                                            CType(Field(frm, "chkTaxable"), CheckBox).Checked = False
-                                           TordaNoTests.ClickToolbar(tbMain, "cmdSave")
+                                           ClickToolbar(tbMain, "cmdSave")
                                            CType(Field(frm, "btnVendorInfo"), Button).PerformClick()
                                        End Sub)
             Assert.True(strShown Is Nothing, strShown)
             ' The part total the database keeps over the lines: 5 x 3.00 + 8 x 1.10.
             Assert.Equal(23.8D, Number(frm, "numTotalPartCost"))
-            strShown = Answered("Yes", Sub() TordaNoTests.ClickToolbar(tbMain, "cmdSpecial"))
+            strShown = Answered("Yes", Sub() ClickToolbar(tbMain, "cmdSpecial"))
             Assert.Contains("posted successfully", strShown)
             Assert.Equal("POSTED", Scalar("SELECT Status FROM ReceiveInventoryHeaderTable WHERE PONumber = 'QR-7'"))
             ' The freight, 2.38 over 23.80 of parts, adds a tenth of each line's cost:
@@ -184,19 +184,19 @@ Public Class InventoryFormTests
 
             ' A PO number already received is refused on the next receipt.
             strShown = Answered("OK", Sub()
-                                          TordaNoTests.ClickToolbar(tbMain, "cmdNew")
+                                          ClickToolbar(tbMain, "cmdNew")
                                           Field(frm, "txtPONumber").Text = "QR-7"
-                                          TordaNoTests.ClickToolbar(tbMain, "cmdSave")
+                                          ClickToolbar(tbMain, "cmdSave")
                                       End Sub)
             Assert.Contains("already been received", strShown)
             Assert.Equal(FWShared.eFormMode.AddMode, CType(frm.FormMode, FWShared.eFormMode))
-            TordaNoTests.ClickToolbar(tbMain, "cmdUndo")
+            ClickToolbar(tbMain, "cmdUndo")
             Assert.Equal(1, CInt(Scalar("SELECT COUNT(*) FROM ReceiveInventoryHeaderTable WHERE PONumber = 'QR-7'")))
             ' Undo goes back to the receipt shown before, which is then printed.
             Assert.Equal("QR-7", Field(frm, "txtPONumber").Text)
 
             Environment.SetEnvironmentVariable("CRYSTAL_PRINT_DIR", strFolder)
-            strShown = Answered("OK", Sub() TordaNoTests.ClickToolbar(tbMain, "cmdPrint"))
+            strShown = Answered("OK", Sub() ClickToolbar(tbMain, "cmdPrint"))
             Assert.True(strShown Is Nothing, strShown)
             Dim strPrinted As String = File.ReadAllText(Directory.GetFiles(strFolder).Single())
             Assert.Contains("QR-7", strPrinted)
@@ -235,7 +235,7 @@ Public Class InventoryFormTests
         Next
 
         Dim frmParent As Form = Nothing
-        Dim frm As TordaNo.frmStandard = OpenForm(New TordaNo.frmInventoryTransactionTable, "Inventory Transaction Table", frmParent)
+        Dim frm As TordaNo.frmStandard = OpenForm(cn, New TordaNo.frmInventoryTransactionTable, "Inventory Transaction Table", frmParent, True)
         Dim strFolder As String = Path.Combine(Path.GetTempPath(), "printed_" & Guid.NewGuid().ToString("N"))
         Try
             Dim tbMain As FWControls.FWToolbar = frm.FormToolBar
@@ -245,7 +245,7 @@ Public Class InventoryFormTests
             Assert.Equal("QUICK RECEIPT", Field(frm, "txtSource").Text)
             Assert.Equal(6D, Number(frm, "numTranQuantity"))
             Assert.Equal(4D, Number(frm, "numCurrentQtyOnHand"))
-            TordaNoTests.ClickToolbar(tbMain, "cmdNext")
+            ClickToolbar(tbMain, "cmdNext")
             Assert.Equal("SUPPLIES", Field(frm, "txtSource").Text)
             Assert.Equal(6D, Number(frm, "numOldQtyOnHand"))
             Assert.Equal(4D, Number(frm, "numNewQtyOnHand"))
@@ -255,7 +255,7 @@ Public Class InventoryFormTests
             Search(tbMain, "SOURCE", "SUPPLIES")
             Assert.Equal("T-S", Field(frm, "txtPONumber").Text)
             Environment.SetEnvironmentVariable("CRYSTAL_PRINT_DIR", strFolder)
-            Dim strShown As String = Answered("OK", Sub() TordaNoTests.ClickToolbar(tbMain, "cmdPrint"))
+            Dim strShown As String = Answered("OK", Sub() ClickToolbar(tbMain, "cmdPrint"))
             Assert.True(strShown Is Nothing, strShown)
             Dim strPrinted As String = File.ReadAllText(Directory.GetFiles(strFolder).Single())
             Assert.Contains("SUPPLIES TRANSACTION REPORT", strPrinted)
@@ -308,7 +308,7 @@ Public Class InventoryFormTests
         clsRecPOCommon.AddInvoiceDetail(clsInvoice.fldIntInvoiceHeaderID, intReceipt)
 
         Dim frmParent As Form = Nothing
-        Dim frm As TordaNo.frmStandard = OpenForm(New TordaNo.frmInvoicePO, "Invoice PO Table", frmParent)
+        Dim frm As TordaNo.frmStandard = OpenForm(cn, New TordaNo.frmInvoicePO, "Invoice PO Table", frmParent, True)
         Dim strFolder As String = Path.Combine(Path.GetTempPath(), "printed_" & Guid.NewGuid().ToString("N"))
         Dim strShown As String
         Try
@@ -332,7 +332,7 @@ Public Class InventoryFormTests
             CType(Field(frm, "btnVendorInfo"), Button).PerformClick()
 
             Environment.SetEnvironmentVariable("CRYSTAL_PRINT_DIR", strFolder)
-            strShown = Answered("OK", Sub() TordaNoTests.ClickToolbar(tbMain, "cmdPrint"))
+            strShown = Answered("OK", Sub() ClickToolbar(tbMain, "cmdPrint"))
             Assert.True(strShown Is Nothing, strShown)
             Dim strPrinted As String = File.ReadAllText(Directory.GetFiles(strFolder).Single())
             Assert.Contains("VI-5511", strPrinted)
@@ -345,25 +345,6 @@ Public Class InventoryFormTests
     End Sub
 
 #Region " Helpers "
-    ''' <summary>Sets what frmMain.CreateForm sets on a standard screen, then shows it as an MDI child.</summary>
-    Private Function OpenForm(ByVal frm As TordaNo.frmStandard, ByVal strFormName As String, ByRef frmParent As Form) As TordaNo.frmStandard
-        frmParent = New Form
-        frmParent.IsMdiContainer = True
-        frmParent.Show()
-        frm.Name = strFormName
-        frm.InitializeForm(cn, FWShared.conDefaultCompany)
-        frm.SecurityID = 0
-        frm.SystemID = 1
-        frm.UserName = "TESTER"
-        frm.ReadOnlyForm = False
-        frm.HelpPath = Space(0)
-        frm.HasInventory = True
-        frm.BasicSystem = True
-        frm.MdiParent = frmParent
-        frm.Show()
-        Return frm
-    End Function
-
     ''' <summary>Runs the steps; each window they show modally (a message, a question, an error) is
     ''' answered with the button named, or closed, and its text is returned.</summary>
     Friend Shared Function Answered(ByVal strButton As String, ByVal runSteps As Action) As String
@@ -395,24 +376,16 @@ Public Class InventoryFormTests
     ''' with last), types the criteria and loads the records.</summary>
     Friend Shared Sub Search(ByVal tbMain As FWControls.FWToolbar, ByVal strSortOrder As String, ByVal strCriteria As String, _
             Optional ByVal strFilter As String = "NO FILTER")
-        CType(TordaNoTests.FindControl(tbMain, "cmbSortOrder"), ComboBox).SelectedItem = strSortOrder
-        CType(TordaNoTests.FindControl(tbMain, "cmbFilter"), ComboBox).SelectedItem = strFilter
-        TordaNoTests.FindControl(tbMain, "txtCriteria").Text = strCriteria
-        CType(TordaNoTests.FindControl(tbMain, "btnLoadSQL"), Button).PerformClick()
+        CType(FindControl(tbMain, "cmbSortOrder"), ComboBox).SelectedItem = strSortOrder
+        CType(FindControl(tbMain, "cmbFilter"), ComboBox).SelectedItem = strFilter
+        FindControl(tbMain, "txtCriteria").Text = strCriteria
+        CType(FindControl(tbMain, "btnLoadSQL"), Button).PerformClick()
     End Sub
-
-    Friend Shared Function Field(ByVal frm As Form, ByVal strName As String) As Control
-        Return TordaNoTests.FindControl(frm, strName)
-    End Function
-
-    Friend Shared Function Number(ByVal frm As Form, ByVal strName As String) As Decimal
-        Return CType(Field(frm, strName), FWControls.FWNumber).Value
-    End Function
 
     ''' <summary>Enters a code in a lookup as a user does (into the box, then on to the next field), so that
     ''' the lookup finds the code's key.</summary>
     Friend Shared Sub SetLookup(ByVal frm As Form, ByVal strName As String, ByVal strCode As String, ByVal intID As Integer)
-        CodeTableFormTests.Pick(frm, strName, strCode)
+        Pick(frm, strName, strCode)
         Assert.Equal(intID, CType(Field(frm, strName), FWControls.FWLookUp).PrimaryKey)
     End Sub
 

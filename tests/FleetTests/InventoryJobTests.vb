@@ -11,12 +11,10 @@ Public Class InventoryJobTests
     Implements IClassFixture(Of TestDatabase)
 
     Private ReadOnly cn As SqlConnection
-    Private ReadOnly forms As TordaNoTests
     Private ReadOnly codes As InventoryFormTests
 
     Public Sub New(ByVal db As TestDatabase)
         cn = db.Connection
-        forms = New TordaNoTests(db)
         codes = New InventoryFormTests(db)
     End Sub
 
@@ -94,15 +92,15 @@ Public Class InventoryJobTests
         Dim intPO As Integer = IssuedPO("RCV-1", intVendor, intYard, intPump, 10, 3)
         Scalar("INSERT INTO PODetailTable (POHeaderID, ItemStatus, InventoryID, Quantity, PartCost, Taxable) VALUES (" & intPO & ", 'ISSUED', " & intSeal & ", 4, 1.5, 0)")
         Dim frmParent As Form = Nothing
-        Dim frm As TordaNo.frmStandard = forms.OpenForm(New TordaNo.frmReceivePO, "Receive PO Table", frmParent)
+        Dim frm As TordaNo.frmStandard = OpenForm(cn, New TordaNo.frmReceivePO, "Receive PO Table", frmParent)
         Try
             Dim tbMain As FWControls.FWToolbar = frm.FormToolBar
             ' A receipt of the order with 5.00 freight takes its open lines.
             Dim strShown As String = InventoryFormTests.Answered("OK", Sub()
-                                                                              TordaNoTests.ClickToolbar(tbMain, "cmdNew")
+                                                                              ClickToolbar(tbMain, "cmdNew")
                                                                               InventoryFormTests.SetLookup(frm, "lookPurchaseOrders", "RCV-1", intPO)
                                                                               Field(frm, "numRecTotalFreight").Text = "5"
-                                                                              TordaNoTests.ClickToolbar(tbMain, "cmdSave")
+                                                                              ClickToolbar(tbMain, "cmdSave")
                                                                               CType(Field(frm, "btnPartInfo"), Button).PerformClick()
                                                                           End Sub)
             Assert.True(strShown Is Nothing, strShown)
@@ -110,17 +108,17 @@ Public Class InventoryJobTests
 
             ' 12 pumps are more than the order holds: refused and set back to the 10 on order. Six
             ' come, four stay on back order.
-            strShown = InventoryFormTests.Answered("OK", Sub() TordaNoTests.ClickToolbar(tbMain, "cmdEdit"))
+            strShown = InventoryFormTests.Answered("OK", Sub() ClickToolbar(tbMain, "cmdEdit"))
             Assert.True(strShown Is Nothing, strShown)
             strShown = InventoryFormTests.Answered("OK", Sub() Typed(frm, "numRecQuantity", "12"))
             Assert.Contains("more than the quantity on order", strShown)
-            Assert.Equal(10D, InventoryFormTests.Number(frm, "numRecQuantity"))
+            Assert.Equal(10D, Number(frm, "numRecQuantity"))
             Typed(frm, "numRecQuantity", "6")
-            Assert.Equal(4D, InventoryFormTests.Number(frm, "numQtyBackOrdered"))
-            TordaNoTests.ClickToolbar(tbMain, "cmdSave")
+            Assert.Equal(4D, Number(frm, "numQtyBackOrdered"))
+            ClickToolbar(tbMain, "cmdSave")
             CType(Field(frm, "btnVendorInfo"), Button).PerformClick()
 
-            strShown = InventoryFormTests.Answered("Post Receipt - F5", Sub() TordaNoTests.ClickToolbar(tbMain, "cmdSpecial"))
+            strShown = InventoryFormTests.Answered("Post Receipt - F5", Sub() ClickToolbar(tbMain, "cmdSpecial"))
             Assert.Contains("posted successfully", strShown)
             ' Freight 5.00 over 24.00 of parts: 3.75 on the pumps, 1.25 on the seals; tax 10% on
             ' the pumps. Pumps (20 + 18 + 3.75 + 1.80) / 16, seals (6 + 1.25) / 4.
@@ -131,16 +129,16 @@ Public Class InventoryJobTests
 
             ' The four on back order come in a second receipt, which closes the order.
             strShown = InventoryFormTests.Answered("Post Receipt - F5", Sub()
-                                                                            TordaNoTests.ClickToolbar(tbMain, "cmdNew")
+                                                                            ClickToolbar(tbMain, "cmdNew")
                                                                             InventoryFormTests.SetLookup(frm, "lookPurchaseOrders", "RCV-1", intPO)
-                                                                            TordaNoTests.ClickToolbar(tbMain, "cmdSave")
-                                                                            TordaNoTests.ClickToolbar(tbMain, "cmdSpecial")
+                                                                            ClickToolbar(tbMain, "cmdSave")
+                                                                            ClickToolbar(tbMain, "cmdSpecial")
                                                                         End Sub)
             Assert.Contains("posted successfully", strShown)
             Assert.Equal(New String() {"RECEIVED|10", "RECEIVED|4", "CLOSED"}, Rows("SELECT ItemStatus, QtyReceived FROM PODetailTable WHERE POHeaderID = " & intPO & " ORDER BY PODetailID").Concat(Rows("SELECT Status FROM POHeaderTable WHERE POHeaderID = " & intPO)).ToArray())
             Assert.Equal("20", Rows("SELECT QtyOnHand FROM InventoryMasterTable WHERE InventoryID = " & intPump)(0))
 
-            Dim strPrinted As String = ReportTests.Printed(Sub() TordaNoTests.ClickToolbar(tbMain, "cmdPrint"))
+            Dim strPrinted As String = ReportTests.Printed(Sub() ClickToolbar(tbMain, "cmdPrint"))
             Assert.Contains("RCV-1", strPrinted)
             Assert.Contains("RCV-PUMP", strPrinted)
             ' Each posting made a vendor invoice; Invoice Reports prints the first.
@@ -159,45 +157,45 @@ Public Class InventoryJobTests
         Dim intBelt As Integer = Stock("ADJ-BELT", intShop, 1, 40, 2.5, 0, 0)
         Dim intClamp As Integer = Stock("ADJ-CLAMP", intShop, 1, 3, 1, 0, 0)
         Dim frmParent As Form = Nothing
-        Dim frm As TordaNo.frmStandard = forms.OpenForm(New TordaNo.frmAdjustmentEntry, "Adjustment Entry Table", frmParent)
+        Dim frm As TordaNo.frmStandard = OpenForm(cn, New TordaNo.frmAdjustmentEntry, "Adjustment Entry Table", frmParent)
         Try
             Dim tbMain As FWControls.FWToolbar = frm.FormToolBar
             ' 7 filters counted; the belts' cost goes to 3.00, and while it is a cost adjustment
             ' the quantity stays closed.
             Dim strShown As String = InventoryFormTests.Answered("Yes", Sub()
-                                                                              TordaNoTests.ClickToolbar(tbMain, "cmdNew")
+                                                                              ClickToolbar(tbMain, "cmdNew")
                                                                               InventoryFormTests.SetLookup(frm, "lookLocationCode", "ADJ-SHOP", intShop)
-                                                                              TordaNoTests.ClickToolbar(tbMain, "cmdSave")
+                                                                              ClickToolbar(tbMain, "cmdSave")
                                                                               CType(Field(frm, "btnPartInfo"), Button).PerformClick()
-                                                                              TordaNoTests.ClickToolbar(tbMain, "cmdNew")
+                                                                              ClickToolbar(tbMain, "cmdNew")
                                                                               PartChosen(frm, "ADJ-FILTER", PartID(intFilter))
                                                                               Field(frm, "numNewQuantity").Text = "8"
-                                                                              TordaNoTests.ClickToolbar(tbMain, "cmdSave")
-                                                                              TordaNoTests.ClickToolbar(tbMain, "cmdNew")
+                                                                              ClickToolbar(tbMain, "cmdSave")
+                                                                              ClickToolbar(tbMain, "cmdNew")
                                                                               PartChosen(frm, "ADJ-CLAMP", PartID(intClamp))
                                                                               Field(frm, "numNewQuantity").Text = "2"
-                                                                              TordaNoTests.ClickToolbar(tbMain, "cmdSave")
+                                                                              ClickToolbar(tbMain, "cmdSave")
                                                                               ' Lines in part code order: the clamps' is taken out again, the
                                                                               ' filters' corrected to 7.
                                                                               CType(Field(frm, "dgParts"), DataGrid).CurrentRowIndex = 0
-                                                                              TordaNoTests.ClickToolbar(tbMain, "cmdDelete")
+                                                                              ClickToolbar(tbMain, "cmdDelete")
                                                                               CType(Field(frm, "dgParts"), DataGrid).CurrentRowIndex = 0
-                                                                              TordaNoTests.ClickToolbar(tbMain, "cmdEdit")
+                                                                              ClickToolbar(tbMain, "cmdEdit")
                                                                               Field(frm, "numNewQuantity").Text = "7"
-                                                                              TordaNoTests.ClickToolbar(tbMain, "cmdSave")
-                                                                              TordaNoTests.ClickToolbar(tbMain, "cmdNew")
+                                                                              ClickToolbar(tbMain, "cmdSave")
+                                                                              ClickToolbar(tbMain, "cmdNew")
                                                                               PartChosen(frm, "ADJ-BELT", PartID(intBelt))
                                                                               CType(Field(frm, "rbPartCost"), RadioButton).Checked = True
                                                                               Assert.False(Field(frm, "numNewQuantity").Enabled)
                                                                               Field(frm, "numNewPartCost").Text = "3"
-                                                                              TordaNoTests.ClickToolbar(tbMain, "cmdSave")
+                                                                              ClickToolbar(tbMain, "cmdSave")
                                                                           End Sub)
             Assert.Contains("delete the current record", strShown)
             Assert.Equal(New String() {"ADJ-BELT|False|40|3", "ADJ-FILTER|True|7|2.5"}, Rows("SELECT PartCode, QuantityAdjustment, NewQuantity, NewPartCost FROM AdjustmentDetailTable INNER JOIN InventoryMasterTable ON AdjustmentDetailTable.InventoryID = InventoryMasterTable.InventoryID INNER JOIN PartCodeTable ON InventoryMasterTable.PartID = PartCodeTable.PartID WHERE LocationID = " & intShop & " ORDER BY PartCode"))
 
             strShown = InventoryFormTests.Answered("Yes", Sub()
                                                               CType(Field(frm, "btnLocationInfo"), Button).PerformClick()
-                                                              TordaNoTests.ClickToolbar(tbMain, "cmdSpecial")
+                                                              ClickToolbar(tbMain, "cmdSpecial")
                                                           End Sub)
             Assert.Contains("posted successfully", strShown)
             Assert.Equal(New String() {"7|2.5", "40|3"}, Rows("SELECT QtyOnHand, PartCost FROM InventoryMasterTable WHERE InventoryID IN (" & intFilter & ", " & intBelt & ") ORDER BY InventoryID"))
@@ -211,7 +209,7 @@ Public Class InventoryJobTests
             Assert.False(tbMain.SpecialButtonEnabled)
             Assert.False(tbMain.DeleteButtonEnabled)
 
-            Dim strPrinted As String = ReportTests.Printed(Sub() TordaNoTests.ClickToolbar(tbMain, "cmdPrint"))
+            Dim strPrinted As String = ReportTests.Printed(Sub() ClickToolbar(tbMain, "cmdPrint"))
             Assert.Equal(New String() {"ADJ-BELT", "ADJ-FILTER"}, ReportTests.Codes(strPrinted, "ADJ-").Where(Function(c) c <> "ADJ-SHOP").ToArray())
             ' Adjustment Reports: the closed adjustments of the range.
             Dim strNumber As String = Field(frm, "numTranNo").Text
@@ -231,31 +229,31 @@ Public Class InventoryJobTests
         Dim intHose As Integer = Stock("RET-HOSE", intYard, intVendor, 10, 2, 0, 0)
         Dim intCap As Integer = Stock("RET-CAP", intYard, intVendor, 5, 1, 0, 0)
         Dim frmParent As Form = Nothing
-        Dim frm As TordaNo.frmStandard = forms.OpenForm(New TordaNo.frmReturnInventory, "Return Inventory Table", frmParent)
+        Dim frm As TordaNo.frmStandard = OpenForm(cn, New TordaNo.frmReturnInventory, "Return Inventory Table", frmParent)
         Try
             Dim tbMain As FWControls.FWToolbar = frm.FormToolBar
             ' 2 hoses at 3.00 (taxable) and a cap at 1.00 (not) go back with 1.40 freight.
             Dim strShown As String = InventoryFormTests.Answered("Yes", Sub()
-                                                                               TordaNoTests.ClickToolbar(tbMain, "cmdNew")
+                                                                               ClickToolbar(tbMain, "cmdNew")
                                                                                Field(frm, "txtPONumber").Text = "RET-9"
                                                                                InventoryFormTests.SetLookup(frm, "lookVendorCode", "RET-VENDOR", intVendor)
                                                                                InventoryFormTests.SetLookup(frm, "lookLocationCode", "RET-YARD", intYard)
                                                                                Field(frm, "numReturnFreight").Text = "1.4"
-                                                                               TordaNoTests.ClickToolbar(tbMain, "cmdSave")
+                                                                               ClickToolbar(tbMain, "cmdSave")
                                                                                CType(Field(frm, "btnPartInfo"), Button).PerformClick()
-                                                                               TordaNoTests.ClickToolbar(tbMain, "cmdNew")
+                                                                               ClickToolbar(tbMain, "cmdNew")
                                                                                PartChosen(frm, "RET-HOSE", PartID(intHose))
                                                                                Field(frm, "numQuantity").Text = "2"
                                                                                Field(frm, "numPartCost").Text = "3"
-                                                                               TordaNoTests.ClickToolbar(tbMain, "cmdSave")
-                                                                               TordaNoTests.ClickToolbar(tbMain, "cmdNew")
+                                                                               ClickToolbar(tbMain, "cmdSave")
+                                                                               ClickToolbar(tbMain, "cmdNew")
                                                                                PartChosen(frm, "RET-CAP", PartID(intCap))
                                                                                Field(frm, "numQuantity").Text = "1"
                                                                                Field(frm, "numPartCost").Text = "1"
                                                                                CType(Field(frm, "chkTaxable"), CheckBox).Checked = False
-                                                                               TordaNoTests.ClickToolbar(tbMain, "cmdSave")
+                                                                               ClickToolbar(tbMain, "cmdSave")
                                                                                CType(Field(frm, "btnVendorInfo"), Button).PerformClick()
-                                                                               TordaNoTests.ClickToolbar(tbMain, "cmdSpecial")
+                                                                               ClickToolbar(tbMain, "cmdSpecial")
                                                                            End Sub)
             Assert.Contains("posted successfully", strShown)
             ' Freight 1.40 over 7.00 of parts: 1.20 on the hoses, 0.20 on the cap; tax 0.60 on the
@@ -267,7 +265,7 @@ Public Class InventoryJobTests
             Assert.Equal("CLOSED", Field(frm, "txtStatus").Text)
             Assert.False(tbMain.DeleteButtonEnabled)
 
-            Dim strPrinted As String = ReportTests.Printed(Sub() TordaNoTests.ClickToolbar(tbMain, "cmdPrint"))
+            Dim strPrinted As String = ReportTests.Printed(Sub() ClickToolbar(tbMain, "cmdPrint"))
             Assert.Equal(New String() {"RET-CAP", "RET-HOSE"}, ReportTests.Codes(strPrinted, "RET-").Where(Function(c) c <> "RET-9" AndAlso c <> "RET-YARD" AndAlso c <> "RET-VENDOR").OrderBy(Function(c) c).ToArray())
             Dim strNumber As String = Field(frm, "numTranNo").Text
             strPrinted = ReportPrinted(New FWReportForms.frmReturnInventoryReports, "Return Inventory Reports", Sub(frmReports) Chosen(frmReports, strNumber, strNumber, "CLOSED"))
@@ -283,25 +281,25 @@ Public Class InventoryJobTests
         Dim intRag As Integer = Stock("SUP-RAG", intShop, 1, 20, 0.5, 0, 0)
         Dim intGlove As Integer = Stock("SUP-GLOVE", intShop, 1, 4, 2, 0, 0)
         Dim frmParent As Form = Nothing
-        Dim frm As TordaNo.frmStandard = forms.OpenForm(New TordaNo.frmSuppliesEntry, "Supplies Table", frmParent)
+        Dim frm As TordaNo.frmStandard = OpenForm(cn, New TordaNo.frmSuppliesEntry, "Supplies Table", frmParent)
         Try
             Dim tbMain As FWControls.FWToolbar = frm.FormToolBar
             Dim strShown As String = InventoryFormTests.Answered("Yes", Sub()
-                                                                               TordaNoTests.ClickToolbar(tbMain, "cmdNew")
+                                                                               ClickToolbar(tbMain, "cmdNew")
                                                                                InventoryFormTests.SetLookup(frm, "lookLocationCode", "SUP-SHOP", intShop)
                                                                                InventoryFormTests.SetLookup(frm, "lookEmployeeCode", "UNKNOWN", 1)
-                                                                               TordaNoTests.ClickToolbar(tbMain, "cmdSave")
+                                                                               ClickToolbar(tbMain, "cmdSave")
                                                                                CType(Field(frm, "btnPartInfo"), Button).PerformClick()
-                                                                               TordaNoTests.ClickToolbar(tbMain, "cmdNew")
+                                                                               ClickToolbar(tbMain, "cmdNew")
                                                                                PartChosen(frm, "SUP-RAG", PartID(intRag))
                                                                                Field(frm, "numQuantity").Text = "3"
-                                                                               TordaNoTests.ClickToolbar(tbMain, "cmdSave")
-                                                                               TordaNoTests.ClickToolbar(tbMain, "cmdNew")
+                                                                               ClickToolbar(tbMain, "cmdSave")
+                                                                               ClickToolbar(tbMain, "cmdNew")
                                                                                PartChosen(frm, "SUP-GLOVE", PartID(intGlove))
                                                                                Field(frm, "numQuantity").Text = "1"
-                                                                               TordaNoTests.ClickToolbar(tbMain, "cmdSave")
+                                                                               ClickToolbar(tbMain, "cmdSave")
                                                                                CType(Field(frm, "btnLocationInfo"), Button).PerformClick()
-                                                                               TordaNoTests.ClickToolbar(tbMain, "cmdSpecial")
+                                                                               ClickToolbar(tbMain, "cmdSpecial")
                                                                            End Sub)
             Assert.Contains("posted successfully", strShown)
             Assert.Equal(New String() {"17|0.5", "3|2"}, Rows("SELECT QtyOnHand, PartCost FROM InventoryMasterTable WHERE InventoryID IN (" & intRag & ", " & intGlove & ") ORDER BY InventoryID"))
@@ -311,23 +309,23 @@ Public Class InventoryJobTests
 
             ' A second issue, still open, is deleted with its line.
             InventoryFormTests.Answered("Yes", Sub()
-                                                   TordaNoTests.ClickToolbar(tbMain, "cmdNew")
+                                                   ClickToolbar(tbMain, "cmdNew")
                                                    InventoryFormTests.SetLookup(frm, "lookLocationCode", "SUP-SHOP", intShop)
                                                    InventoryFormTests.SetLookup(frm, "lookEmployeeCode", "UNKNOWN", 1)
-                                                   TordaNoTests.ClickToolbar(tbMain, "cmdSave")
+                                                   ClickToolbar(tbMain, "cmdSave")
                                                    CType(Field(frm, "btnPartInfo"), Button).PerformClick()
-                                                   TordaNoTests.ClickToolbar(tbMain, "cmdNew")
+                                                   ClickToolbar(tbMain, "cmdNew")
                                                    PartChosen(frm, "SUP-RAG", PartID(intRag))
                                                    Field(frm, "numQuantity").Text = "5"
-                                                   TordaNoTests.ClickToolbar(tbMain, "cmdSave")
+                                                   ClickToolbar(tbMain, "cmdSave")
                                                    CType(Field(frm, "btnLocationInfo"), Button).PerformClick()
-                                                   TordaNoTests.ClickToolbar(tbMain, "cmdDelete")
+                                                   ClickToolbar(tbMain, "cmdDelete")
                                                End Sub)
             Assert.Equal(New String() {strNumber & "|3"}, Rows("SELECT SuppliesHeaderTable.SuppliesHeaderID, Quantity FROM SuppliesHeaderTable INNER JOIN SuppliesDetailTable ON SuppliesHeaderTable.SuppliesHeaderID = SuppliesDetailTable.SuppliesHeaderID WHERE InventoryID = " & intRag))
             Found(tbMain, "EMPLOYEE CODE", "UNKNOWN")
             Assert.Equal(strNumber, Field(frm, "numTranNo").Text)
 
-            Dim strPrinted As String = ReportTests.Printed(Sub() TordaNoTests.ClickToolbar(tbMain, "cmdPrint"))
+            Dim strPrinted As String = ReportTests.Printed(Sub() ClickToolbar(tbMain, "cmdPrint"))
             Assert.Equal(New String() {"SUP-GLOVE", "SUP-RAG"}, ReportTests.Codes(strPrinted, "SUP-").Where(Function(c) c <> "SUP-SHOP").ToArray())
             strPrinted = ReportPrinted(New FWReportForms.frmSuppliesInventoryReports, "Supplies Report", Sub(frmReports) Chosen(frmReports, strNumber, strNumber, "CLOSED"))
             Assert.Equal(New String() {"SUP-GLOVE", "SUP-RAG"}, ReportTests.Codes(strPrinted, "SUP-").Where(Function(c) c <> "SUP-SHOP").ToArray())
@@ -344,26 +342,26 @@ Public Class InventoryJobTests
         Dim intSouthBrake As Integer = Stock("TRF-BRAKE", intSouth, 1, 4, 5, 0, 0, PartID(intBrake))
         Dim intLamp As Integer = Stock("TRF-LAMP", intNorth, 1, 5, 1, 0, 0)
         Dim frmParent As Form = Nothing
-        Dim frm As TordaNo.frmStandard = forms.OpenForm(New TordaNo.frmTransferEntry, "Transfer Inventory Table", frmParent)
+        Dim frm As TordaNo.frmStandard = OpenForm(cn, New TordaNo.frmTransferEntry, "Transfer Inventory Table", frmParent)
         Try
             Dim tbMain As FWControls.FWToolbar = frm.FormToolBar
             ' 4 brakes and 2 lamps go south, where there are no lamps yet.
             Dim strShown As String = InventoryFormTests.Answered("Yes", Sub()
-                                                                               TordaNoTests.ClickToolbar(tbMain, "cmdNew")
+                                                                               ClickToolbar(tbMain, "cmdNew")
                                                                                InventoryFormTests.SetLookup(frm, "lookFromLocation", "TRF-NORTH", intNorth)
                                                                                InventoryFormTests.SetLookup(frm, "lookToLocation", "TRF-SOUTH", intSouth)
-                                                                               TordaNoTests.ClickToolbar(tbMain, "cmdSave")
+                                                                               ClickToolbar(tbMain, "cmdSave")
                                                                                CType(Field(frm, "btnPartInfo"), Button).PerformClick()
-                                                                               TordaNoTests.ClickToolbar(tbMain, "cmdNew")
+                                                                               ClickToolbar(tbMain, "cmdNew")
                                                                                PartChosen(frm, "TRF-BRAKE", PartID(intBrake))
                                                                                Field(frm, "numQuantity").Text = "4"
-                                                                               TordaNoTests.ClickToolbar(tbMain, "cmdSave")
-                                                                               TordaNoTests.ClickToolbar(tbMain, "cmdNew")
+                                                                               ClickToolbar(tbMain, "cmdSave")
+                                                                               ClickToolbar(tbMain, "cmdNew")
                                                                                PartChosen(frm, "TRF-LAMP", PartID(intLamp))
                                                                                Field(frm, "numQuantity").Text = "2"
-                                                                               TordaNoTests.ClickToolbar(tbMain, "cmdSave")
+                                                                               ClickToolbar(tbMain, "cmdSave")
                                                                                CType(Field(frm, "btnLocationInfo"), Button).PerformClick()
-                                                                               TordaNoTests.ClickToolbar(tbMain, "cmdSpecial")
+                                                                               ClickToolbar(tbMain, "cmdSpecial")
                                                                            End Sub)
             Assert.Contains("posted successfully", strShown)
             ' Brakes: 6 left north at 4.00; south (4 x 5.00 + 4 x 4.00) / 8. Lamps: 3 north, 2 south at 1.00.
@@ -373,7 +371,7 @@ Public Class InventoryJobTests
             Assert.Equal("TRF-SOUTH", Field(frm, "lookToLocation").Text)
             Assert.Equal("CLOSED", Field(frm, "txtStatus").Text)
 
-            Dim strPrinted As String = ReportTests.Printed(Sub() TordaNoTests.ClickToolbar(tbMain, "cmdPrint"))
+            Dim strPrinted As String = ReportTests.Printed(Sub() ClickToolbar(tbMain, "cmdPrint"))
             Assert.Equal(New String() {"TRF-BRAKE", "TRF-LAMP"}, ReportTests.Codes(strPrinted, "TRF-").Where(Function(c) Not c.Contains("NORTH") AndAlso Not c.Contains("SOUTH")).Distinct().ToArray())
             Dim strNumber As String = Field(frm, "numTranNo").Text
             strPrinted = ReportPrinted(New FWReportForms.frmTransferInventoryReports, "Transfer Inventory Reports", Sub(frmReports) Chosen(frmReports, strNumber, strNumber, "CLOSED"))
@@ -390,18 +388,18 @@ Public Class InventoryJobTests
     <Fact>
     Public Sub PartCodesAreAddedFoundEditedDeletedAndListedButUnknownStays()
         Dim frmParent As Form = Nothing
-        Dim frm As TordaNo.frmStandard = forms.OpenForm(New TordaNo.frmPartTable, "Part Code Table", frmParent)
+        Dim frm As TordaNo.frmStandard = OpenForm(cn, New TordaNo.frmPartTable, "Part Code Table", frmParent)
         Try
             Dim tbMain As FWControls.FWToolbar = frm.FormToolBar
             Dim strShown As String = InventoryFormTests.Answered("OK", Sub()
                                                                               For Each strPart As String In {"PRT-WIPER", "PRT-AXLE"}
-                                                                                  TordaNoTests.ClickToolbar(tbMain, "cmdNew")
+                                                                                  ClickToolbar(tbMain, "cmdNew")
                                                                                   Field(frm, "txtPartCode").Text = strPart
                                                                                   Field(frm, "txtDescription").Text = strPart & " PART"
                                                                                   Field(frm, "numWarrantyDays").Text = "90"
                                                                                   CType(Field(frm, "chkActive"), CheckBox).Checked = (strPart = "PRT-WIPER")
                                                                                   InventoryFormTests.SetLookup(frm, "lookCategoryCode", "UNKNOWN", 1)
-                                                                                  TordaNoTests.ClickToolbar(tbMain, "cmdSave")
+                                                                                  ClickToolbar(tbMain, "cmdSave")
                                                                               Next
                                                                           End Sub)
             Assert.True(strShown Is Nothing, strShown)
@@ -410,9 +408,9 @@ Public Class InventoryJobTests
             ' Found by description; edited.
             Found(tbMain, GarroRo.clsPartTable.sortDescription, "PRT-WIPER", "NO FILTER")
             Assert.Equal("PRT-WIPER", Field(frm, "txtPartCode").Text)
-            TordaNoTests.ClickToolbar(tbMain, "cmdEdit")
+            ClickToolbar(tbMain, "cmdEdit")
             Field(frm, "txtDescription").Text = "WIPER BLADE"
-            TordaNoTests.ClickToolbar(tbMain, "cmdSave")
+            ClickToolbar(tbMain, "cmdSave")
             Assert.Equal("WIPER BLADE", Scalar("SELECT Description FROM PartCodeTable WHERE PartCode = 'PRT-WIPER'"))
 
             ' The list of the range's active codes.
@@ -424,10 +422,10 @@ Public Class InventoryJobTests
 
             ' The UNKNOWN code is not deleted; another is.
             Found(tbMain, GarroRo.clsPartTable.sortPartCode, "UNKNOWN", "NO FILTER")
-            strShown = InventoryFormTests.Answered("Yes", Sub() TordaNoTests.ClickToolbar(tbMain, "cmdDelete"))
+            strShown = InventoryFormTests.Answered("Yes", Sub() ClickToolbar(tbMain, "cmdDelete"))
             Assert.Contains("can not delete the system constant UNKNOWN code", strShown)
             Found(tbMain, GarroRo.clsPartTable.sortPartCode, "PRT-AXLE", "NO FILTER")
-            InventoryFormTests.Answered("Yes", Sub() TordaNoTests.ClickToolbar(tbMain, "cmdDelete"))
+            InventoryFormTests.Answered("Yes", Sub() ClickToolbar(tbMain, "cmdDelete"))
             Assert.Equal(New String() {"PRT-WIPER", "UNKNOWN"}, Rows("SELECT PartCode FROM PartCodeTable WHERE PartCode LIKE 'PRT-%' OR PartID = 1 ORDER BY PartCode"))
         Finally
             frmParent.Close()
@@ -588,10 +586,6 @@ Public Class InventoryJobTests
         Return codes.NewCode(strTable, strColumn, strCode, strMoreColumn, objMore)
     End Function
 
-    Private Shared Function Field(ByVal frm As Form, ByVal strName As String) As Control
-        Return TordaNoTests.FindControl(frm, strName)
-    End Function
-
     ''' <summary>The test's connection, which the forms share (closing a form closes it).</summary>
     Private Function Db() As SqlConnection
         If cn.State = ConnectionState.Closed Then cn.Open()
@@ -613,7 +607,7 @@ Public Class InventoryJobTests
             frmReports.HelpPath = Space(0)
             frmReports.Show()
             chooseOn(frmReports)
-            Return ReportTests.Printed(Sub() TordaNoTests.ClickToolbar(frmReports.FormToolBar, "cmdPrint"))
+            Return ReportTests.Printed(Sub() ClickToolbar(frmReports.FormToolBar, "cmdPrint"))
         Finally
             frmMdi.Close()
         End Try

@@ -316,21 +316,6 @@ Public Class MasterTableJobTests
                               End Sub)
     End Function
 
-    Private Shared Function Field(ByVal frm As Form, ByVal strName As String) As Control
-        Return TordaNoTests.FindControl(frm, strName)
-    End Function
-
-    Private Shared Sub ClickToolbar(ByVal tbMain As FWControls.FWToolbar, ByVal strCommand As String)
-        TordaNoTests.ClickToolbar(tbMain, strCommand)
-    End Sub
-
-    Private Shared Sub Find(ByVal tbMain As FWControls.FWToolbar, ByVal strCriteria As String, Optional ByVal strSortOrder As String = Nothing)
-        CodeTableFormTests.Find(tbMain, strCriteria, strSortOrder)
-    End Sub
-
-    Private Shared Sub Pick(ByVal frm As Form, ByVal strField As String, ByVal strCode As String)
-        CodeTableFormTests.Pick(frm, strField, strCode)
-    End Sub
 End Class
 
 ''' <summary>
@@ -413,19 +398,4 @@ Public Class TireFlatJobTests
                End Sub)
     End Sub
 
-    Private Shared Function Field(ByVal frm As Form, ByVal strName As String) As Control
-        Return TordaNoTests.FindControl(frm, strName)
-    End Function
-
-    Private Shared Sub ClickToolbar(ByVal tbMain As FWControls.FWToolbar, ByVal strCommand As String)
-        TordaNoTests.ClickToolbar(tbMain, strCommand)
-    End Sub
-
-    Private Shared Sub Find(ByVal tbMain As FWControls.FWToolbar, ByVal strCriteria As String, Optional ByVal strSortOrder As String = Nothing)
-        CodeTableFormTests.Find(tbMain, strCriteria, strSortOrder)
-    End Sub
-
-    Private Shared Sub Pick(ByVal frm As Form, ByVal strField As String, ByVal strCode As String)
-        CodeTableFormTests.Pick(frm, strField, strCode)
-    End Sub
 End Class

@@ -328,7 +328,4 @@ Public Class ProcessFormTests
         Return String.Join("|", colRows)
     End Function
 
-    Private Shared Function FindControl(ByVal ctlParent As Control, ByVal strName As String) As Control
-        Return SharedTests.AllControls(ctlParent).Single(Function(c) c.Name = strName)
-    End Function
 End Class

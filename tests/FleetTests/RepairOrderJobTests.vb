@@ -12,12 +12,10 @@ Public Class RepairOrderJobTests
     Implements IClassFixture(Of TestDatabase)
 
     Private ReadOnly cn As SqlConnection
-    Private ReadOnly tordano As TordaNoTests
     Private ReadOnly codetables As CodeTableFormTests
 
     Public Sub New(ByVal db As TestDatabase)
         cn = db.Connection
-        tordano = New TordaNoTests(db)
         codetables = New CodeTableFormTests(db)
     End Sub
 
@@ -51,16 +49,16 @@ Public Class RepairOrderJobTests
                     Click(frm, "cmdNew")
                     Enter(frm, "lookMechanicVendor", "MECH 1")
                     Enter(frm, "numLaborTime", "2.5")
-                    Assert.Equal(100D, InventoryFormTests.Number(frm, "numLaborTotal"))
+                    Assert.Equal(100D, Number(frm, "numLaborTotal"))
                     Click(frm, "cmdSave")
 
                     ' Four pads from stock at 20.00, taxed at the order's tax code (6%): 84.80.
                     Panel(frm, "btnPartInfo")
                     Click(frm, "cmdNew")
                     Enter(frm, "lookPartCode", "PAD")
-                    Assert.Equal(10D, InventoryFormTests.Number(frm, "numQtyOnHand"))
+                    Assert.Equal(10D, Number(frm, "numQtyOnHand"))
                     Enter(frm, "numPartQty", "4")
-                    Assert.Equal(84.8D, InventoryFormTests.Number(frm, "numPartTotal"))
+                    Assert.Equal(84.8D, Number(frm, "numPartTotal"))
                     Click(frm, "cmdSave")
 
                     ' An outside repair: the vendor's work, taxed at his labor rate (5%): 315.00.
@@ -73,15 +71,15 @@ Public Class RepairOrderJobTests
                     Click(frm, "cmdNew")
                     Enter(frm, "lookMechanicVendor", "ACME TOW")
                     Enter(frm, "numLaborTime", "300")
-                    Assert.Equal(315D, InventoryFormTests.Number(frm, "numLaborTotal"))
+                    Assert.Equal(315D, Number(frm, "numLaborTotal"))
                     Click(frm, "cmdSave")
                     Panel(frm, "btnGeneralInfo")
                 End Sub)
             Assert.True(strShown Is Nothing, strShown)
-            Assert.Equal(415D, InventoryFormTests.Number(frm, "numROLabor"))
-            Assert.Equal(84.8D, InventoryFormTests.Number(frm, "numROParts"))
-            Assert.Equal(15D, InventoryFormTests.Number(frm, "numROOther"))
-            Assert.Equal(514.8D, InventoryFormTests.Number(frm, "numROTotal"))
+            Assert.Equal(415D, Number(frm, "numROLabor"))
+            Assert.Equal(84.8D, Number(frm, "numROParts"))
+            Assert.Equal(15D, Number(frm, "numROOther"))
+            Assert.Equal(514.8D, Number(frm, "numROTotal"))
             Assert.Equal("OPEN|415|84.8|15|10000", Row("SELECT Status, ROLabor, ROParts, ROOther, Odometer FROM ROHeaderTable WHERE UnitID = @p0", intUnit))
             Assert.Equal("6", Row("SELECT QtyOnHand FROM InventoryMasterTable WHERE InventoryID = @p0", intInventory))
             ' Printed from the screen: the order with its repairs.
@@ -121,7 +119,7 @@ Public Class RepairOrderJobTests
                     Click(frm, "cmdNew")
                     Enter(frm, "lookPartCode", "PAD 12")
                     Enter(frm, "numPartQty", "1")
-                    Assert.Equal(1.2D, InventoryFormTests.Number(frm, "numPartTax"))
+                    Assert.Equal(1.2D, Number(frm, "numPartTax"))
                     Click(frm, "cmdSave")
                     ' Two hoses bought from a vendor at 10.00, his rate (7%) and 3.00 freight: 24.40.
                     Click(frm, "cmdNew")
@@ -133,12 +131,12 @@ Public Class RepairOrderJobTests
                     Enter(frm, "numPartCost", "10")
                     Enter(frm, "numPartFreight", "3")
                     Enter(frm, "numPartQty", "2")
-                    Assert.Equal(24.4D, InventoryFormTests.Number(frm, "numPartTotal"))
+                    Assert.Equal(24.4D, Number(frm, "numPartTotal"))
                     Click(frm, "cmdSave")
                     Panel(frm, "btnGeneralInfo")
                 End Sub)
             Assert.True(strShown Is Nothing, strShown)
-            Assert.Equal(45.6D, InventoryFormTests.Number(frm, "numROParts"))
+            Assert.Equal(45.6D, Number(frm, "numROParts"))
             Assert.Equal("2|10|1.4|3", Row("SELECT ROQty, ROCost, ROTax, ROFreight FROM ROOutsidePartsTable INNER JOIN PartCodeTable ON ROOutsidePartsTable.PartID = PartCodeTable.PartID WHERE PartCode = 'HOSE 12'"))
         Finally
             Scalar("UPDATE SystemControlTable SET UseUnitTaxRate = 0")
@@ -164,7 +162,7 @@ Public Class RepairOrderJobTests
                         Click(frm, "cmdSave")
                     Next
                     ' Three filters go on the order of TRUCK 21, found by its unit.
-                    CodeTableFormTests.Find(frm.FormToolBar, "TRUCK 21", "UNIT ID")
+                    Find(frm.FormToolBar, "TRUCK 21", "UNIT ID")
                     Assert.Equal("A-21", Field(frm, "txtAltRONumber").Text)
                     Panel(frm, "btnRepairCodes")
                     Click(frm, "cmdNew")
@@ -196,7 +194,7 @@ Public Class RepairOrderJobTests
             ' warns, and No keeps the order as it was.
             strShown = InventoryFormTests.Answered("No",
                 Sub()
-                    CodeTableFormTests.Find(frm.FormToolBar, Row("SELECT ROHeaderID FROM ROHeaderTable WHERE AlternateRONumber = 'A-20'"), "RO NUMBER")
+                    Find(frm.FormToolBar, Row("SELECT ROHeaderID FROM ROHeaderTable WHERE AlternateRONumber = 'A-20'"), "RO NUMBER")
                     Click(frm, "cmdEdit")
                     Enter(frm, "txtAltRONumber", "A-21")
                     Click(frm, "cmdSave")
@@ -208,7 +206,7 @@ Public Class RepairOrderJobTests
             ' Deleting the order of TRUCK 21 puts its two filters back and takes its lines with it.
             strShown = InventoryFormTests.Answered("Yes",
                 Sub()
-                    CodeTableFormTests.Find(frm.FormToolBar, "A-21", "ALT. RO NUMBER")
+                    Find(frm.FormToolBar, "A-21", "ALT. RO NUMBER")
                     Click(frm, "cmdDelete")
                 End Sub)
             Assert.Equal("10", Stock(intInventory))
@@ -241,7 +239,7 @@ Public Class RepairOrderJobTests
             ' Closed through the Close Repair Order window, as it comes up: CLOSED today.
             Dim strShown As String = InventoryFormTests.Answered("Close RO",
                 Sub()
-                    CodeTableFormTests.Find(frm.FormToolBar, CStr(intOrder), "RO NUMBER")
+                    Find(frm.FormToolBar, CStr(intOrder), "RO NUMBER")
                     Click(frm, "cmdSpecial")
                 End Sub)
             Assert.True(strShown.StartsWith("Close Repair Order:") AndAlso Not strShown.Contains("Error"), strShown)
@@ -471,7 +469,7 @@ Public Class RepairOrderJobTests
         NewRow("CostCodeTable", "CostCode", "TIRES 80")
         NewRow("AssemblyCodeTable", "AssemblyCode", "WHEELS 80")
         Dim frmParent As Form = Nothing
-        Dim frm As TordaNo.frmStandard = tordano.OpenForm(New TordaNo.frmRepairCodeTable, "Repair Code Table", frmParent)
+        Dim frm As TordaNo.frmStandard = OpenForm(cn, New TordaNo.frmRepairCodeTable, "Repair Code Table", frmParent)
         Try
             Dim strShown As String = InventoryFormTests.Answered("Yes",
                 Sub()
@@ -484,14 +482,14 @@ Public Class RepairOrderJobTests
                         Click(frm, "cmdSave")
                     Next
                     ' Found by its code, and by its cost code: 2 hours, a tire procedure.
-                    CodeTableFormTests.Find(frm.FormToolBar, "ROTATE", GarroRo.clsRepairCodeTable.sortRepairCode)
+                    Find(frm.FormToolBar, "ROTATE", GarroRo.clsRepairCodeTable.sortRepairCode)
                     Click(frm, "cmdEdit")
                     Enter(frm, "numStandardTime", "2")
                     CType(Field(frm, "chkTireProcedure"), CheckBox).Checked = True
                     Click(frm, "cmdSave")
-                    CodeTableFormTests.Find(frm.FormToolBar, "TIRES 80", GarroRo.clsRepairCodeTable.sortCostCode)
+                    Find(frm.FormToolBar, "TIRES 80", GarroRo.clsRepairCodeTable.sortCostCode)
                     Assert.Equal("TIRES 80", Field(frm, "lookCostCode").Text)
-                    CodeTableFormTests.Find(frm.FormToolBar, "ALIGN 80", GarroRo.clsRepairCodeTable.sortRepairCode)
+                    Find(frm.FormToolBar, "ALIGN 80", GarroRo.clsRepairCodeTable.sortRepairCode)
                     Click(frm, "cmdDelete")
                 End Sub)
             Assert.True(strShown.Contains("Do you want to delete the current record?") AndAlso Not strShown.Contains("Error"), strShown)
@@ -501,7 +499,7 @@ Public Class RepairOrderJobTests
             ' The UNKNOWN code that new records point at is refused.
             strShown = InventoryFormTests.Answered("Yes",
                 Sub()
-                    CodeTableFormTests.Find(frm.FormToolBar, "UNKNOWN", GarroRo.clsRepairCodeTable.sortRepairCode)
+                    Find(frm.FormToolBar, "UNKNOWN", GarroRo.clsRepairCodeTable.sortRepairCode)
                     Click(frm, "cmdDelete")
                 End Sub)
             Assert.Contains("You can not delete the system constant UNKNOWN code.", strShown)
@@ -522,7 +520,7 @@ Public Class RepairOrderJobTests
         Dim intUnit As Integer = NewUnit("TRUCK 90", 1000)
         Scalar("UPDATE UnitMasterTable SET PMGroupID = @p1 WHERE UnitID = @p0", intUnit, intGroup)
         Dim frmParent As Form = Nothing
-        Dim frm As TordaNo.frmStandard = tordano.OpenForm(New TordaNo.frmPMGroupScheduleTable, "PM Group Schedule Table", frmParent)
+        Dim frm As TordaNo.frmStandard = OpenForm(cn, New TordaNo.frmPMGroupScheduleTable, "PM Group Schedule Table", frmParent)
         Try
             ' A schedule with no days is questioned; Cancel keeps it open for them.
             Dim strShown As String = InventoryFormTests.Answered("Cancel",
@@ -545,7 +543,7 @@ Public Class RepairOrderJobTests
                     Enter(frm, "numServiceDays", "180")
                     CType(Field(frm, "cmbTypeSchedule"), ComboBox).SelectedItem = "REGULAR"
                     Click(frm, "cmdSave")
-                    CodeTableFormTests.Find(frm.FormToolBar, "LUBE 90", GarroRo.clsPMGroupScheduleTable.sortRepairCode)
+                    Find(frm.FormToolBar, "LUBE 90", GarroRo.clsPMGroupScheduleTable.sortRepairCode)
                     Click(frm, "cmdEdit")
                     Enter(frm, "numServiceMiles", "6000")
                     Click(frm, "cmdSave")
@@ -668,23 +666,19 @@ Public Class RepairOrderJobTests
 
     ''' <summary>Opens the repair order screen as CreateForm does, with the inventory module on.</summary>
     Private Function OpenRepairOrders(ByRef frmParent As Form) As TordaNo.frmStandard
-        Dim frm As TordaNo.frmStandard = tordano.OpenForm(New TordaNo.frmRepairOrder, "Repair Order Table", frmParent)
+        Dim frm As TordaNo.frmStandard = OpenForm(cn, New TordaNo.frmRepairOrder, "Repair Order Table", frmParent)
         frm.HasInventory = True
         Return frm
     End Function
 
-    Private Shared Function Field(ByVal frm As Form, ByVal strName As String) As Control
-        Return InventoryFormTests.Field(frm, strName)
-    End Function
-
     ''' <summary>Types into a field as a user does and moves on, so that it is validated.</summary>
     Private Shared Sub Enter(ByVal frm As Form, ByVal strName As String, ByVal strText As String)
-        CodeTableFormTests.Pick(frm, strName, strText)
+        Pick(frm, strName, strText)
         Application.DoEvents()
     End Sub
 
     Private Shared Sub Click(ByVal frm As TordaNo.frmStandard, ByVal strCommand As String)
-        TordaNoTests.ClickToolbar(frm.FormToolBar, strCommand)
+        ClickToolbar(frm.FormToolBar, strCommand)
         Application.DoEvents()
     End Sub
 

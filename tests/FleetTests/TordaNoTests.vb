@@ -17,7 +17,7 @@ Public Class TordaNoTests
     <Fact>
     Public Sub TheToolbarTakesTheJobCodeTableFromBrowseToAddAndBack()
         Dim frmParent As Form = Nothing
-        Dim frm As TordaNo.frmStandard = OpenForm(New TordaNo.frmJobCodeTable, "Job Code Table", frmParent)
+        Dim frm As TordaNo.frmStandard = OpenForm(cn, New TordaNo.frmJobCodeTable, "Job Code Table", frmParent)
         Try
             Dim tbMain As FWControls.FWToolbar = frm.FormToolBar
             Assert.Equal(FWShared.eFormMode.BrowseMode, CType(frm.FormMode, FWShared.eFormMode))
@@ -41,7 +41,7 @@ Public Class TordaNoTests
     <Fact>
     Public Sub EditingTheUnknownJobKeepsItsCodeLocked()
         Dim frmParent As Form = Nothing
-        Dim frm As TordaNo.frmStandard = OpenForm(New TordaNo.frmJobCodeTable, "Job Code Table", frmParent)
+        Dim frm As TordaNo.frmStandard = OpenForm(cn, New TordaNo.frmJobCodeTable, "Job Code Table", frmParent)
         Try
             Dim tbMain As FWControls.FWToolbar = frm.FormToolBar
             CType(FindControl(tbMain, "btnLoadSQL"), Button).PerformClick()
@@ -59,7 +59,7 @@ Public Class TordaNoTests
     <Fact>
     Public Sub TheBrowseCommandListsTheRecordsInTheBrowseWindow()
         Dim frmParent As Form = Nothing
-        Dim frm As TordaNo.frmStandard = OpenForm(New TordaNo.frmJobCodeTable, "Job Code Table", frmParent)
+        Dim frm As TordaNo.frmStandard = OpenForm(cn, New TordaNo.frmJobCodeTable, "Job Code Table", frmParent)
         Using watch As New ModalWatch()
             Try
                 CType(FindControl(frm.FormToolBar, "btnLoadSQL"), Button).PerformClick()
@@ -126,39 +126,4 @@ Public Class TordaNoTests
         Assert.Equal(1500.0, CDbl(cmd.ExecuteScalar()))
     End Sub
 
-    ''' <summary>Sets what frmMain.CreateForm sets on a standard screen, then shows it as an MDI child.</summary>
-    Friend Function OpenForm(ByVal frm As TordaNo.frmStandard, ByVal strFormName As String, ByRef frmParent As Form) As TordaNo.frmStandard
-        frmParent = New Form
-        frmParent.IsMdiContainer = True
-        frmParent.Show()
-        frm.Name = strFormName
-        frm.InitializeForm(cn, FWShared.conDefaultCompany)
-        frm.SecurityID = 0
-        frm.SystemID = 1
-        frm.UserName = "TESTER"
-        frm.ReadOnlyForm = False
-        frm.HelpPath = Space(0)
-        frm.BasicSystem = True
-        frm.MdiParent = frmParent
-        frm.Show()
-        Return frm
-    End Function
-
-    Friend Shared Function FindControl(ByVal ctlParent As Control, ByVal strName As String) As Control
-        Return SharedTests.AllControls(ctlParent).Single(Function(c) c.Name = strName)
-    End Function
-
-    ''' <summary>Clicks the toolbar button whose Tag is the command, as a mouse click does.</summary>
-    Friend Shared Sub ClickToolbar(ByVal tbMain As FWControls.FWToolbar, ByVal strCommand As String)
-        Dim miClick = GetType(ToolBar).GetMethod("OnButtonClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
-        For Each tbBar As ToolBar In SharedTests.AllControls(tbMain).OfType(Of ToolBar)()
-            For Each tbbButton As ToolBarButton In tbBar.Buttons
-                If CStr(tbbButton.Tag) = strCommand Then
-                    miClick.Invoke(tbBar, New Object() {New ToolBarButtonClickEventArgs(tbbButton)})
-                    Return
-                End If
-            Next
-        Next
-        Throw New ArgumentException("No toolbar button for " & strCommand)
-    End Sub
 End Class

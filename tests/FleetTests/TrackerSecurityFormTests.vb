@@ -25,18 +25,18 @@ Public Class TrackerSecurityFormTests
         AddUnit("VAN 2")
         Dim frmParent As Form = Nothing
         Using watch As New ModalWatch
-            Dim frm As TordaNo.frmStandard = OpenForm(New TordaNo.frmTrackerMasterTable, "Tracker Master Table", frmParent)
+            Dim frm As TordaNo.frmStandard = OpenForm(cn, New TordaNo.frmTrackerMasterTable, "Tracker Master Table", frmParent, bHasTracker:=True)
             Try
                 Dim tbMain As FWControls.FWToolbar = frm.FormToolBar
-                TordaNoTests.FindControl(tbMain, "txtCriteria").Text = "VAN 2"
-                CType(TordaNoTests.FindControl(tbMain, "btnLoadSQL"), Button).PerformClick()
-                Assert.Equal("VAN 2", TordaNoTests.FindControl(frm, "txtUnitID").Text)
+                FindControl(tbMain, "txtCriteria").Text = "VAN 2"
+                CType(FindControl(tbMain, "btnLoadSQL"), Button).PerformClick()
+                Assert.Equal("VAN 2", FindControl(frm, "txtUnitID").Text)
                 Assert.False(tbMain.NewButtonEnabled)
                 Assert.False(tbMain.DeleteButtonEnabled)
 
                 ClickToolbar(tbMain, "cmdEdit", True)
-                TordaNoTests.FindControl(frm, "numDailyRate").Text = "80"
-                TordaNoTests.FindControl(frm, "txtComments").Text = "SPARE"
+                FindControl(frm, "numDailyRate").Text = "80"
+                FindControl(frm, "txtComments").Text = "SPARE"
                 ClickToolbar(tbMain, "cmdSave", True)
                 Assert.Equal(80D, CDec(Scalar("SELECT DailyRate FROM TrackerMasterTable WHERE UnitID = " & UnitID("VAN 2"))))
                 Assert.Equal("SPARE", Scalar("SELECT Comments FROM TrackerMasterTable WHERE UnitID = " & UnitID("VAN 2")))
@@ -71,17 +71,17 @@ Public Class TrackerSecurityFormTests
         Dim datOut As Date = Today.AddDays(1).AddHours(8)
         Dim frmParent As Form = Nothing
         Using watch As New ModalWatch
-            Dim frm As TordaNo.frmStandard = OpenForm(New TordaNo.frmTrackerMasterTable, "Tracker Master Table", frmParent)
+            Dim frm As TordaNo.frmStandard = OpenForm(cn, New TordaNo.frmTrackerMasterTable, "Tracker Master Table", frmParent, bHasTracker:=True)
             Try
                 Dim tbMain As FWControls.FWToolbar = frm.FormToolBar
-                TordaNoTests.FindControl(tbMain, "txtCriteria").Text = "TRAILER 9"
-                CType(TordaNoTests.FindControl(tbMain, "btnLoadSQL"), Button).PerformClick()
+                FindControl(tbMain, "txtCriteria").Text = "TRAILER 9"
+                CType(FindControl(tbMain, "btnLoadSQL"), Button).PerformClick()
 
                 Move(frm, "CUSTOMER", "ACME", datOut, 1200)
                 Assert.True(watch.Shown Is Nothing, watch.Shown)
-                Assert.Equal("CUSTOMER", TordaNoTests.FindControl(frm, "txtLocationType").Text)
-                Assert.Equal("ACME", TordaNoTests.FindControl(frm, "txtCustomerCode").Text)
-                Assert.True(CType(TordaNoTests.FindControl(frm, "chkOnRent"), CheckBox).Checked)
+                Assert.Equal("CUSTOMER", FindControl(frm, "txtLocationType").Text)
+                Assert.Equal("ACME", FindControl(frm, "txtCustomerCode").Text)
+                Assert.True(CType(FindControl(frm, "chkOnRent"), CheckBox).Checked)
 
                 Move(frm, "GARAGE", "YARD", datOut.AddDays(2), 1450)
                 Assert.True(watch.Shown Is Nothing, watch.Shown)
@@ -136,26 +136,26 @@ Public Class TrackerSecurityFormTests
 
         Dim frmParent As Form = Nothing
         Using watch As New ModalWatch
-            Dim frm As TordaNo.frmStandard = OpenForm(New TordaNo.frmTrackerHistoryTable, "Tracker History Table", frmParent)
+            Dim frm As TordaNo.frmStandard = OpenForm(cn, New TordaNo.frmTrackerHistoryTable, "Tracker History Table", frmParent, bHasTracker:=True)
             Try
                 Dim tbMain As FWControls.FWToolbar = frm.FormToolBar
-                CType(TordaNoTests.FindControl(tbMain, "cmbSortOrder"), ComboBox).SelectedItem = GarroRo.clsTrackerHistoryTable.sortCustomerCode
-                TordaNoTests.FindControl(tbMain, "txtCriteria").Text = "BETA CO"
-                CType(TordaNoTests.FindControl(tbMain, "btnLoadSQL"), Button).PerformClick()
-                Assert.Equal("TRUCK 12", TordaNoTests.FindControl(frm, "txtUnitID").Text)
-                Assert.Equal("BETA CO", TordaNoTests.FindControl(frm, "txtCustomerCode").Text)
-                Assert.Equal(3D, CType(TordaNoTests.FindControl(frm, "numTotalDays"), FWControls.FWNumber).Value)
-                Assert.Equal(150D, CType(TordaNoTests.FindControl(frm, "numNetCost"), FWControls.FWNumber).Value)
+                CType(FindControl(tbMain, "cmbSortOrder"), ComboBox).SelectedItem = GarroRo.clsTrackerHistoryTable.sortCustomerCode
+                FindControl(tbMain, "txtCriteria").Text = "BETA CO"
+                CType(FindControl(tbMain, "btnLoadSQL"), Button).PerformClick()
+                Assert.Equal("TRUCK 12", FindControl(frm, "txtUnitID").Text)
+                Assert.Equal("BETA CO", FindControl(frm, "txtCustomerCode").Text)
+                Assert.Equal(3D, CType(FindControl(frm, "numTotalDays"), FWControls.FWNumber).Value)
+                Assert.Equal(150D, CType(FindControl(frm, "numNetCost"), FWControls.FWNumber).Value)
                 ' The history is written by the moves: it is corrected here, never added to or cut.
                 Assert.False(tbMain.NewButtonEnabled)
                 Assert.False(tbMain.DeleteButtonEnabled)
 
                 ClickToolbar(tbMain, "cmdEdit", True)
-                TordaNoTests.FindControl(frm, "numTotalDays").Text = "2"
-                TordaNoTests.FindControl(frm, "txtComments").Text = "RETURNED EARLY"
+                FindControl(frm, "numTotalDays").Text = "2"
+                FindControl(frm, "txtComments").Text = "RETURNED EARLY"
                 ClickToolbar(tbMain, "cmdSave", True)
                 Assert.True(watch.Shown Is Nothing, watch.Shown)
-                Assert.Equal(100D, CType(TordaNoTests.FindControl(frm, "numNetCost"), FWControls.FWNumber).Value)
+                Assert.Equal(100D, CType(FindControl(frm, "numNetCost"), FWControls.FWNumber).Value)
                 Dim dtHistory As DataTable = Table("SELECT TotalDays, Comments FROM TrackerHistoryTable WHERE UnitID = " & intUnitID & " ORDER BY StopDateTime")
                 Assert.Equal("", dtHistory.Rows(0)("Comments"))
                 Assert.Equal(2, CInt(dtHistory.Rows(1)("TotalDays")))
@@ -179,7 +179,7 @@ Public Class TrackerSecurityFormTests
         Dim intClerk As Integer
         Dim frmParent As Form = Nothing
         Using watch As New ModalWatch
-            Dim frm As TordaNo.frmStandard = OpenForm(New TordaNo.frmSecurityTable, "Security Master Table", frmParent)
+            Dim frm As TordaNo.frmStandard = OpenForm(cn, New TordaNo.frmSecurityTable, "Security Master Table", frmParent, bHasTracker:=True)
             Try
                 Dim tbMain As FWControls.FWToolbar = frm.FormToolBar
                 ' A user without a name is refused with its message.
@@ -192,8 +192,8 @@ Public Class TrackerSecurityFormTests
 
                 For Each strUser As String In {"CLERK", "MANAGER"}
                     If frm.FormMode <> FWShared.eFormMode.AddMode Then ClickToolbar(tbMain, "cmdNew", True)
-                    TordaNoTests.FindControl(frm, "txtUserName").Text = strUser
-                    TordaNoTests.FindControl(frm, "txtPassword").Text = strUser.Substring(0, 3) & "1"
+                    FindControl(frm, "txtUserName").Text = strUser
+                    FindControl(frm, "txtPassword").Text = strUser.Substring(0, 3) & "1"
                     ClickToolbar(tbMain, "cmdSave", True)
                 Next
                 intClerk = CInt(Scalar("SELECT SecurityID FROM SecurityCodeTable WHERE UserName = 'CLERK'"))
@@ -208,16 +208,16 @@ Public Class TrackerSecurityFormTests
                     Assert.True(dtRights.Rows.Cast(Of DataRow)().All(Function(r) CBool(r("Granted"))))
                 Next
 
-                TordaNoTests.FindControl(tbMain, "txtCriteria").Text = "CLERK"
-                CType(TordaNoTests.FindControl(tbMain, "btnLoadSQL"), Button).PerformClick()
-                Assert.Equal("CLERK", TordaNoTests.FindControl(frm, "txtUserName").Text)
+                FindControl(tbMain, "txtCriteria").Text = "CLERK"
+                CType(FindControl(tbMain, "btnLoadSQL"), Button).PerformClick()
+                Assert.Equal("CLERK", FindControl(frm, "txtUserName").Text)
                 ClickToolbar(tbMain, "cmdEdit", True)
                 SelectRight(frm, "dgPermissions", "Unit Master Table")
-                CType(TordaNoTests.FindControl(frm, "chkTableGranted"), CheckBox).Checked = False
+                CType(FindControl(frm, "chkTableGranted"), CheckBox).Checked = False
                 SelectRight(frm, "dgPermissions", "Vendor Code Table")
-                CType(TordaNoTests.FindControl(frm, "chkTableReadOnly"), CheckBox).Checked = True
+                CType(FindControl(frm, "chkTableReadOnly"), CheckBox).Checked = True
                 SelectRight(frm, "dgReports", "Unit Tracker Reports")
-                CType(TordaNoTests.FindControl(frm, "chkReportGranted"), CheckBox).Checked = False
+                CType(FindControl(frm, "chkReportGranted"), CheckBox).Checked = False
                 ClickToolbar(tbMain, "cmdSave", True)
                 Assert.Equal(strRefused, watch.Shown)
 
@@ -230,8 +230,8 @@ Public Class TrackerSecurityFormTests
                 Assert.Contains("Unit Tracker Reports", strPrinted)
                 Assert.DoesNotContain("MANAGER", strPrinted)
 
-                TordaNoTests.FindControl(tbMain, "txtCriteria").Text = "MANAGER"
-                CType(TordaNoTests.FindControl(tbMain, "btnLoadSQL"), Button).PerformClick()
+                FindControl(tbMain, "txtCriteria").Text = "MANAGER"
+                CType(FindControl(tbMain, "btnLoadSQL"), Button).PerformClick()
                 watch.Answer = "Yes"
                 ClickToolbar(tbMain, "cmdDelete", True)
                 Assert.Equal(0, CInt(Scalar("SELECT COUNT(*) FROM SecurityCodeTable WHERE SecurityID = " & intManager)))
@@ -279,11 +279,11 @@ Public Class TrackerSecurityFormTests
             Using watch As New ModalWatch(frmMain)
                 MainMenuItem(frmMain, "mnuTrackerMasterTable").PerformClick()
                 Dim frmTracker As TordaNo.frmStandard = frmMain.MdiChildren.OfType(Of TordaNo.frmTrackerMasterTable)().Single()
-                CType(TordaNoTests.FindControl(frmTracker.FormToolBar, "btnLoadSQL"), Button).PerformClick()
+                CType(FindControl(frmTracker.FormToolBar, "btnLoadSQL"), Button).PerformClick()
                 Assert.True(watch.Shown Is Nothing, watch.Shown)
                 Assert.True(frmTracker.ReadOnlyForm)
                 Assert.False(frmTracker.FormToolBar.EditButtonEnabled)
-                Assert.False(TordaNoTests.FindControl(frmTracker, "grpChangeLocation").Enabled)
+                Assert.False(FindControl(frmTracker, "grpChangeLocation").Enabled)
             End Using
         Finally
             frmMain.Close()
@@ -302,22 +302,22 @@ Public Class TrackerSecurityFormTests
     Public Sub TheSystemControlScreenSavesTheSettingsTheTrackerBillsBy()
         Dim frmParent As Form = Nothing
         Using watch As New ModalWatch
-            Dim frm As TordaNo.frmStandard = OpenForm(New TordaNo.frmSystemControlTable, "System Control Table", frmParent)
+            Dim frm As TordaNo.frmStandard = OpenForm(cn, New TordaNo.frmSystemControlTable, "System Control Table", frmParent, bHasTracker:=True)
             Try
                 Dim tbMain As FWControls.FWToolbar = frm.FormToolBar
-                Assert.Equal("DEFAULT COMPANY", TordaNoTests.FindControl(frm, "txtCompanyName").Text)
+                Assert.Equal("DEFAULT COMPANY", FindControl(frm, "txtCompanyName").Text)
                 Assert.False(tbMain.NewButtonEnabled)
                 Assert.False(tbMain.DeleteButtonEnabled)
 
                 ClickToolbar(tbMain, "cmdEdit", True)
-                TordaNoTests.FindControl(frm, "txtCompanyName").Text = "WRONG COMPANY"
+                FindControl(frm, "txtCompanyName").Text = "WRONG COMPANY"
                 ClickToolbar(tbMain, "cmdUndo", True)
-                Assert.Equal("DEFAULT COMPANY", TordaNoTests.FindControl(frm, "txtCompanyName").Text)
+                Assert.Equal("DEFAULT COMPANY", FindControl(frm, "txtCompanyName").Text)
 
                 ClickToolbar(tbMain, "cmdEdit", True)
-                TordaNoTests.FindControl(frm, "txtCompanyName").Text = "FLEET RENTALS"
-                TordaNoTests.FindControl(frm, "numHoursDailyRate").Text = "8"
-                TordaNoTests.FindControl(frm, "txtUserName1").Text = "Lease Number:"
+                FindControl(frm, "txtCompanyName").Text = "FLEET RENTALS"
+                FindControl(frm, "numHoursDailyRate").Text = "8"
+                FindControl(frm, "txtUserName1").Text = "Lease Number:"
                 ClickToolbar(tbMain, "cmdSave", True)
                 Assert.True(watch.Shown Is Nothing, watch.Shown)
                 Dim dtControl As DataTable = Table("SELECT CompanyName, HoursForDailyRate, UserName1, DaysForWeeklyRate FROM SystemControlTable WHERE SystemID = 1")
@@ -354,7 +354,7 @@ Public Class TrackerSecurityFormTests
 
     ''' <summary>Highlights the row of a right on one of the security screen's grids.</summary>
     Private Shared Sub SelectRight(ByVal frm As Form, ByVal strGrid As String, ByVal strItem As String)
-        Dim dgRights As DataGrid = CType(TordaNoTests.FindControl(frm, strGrid), DataGrid)
+        Dim dgRights As DataGrid = CType(FindControl(frm, strGrid), DataGrid)
         ' The grid's tab is chosen first, as a user does; the grid exists on screen only then.
         CType(dgRights.Parent.Parent, TabControl).SelectedTab = CType(dgRights.Parent, TabPage)
         Application.DoEvents()
@@ -362,32 +362,13 @@ Public Class TrackerSecurityFormTests
         dgRights.CurrentRowIndex = Enumerable.Range(0, dvRights.Count).Single(Function(i) CStr(dvRights(i)("SecurityItem")) = strItem)
     End Sub
 
-    ''' <summary>Sets what frmMain.CreateForm sets on a standard screen, then shows it as an MDI child.</summary>
-    Private Function OpenForm(ByVal frm As TordaNo.frmStandard, ByVal strFormName As String, ByRef frmParent As Form) As TordaNo.frmStandard
-        frmParent = New Form
-        frmParent.IsMdiContainer = True
-        frmParent.Show()
-        frm.Name = strFormName
-        frm.InitializeForm(cn, FWShared.conDefaultCompany)
-        frm.SecurityID = 0
-        frm.SystemID = 1
-        frm.UserName = "TESTER"
-        frm.ReadOnlyForm = False
-        frm.HelpPath = Space(0)
-        frm.HasTracker = True
-        frm.BasicSystem = True
-        frm.MdiParent = frmParent
-        frm.Show()
-        Return frm
-    End Function
-
     ''' <summary>Moves the unit on screen through the Change Location fields and Special.</summary>
     Private Sub Move(ByVal frm As TordaNo.frmStandard, ByVal strType As String, ByVal strCode As String, ByVal datMoved As Date, ByVal sngOdometer As Single)
-        CType(TordaNoTests.FindControl(frm, "cboNewLocationType"), ComboBox).SelectedItem = strType
-        TordaNoTests.FindControl(frm, "lookNewLocation").Text = strCode
-        TordaNoTests.FindControl(frm, "dMoveDate").Text = datMoved.ToShortDateString
-        TordaNoTests.FindControl(frm, "tMoveTime").Text = datMoved.ToShortTimeString
-        TordaNoTests.FindControl(frm, "numMoveOdometer").Text = sngOdometer.ToString
+        CType(FindControl(frm, "cboNewLocationType"), ComboBox).SelectedItem = strType
+        FindControl(frm, "lookNewLocation").Text = strCode
+        FindControl(frm, "dMoveDate").Text = datMoved.ToShortDateString
+        FindControl(frm, "tMoveTime").Text = datMoved.ToShortTimeString
+        FindControl(frm, "numMoveOdometer").Text = sngOdometer.ToString
         ClickToolbar(frm.FormToolBar, "cmdSpecial", True)
     End Sub
 
@@ -396,7 +377,7 @@ Public Class TrackerSecurityFormTests
         Dim tbbButton As ToolBarButton = (From tbBar In SharedTests.AllControls(tbMain).OfType(Of ToolBar)()
                                           From b As ToolBarButton In tbBar.Buttons Where CStr(b.Tag) = strCommand Select b).Single()
         Assert.Equal(bOffered, tbbButton.Enabled)
-        TordaNoTests.ClickToolbar(tbMain, strCommand)
+        FormSteps.ClickToolbar(tbMain, strCommand)
     End Sub
 
     ''' <summary>Prints through the toolbar into the Crystal stand-in's print folder; the text printed.</summary>

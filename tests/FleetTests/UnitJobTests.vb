@@ -605,25 +605,6 @@ Public Class UnitJobTests
         End Sub
     End Class
 
-    Private Shared Function Number(ByVal frm As Form, ByVal strName As String) As Decimal
-        Return CType(Field(frm, strName), FWControls.FWNumber).Value
-    End Function
-
-    Private Shared Function Field(ByVal frm As Form, ByVal strName As String) As Control
-        Return TordaNoTests.FindControl(frm, strName)
-    End Function
-
-    Private Shared Sub ClickToolbar(ByVal tbMain As FWControls.FWToolbar, ByVal strCommand As String)
-        TordaNoTests.ClickToolbar(tbMain, strCommand)
-    End Sub
-
-    Private Shared Sub Find(ByVal tbMain As FWControls.FWToolbar, ByVal strCriteria As String, Optional ByVal strSortOrder As String = Nothing)
-        CodeTableFormTests.Find(tbMain, strCriteria, strSortOrder)
-    End Sub
-
-    Private Shared Sub Pick(ByVal frm As Form, ByVal strField As String, ByVal strCode As String)
-        CodeTableFormTests.Pick(frm, strField, strCode)
-    End Sub
 End Class
 
 ''' <summary>
@@ -649,7 +630,7 @@ Public Class UnitMasterWindowTests
                         {"btnLicense", GetType(TordaNo.frmUnitLicenseTable)}, {"btnMeters", GetType(TordaNo.frmUnitMeterTable)},
                         {"btnParts", GetType(TordaNo.frmUnitPartsTable)}, {"btnPictures", GetType(TordaNo.frmUnitPictureTable)},
                         {"btnPMSched", GetType(TordaNo.frmUnitPMScheduleTable)}, {"btnTickler", GetType(TordaNo.frmUnitTicklerTable)}}
-                    CType(TordaNoTests.FindControl(frmUnits, kvButton.Key), Button).PerformClick()
+                    CType(FindControl(frmUnits, kvButton.Key), Button).PerformClick()
                     Assert.True(frmMain.MdiChildren.Count(Function(f) f.GetType() Is kvButton.Value) = 1, kvButton.Key)
                 Next
                 Assert.True(watch.Shown Is Nothing, watch.Shown)

@@ -168,7 +168,7 @@ Public Class UtilityJobTests
     End Function
 
     Private Shared Sub Click(ByVal frm As Form, ByVal strButton As String)
-        CType(TordaNoTests.FindControl(frm, strButton), Button).PerformClick()
+        CType(FindControl(frm, strButton), Button).PerformClick()
     End Sub
 
     ''' <summary>The menu leaf of that text under the top menu.</summary>

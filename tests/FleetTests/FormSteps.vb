@@ -1,0 +1,65 @@
+Imports System.Data.SqlClient
+
+''' <summary>The steps a user takes on a form, shared by the form and job tests.</summary>
+Friend Module FormSteps
+    ''' <summary>Sets what frmMain.CreateForm sets on a standard screen, then shows it as an MDI child.</summary>
+    Friend Function OpenForm(ByVal cn As SqlConnection, ByVal frm As TordaNo.frmStandard, ByVal strFormName As String, ByRef frmParent As Form, Optional ByVal bHasInventory As Boolean = False, Optional ByVal bHasTracker As Boolean = False) As TordaNo.frmStandard
+        frmParent = New Form
+        frmParent.IsMdiContainer = True
+        frmParent.Show()
+        frm.Name = strFormName
+        frm.InitializeForm(cn, FWShared.conDefaultCompany)
+        frm.SecurityID = 0
+        frm.SystemID = 1
+        frm.UserName = "TESTER"
+        frm.ReadOnlyForm = False
+        frm.HelpPath = Space(0)
+        frm.HasInventory = bHasInventory
+        frm.HasTracker = bHasTracker
+        frm.BasicSystem = True
+        frm.MdiParent = frmParent
+        frm.Show()
+        Return frm
+    End Function
+
+    Friend Function FindControl(ByVal ctlParent As Control, ByVal strName As String) As Control
+        Return SharedTests.AllControls(ctlParent).Single(Function(c) c.Name = strName)
+    End Function
+
+    Friend Function Field(ByVal frm As Form, ByVal strName As String) As Control
+        Return FindControl(frm, strName)
+    End Function
+
+    Friend Function Number(ByVal frm As Form, ByVal strName As String) As Decimal
+        Return CType(Field(frm, strName), FWControls.FWNumber).Value
+    End Function
+
+    ''' <summary>Clicks the toolbar button whose Tag is the command, as a mouse click does.</summary>
+    Friend Sub ClickToolbar(ByVal tbMain As FWControls.FWToolbar, ByVal strCommand As String)
+        Dim miClick = GetType(ToolBar).GetMethod("OnButtonClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+        For Each tbBar As ToolBar In SharedTests.AllControls(tbMain).OfType(Of ToolBar)()
+            For Each tbbButton As ToolBarButton In tbBar.Buttons
+                If CStr(tbbButton.Tag) = strCommand Then
+                    miClick.Invoke(tbBar, New Object() {New ToolBarButtonClickEventArgs(tbbButton)})
+                    Return
+                End If
+            Next
+        Next
+        Throw New ArgumentException("No toolbar button for " & strCommand)
+    End Sub
+
+    ''' <summary>Types the criteria into the toolbar, in the sort order given, and loads the records (Load SQL).</summary>
+    Friend Sub Find(ByVal tbMain As FWControls.FWToolbar, ByVal strCriteria As String, Optional ByVal strSortOrder As String = Nothing)
+        If strSortOrder IsNot Nothing Then CType(FindControl(tbMain, "cmbSortOrder"), ComboBox).SelectedItem = strSortOrder
+        FindControl(tbMain, "txtCriteria").Text = strCriteria
+        CType(FindControl(tbMain, "btnLoadSQL"), Button).PerformClick()
+    End Sub
+
+    ''' <summary>Enters a code in a lookup as a user does: into the box, then on to the next field.</summary>
+    Friend Sub Pick(ByVal frm As Form, ByVal strLookup As String, ByVal strCode As String)
+        Dim lookCode As Control = Field(frm, strLookup)
+        lookCode.Focus()
+        lookCode.Text = strCode
+        frm.SelectNextControl(lookCode, True, True, True, True)
+    End Sub
+End Module
