@@ -62,4 +62,22 @@ Friend Module FormSteps
         lookCode.Text = strCode
         frm.SelectNextControl(lookCode, True, True, True, True)
     End Sub
+
+    ''' <summary>Runs the steps; each window they show modally (a message, a question, an error) is
+    ''' filled in by fillIn when given, then answered once with the first of the buttons named that
+    ''' it has, or closed. Returns what the windows showed.</summary>
+    Friend Function Answering(ByVal runSteps As Action, ByVal fillIn As Action(Of Form), ByVal ParamArray strButtons() As String) As String
+        Using watch As New ModalWatch() With {.Answers = strButtons, .FillIn = fillIn}
+            runSteps()
+            Return watch.Shown
+        End Using
+    End Function
+
+    Friend Function Answering(ByVal runSteps As Action, ByVal ParamArray strButtons() As String) As String
+        Return Answering(runSteps, CType(Nothing, Action(Of Form)), strButtons)
+    End Function
+
+    Friend Function Answered(ByVal strButton As String, ByVal runSteps As Action) As String
+        Return Answering(runSteps, strButton)
+    End Function
 End Module

@@ -345,33 +345,6 @@ Public Class InventoryFormTests
     End Sub
 
 #Region " Helpers "
-    ''' <summary>Runs the steps; each window they show modally (a message, a question, an error) is
-    ''' answered with the button named, or closed, and its text is returned.</summary>
-    Friend Shared Function Answered(ByVal strButton As String, ByVal runSteps As Action) As String
-        Dim strShown As String = Nothing
-        Dim tmrWatch As New Timer With {.Interval = 300}
-        AddHandler tmrWatch.Tick, Sub()
-                                      For Each frmOpen As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Modal).ToList()
-                                          ' A message box draws its text; Mono keeps it in msgbox_text.
-                                          Dim fiText = frmOpen.GetType().GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
-                                          strShown &= frmOpen.Text & ": " & If(fiText Is Nothing, "", CStr(fiText.GetValue(frmOpen)) & " ") & String.Join(" ", (From c As Control In SharedTests.AllControls(frmOpen) Select c.Text).ToArray()) & vbLf
-                                          Dim btnAnswer As Button = SharedTests.AllControls(frmOpen).OfType(Of Button)().FirstOrDefault(Function(b) b.Text.Replace("&", "") = strButton)
-                                          If btnAnswer IsNot Nothing Then
-                                              btnAnswer.PerformClick()
-                                          Else
-                                              frmOpen.Close()
-                                          End If
-                                      Next
-                                  End Sub
-        tmrWatch.Start()
-        Try
-            runSteps()
-        Finally
-            tmrWatch.Stop()
-        End Try
-        Return strShown
-    End Function
-
     ''' <summary>Picks a sort order and filter on the toolbar (a form starts with those it closed
     ''' with last), types the criteria and loads the records.</summary>
     Friend Shared Sub Search(ByVal tbMain As FWControls.FWToolbar, ByVal strSortOrder As String, ByVal strCriteria As String, _

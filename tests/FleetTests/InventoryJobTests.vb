@@ -54,12 +54,12 @@ Public Class InventoryJobTests
             Assert.Equal(New String() {"LOW-BELT", "LOW-HOSE", "LOW-CLAMP"}, ReportTests.Codes(strShownReport, "LOW-"))
 
             ' Cancel on the question creates nothing.
-            InventoryFormTests.Answered("Cancel", Sub() CType(Field(frm, "btnSelectedVendor"), Button).PerformClick())
+            Answered("Cancel", Sub() CType(Field(frm, "btnSelectedVendor"), Button).PerformClick())
             Assert.Equal(1, CInt(Scalar("SELECT COUNT(*) FROM POHeaderTable")))
 
             ' The clamp's vendor and location alone; the list then leaves it out, as it is on order.
             dgLow.CurrentRowIndex = 2
-            Dim strShown As String = InventoryFormTests.Answered("OK", Sub() CType(Field(frm, "btnSelectedVendor"), Button).PerformClick())
+            Dim strShown As String = Answered("OK", Sub() CType(Field(frm, "btnSelectedVendor"), Button).PerformClick())
             Assert.Contains("created for the selected location/vendor", strShown)
             Assert.Equal(New String() {"OPEN|" & intClamp & "|4|2|0"}, Rows("SELECT ItemStatus, InventoryID, Quantity, PODetailTable.PartCost, SalesTax FROM PODetailTable INNER JOIN POHeaderTable ON PODetailTable.POHeaderID = POHeaderTable.POHeaderID WHERE VendorID = " & intBolt & " AND LocationID = " & intSouth))
             Assert.Equal(New String() {"LOW-BELT|8", "LOW-HOSE|4"}, LowRows(dgLow))
@@ -73,7 +73,7 @@ Public Class InventoryJobTests
             Assert.DoesNotContain("APO-ACME", strPrinted)
 
             ' All the rest: one order for Acme's north-shop parts, taxed at Acme's rate.
-            strShown = InventoryFormTests.Answered("OK", Sub() CType(Field(frm, "btnAllVendors"), Button).PerformClick())
+            strShown = Answered("OK", Sub() CType(Field(frm, "btnAllVendors"), Button).PerformClick())
             Assert.Contains("created for all low stock items", strShown)
             Assert.Equal(New String() {intBelt & "|8|3|2.4", intHose & "|4|1|0.4"}, Rows("SELECT InventoryID, Quantity, PODetailTable.PartCost, SalesTax FROM PODetailTable INNER JOIN POHeaderTable ON PODetailTable.POHeaderID = POHeaderTable.POHeaderID WHERE VendorID = " & intAcme & " AND LocationID = " & intNorth & " AND POHeaderTable.POHeaderID <> " & intHeader & " ORDER BY PODetailID"))
         Finally
@@ -96,7 +96,7 @@ Public Class InventoryJobTests
         Try
             Dim tbMain As FWControls.FWToolbar = frm.FormToolBar
             ' A receipt of the order with 5.00 freight takes its open lines.
-            Dim strShown As String = InventoryFormTests.Answered("OK", Sub()
+            Dim strShown As String = Answered("OK", Sub()
                                                                               ClickToolbar(tbMain, "cmdNew")
                                                                               InventoryFormTests.SetLookup(frm, "lookPurchaseOrders", "RCV-1", intPO)
                                                                               Field(frm, "numRecTotalFreight").Text = "5"
@@ -108,9 +108,9 @@ Public Class InventoryJobTests
 
             ' 12 pumps are more than the order holds: refused and set back to the 10 on order. Six
             ' come, four stay on back order.
-            strShown = InventoryFormTests.Answered("OK", Sub() ClickToolbar(tbMain, "cmdEdit"))
+            strShown = Answered("OK", Sub() ClickToolbar(tbMain, "cmdEdit"))
             Assert.True(strShown Is Nothing, strShown)
-            strShown = InventoryFormTests.Answered("OK", Sub() Typed(frm, "numRecQuantity", "12"))
+            strShown = Answered("OK", Sub() Typed(frm, "numRecQuantity", "12"))
             Assert.Contains("more than the quantity on order", strShown)
             Assert.Equal(10D, Number(frm, "numRecQuantity"))
             Typed(frm, "numRecQuantity", "6")
@@ -118,7 +118,7 @@ Public Class InventoryJobTests
             ClickToolbar(tbMain, "cmdSave")
             CType(Field(frm, "btnVendorInfo"), Button).PerformClick()
 
-            strShown = InventoryFormTests.Answered("Post Receipt - F5", Sub() ClickToolbar(tbMain, "cmdSpecial"))
+            strShown = Answered("Post Receipt - F5", Sub() ClickToolbar(tbMain, "cmdSpecial"))
             Assert.Contains("posted successfully", strShown)
             ' Freight 5.00 over 24.00 of parts: 3.75 on the pumps, 1.25 on the seals; tax 10% on
             ' the pumps. Pumps (20 + 18 + 3.75 + 1.80) / 16, seals (6 + 1.25) / 4.
@@ -128,7 +128,7 @@ Public Class InventoryJobTests
             Assert.Equal("POSTED", Field(frm, "txtStatus").Text)
 
             ' The four on back order come in a second receipt, which closes the order.
-            strShown = InventoryFormTests.Answered("Post Receipt - F5", Sub()
+            strShown = Answered("Post Receipt - F5", Sub()
                                                                             ClickToolbar(tbMain, "cmdNew")
                                                                             InventoryFormTests.SetLookup(frm, "lookPurchaseOrders", "RCV-1", intPO)
                                                                             ClickToolbar(tbMain, "cmdSave")
@@ -162,7 +162,7 @@ Public Class InventoryJobTests
             Dim tbMain As FWControls.FWToolbar = frm.FormToolBar
             ' 7 filters counted; the belts' cost goes to 3.00, and while it is a cost adjustment
             ' the quantity stays closed.
-            Dim strShown As String = InventoryFormTests.Answered("Yes", Sub()
+            Dim strShown As String = Answered("Yes", Sub()
                                                                               ClickToolbar(tbMain, "cmdNew")
                                                                               InventoryFormTests.SetLookup(frm, "lookLocationCode", "ADJ-SHOP", intShop)
                                                                               ClickToolbar(tbMain, "cmdSave")
@@ -193,7 +193,7 @@ Public Class InventoryJobTests
             Assert.Contains("delete the current record", strShown)
             Assert.Equal(New String() {"ADJ-BELT|False|40|3", "ADJ-FILTER|True|7|2.5"}, Rows("SELECT PartCode, QuantityAdjustment, NewQuantity, NewPartCost FROM AdjustmentDetailTable INNER JOIN InventoryMasterTable ON AdjustmentDetailTable.InventoryID = InventoryMasterTable.InventoryID INNER JOIN PartCodeTable ON InventoryMasterTable.PartID = PartCodeTable.PartID WHERE LocationID = " & intShop & " ORDER BY PartCode"))
 
-            strShown = InventoryFormTests.Answered("Yes", Sub()
+            strShown = Answered("Yes", Sub()
                                                               CType(Field(frm, "btnLocationInfo"), Button).PerformClick()
                                                               ClickToolbar(tbMain, "cmdSpecial")
                                                           End Sub)
@@ -233,7 +233,7 @@ Public Class InventoryJobTests
         Try
             Dim tbMain As FWControls.FWToolbar = frm.FormToolBar
             ' 2 hoses at 3.00 (taxable) and a cap at 1.00 (not) go back with 1.40 freight.
-            Dim strShown As String = InventoryFormTests.Answered("Yes", Sub()
+            Dim strShown As String = Answered("Yes", Sub()
                                                                                ClickToolbar(tbMain, "cmdNew")
                                                                                Field(frm, "txtPONumber").Text = "RET-9"
                                                                                InventoryFormTests.SetLookup(frm, "lookVendorCode", "RET-VENDOR", intVendor)
@@ -284,7 +284,7 @@ Public Class InventoryJobTests
         Dim frm As TordaNo.frmStandard = OpenForm(cn, New TordaNo.frmSuppliesEntry, "Supplies Table", frmParent)
         Try
             Dim tbMain As FWControls.FWToolbar = frm.FormToolBar
-            Dim strShown As String = InventoryFormTests.Answered("Yes", Sub()
+            Dim strShown As String = Answered("Yes", Sub()
                                                                                ClickToolbar(tbMain, "cmdNew")
                                                                                InventoryFormTests.SetLookup(frm, "lookLocationCode", "SUP-SHOP", intShop)
                                                                                InventoryFormTests.SetLookup(frm, "lookEmployeeCode", "UNKNOWN", 1)
@@ -308,7 +308,7 @@ Public Class InventoryJobTests
             Dim strNumber As String = Field(frm, "numTranNo").Text
 
             ' A second issue, still open, is deleted with its line.
-            InventoryFormTests.Answered("Yes", Sub()
+            Answered("Yes", Sub()
                                                    ClickToolbar(tbMain, "cmdNew")
                                                    InventoryFormTests.SetLookup(frm, "lookLocationCode", "SUP-SHOP", intShop)
                                                    InventoryFormTests.SetLookup(frm, "lookEmployeeCode", "UNKNOWN", 1)
@@ -346,7 +346,7 @@ Public Class InventoryJobTests
         Try
             Dim tbMain As FWControls.FWToolbar = frm.FormToolBar
             ' 4 brakes and 2 lamps go south, where there are no lamps yet.
-            Dim strShown As String = InventoryFormTests.Answered("Yes", Sub()
+            Dim strShown As String = Answered("Yes", Sub()
                                                                                ClickToolbar(tbMain, "cmdNew")
                                                                                InventoryFormTests.SetLookup(frm, "lookFromLocation", "TRF-NORTH", intNorth)
                                                                                InventoryFormTests.SetLookup(frm, "lookToLocation", "TRF-SOUTH", intSouth)
@@ -391,7 +391,7 @@ Public Class InventoryJobTests
         Dim frm As TordaNo.frmStandard = OpenForm(cn, New TordaNo.frmPartTable, "Part Code Table", frmParent)
         Try
             Dim tbMain As FWControls.FWToolbar = frm.FormToolBar
-            Dim strShown As String = InventoryFormTests.Answered("OK", Sub()
+            Dim strShown As String = Answered("OK", Sub()
                                                                               For Each strPart As String In {"PRT-WIPER", "PRT-AXLE"}
                                                                                   ClickToolbar(tbMain, "cmdNew")
                                                                                   Field(frm, "txtPartCode").Text = strPart
@@ -422,10 +422,10 @@ Public Class InventoryJobTests
 
             ' The UNKNOWN code is not deleted; another is.
             Found(tbMain, GarroRo.clsPartTable.sortPartCode, "UNKNOWN", "NO FILTER")
-            strShown = InventoryFormTests.Answered("Yes", Sub() ClickToolbar(tbMain, "cmdDelete"))
+            strShown = Answered("Yes", Sub() ClickToolbar(tbMain, "cmdDelete"))
             Assert.Contains("can not delete the system constant UNKNOWN code", strShown)
             Found(tbMain, GarroRo.clsPartTable.sortPartCode, "PRT-AXLE", "NO FILTER")
-            InventoryFormTests.Answered("Yes", Sub() ClickToolbar(tbMain, "cmdDelete"))
+            Answered("Yes", Sub() ClickToolbar(tbMain, "cmdDelete"))
             Assert.Equal(New String() {"PRT-WIPER", "UNKNOWN"}, Rows("SELECT PartCode FROM PartCodeTable WHERE PartCode LIKE 'PRT-%' OR PartID = 1 ORDER BY PartCode"))
         Finally
             frmParent.Close()
@@ -615,7 +615,7 @@ Public Class InventoryJobTests
 
     ''' <summary>Searches the form's records (InventoryFormTests.Search); no message may show.</summary>
     Private Shared Sub Found(ByVal tbMain As FWControls.FWToolbar, ByVal strSortOrder As String, ByVal strCriteria As String, Optional ByVal strFilter As String = "NO FILTER")
-        Dim strShown As String = InventoryFormTests.Answered("OK", Sub() InventoryFormTests.Search(tbMain, strSortOrder, strCriteria, strFilter))
+        Dim strShown As String = Answered("OK", Sub() InventoryFormTests.Search(tbMain, strSortOrder, strCriteria, strFilter))
         Assert.True(strShown Is Nothing, strShown)
     End Sub
 

@@ -12,8 +12,10 @@ Public Class ModalWatch
     Public Shown As String = Nothing
     ''' <summary>The windows closed, in order.</summary>
     Public ReadOnly Closed As New List(Of Form)
-    ''' <summary>When set, a question with a button of this text (e.g. "Yes") is answered with it.</summary>
-    Public Answer As String = Nothing
+    ''' <summary>A window with a button of one of these texts (e.g. "Yes") is answered with the first it has.</summary>
+    Public Answers As String() = {}
+    ''' <summary>When set, fills each window in before it is answered.</summary>
+    Public FillIn As Action(Of Form) = Nothing
 
     Public Sub New(ByVal ParamArray frmLeft() As Form)
         colLeft.AddRange(frmLeft)
@@ -24,6 +26,7 @@ Public Class ModalWatch
         ' A window is answered once: its answer may run a job that opens windows of its own while
         ' it is still open.
         For Each frmOpen As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Modal AndAlso Not colLeft.Contains(f) AndAlso Not Closed.Contains(f)).ToList()
+            If FillIn IsNot Nothing Then FillIn(frmOpen)
             Shown &= frmOpen.Text & ": " & String.Join(" ", (From c As Control In SharedTests.AllControls(frmOpen) Select c.Text).ToArray())
             ' Mono's message box draws its text from a field of its own, not from a control.
             For Each fiText As Reflection.FieldInfo In frmOpen.GetType().GetFields(Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Where(Function(fi) fi.FieldType Is GetType(String) AndAlso fi.DeclaringType Is frmOpen.GetType())
@@ -31,7 +34,8 @@ Public Class ModalWatch
             Next
             Shown &= vbNewLine
             Closed.Add(frmOpen)
-            Dim btnAnswer As Button = SharedTests.AllControls(frmOpen).OfType(Of Button)().FirstOrDefault(Function(b) Answer IsNot Nothing AndAlso b.Text.Replace("&", "") = Answer)
+            Dim colButtons As List(Of Button) = SharedTests.AllControls(frmOpen).OfType(Of Button)().ToList()
+            Dim btnAnswer As Button = (From strButton In Answers From btn In colButtons Where btn.Text.Replace("&", "") = strButton Select btn).FirstOrDefault()
             ' Pressed after this tick, so that the windows its job opens are seen (Mono does not run
             ' a timer's tick again while it is running).
             If btnAnswer IsNot Nothing Then frmOpen.BeginInvoke(New MethodInvoker(AddressOf btnAnswer.PerformClick)) Else frmOpen.Close()

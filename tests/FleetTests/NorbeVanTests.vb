@@ -140,7 +140,7 @@ Public Class NorbeVanTests
         frmMain.CheckDuePMs = bDuePMs
         frmMain.BackupDatabase = bBackup
         frmMain.ShrinkDatabase = bShrink
-        Using watch As New ModalWatch(frmMain) With {.Answer = "Yes"}
+        Using watch As New ModalWatch(frmMain) With {.Answers = {"Yes"}}
             frmMain.Show()
             frmMain.Close()
             Assert.Equal(strPrompts, String.Join("|", Prompts(watch)))

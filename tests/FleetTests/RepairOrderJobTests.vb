@@ -30,7 +30,7 @@ Public Class RepairOrderJobTests
         Dim frmParent As Form = Nothing
         Dim frm As TordaNo.frmStandard = OpenRepairOrders(frmParent)
         Try
-            Dim strShown As String = InventoryFormTests.Answered("OK",
+            Dim strShown As String = Answered("OK",
                 Sub()
                     ' An order for the unit: its location, tax code and meters come from the unit.
                     Click(frm, "cmdNew")
@@ -103,7 +103,7 @@ Public Class RepairOrderJobTests
         Dim frmParent As Form = Nothing
         Dim frm As TordaNo.frmStandard = OpenRepairOrders(frmParent)
         Try
-            Dim strShown As String = InventoryFormTests.Answered("OK",
+            Dim strShown As String = Answered("OK",
                 Sub()
                     ' The order is taxed by the city's code, the unit by the state's (6%).
                     Click(frm, "cmdNew")
@@ -153,7 +153,7 @@ Public Class RepairOrderJobTests
         Dim frmParent As Form = Nothing
         Dim frm As TordaNo.frmStandard = OpenRepairOrders(frmParent)
         Try
-            Dim strShown As String = InventoryFormTests.Answered("Yes",
+            Dim strShown As String = Answered("Yes",
                 Sub()
                     For Each strUnit As String In {"TRUCK 20", "TRUCK 21"}
                         Click(frm, "cmdNew")
@@ -192,7 +192,7 @@ Public Class RepairOrderJobTests
 
             ' The other order, found by its number, takes the same alternate number: the code
             ' warns, and No keeps the order as it was.
-            strShown = InventoryFormTests.Answered("No",
+            strShown = Answered("No",
                 Sub()
                     Find(frm.FormToolBar, Row("SELECT ROHeaderID FROM ROHeaderTable WHERE AlternateRONumber = 'A-20'"), "RO NUMBER")
                     Click(frm, "cmdEdit")
@@ -204,7 +204,7 @@ Public Class RepairOrderJobTests
             Assert.Equal("A-20|A-21", Row("SELECT MIN(AlternateRONumber), MAX(AlternateRONumber) FROM ROHeaderTable WHERE AlternateRONumber LIKE 'A-%'"))
 
             ' Deleting the order of TRUCK 21 puts its two filters back and takes its lines with it.
-            strShown = InventoryFormTests.Answered("Yes",
+            strShown = Answered("Yes",
                 Sub()
                     Find(frm.FormToolBar, "A-21", "ALT. RO NUMBER")
                     Click(frm, "cmdDelete")
@@ -237,7 +237,7 @@ Public Class RepairOrderJobTests
         Dim frm As TordaNo.frmStandard = OpenRepairOrders(frmParent)
         Try
             ' Closed through the Close Repair Order window, as it comes up: CLOSED today.
-            Dim strShown As String = InventoryFormTests.Answered("Close RO",
+            Dim strShown As String = Answered("Close RO",
                 Sub()
                     Find(frm.FormToolBar, CStr(intOrder), "RO NUMBER")
                     Click(frm, "cmdSpecial")
@@ -254,7 +254,7 @@ Public Class RepairOrderJobTests
             Assert.Equal("75|1500|10", Row("SELECT OtherCost, Miles, Hours FROM UnitStatisticsTable WHERE UnitID = @p0", intUnit))
 
             ' Reopened: the order is open again and its costs leave the month's statistics.
-            strShown = InventoryFormTests.Answered("Yes", Sub() Click(frm, "cmdSpecial"))
+            strShown = Answered("Yes", Sub() Click(frm, "cmdSpecial"))
             Assert.Contains("re-open the selected repair order", strShown)
             Assert.Equal("OPEN|", Row("SELECT Status, DateCompleted FROM ROHeaderTable WHERE ROHeaderID = @p0", intOrder))
             Assert.Equal("0|1500|10", Row("SELECT OtherCost, Miles, Hours FROM UnitStatisticsTable WHERE UnitID = @p0", intUnit))
@@ -309,7 +309,7 @@ Public Class RepairOrderJobTests
         AddHandler frmDue.Shown,
             Sub()
                 Using watch As New ModalWatch(frmDue)
-                    watch.Answer = "OK"
+                    watch.Answers = {"OK"}
                     Dim dgDue As DataGrid = CType(Field(frmDue, "DataGrid1"), DataGrid)
                     Dim dtDue As DataTable = CType(dgDue.DataSource, DataTable)
                     colListed.AddRange(From drDue As DataRow In dtDue.Rows Where CStr(drDue("UnitCode")).StartsWith("TRUCK 4") Select CStr(drDue("UnitCode")) & " " & CStr(drDue("RepairCode")))
@@ -386,7 +386,7 @@ Public Class RepairOrderJobTests
             .HelpPath = Space(0)
         End With
         Try
-            Dim strShown As String = InventoryFormTests.Answered("OK",
+            Dim strShown As String = Answered("OK",
                 Sub()
                     frmHistory.Show()
                     Field(frmHistory, "numMaxUnits").Text = "100"
@@ -406,7 +406,7 @@ Public Class RepairOrderJobTests
             Assert.Equal(New String() {"SHOE 60|TOWER 60|23"}, GridRows(frmHistory, "dgParts", "PartCode", "LocationVendor", "ROTotal"))
 
             ' Every unit's orders of one repair code.
-            InventoryFormTests.Answered("OK",
+            Answered("OK",
                 Sub()
                     CType(Field(frmHistory, "chkAllUnits"), CheckBox).Checked = True
                     CType(Field(frmHistory, "chkAllCodes"), CheckBox).Checked = False
@@ -440,7 +440,7 @@ Public Class RepairOrderJobTests
             .HelpPath = Space(0)
         End With
         Try
-            Dim strShown As String = InventoryFormTests.Answered("OK",
+            Dim strShown As String = Answered("OK",
                 Sub()
                     frmHistory.Show()
                     Field(frmHistory, "numMaxUnits").Text = "100"
@@ -451,7 +451,7 @@ Public Class RepairOrderJobTests
             ' From postal code 90000 up: the far vendor only, with the repair's total.
             Assert.Equal(New String() {"GLASS FAR|90100|" & intSecond & "|DOOR 70|315"}, GridRows(frmHistory, "dgHeader", "VendorCode", "PostalCode", "ROHeaderID", "RepairCode", "RODetailTotal").Where(Function(s) s.StartsWith("GLASS")).ToArray())
             ' Every postal code, one repair code: the near vendor's glass work.
-            InventoryFormTests.Answered("OK",
+            Answered("OK",
                 Sub()
                     Field(frmHistory, "txtPostalCode").Text = ""
                     CType(Field(frmHistory, "chkAllCodes"), CheckBox).Checked = False
@@ -471,7 +471,7 @@ Public Class RepairOrderJobTests
         Dim frmParent As Form = Nothing
         Dim frm As TordaNo.frmStandard = OpenForm(cn, New TordaNo.frmRepairCodeTable, "Repair Code Table", frmParent)
         Try
-            Dim strShown As String = InventoryFormTests.Answered("Yes",
+            Dim strShown As String = Answered("Yes",
                 Sub()
                     For Each strCode As String In {"ROTATE 80", "ALIGN 80"}
                         Click(frm, "cmdNew")
@@ -497,7 +497,7 @@ Public Class RepairOrderJobTests
                                                             "FROM RepairCodeTable INNER JOIN CostCodeTable ON RepairCodeTable.CostID = CostCodeTable.CostID " &
                                                             "INNER JOIN AssemblyCodeTable ON RepairCodeTable.AssemblyID = AssemblyCodeTable.AssemblyID WHERE RepairCode = 'ROTATE 80'"))
             ' The UNKNOWN code that new records point at is refused.
-            strShown = InventoryFormTests.Answered("Yes",
+            strShown = Answered("Yes",
                 Sub()
                     Find(frm.FormToolBar, "UNKNOWN", GarroRo.clsRepairCodeTable.sortRepairCode)
                     Click(frm, "cmdDelete")
@@ -523,7 +523,7 @@ Public Class RepairOrderJobTests
         Dim frm As TordaNo.frmStandard = OpenForm(cn, New TordaNo.frmPMGroupScheduleTable, "PM Group Schedule Table", frmParent)
         Try
             ' A schedule with no days is questioned; Cancel keeps it open for them.
-            Dim strShown As String = InventoryFormTests.Answered("Cancel",
+            Dim strShown As String = Answered("Cancel",
                 Sub()
                     Click(frm, "cmdNew")
                     Enter(frm, "lookPMGroupCode", "FLEET 90")
@@ -533,7 +533,7 @@ Public Class RepairOrderJobTests
                 End Sub)
             Assert.Contains("It is highly recommend that you schedule all preventive maintenance items by DAYS.", strShown)
             Assert.Equal(FWShared.eFormMode.AddMode, CType(frm.FormMode, FWShared.eFormMode))
-            strShown = InventoryFormTests.Answered("OK",
+            strShown = Answered("OK",
                 Sub()
                     Enter(frm, "numServiceDays", "90")
                     Click(frm, "cmdSave")
@@ -610,39 +610,6 @@ Public Class RepairOrderJobTests
                 Select String.Join("|", (From strColumn In strColumns
                                          Select If(TypeOf drShown(strColumn) Is Decimal, CDec(drShown(strColumn)).ToString("0.####", Globalization.CultureInfo.InvariantCulture),
                                                    Convert.ToString(drShown(strColumn), Globalization.CultureInfo.InvariantCulture))).ToArray())).ToArray()
-    End Function
-
-    ''' <summary>Runs the steps; each window they show modally is answered once with the first of the
-    ''' buttons named that it has, or closed. The button is pressed after the watch returns, so that
-    ''' a window it opens in turn is answered too. Returns what the windows showed.</summary>
-    Private Shared Function Answering(ByVal runSteps As Action, ByVal ParamArray strButtons() As String) As String
-        Return Answering(runSteps, Nothing, strButtons)
-    End Function
-
-    ''' <summary>As Answering, filling each window with fillIn before it is answered.</summary>
-    Private Shared Function Answering(ByVal runSteps As Action, ByVal fillIn As Action(Of Form), ByVal ParamArray strButtons() As String) As String
-        Dim strShown As String = Nothing
-        Dim colAnswered As New List(Of Form)
-        Dim tmrWatch As New Timer With {.Interval = 300}
-        AddHandler tmrWatch.Tick,
-            Sub()
-                For Each frmOpen As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Modal AndAlso Not colAnswered.Contains(f)).ToList()
-                    colAnswered.Add(frmOpen)
-                    If fillIn IsNot Nothing Then fillIn(frmOpen)
-                    Dim fiText = frmOpen.GetType().GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
-                    strShown &= frmOpen.Text & ": " & If(fiText Is Nothing, "", CStr(fiText.GetValue(frmOpen)) & " ") & String.Join(" ", (From c As Control In SharedTests.AllControls(frmOpen) Select c.Text).ToArray()) & vbLf
-                    Dim colButtons As List(Of Button) = SharedTests.AllControls(frmOpen).OfType(Of Button)().ToList()
-                    Dim btnAnswer As Button = (From strButton In strButtons From btn In colButtons Where btn.Text.Replace("&", "") = strButton Select btn).FirstOrDefault()
-                    If btnAnswer IsNot Nothing Then frmOpen.BeginInvoke(New Action(AddressOf btnAnswer.PerformClick)) Else frmOpen.Close()
-                Next
-            End Sub
-        tmrWatch.Start()
-        Try
-            runSteps()
-        Finally
-            tmrWatch.Stop()
-        End Try
-        Return strShown
     End Function
 
 

@@ -232,7 +232,7 @@ Public Class TrackerSecurityFormTests
 
                 FindControl(tbMain, "txtCriteria").Text = "MANAGER"
                 CType(FindControl(tbMain, "btnLoadSQL"), Button).PerformClick()
-                watch.Answer = "Yes"
+                watch.Answers = {"Yes"}
                 ClickToolbar(tbMain, "cmdDelete", True)
                 Assert.Equal(0, CInt(Scalar("SELECT COUNT(*) FROM SecurityCodeTable WHERE SecurityID = " & intManager)))
                 Assert.Equal(0, CInt(Scalar("SELECT COUNT(*) FROM SecurityPermissionTable WHERE SecurityID = " & intManager)))

@@ -30,7 +30,7 @@ Public Class UtilityJobTests
 
         Dim frmMain As NorbeVan.frmMain = NorbeVanTests.ShowMainWindow()
         Try
-            Using watch As New ModalWatch(frmMain) With {.Answer = "OK"}
+            Using watch As New ModalWatch(frmMain) With {.Answers = {"OK"}}
                 MenuItem(frmMain, "Utilities", "Create Recurring Charges").PerformClick()
                 Assert.Contains("LAST MONTH END DATE:  " & dMonth.AddMonths(-1).ToShortDateString, watch.Shown)
                 Assert.Contains("Charges created sucessfully.", watch.Shown)
@@ -78,24 +78,24 @@ Public Class UtilityJobTests
         Dim frmUtility As TordaNo.frmDatabaseUtility = OpenDatabaseUtility()
         Try
             ' Shrink, refused first (the harmless mistake), then done.
-            Using watch As New ModalWatch(frmUtility) With {.Answer = "No"}
+            Using watch As New ModalWatch(frmUtility) With {.Answers = {"No"}}
                 Click(frmUtility, "btnShrink")
                 Assert.Equal(1, watch.Closed.Count)
                 Assert.Contains("Are you sure you want to shrink the database.", watch.Shown)
             End Using
             Assert.Equal(New Object() {Today.AddDays(-30)}, Column("SELECT LastCompactDate FROM SystemControlTable WHERE SystemID = 1"))
-            Using watch As New ModalWatch(frmUtility) With {.Answer = "Yes"}
+            Using watch As New ModalWatch(frmUtility) With {.Answers = {"Yes"}}
                 Click(frmUtility, "btnShrink")
                 Assert.Contains("The database was shrunk sucessfully!", watch.Shown)
             End Using
             Using dlgSave As New FileSaver(strBackup)
-                Using watch As New ModalWatch(frmUtility) With {.Answer = "Yes"}
+                Using watch As New ModalWatch(frmUtility) With {.Answers = {"Yes"}}
                     Click(frmUtility, "btnBackup")
                     Assert.True(dlgSave.Saved, watch.Shown)
                     Assert.Contains("Backup was sucessfull!", watch.Shown)
                 End Using
             End Using
-            Using watch As New ModalWatch(frmUtility) With {.Answer = "Yes"}
+            Using watch As New ModalWatch(frmUtility) With {.Answers = {"Yes"}}
                 Click(frmUtility, "btnRebuild")
                 Assert.Contains("Rebuild was sucessfull!", watch.Shown)
             End Using
