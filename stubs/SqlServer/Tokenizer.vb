@@ -105,50 +105,11 @@ Public Module Tokenizer
             ElseIf c = "'"c OrElse ((c = "N"c OrElse c = "n"c) AndAlso i + 1 < n AndAlso sql(i + 1) = "'"c) Then
                 Dim uni = c <> "'"c
                 If uni Then i += 1
-                Dim sb As New StringBuilder
-                i += 1
-                While i < n
-                    If sql(i) = "'"c Then
-                        If i + 1 < n AndAlso sql(i + 1) = "'"c Then
-                            sb.Append("'"c) : i += 2
-                        Else
-                            i += 1 : Exit While
-                        End If
-                    Else
-                        sb.Append(sql(i)) : i += 1
-                    End If
-                End While
-                list.Add(New Tok(TokKind.Str, sb.ToString()) With {.IsUnicode = uni})
+                list.Add(New Tok(TokKind.Str, ReadQuoted(sql, i, "'"c)) With {.IsUnicode = uni})
             ElseIf c = "["c Then
-                Dim sb As New StringBuilder
-                i += 1
-                While i < n
-                    If sql(i) = "]"c Then
-                        If i + 1 < n AndAlso sql(i + 1) = "]"c Then
-                            sb.Append("]"c) : i += 2
-                        Else
-                            i += 1 : Exit While
-                        End If
-                    Else
-                        sb.Append(sql(i)) : i += 1
-                    End If
-                End While
-                list.Add(New Tok(TokKind.Quoted, sb.ToString()))
+                list.Add(New Tok(TokKind.Quoted, ReadQuoted(sql, i, "]"c)))
             ElseIf c = """"c Then
-                Dim sb As New StringBuilder
-                i += 1
-                While i < n
-                    If sql(i) = """"c Then
-                        If i + 1 < n AndAlso sql(i + 1) = """"c Then
-                            sb.Append(""""c) : i += 2
-                        Else
-                            i += 1 : Exit While
-                        End If
-                    Else
-                        sb.Append(sql(i)) : i += 1
-                    End If
-                End While
-                list.Add(New Tok(TokKind.Quoted, sb.ToString()))
+                list.Add(New Tok(TokKind.Quoted, ReadQuoted(sql, i, """"c)))
             ElseIf c = "0"c AndAlso i + 1 < n AndAlso (sql(i + 1) = "x"c OrElse sql(i + 1) = "X"c) Then
                 Dim s = i + 2
                 i = s
@@ -183,6 +144,25 @@ Public Module Tokenizer
             End If
         End While
         Return list
+    End Function
+
+    ''' <summary>The text quoted from sql(i) (the opening quote) to the closing one, a doubled closing
+    ''' quote standing for one; i is left after the closing quote.</summary>
+    Private Function ReadQuoted(sql As String, ByRef i As Integer, closing As Char) As String
+        Dim sb As New StringBuilder
+        i += 1
+        While i < sql.Length
+            If sql(i) = closing Then
+                If i + 1 < sql.Length AndAlso sql(i + 1) = closing Then
+                    sb.Append(closing) : i += 2
+                Else
+                    i += 1 : Exit While
+                End If
+            Else
+                sb.Append(sql(i)) : i += 1
+            End If
+        End While
+        Return sb.ToString()
     End Function
 
     Private Function IsWordChar(c As Char) As Boolean
