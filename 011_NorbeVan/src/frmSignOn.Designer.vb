@@ -95,7 +95,7 @@ Partial Class frmSignOn
         'btnSignOn
         '
         Me.btnSignOn.BackColor = System.Drawing.SystemColors.Control
-        Me.btnSignOn.DialogResult = System.Windows.Forms.DialogResult.OK
+        Me.btnSignOn.DialogResult = System.Windows.Forms.DialogResult.None
         Me.btnSignOn.Location = New System.Drawing.Point(308, 8)
         Me.btnSignOn.Name = "btnSignOn"
         Me.btnSignOn.Size = New System.Drawing.Size(76, 24)

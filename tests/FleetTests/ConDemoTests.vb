@@ -17,17 +17,10 @@ Public Class ConDemoTests
         ' A sign-on before this one may have attached the program's own file under that name.
         If RunOnMaster("SELECT COUNT(*) FROM sysdatabases WHERE name = @dbname", Nothing) > 0 Then RunOnMaster("EXEC sp_detach_db @dbname", Nothing)
         RunOnMaster("EXEC sp_attach_db @dbname, @filename1", strFile)
-        Dim strShown As String = Nothing
         Dim colNotOpened As New List(Of String)
         Dim intItems As Integer = 0
         Dim dlg As New FWConDemo.frmSignOn
-        Dim tmrWatch As New Timer With {.Interval = 500}
-        AddHandler tmrWatch.Tick, Sub()
-                                      For Each frmOpen As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Modal AndAlso f IsNot dlg).ToList()
-                                          strShown &= frmOpen.Text & ": " & String.Join(" ", (From c As Control In SharedTests.AllControls(frmOpen) Select c.Text).ToArray()) & vbNewLine
-                                          frmOpen.Close()
-                                      Next
-                                  End Sub
+        Dim watch As New ModalWatch(dlg)
         Try
             Using cnTest As New SqlConnection(TestDatabase.ServerConnectionString() & "Initial Catalog=DrabeDexVB")
                 cnTest.Open()
@@ -36,18 +29,12 @@ Public Class ConDemoTests
                 cmd.Parameters.AddWithValue("@Password", "pw")
                 cmd.ExecuteNonQuery()
             End Using
-            tmrWatch.Start()
-
-            ' As modStartUp.SignOnServer: the dialog, then the values copied out of it.
+            ' As modStartUp.SignOnServer: the dialog, then the values copied out of it. A wrong
+            ' password first, which leaves the dialog open for the right one.
             dlg.NetworkSystem = False
-            AddHandler dlg.Shown, Sub()
-                                      Dim colControls As List(Of Control) = SharedTests.AllControls(dlg)
-                                      colControls.Single(Function(c) c.Name = "txtUserName").Text = "REPORTER"
-                                      colControls.Single(Function(c) c.Name = "txtPassword").Text = "pw"
-                                      CType(colControls.Single(Function(c) c.Name = "btnSignOn"), Button).PerformClick()
-                                      If dlg.DialogResult = DialogResult.None Then dlg.DialogResult = DialogResult.Abort
-                                  End Sub
-            Assert.Equal(DialogResult.OK, dlg.ShowDialog())
+            Assert.Equal(DialogResult.OK, FormSteps.SignOn(dlg, "REPORTER", "wrong", "pw"))
+            Assert.Contains("You must enter a valid password!", watch.Shown)
+            watch.Shown = Nothing
 
             Dim frmMain As FWConDemo.frmMain = ShowMainWindow(dlg.SQLConnection, dlg.SecurityID, dlg.UserName)
             dlg.Dispose()
@@ -66,12 +53,15 @@ Public Class ConDemoTests
             Next
             frmMain.Close()
         Finally
-            tmrWatch.Stop()
+            watch.Dispose()
+            ' The refused try's connections are left open by the sign-on until they are collected.
+            GC.Collect()
+            GC.WaitForPendingFinalizers()
             SqlConnection.ClearAllPools()
             RunOnMaster("EXEC sp_detach_db @dbname", Nothing)
             File.Delete(strFile)
         End Try
-        Assert.True(strShown Is Nothing, strShown)
+        Assert.True(watch.Shown Is Nothing, watch.Shown)
         Assert.Empty(colNotOpened)
         Assert.Equal(63, intItems)
     End Sub

@@ -80,4 +80,25 @@ Friend Module FormSteps
     Friend Function Answered(ByVal strButton As String, ByVal runSteps As Action) As String
         Return Answering(runSteps, strButton)
     End Function
+
+    ''' <summary>Signs on through a program's sign-on window as a user does: the user name and each password
+    ''' in turn, each with OK, as a user tries again after a refusal. Returns the window's result, or
+    ''' Abort when it closed before the last password was tried.</summary>
+    Friend Function SignOn(ByVal dlg As Form, ByVal strUserName As String, ByVal ParamArray strPasswords() As String) As DialogResult
+        Dim intTries As Integer = 0
+        Dim bClosing As Boolean = False
+        AddHandler dlg.FormClosing, Sub() bClosing = True
+        AddHandler dlg.Shown, Sub()
+                                  For Each strPassword As String In strPasswords
+                                      If bClosing Then Exit For
+                                      intTries += 1
+                                      Field(dlg, "txtUserName").Text = strUserName
+                                      Field(dlg, "txtPassword").Text = strPassword
+                                      CType(Field(dlg, "btnSignOn"), Button).PerformClick()
+                                  Next
+                                  If dlg.DialogResult = DialogResult.None Then dlg.DialogResult = DialogResult.Abort
+                              End Sub
+        Dim drResult As DialogResult = dlg.ShowDialog()
+        Return If(intTries < strPasswords.Length, DialogResult.Abort, drResult)
+    End Function
 End Module

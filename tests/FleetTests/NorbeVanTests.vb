@@ -58,6 +58,24 @@ Public Class NorbeVanTests
         Assert.True(intItems > 100, intItems & " items")
     End Sub
 
+    ''' <summary>A wrong password is refused and the sign-on stays open; the right one then signs on and
+    ''' the main window opens.</summary>
+    <Fact>
+    Public Sub AWrongPasswordIsRefusedAndTheSignOnStaysOpenForTheRightOne()
+        Scalar("INSERT INTO SecurityCodeTable (SystemID, UserName, Password) VALUES (1, 'CLERK', 'pw')")
+        Try
+            Dim frmMain As NorbeVan.frmMain = SignOnMainWindow("CLERK", {"wrong", "pw"})
+            frmMain.Show()
+            Assert.True(frmMain.Visible)
+            frmMain.Close()
+        Finally
+            Scalar("DELETE FROM SecurityCodeTable WHERE UserName = 'CLERK'")
+            ' The refused try's connections are left open by the sign-on until they are collected.
+            GC.Collect()
+            GC.WaitForPendingFinalizers()
+        End Try
+    End Sub
+
     <Fact>
     Public Sub TheInventoryMasterButtonOpensTheInventoryMasterTable()
         Dim frmMain As NorbeVan.frmMain = ShowMainWindow()
@@ -165,20 +183,15 @@ Public Class NorbeVanTests
 
     ''' <summary>Signs on as modDemoProgram.SignOnServer does, then creates the main window as
     ''' LoadMainForm does, with every module a validated key can turn on and no start-up flag.</summary>
-    Friend Shared Function SignOnMainWindow() As NorbeVan.frmMain
+    Friend Shared Function SignOnMainWindow(Optional ByVal strUserName As String = "TESTER", Optional ByVal strPasswords() As String = Nothing) As NorbeVan.frmMain
         Dim dlg As New NorbeVan.frmSignOn
         dlg.HelpPath = Space(0)
         dlg.NetworkSystem = False
         dlg.StartPosition = FormStartPosition.CenterScreen
         Using watch As New ModalWatch(dlg)
-            AddHandler dlg.Shown, Sub()
-                                      Dim colControls As List(Of Control) = SharedTests.AllControls(dlg)
-                                      colControls.Single(Function(c) c.Name = "cmbCompanyNames").Text = FWShared.conDefaultCompany
-                                      colControls.Single(Function(c) c.Name = "txtUserName").Text = "TESTER"
-                                      CType(colControls.Single(Function(c) c.Name = "btnSignOn"), Button).PerformClick()
-                                      If dlg.DialogResult = DialogResult.None Then dlg.DialogResult = DialogResult.Abort
-                                  End Sub
-            Assert.True(dlg.ShowDialog() = DialogResult.OK, watch.Shown)
+            AddHandler dlg.Shown, Sub() FormSteps.Field(dlg, "cmbCompanyNames").Text = FWShared.conDefaultCompany
+            Assert.True(FormSteps.SignOn(dlg, strUserName, If(strPasswords, {""})) = DialogResult.OK, watch.Shown)
+            If strPasswords IsNot Nothing AndAlso strPasswords.Length > 1 Then Assert.Contains("You must enter a valid password!", watch.Shown)
         End Using
         Dim frmMain As New NorbeVan.frmMain
         With frmMain

@@ -316,15 +316,28 @@ Public Class TrackerSecurityFormTests
 
                 ClickToolbar(tbMain, "cmdEdit", True)
                 FindControl(frm, "txtCompanyName").Text = "FLEET RENTALS"
-                FindControl(frm, "numHoursDailyRate").Text = "8"
+                ' Days, counts and meters, each typed into its box on its tab as a user does.
+                Dim colSettings As New Dictionary(Of String, Integer) From {{"numBackupDays", 2}, {"numCompactDays", 3}, {"numBufferMiles", 500}, {"numFuelMaxOther", 0}, {"numHoursDailyRate", 8}}
+                For Each kvSetting As KeyValuePair(Of String, Integer) In colSettings
+                    Dim ctlPage As Control = FindControl(frm, kvSetting.Key)
+                    Do Until TypeOf ctlPage Is TabPage
+                        ctlPage = ctlPage.Parent
+                    Loop
+                    CType(ctlPage.Parent, TabControl).SelectedTab = CType(ctlPage, TabPage)
+                    Application.DoEvents()
+                    Pick(frm, kvSetting.Key, CStr(kvSetting.Value))
+                Next
                 FindControl(frm, "txtUserName1").Text = "Lease Number:"
                 ClickToolbar(tbMain, "cmdSave", True)
                 Assert.True(watch.Shown Is Nothing, watch.Shown)
-                Dim dtControl As DataTable = Table("SELECT CompanyName, HoursForDailyRate, UserName1, DaysForWeeklyRate FROM SystemControlTable WHERE SystemID = 1")
+                Dim dtControl As DataTable = Table("SELECT CompanyName, HoursForDailyRate, UserName1, DaysForWeeklyRate, BackupDays, CompactDays, BufferMiles, FuelMaxOther FROM SystemControlTable WHERE SystemID = 1")
                 Assert.Equal("FLEET RENTALS", dtControl.Rows(0)("CompanyName"))
-                Assert.Equal(8, CInt(dtControl.Rows(0)("HoursForDailyRate")))
+                Assert.Equal({8, 7, 2, 3, 500, 0}, {"HoursForDailyRate", "DaysForWeeklyRate", "BackupDays", "CompactDays", "BufferMiles", "FuelMaxOther"}.Select(Function(c) CInt(dtControl.Rows(0)(c))))
                 Assert.Equal("Lease Number:", dtControl.Rows(0)("UserName1"))
-                Assert.Equal(7, CInt(dtControl.Rows(0)("DaysForWeeklyRate")))
+                frmParent.Close()
+                frm = OpenForm(cn, New TordaNo.frmSystemControlTable, "System Control Table", frmParent, bHasTracker:=True)
+                tbMain = frm.FormToolBar
+                Assert.Equal(colSettings.Values, colSettings.Keys.Select(Function(strBox) CInt(Number(frm, strBox))))
 
                 Dim strPrinted As String = Print(tbMain)
                 Assert.Contains("SYSTEM CONTROL REPORT", strPrinted)
