@@ -238,6 +238,7 @@ Public Class clsInvoiceHeaderTable
 			fldIntPOHeaderID = CInt(drCurrentRow("POHeaderID"))
 			' During a lookup only the ID, PO number and PO header ID are loaded.
 			If Not PerformingLookup Then
+				fldIntReceivePOHeaderID = CInt(drCurrentRow("ReceivePOHeaderID"))
 				fldStrUserName = CStr(drCurrentRow("UserName"))
 				' A null invoice or due date shows as today, not as the default Date.
 				If IsDBNull(drCurrentRow("InvoiceDate")) = False Then

@@ -51,9 +51,8 @@ Public Class frmInventoryTransactionTable
     End Sub
 
     Private Sub frmInventoryTransactionTable_GenerateReport(ByVal cmdOutput As String) Handles Me.GenerateReport
-        Dim Rpt As New FWReportClass.clsInventoryTransactionRpts
+        Dim Rpt As clsStandardReport = New FWReportClass.clsInventoryTransactionRpts
 
-        Rpt.SystemID = Me.SystemID
         ' The transaction list of the shown transaction's kind, for its date and every code.
         Select Case clsTable.fldStrSource
             Case clsInventoryTransactionTable.typeAdj
@@ -70,11 +69,14 @@ Public Class frmInventoryTransactionTable
                 Rpt.TypeReport = clsInventoryTransactionRpts.typeTransferTransactionList
             Case clsInventoryTransactionTable.typePO
                 Rpt.TypeReport = clsInventoryTransactionRpts.typePurchaseOrderList
+            Case clsInventoryTransactionTable.typeQuickReceipt
+                ' A quick receipt is in the list of the quick receipts of its date.
+                Rpt = New clsQuickReceiptInventoryReports
+                Rpt.TypeReport = clsQuickReceiptInventoryReports.typeReceiptList
             Case Else
-                ' Purchases from vendors by any other way (quick receipts) come in the vendor
-                ' purchase report.
                 Rpt.TypeReport = clsInventoryTransactionRpts.typeVendorPurchaseReport
         End Select
+        Rpt.SystemID = Me.SystemID
         Rpt.FirstDate = clsTable.fldDateTranDate
         Rpt.LastDate = clsTable.fldDateTranDate
         Rpt.FirstCode = Space(0)

@@ -663,6 +663,9 @@ Public Class frmReceiveInventory
                 clsInvCommon.InsertTransaction()
 
                 clsInvCommon.UpdateInventory()
+                ' The line keeps the freight share it was posted with.
+                clsDetail.fldSngFreight = sngFreight
+                clsDetail.SaveRecord()
                 clsDetail.MoveNextRec()
             Next
             ' POSTED is set only after every line posted. Any status other than OPEN makes BindRow

@@ -200,7 +200,9 @@ Public Class InventoryFormTests
             Assert.True(strShown Is Nothing, strShown)
             Dim strPrinted As String = File.ReadAllText(Directory.GetFiles(strFolder).Single())
             Assert.Contains("QR-7", strPrinted)
-            Assert.Contains("FUSE", strPrinted)
+            ' Each line keeps the freight share it was posted with, so the lines add up to the
+            ' receipt: 15.00 + 1.50 tax + 1.50 freight, 8.80 + 0.88 freight, 27.68 in all.
+            Assert.Equal(New String() {"FUSE|0.88|9.68|27.68", "WIPER|1.5|18|27.68"}, ManagementReportJobTests.Figures(strPrinted, "PartCode", "Freight", "DetailItemTotal", "ReceiptTotal").OrderBy(Function(s) s).ToArray())
         Finally
             Environment.SetEnvironmentVariable("CRYSTAL_PRINT_DIR", Nothing)
             If Directory.Exists(strFolder) Then Directory.Delete(strFolder, True)
@@ -233,6 +235,8 @@ Public Class InventoryFormTests
             clsInvCommon.InsertTransaction()
             clsInvCommon.UpdateInventory()
         Next
+        ' The quick receipt the first one posted.
+        Scalar("INSERT INTO ReceiveInventoryHeaderTable (SystemID, PONumber, Status, VendorID, LocationID, ReceiptDate) VALUES (1, 'T-Q', 'POSTED', 1, " & intLocation & ", '" & Today.ToString("MM/dd/yyyy") & "')")
 
         Dim frmParent As Form = Nothing
         Dim frm As TordaNo.frmStandard = OpenForm(cn, New TordaNo.frmInventoryTransactionTable, "Inventory Transaction Table", frmParent, True)
@@ -263,6 +267,10 @@ Public Class InventoryFormTests
             Search(tbMain, "PART CODE", "GASKET", "QUICK RECEIPT")
             Assert.Equal("QUICK RECEIPT", Field(frm, "txtSource").Text)
             Assert.Equal(1, CType(frm.objTable, GarroRo.clsInventoryTransactionTable).RecordCount)
+            ' A quick receipt prints in the list of the quick receipts of its date.
+            strPrinted = ReportTests.Printed(Sub() ClickToolbar(tbMain, "cmdPrint"))
+            Assert.Contains("QUICK RECEIPT LIST", strPrinted)
+            Assert.Equal(New String() {"T-Q"}, ReportTests.Codes(strPrinted, "T-Q"))
             Assert.False(tbMain.NewButtonEnabled)
             Assert.False(tbMain.EditButtonEnabled)
             Assert.False(tbMain.DeleteButtonEnabled)
@@ -317,6 +325,7 @@ Public Class InventoryFormTests
             Assert.Equal("PO-INV", Field(frm, "txtPONumber").Text)
             Assert.Equal("VI-5511", Field(frm, "txtVendorInvoiceNumber").Text)
             Assert.Equal("INVOICING VENDOR", Field(frm, "txtVendorCode").Text)
+            Assert.Equal(CDec(intReceipt), Number(frm, "numReceiptNo"))
             ' The total the database keeps over the invoice's lines: 20 x 0.75.
             Assert.Equal(15D, Number(frm, "numInvoicePartCost"))
             ' Invoices are written by receiving: none is added, changed or deleted here.
