@@ -96,6 +96,7 @@ Public Class frmEmployeeLicenseTable
     ''' </summary>
     Private Sub frmEmployeeLicenseTable_GenerateReport(ByVal cmdOutput As String) Handles Me.GenerateReport
         Dim rptTable As New clsEmployeeRpts()
+        rptTable.SystemID = SystemID
         rptTable.TypeReport = "LICENSE & CERTIFICATION LIST"
         rptTable.ActiveOnly = True
         PrintReport(rptTable, cmdOutput)

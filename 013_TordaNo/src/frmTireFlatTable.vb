@@ -71,8 +71,9 @@ Partial Public Class frmTireFlatTable
     End Sub
     Private Sub frmTireFlatTable_GenerateReport(ByVal cmdOutput As String) Handles Me.GenerateReport
         '*****Setup report to access correct File
-        Dim clsRpts As New FWReportClass.clsBasicTableRpts
+        Dim clsRpts As New FWReportClass.clsTireInventoryRpts
         clsRpts.SystemID = SystemID
+        clsRpts.TypeReport = FWReportClass.clsTireInventoryRpts.typeTireFlatReport
         PrintReport(clsRpts, cmdOutput)
         '* Set clsRpts to the class setup and then send it to PrintReport for output selection (Screen/Print)
     End Sub

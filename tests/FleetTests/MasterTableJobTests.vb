@@ -287,6 +287,8 @@ Public Class MasterTableJobTests
                    ClickToolbar(tbMain, "cmdSave")
                    Assert.Equal(New String() {"EL-DRIVER|CDL|D-100|RENEW", "EL-WELDER|WELDING|W-200|"},
                                 jobs.Rows("SELECT EmployeeCode, LicenseTypeCode, LicenseNumber, Comments FROM EmployeeLicenseTable INNER JOIN EmployeeMasterTable ON EmployeeLicenseTable.EmployeeID = EmployeeMasterTable.EmployeeID INNER JOIN LicenseTypeCodeTable ON EmployeeLicenseTable.LicenseTypeID = LicenseTypeCodeTable.LicenseTypeID"))
+                   Dim strList As String = ReportTests.Printed(Sub() ClickToolbar(tbMain, "cmdPrint"))
+                   Assert.Equal(New String() {"D-100", "W-200"}, ReportTests.Codes(strList, "D-").Concat(ReportTests.Codes(strList, "W-")).ToArray())
                End Sub)
 
         ' Expiring within the month the report form offers: the driver's licence only.
@@ -362,6 +364,8 @@ Public Class TireFlatJobTests
                    ClickToolbar(tbMain, "cmdDelete")
                    Assert.Equal(New String() {"TF-1|TF-UNIT-A|TF-FIXIT|50|30000", "TF-1|TF-UNIT-B|TF-ROADSIDE|20|30000"},
                                 jobs.Rows("SELECT TireCode, UnitCode, VendorCode, TireFlatTable.FlatCost, FlatMiles FROM TireFlatTable INNER JOIN TireInventoryTable ON TireFlatTable.TireID = TireInventoryTable.TireID INNER JOIN UnitMasterTable ON TireFlatTable.UnitID = UnitMasterTable.UnitID INNER JOIN VendorCodeTable ON TireFlatTable.VendorID = VendorCodeTable.VendorID"))
+                   Dim strList As String = ReportTests.Printed(Sub() ClickToolbar(tbMain, "cmdPrint"))
+                   Assert.Equal(New String() {"TF-FIXIT", "TF-ROADSIDE"}, ReportTests.Codes(strList, "TF-FIXIT").Concat(ReportTests.Codes(strList, "TF-ROADSIDE")).ToArray())
                End Sub)
         Assert.Equal(New String() {"TF-1|2|70", "TF-2|0|0"}, jobs.Rows("SELECT TireCode, NumberFlats, FlatCost FROM TireInventoryTable WHERE TireCode LIKE 'TF-%'"))
 
