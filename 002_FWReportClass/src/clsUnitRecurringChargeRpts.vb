@@ -32,10 +32,10 @@ Public Class clsUnitRecurringChargeRpts
                 Select Case ReportLevel
                     Case constSummaryRpt
                         ReportName = "FW000098.rpt"
-                        ReportTitle = "SUMMARY UNIT RECURRING CHARGE LIST BY PART CODE"
+                        ReportTitle = "SUMMARY UNIT RECURRING CHARGE LIST BY COST CODE"
                     Case Else
                         ReportName = "FW000098.rpt"
-                        ReportTitle = "DETAILED UNIT RECURRING CHARGE LIST BY PART CODE"
+                        ReportTitle = "DETAILED UNIT RECURRING CHARGE LIST BY COST CODE"
                 End Select
         End Select
 	End Sub
