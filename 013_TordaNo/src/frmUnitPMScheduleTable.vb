@@ -109,6 +109,10 @@ Partial Public Class frmUnitPMScheduleTable
         CalculateNextService()
     End Sub
 
+    Private Sub numNextHours_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles numNextHours.Validated
+        CalculateNextService()
+    End Sub
+
     ''' <summary>
     ''' CalculateNextService reads the controls, so it must run after all interval and last fields
     ''' are loaded. The next values are only shown on screen, never stored.
