@@ -31,10 +31,10 @@ Public Class clsUnitRecurringChargeRpts
                 Select Case ReportLevel
                     Case constSummaryRpt
                         ReportName = "FWC00098.rpt"
-                        ReportTitle = "SUMMARY UNIT RECURRING CHARGE LIST BY PART CODE"
+                        ReportTitle = "SUMMARY UNIT RECURRING CHARGE LIST BY COST CODE"
                     Case Else
                         ReportName = "FWC00098.rpt"
-                        ReportTitle = "DETAILED UNIT RECURRING CHARGE LIST BY PART CODE"
+                        ReportTitle = "DETAILED UNIT RECURRING CHARGE LIST BY COST CODE"
                 End Select
 
         End Select
