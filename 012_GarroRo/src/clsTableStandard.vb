@@ -240,9 +240,9 @@ Public MustInherit Class clsTableStandard
                        End Sub
         AddHandler objDGS.GridColumnStyles.CollectionChanged, hFirstColumn
         ' Mono's DataGrid fails where .NET's does not: a row added under it leaves it unable to move
-        ' its current row (NewRecord adds the row with the grid unbound, and off the focus), and it
-        ' fails to give up the focus once unbound, so it gives it up when it is hidden or disabled,
-        ' as .NET's does at once.
+        ' its current row (NewRecord adds the row with the grid unbound, and off the focus;
+        ' LoadRecordSet reads the rows with it unbound), and it fails to give up the focus once
+        ' unbound, so it gives it up when it is hidden or disabled, as .NET's does at once.
         colGrids.Add(dg)
         AddHandler dg.VisibleChanged, Sub() If Not dg.Visible Then LeaveGrid(dg)
         AddHandler dg.EnabledChanged, Sub() If Not dg.Enabled Then LeaveGrid(dg)
@@ -412,6 +412,9 @@ Public MustInherit Class clsTableStandard
                 PerformingLookup = False
                 CreateSelectCommand()
         End Select
+        ' The grids that show the table are unbound while it is read again (see DataGridBasics).
+        Dim colBound As List(Of DataGrid) = colGrids.FindAll(Function(dg) dg.DataSource Is dtMaster)
+        colBound.ForEach(Sub(dg) dg.DataSource = Nothing)
         ' After the first load dtMaster is the dataset's own table, so clearing it here keeps
         ' repeated loads from adding rows on top of the previous set.
         dtMaster.Clear()
@@ -420,6 +423,7 @@ Public MustInherit Class clsTableStandard
         ' on the next line.
         daMaster.Fill(dsMaster1, 0, MaxRecords, TableName)
         dtMaster = dsMaster1.Tables(strTableName)
+        colBound.ForEach(Sub(dg) dg.DataSource = dtMaster)
 
         ' A new BindingContext is created on every load, so the binding manager is replaced. Forms
         ' must read BindMgr again after a load rather than keep the old one.

@@ -92,6 +92,59 @@ Public Class RepairOrderJobTests
     End Sub
 
     <Fact>
+    Public Sub ASavedOrdersLinesAreWorkedOneByOne()
+        NewUnit("TRUCK 15", 1000)
+        Dim intBrakes As Integer = NewRow("RepairCodeTable", "RepairCode", "BRAKE JOB 15")
+        Dim intMechanicA As Integer = CInt(Scalar("INSERT INTO EmployeeMasterTable (SystemID, EmployeeCode) VALUES (1, 'MECH A 15'); SELECT @@IDENTITY"))
+        Dim intMechanicB As Integer = CInt(Scalar("INSERT INTO EmployeeMasterTable (SystemID, EmployeeCode) VALUES (1, 'MECH B 15'); SELECT @@IDENTITY"))
+        Dim intVendor As Integer = NewRow("VendorCodeTable", "VendorCode", "TOWER 15")
+        ' A saved order: the brakes by two mechanics at 40.00 (1 h and 2 h) with a 10.00 part, a
+        ' tow of 100.00 and an alignment of 80.00 by a vendor. Its vendor lines come first.
+        Dim intOrder As Integer = NewOrder("TRUCK 15", "OPEN")
+        Dim intLine As Integer = NewLine(intOrder, intBrakes, True)
+        Scalar("INSERT INTO ROLaborTable (RODetailID, EmployeeID, RORate, ROTime, LaborDate) VALUES (@p0, @p1, 40, 1, @p3), (@p0, @p2, 40, 2, @p3)", intLine, intMechanicA, intMechanicB, Today)
+        Scalar("INSERT INTO ROOutsidePartsTable (RODetailID, PartID, VendorID, ROQty, ROCost, PartDate) VALUES (@p0, @p1, @p2, 1, 10, @p3)", intLine, NewRow("PartCodeTable", "PartCode", "SHOE 15"), intVendor, Today)
+        Scalar("INSERT INTO ROVendorTable (RODetailID, VendorID, VendorAmount, ROVendorTax, VendorDate) VALUES (@p0, @p1, 100, 0, @p2)", NewLine(intOrder, NewRow("RepairCodeTable", "RepairCode", "TOWING 15"), False), intVendor, Today)
+        Scalar("INSERT INTO ROVendorTable (RODetailID, VendorID, VendorAmount, ROVendorTax, VendorDate) VALUES (@p0, @p1, 80, 0, @p2)", NewLine(intOrder, NewRow("RepairCodeTable", "RepairCode", "ALIGNMENT 15"), False), intVendor, Today)
+        Dim frmParent As Form = Nothing
+        Dim frm As TordaNo.frmStandard = OpenRepairOrders(frmParent)
+        Try
+            Dim strShown As String = Answered("OK",
+                Sub()
+                    Find(frm.FormToolBar, CStr(intOrder), "RO NUMBER")
+                    Panel(frm, "btnRepairCodes")
+                    Dim dgLines As DataGrid = CType(Field(frm, "dgRepairCodes"), DataGrid)
+                    ' The second line: the tow, with its vendor and no parts.
+                    dgLines.CurrentRowIndex = 1
+                    Panel(frm, "btnLaborVendor")
+                    Assert.Equal(New String() {"TOWER 15|100"}, GridRows(frm, "dgLaborVendor", "VendorCode", "VendorAmount"))
+                    Panel(frm, "btnPartInfo")
+                    Assert.Empty(GridRows(frm, "dgParts", "PartCode"))
+                    ' Back by the order's header, which reads its lines again: the third line, the
+                    ' brakes; the second mechanic's time becomes 3 h.
+                    Panel(frm, "btnGeneralInfo")
+                    Panel(frm, "btnRepairCodes")
+                    dgLines.CurrentRowIndex = 2
+                    Panel(frm, "btnPartInfo")
+                    Assert.Equal(New String() {"SHOE 15"}, GridRows(frm, "dgParts", "PartCode"))
+                    Panel(frm, "btnLaborVendor")
+                    Assert.Equal(New String() {"MECH A 15|1", "MECH B 15|2"}, GridRows(frm, "dgLaborVendor", "EmployeeCode", "ROTime"))
+                    CType(Field(frm, "dgLaborVendor"), DataGrid).CurrentRowIndex = 1
+                    Click(frm, "cmdEdit")
+                    Enter(frm, "numLaborTime", "3")
+                    Click(frm, "cmdSave")
+                    Panel(frm, "btnGeneralInfo")
+                End Sub)
+            Assert.True(strShown Is Nothing, strShown)
+            Assert.Equal(340D, Number(frm, "numROLabor"))
+            Assert.Equal("1|3", Row("SELECT (SELECT ROTime FROM ROLaborTable WHERE EmployeeID = @p0), ROTime FROM ROLaborTable WHERE EmployeeID = @p1", intMechanicA, intMechanicB))
+            Assert.Equal("340|10", Row("SELECT ROLabor, ROParts FROM ROHeaderTable WHERE ROHeaderID = @p0", intOrder))
+        Finally
+            frmParent.Close()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub PartsAreTaxedAtTheUnitsRateWhereTheCompanySaysSoAndOutsidePartsAtTheVendorsWithFreight()
         NewUnit("TRUCK 12", 100)
         NewRow("TaxCodeTable", "TaxCode", "CITY 12", "TaxPartsRate", 0.02)
