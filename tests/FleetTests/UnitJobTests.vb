@@ -22,15 +22,21 @@ Public Class UnitJobTests
     Public Sub AUnitIsKeptOnEveryTabOfTheUnitMaster()
         jobs.Execute("INSERT INTO ClassCodeTable (ClassCode) VALUES ('TRACTOR')")
         jobs.Execute("INSERT INTO ClassCodeTable (ClassCode) VALUES ('TRAILER')")
+        jobs.Execute("INSERT INTO VendorCodeTable (VendorCode) VALUES ('TRUCK DEALER')")
         jobs.RunJob(New TordaNo.frmUnitMasterTable, "Unit Master Table",
                Sub(frm, tbMain)
+                   Dim tabUnit As TabControl = CType(Field(frm, "tabUnitMaster"), TabControl)
                    For Each strUnit As String() In New String()() {New String() {"UM-200", "TRACTOR", "1HGCM82633A004352"}, New String() {"UM-100", "TRAILER", "2FTRX18W1XCA01234"}}
                        ClickToolbar(tbMain, "cmdNew")
+                       tabUnit.SelectedIndex = 0
                        Field(frm, "txtUnitID").Text = strUnit(0)
                        Pick(frm, "lookClassCode", strUnit(1))
                        Field(frm, "txtVINNumber").Text = strUnit(2)
                        Field(frm, "numGVW").Text = "33000"
                        CType(Field(frm, "cmbPrimaryMeter"), ComboBox).SelectedItem = "HOUR METER"
+                       tabUnit.SelectedTab = CType(Field(frm, "tabAcquisition"), TabPage)
+                       Application.DoEvents()
+                       Pick(frm, "lookDealer", "TRUCK DEALER")
                        Field(frm, "numPurchasePrice").Text = "85000"
                        Field(frm, "txtPolicyNumber").Text = "POL-7"
                        Field(frm, "txtUserDefined1").Text = "BAY 4"
@@ -39,17 +45,27 @@ Public Class UnitJobTests
                    Next
                    Const strUnits As String = "SELECT UnitCode, ClassCode, GrossVehicleWeight, PrimaryMeter, PurchaseCost, InsurancePolicy, UserDefined1, Notes FROM UnitMasterTable INNER JOIN ClassCodeTable ON UnitMasterTable.ClassID = ClassCodeTable.ClassID WHERE UnitCode LIKE 'UM-%'"
                    Assert.Equal(New String() {"UM-100|TRAILER|33000|HOUR METER|85000|POL-7|BAY 4|NEW TRAILER", "UM-200|TRACTOR|33000|HOUR METER|85000|POL-7|BAY 4|NEW TRACTOR"}, jobs.Rows(strUnits))
-
+               End Sub)
+        ' The saved units on the screen opened again: each tab of the one found is looked at before it is edited.
+        jobs.RunJob(New TordaNo.frmUnitMasterTable, "Unit Master Table",
+               Sub(frm, tbMain)
                    Find(tbMain, "TRAILER", "CLASS CODE")
                    Assert.Equal("UM-100", Field(frm, "txtUnitID").Text)
                    Find(tbMain, "1HG", "VIN NUMBER")
                    Assert.Equal("UM-200", Field(frm, "txtUnitID").Text)
+                   Dim tabUnit As TabControl = CType(Field(frm, "tabUnitMaster"), TabControl)
+                   For Each tpPage As TabPage In tabUnit.TabPages
+                       tabUnit.SelectedTab = tpPage
+                       Application.DoEvents()
+                   Next
+                   Assert.Equal({33000D, 85000D}, {Number(frm, "numGVW"), Number(frm, "numPurchasePrice")})
+                   Assert.Equal("TRUCK DEALER", Field(frm, "lookDealer").Text)
                    ClickToolbar(tbMain, "cmdEdit")
                    Field(frm, "txtTitleState").Text = "OHIO"
                    ClickToolbar(tbMain, "cmdSave")
                    Find(tbMain, "UM-100", "UNIT ID")
                    ClickToolbar(tbMain, "cmdDelete")
-                   Assert.Equal(New String() {"UM-200|OHIO"}, jobs.Rows("SELECT UnitCode, TitleState FROM UnitMasterTable WHERE UnitCode LIKE 'UM-%'"))
+                   Assert.Equal(New String() {"UM-200|OHIO|33000|HOUR METER|85000|TRUCK DEALER|POL-7|BAY 4|NEW TRACTOR"}, jobs.Rows("SELECT UnitCode, TitleState, GrossVehicleWeight, PrimaryMeter, PurchaseCost, VendorCode, InsurancePolicy, UserDefined1, UnitMasterTable.Notes FROM UnitMasterTable INNER JOIN VendorCodeTable ON UnitMasterTable.DealerID = VendorCodeTable.VendorID WHERE UnitCode LIKE 'UM-%'"))
                End Sub)
 
         Dim strPrinted As String = PrintList(New FWReportForms.frmUnitMasterReports, "Unit Master List", "UM-", "UM-9")
