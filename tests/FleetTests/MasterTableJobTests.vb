@@ -44,6 +44,9 @@ Public Class MasterTableJobTests
                    Find(tbMain, "TI-100", "TIRE CODE")
                    Assert.Equal("TI-UNIT1", Field(frm, "lookUnitID").Text)
                    Assert.True(Field(frm, "chkMounted").Visible AndAlso CType(Field(frm, "chkMounted"), CheckBox).Checked)
+                   ' Its statistics looked at, as a user does.
+                   CType(Field(frm, "tabTireInventory"), TabControl).SelectedIndex = 1
+                   Application.DoEvents()
                    ' 500 over 50000 anticipated miles.
                    Assert.Equal(0.01D, CType(Field(frm, "numAnticipatedCPM"), FWControls.FWNumber).Value)
                    ' Worn from 20 to 12 of the 16 it has (50%) with none of its miles run: the warning.
@@ -175,18 +178,23 @@ Public Class MasterTableJobTests
                        Pick(frm, "lookPriceLevel", "RETAIL")
                        Pick(frm, "lookTax", "CUST TAX")
                        Pick(frm, "lookTerms", "NET 15")
+                       Field(frm, "txtNotes").Text = "CALL FIRST"
                        ClickToolbar(tbMain, "cmdSave")
                    Next
                    Find(tbMain, "CU-B")
                    Assert.Equal("BETA FREIGHT", Field(frm, "txtCustomerName").Text)
                    Assert.Equal("NET 15", Field(frm, "lookTerms").Text)
+                   ' The notes looked at, as a user does, before the edit.
+                   CType(Field(frm, "TabControl1"), TabControl).SelectedIndex = 1
+                   Application.DoEvents()
+                   CType(Field(frm, "TabControl1"), TabControl).SelectedIndex = 0
                    ClickToolbar(tbMain, "cmdEdit")
                    Field(frm, "txtCity").Text = "DAYTON"
                    ClickToolbar(tbMain, "cmdSave")
                    Find(tbMain, "CU-ZED")
                    ClickToolbar(tbMain, "cmdDelete")
-                   Assert.Equal(New String() {"CU-ACME|ACME HAULING||RETAIL|CUST TAX|NET 15", "CU-BETA|BETA FREIGHT|DAYTON|RETAIL|CUST TAX|NET 15"},
-                                jobs.Rows("SELECT CustomerCode, CustomerName, City, PriceCode, TaxCode, TermsCode FROM CustomerCodeTable INNER JOIN PriceLevelTable ON CustomerCodeTable.PriceID = PriceLevelTable.PriceID INNER JOIN TaxCodeTable ON CustomerCodeTable.TaxID = TaxCodeTable.TaxID INNER JOIN TermsCodeTable ON CustomerCodeTable.TermsID = TermsCodeTable.TermsID WHERE CustomerCode LIKE 'CU-%' AND CustomerCode <> 'CU-OUT'"))
+                   Assert.Equal(New String() {"CU-ACME|ACME HAULING||RETAIL|CUST TAX|NET 15|CALL FIRST", "CU-BETA|BETA FREIGHT|DAYTON|RETAIL|CUST TAX|NET 15|CALL FIRST"},
+                                jobs.Rows("SELECT CustomerCode, CustomerName, City, PriceCode, TaxCode, TermsCode, CustomerCodeTable.Notes FROM CustomerCodeTable INNER JOIN PriceLevelTable ON CustomerCodeTable.PriceID = PriceLevelTable.PriceID INNER JOIN TaxCodeTable ON CustomerCodeTable.TaxID = TaxCodeTable.TaxID INNER JOIN TermsCodeTable ON CustomerCodeTable.TermsID = TermsCodeTable.TermsID WHERE CustomerCode LIKE 'CU-%' AND CustomerCode <> 'CU-OUT'"))
                End Sub)
 
         Dim strPrinted As String = PrintRange(New FWReportForms.frmCustomerCodeReports, "Customer Code List", "CU-ACME", "CU-BETA")

@@ -144,6 +144,9 @@ Public Class TrackerSecurityFormTests
                 CType(FindControl(tbMain, "btnLoadSQL"), Button).PerformClick()
                 Assert.Equal("TRUCK 12", FindControl(frm, "txtUnitID").Text)
                 Assert.Equal("BETA CO", FindControl(frm, "txtCustomerCode").Text)
+                ' Its charges looked at, as a user does.
+                CType(FindControl(frm, "TabControl1"), TabControl).SelectedIndex = 1
+                Application.DoEvents()
                 Assert.Equal(3D, CType(FindControl(frm, "numTotalDays"), FWControls.FWNumber).Value)
                 Assert.Equal(150D, CType(FindControl(frm, "numNetCost"), FWControls.FWNumber).Value)
                 ' The history is written by the moves: it is corrected here, never added to or cut.
