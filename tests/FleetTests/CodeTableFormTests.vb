@@ -374,6 +374,7 @@ Public Class CodeTableFormTests
 
         Private WithEvents tmrWatch As New Timer With {.Interval = 200}
         Private ReadOnly strAnswer As String
+        Private ReadOnly colSeen As New List(Of Form)
         Public ReadOnly Shown As New List(Of String)
 
         Public Sub New(ByVal strAnswer As String)
@@ -383,6 +384,12 @@ Public Class CodeTableFormTests
 
         Private Sub tmrWatch_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles tmrWatch.Tick
             For Each frmOpen As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Modal).ToList()
+                ' A window is answered from the tick after the one that first sees it, so that a
+                ' test's own quicker timer meets the window it fills in first.
+                If Not colSeen.Contains(frmOpen) Then
+                    colSeen.Add(frmOpen)
+                    Continue For
+                End If
                 Dim colControls As List(Of Control) = SharedTests.AllControls(frmOpen)
                 ' A message box draws its text; its form keeps it in a field.
                 Dim fiText As Reflection.FieldInfo = frmOpen.GetType().GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)

@@ -532,8 +532,7 @@ Public Class UnitJobTests
     ''' </summary>
     Private Function ChangeUnitID(ByVal strOldCode As String, ByVal strNewCode As String) As List(Of String)
         Dim colShown As New List(Of String)
-        ' Started before the job's DialogAnswers, so that it meets the dialog first (Mono runs due
-        ' timers in the order they were started).
+        ' It meets the dialog before the job's DialogAnswers, which answers a window from its second tick.
         Using tmrDialog As New Timer With {.Interval = 50}
             AddHandler tmrDialog.Tick, Sub()
                                            Dim dlg As Form = Application.OpenForms.OfType(Of TordaNo.frmChangeUnitID)().FirstOrDefault()
