@@ -254,7 +254,11 @@ Public Class frmEmployeeTable
         'Loop through tabs and make visible
         For Each objTab As TabPage In tabEmployees.TabPages
             objTab.Visible = True
+            ' Mono ignores TabPage.Visible; selecting the page creates its controls, as making it
+            ' visible does on .NET, before the record fills them.
+            tabEmployees.SelectedTab = objTab
         Next
+        tabEmployees.SelectedIndex = 0
 
         'Set the form mode
         FormMode = eFormMode.BrowseMode

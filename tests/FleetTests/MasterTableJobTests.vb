@@ -213,17 +213,22 @@ Public Class MasterTableJobTests
                        Field(frm, "txtVendorName").Text = strVendor(1)
                        Field(frm, "numLaborRate").Text = strVendor(2)
                        Pick(frm, "lookTermsCode", "NET 20")
+                       Field(frm, "txtNotes").Text = "NET ON FILE"
                        ClickToolbar(tbMain, "cmdSave")
                    Next
                    Find(tbMain, "VE-T")
                    Assert.Equal("TOW KING", Field(frm, "txtVendorName").Text)
+                   ' The notes looked at, as a user does, before the edit.
+                   CType(Field(frm, "TabControl1"), TabControl).SelectedIndex = 1
+                   Application.DoEvents()
+                   CType(Field(frm, "TabControl1"), TabControl).SelectedIndex = 0
                    ClickToolbar(tbMain, "cmdEdit")
                    Field(frm, "numLaborRate").Text = "65.5"
                    ClickToolbar(tbMain, "cmdSave")
                    Find(tbMain, "VE-ZIP")
                    ClickToolbar(tbMain, "cmdDelete")
-                   Assert.Equal(New String() {"VE-PARTS|PARTS DEPOT|45|NET 20", "VE-TOW|TOW KING|65.5|NET 20"},
-                                jobs.Rows("SELECT VendorCode, VendorName, LaborRate, TermsCode FROM VendorCodeTable INNER JOIN TermsCodeTable ON VendorCodeTable.TermsID = TermsCodeTable.TermsID WHERE VendorCode LIKE 'VE-%' AND VendorCode <> 'VE-WASH'"))
+                   Assert.Equal(New String() {"VE-PARTS|PARTS DEPOT|45|NET 20|NET ON FILE", "VE-TOW|TOW KING|65.5|NET 20|NET ON FILE"},
+                                jobs.Rows("SELECT VendorCode, VendorName, LaborRate, TermsCode, VendorCodeTable.Notes FROM VendorCodeTable INNER JOIN TermsCodeTable ON VendorCodeTable.TermsID = TermsCodeTable.TermsID WHERE VendorCode LIKE 'VE-%' AND VendorCode <> 'VE-WASH'"))
                End Sub)
 
         Dim strPrinted As String = PrintRange(New FWReportForms.frmVendorReports, "Vendor Code List", "VE-PARTS", "VE-TOW")
@@ -243,19 +248,25 @@ Public Class MasterTableJobTests
                        Pick(frm, "lookDepartmentCode", strEmployee(2))
                        CType(Field(frm, "chkMechanic"), CheckBox).Checked = strEmployee(2) = "SHOP"
                        Field(frm, "numROBillingRate").Text = "55"
+                       Field(frm, "txtEmergencyContact").Text = "SHOP OFFICE"
+                       Field(frm, "txtEmergencyPhone").Text = "555-0100"
                        ClickToolbar(tbMain, "cmdSave")
                    Next
                    Find(tbMain, "BAK", "LAST NAME")
                    Assert.Equal("EM-BAKER", Field(frm, "txtEmployeeCode").Text)
                    Find(tbMain, "SHOP", "DEPARTMENT CODE")
                    Assert.Equal("EM-ADAMS", Field(frm, "txtEmployeeCode").Text)
+                   ' The emergency contact looked at, as a user does, before the edit.
+                   CType(Field(frm, "tabEmployees"), TabControl).SelectedIndex = 1
+                   Application.DoEvents()
+                   CType(Field(frm, "tabEmployees"), TabControl).SelectedIndex = 0
                    ClickToolbar(tbMain, "cmdEdit")
                    Field(frm, "numROBillingRate").Text = "62"
                    ClickToolbar(tbMain, "cmdSave")
                    Find(tbMain, "EM-CRUZ", "EMPLOYEE CODE")
                    ClickToolbar(tbMain, "cmdDelete")
-                   Assert.Equal(New String() {"EM-ADAMS|ADAMS|SHOP|True|62", "EM-BAKER|BAKER|OFFICE|False|55"},
-                                jobs.Rows("SELECT EmployeeCode, LastName, DepartmentCode, Mechanic, ROBillingRate FROM EmployeeMasterTable INNER JOIN DepartmentCodeTable ON EmployeeMasterTable.DepartmentID = DepartmentCodeTable.DepartmentID WHERE EmployeeCode LIKE 'EM-%'"))
+                   Assert.Equal(New String() {"EM-ADAMS|ADAMS|SHOP|True|62|SHOP OFFICE|555-0100", "EM-BAKER|BAKER|OFFICE|False|55|SHOP OFFICE|555-0100"},
+                                jobs.Rows("SELECT EmployeeCode, LastName, DepartmentCode, Mechanic, ROBillingRate, EmergencyContact, EmergencyPhone FROM EmployeeMasterTable INNER JOIN DepartmentCodeTable ON EmployeeMasterTable.DepartmentID = DepartmentCodeTable.DepartmentID WHERE EmployeeCode LIKE 'EM-%'"))
                End Sub)
 
         Dim strPrinted As String = jobs.PrintList(New FWReportForms.frmEmployeeReports, "Employee Reports",

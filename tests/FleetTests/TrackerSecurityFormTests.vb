@@ -23,6 +23,7 @@ Public Class TrackerSecurityFormTests
     Public Sub TheTrackerMasterFindsAUnitKeepsItsRateAndWillNotMoveItNowhere()
         AddUnit("VAN 1")
         AddUnit("VAN 2")
+        Exec("UPDATE TrackerMasterTable SET HourlyRate = 12 WHERE UnitID = " & UnitID("VAN 2"))
         Dim frmParent As Form = Nothing
         Using watch As New ModalWatch
             Dim frm As TordaNo.frmStandard = OpenForm(cn, New TordaNo.frmTrackerMasterTable, "Tracker Master Table", frmParent, bHasTracker:=True)
@@ -33,12 +34,16 @@ Public Class TrackerSecurityFormTests
                 Assert.Equal("VAN 2", FindControl(frm, "txtUnitID").Text)
                 Assert.False(tbMain.NewButtonEnabled)
                 Assert.False(tbMain.DeleteButtonEnabled)
+                ' Its charges looked at, as a user does, before the edit.
+                CType(FindControl(frm, "TabControl1"), TabControl).SelectedIndex = 1
+                Application.DoEvents()
 
                 ClickToolbar(tbMain, "cmdEdit", True)
                 FindControl(frm, "numDailyRate").Text = "80"
                 FindControl(frm, "txtComments").Text = "SPARE"
                 ClickToolbar(tbMain, "cmdSave", True)
                 Assert.Equal(80D, CDec(Scalar("SELECT DailyRate FROM TrackerMasterTable WHERE UnitID = " & UnitID("VAN 2"))))
+                Assert.Equal(12D, CDec(Scalar("SELECT HourlyRate FROM TrackerMasterTable WHERE UnitID = " & UnitID("VAN 2"))))
                 Assert.Equal("SPARE", Scalar("SELECT Comments FROM TrackerMasterTable WHERE UnitID = " & UnitID("VAN 2")))
 
                 ' Special without a new location: refused with its message, nothing written.

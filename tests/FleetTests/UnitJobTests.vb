@@ -316,6 +316,12 @@ Public Class UnitJobTests
                    ' The newest month comes first.
                    Find(tbMain, "ST-1")
                    Assert.Equal(#6/1/2024#, CType(Field(frm, "dFirstofMonth"), FWControls.FWDate).DateValue)
+                   ' Its fluids and other statistics looked at, as a user does, before the edit.
+                   Dim tabStats As TabControl = CType(Field(frm, "TabControl1"), TabControl)
+                   For Each tpPage As TabPage In tabStats.TabPages
+                       tabStats.SelectedTab = tpPage
+                       Application.DoEvents()
+                   Next
                    ClickToolbar(tbMain, "cmdEdit")
                    Field(frm, "numRevenue").Text = "5000"
                    ClickToolbar(tbMain, "cmdSave")
