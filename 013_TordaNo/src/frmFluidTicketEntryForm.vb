@@ -67,6 +67,7 @@ Public Class frmFluidTicketEntryForm
                     lookTypeFluid.Enabled = True
                     lookTypeFluid.Text = clsGetMeter.fldStrUnitFluidCode
                     lookTypeFluid.PrimaryKey = clsGetMeter.fldIntUnitFluidID
+                    lookTypeFluid_Validated(lookTypeFluid, EventArgs.Empty)
                     chkCostPerUnit.Enabled = True
                     If chkCostPerUnit.Checked Then
                         numUnitCost.Enabled = True
@@ -178,6 +179,7 @@ Public Class frmFluidTicketEntryForm
                 If lookUnitID.PrimaryKey <> lookUnitID.OriginalPrimaryKey Then
                     lookTypeFluid.Text = clsGetMeter.fldStrUnitFluidCode
                     lookTypeFluid.PrimaryKey = clsGetMeter.fldIntUnitFluidID
+                    lookTypeFluid_Validated(lookTypeFluid, EventArgs.Empty)
                     lookContractNo.Text = clsGetMeter.fldStrContractCode
                     lookContractNo.PrimaryKey = clsGetMeter.fldIntContractID
                 End If

@@ -26,7 +26,7 @@ Public Class FluidTimeJobTests
         AddTank("DIESEL TANK", "DIESEL", 3)
         jobs.Execute("INSERT INTO VendorCodeTable (VendorCode) VALUES ('FUEL STOP')")
         jobs.Execute("INSERT INTO ContractCodeTable (SystemID, ContractCode) VALUES (1, 'CITY')")
-        jobs.Execute("UPDATE UnitMasterTable SET ContractID = (SELECT ContractID FROM ContractCodeTable WHERE ContractCode = 'CITY') WHERE UnitCode = 'FT-2'")
+        jobs.Execute("UPDATE UnitMasterTable SET ContractID = (SELECT ContractID FROM ContractCodeTable WHERE ContractCode = 'CITY'), TypeFluidID = (SELECT TypeFluidID FROM TypeFluidCodeTable WHERE TypeFluidCode = 'DIESEL') WHERE UnitCode = 'FT-2'")
         ' The most miles one ticket may add, as set on the System Control screen.
         jobs.Execute("UPDATE SystemControlTable SET FuelMaxMiles = 500 WHERE SystemID = 1")
         Dim strPrinted As String = Nothing
@@ -39,22 +39,24 @@ Public Class FluidTimeJobTests
                    Pick(frm, "numNewReading", "1200")
                    Assert.False(Field(frm, "panelError").Visible)
                    ClickToolbar(tbMain, "cmdSave")
-                   ' Bought outside: the vendor and the fluid are looked up, the price typed.
+                   ' Bought outside: the vendor is looked up, the fluid left as the unit's, the price typed.
                    ClickToolbar(tbMain, "cmdNew")
                    Pick(frm, "lookUnitID", "FT-2")
                    CType(Field(frm, "chkOutsidePurchase"), CheckBox).Checked = True
                    Pick(frm, "lookTankVendor", "FUEL STOP")
-                   Pick(frm, "lookTypeFluid", "DIESEL")
                    Field(frm, "numQuantity").Text = "30"
                    Field(frm, "numUnitCost").Text = "3.5"
                    Pick(frm, "numNewReading", "5300")
                    ClickToolbar(tbMain, "cmdSave")
                    Assert.Equal(New String() {"FT-1|DIESEL TANK|UNKNOWN|DIESEL|FUEL|UNKNOWN|20|3|60|1200|1000|200", "FT-2|UNKNOWN|FUEL STOP|DIESEL|FUEL|CITY|30|3.5|105|5300|5000|300"}, jobs.Rows(strTickets))
 
-                   ' A reading below the unit's last one is shown as a mistake before it is saved.
+                   ' A reading below the unit's last one is shown as a mistake before it is saved, also
+                   ' for fuel bought outside with the unit's fluid (the new reading clicked into
+                   ' straight from the unit).
                    ClickToolbar(tbMain, "cmdNew")
-                   Pick(frm, "lookUnitID", "FT-2")
-                   Pick(frm, "lookTankVendor", "DIESEL TANK")
+                   CType(Field(frm, "chkOutsidePurchase"), CheckBox).Checked = True
+                   Field(frm, "lookUnitID").Focus()
+                   Field(frm, "lookUnitID").Text = "FT-2"
                    Pick(frm, "numNewReading", "4900")
                    Assert.True(Field(frm, "panelError").Visible)
                    Assert.Equal("The new reading is less than the highest recorded reading of 5000!", Field(frm, "lblError").Text.Trim())
