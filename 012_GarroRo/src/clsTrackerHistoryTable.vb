@@ -422,6 +422,9 @@ Public Class clsTrackerHistoryTable
             fldSngStartOdometer = CSng(drCurrentRow("StartOdometer"))
             fldSngStartHourMeter = CSng(drCurrentRow("StartHourMeter"))
             fldSngStartOtherMeter = CSng(drCurrentRow("StartOtherMeter"))
+            fldSngStopOdometer = CSng(drCurrentRow("StopOdometer"))
+            fldSngStopHourMeter = CSng(drCurrentRow("StopHourMeter"))
+            fldSngStopOtherMeter = CSng(drCurrentRow("StopOtherMeter"))
             fldSngHourlyRate = CSng(drCurrentRow("HourlyRate"))
             fldSngDailyRate = CSng(drCurrentRow("DailyRate"))
             fldSngWeeklyRate = CSng(drCurrentRow("WeeklyRate"))
@@ -470,6 +473,9 @@ Public Class clsTrackerHistoryTable
             fldSngStartOdometer = Nothing
             fldSngStartHourMeter = Nothing
             fldSngStartOtherMeter = Nothing
+            fldSngStopOdometer = Nothing
+            fldSngStopHourMeter = Nothing
+            fldSngStopOtherMeter = Nothing
             fldSngHourlyRate = Nothing
             fldSngDailyRate = Nothing
             fldSngWeeklyRate = Nothing

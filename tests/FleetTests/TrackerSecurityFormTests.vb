@@ -126,9 +126,12 @@ Public Class TrackerSecurityFormTests
         clsMaster.LoadRecordSet(3)
         clsMaster.fldSngDailyRate = 50
         Dim datOut As Date = Today.AddDays(1).AddHours(9)
-        For Each objMove In {New With {.Type = "CUSTOMER", .ID = CInt(Scalar("SELECT CustomerID FROM CustomerCodeTable WHERE CustomerCode = 'BETA CO'")), .At = datOut},
-                             New With {.Type = "GARAGE", .ID = 1, .At = datOut.AddDays(3)}}
+        For Each objMove In {New With {.Type = "CUSTOMER", .ID = CInt(Scalar("SELECT CustomerID FROM CustomerCodeTable WHERE CustomerCode = 'BETA CO'")), .At = datOut, .Odometer = 2000},
+                             New With {.Type = "GARAGE", .ID = 1, .At = datOut.AddDays(3), .Odometer = 2200}}
             clsMaster.fldDStopDateTime = objMove.At
+            clsMaster.fldSngStopOdometer = objMove.Odometer
+            clsMaster.fldsngStopHourMeter = objMove.Odometer / 10
+            clsMaster.fldSngStopOtherMeter = objMove.Odometer / 100
             clsMaster.fldStrNewLocationType = objMove.Type
             clsMaster.fldIntNewSelectedID = objMove.ID
             clsMaster.CreateRevenueRecord()
@@ -146,6 +149,7 @@ Public Class TrackerSecurityFormTests
                 Assert.Equal("BETA CO", FindControl(frm, "txtCustomerCode").Text)
                 Assert.Equal(3D, CType(FindControl(frm, "numTotalDays"), FWControls.FWNumber).Value)
                 Assert.Equal(150D, CType(FindControl(frm, "numNetCost"), FWControls.FWNumber).Value)
+                Assert.Equal({2200D, 220D, 22D}, {"numStopOdometer", "numStopHourMeter", "numStopOtherMeter"}.Select(Function(n) CType(FindControl(frm, n), FWControls.FWNumber).Value))
                 ' The history is written by the moves: it is corrected here, never added to or cut.
                 Assert.False(tbMain.NewButtonEnabled)
                 Assert.False(tbMain.DeleteButtonEnabled)
