@@ -800,7 +800,7 @@ Public Class clsTrackerMasterTable
                     .Item("@SystemID").Value = SystemID
                     .Item("@UnitID").Value = fldIntUnitID
                     .Item("@StatDate").Value = dStatDate
-                    .Item("@Revenue").Value = fldSngHourlyCost + fldSngDailyCost + fldSngWeeklyCost + fldSngMonthlyCost
+                    .Item("@Revenue").Value = fldSngNetCost
 
                 End With
                 '**LETS PUT IT IN THE DATABASE

@@ -355,15 +355,16 @@ Public Class FluidTimeJobTests
 
     ''' <summary>
     ''' Create Revenue Records closes every unit's period at the date and time given: a unit out on
-    ''' rent the whole month is billed one month at its monthly rate into that month's statistics; a
-    ''' unit in the garage gets its history row and no revenue. Each starts again from that time.
+    ''' rent the whole month is billed one month at its monthly rate, less its discount, into that
+    ''' month's statistics; a unit in the garage gets its history row and no revenue. Each starts
+    ''' again from that time.
     ''' </summary>
     <Fact>
     Public Sub RevenueRecordsBillAMonthOnRentAtTheMonthlyRate()
         Dim intRented As Integer = AddUnit("RV-1", 8000)
         Dim intParked As Integer = AddUnit("RV-2", 3000)
         jobs.Execute("INSERT INTO CustomerCodeTable (SystemID, CustomerCode) VALUES (1, 'RV-CUSTOMER')")
-        jobs.Execute("INSERT INTO TrackerMasterTable (SystemID, UnitID, LocationType, CustomerID, OnRent, StartDateTime, StartOdometer, DailyRate, MonthlyRate) SELECT 1, " & intRented & ", 'CUSTOMER', CustomerID, 1, '2/1/2024 8:00', 7000, 60, 1100 FROM CustomerCodeTable WHERE CustomerCode = 'RV-CUSTOMER'")
+        jobs.Execute("INSERT INTO TrackerMasterTable (SystemID, UnitID, LocationType, CustomerID, OnRent, StartDateTime, StartOdometer, DailyRate, MonthlyRate, DiscountPercent) SELECT 1, " & intRented & ", 'CUSTOMER', CustomerID, 1, '2/1/2024 8:00', 7000, 60, 1100, 0.1 FROM CustomerCodeTable WHERE CustomerCode = 'RV-CUSTOMER'")
         jobs.Execute("INSERT INTO TrackerMasterTable (SystemID, UnitID, LocationType, LocationID, OnRent, StartDateTime, StartOdometer, DailyRate, MonthlyRate) VALUES (1, " & intParked & ", 'GARAGE', 1, 0, '2/1/2024 8:00', 3000, 60, 1100)")
 
         Dim frmMain As New Form
@@ -385,7 +386,7 @@ Public Class FluidTimeJobTests
         Dim strUnits As String = intRented & ", " & intParked
         Assert.Equal(New String() {"RV-1|CUSTOMER|True|02/01/2024 08:00:00|03/01/2024 08:00:00|7000|8000|1|0|0|0", "RV-2|GARAGE|False|02/01/2024 08:00:00|03/01/2024 08:00:00|3000|3000|1|0|0|0"},
                      jobs.Rows("SELECT UnitCode, LocationType, OnRent, StartDateTime, StopDateTime, StartOdometer, StopOdometer, TotalMonths, TotalWeeks, TotalDays, TotalHours FROM TrackerHistoryTable INNER JOIN UnitMasterTable ON TrackerHistoryTable.UnitID = UnitMasterTable.UnitID WHERE TrackerHistoryTable.UnitID IN (" & strUnits & ")"))
-        Assert.Equal(New String() {"RV-1|03/01/2024|1100"}, jobs.Rows("SELECT UnitCode, StatDate, Revenue FROM UnitStatisticsTable INNER JOIN UnitMasterTable ON UnitStatisticsTable.UnitID = UnitMasterTable.UnitID WHERE UnitStatisticsTable.UnitID IN (" & strUnits & ")"))
+        Assert.Equal(New String() {"RV-1|03/01/2024|990"}, jobs.Rows("SELECT UnitCode, StatDate, Revenue FROM UnitStatisticsTable INNER JOIN UnitMasterTable ON UnitStatisticsTable.UnitID = UnitMasterTable.UnitID WHERE UnitStatisticsTable.UnitID IN (" & strUnits & ")"))
         Assert.Equal(New String() {"RV-1|CUSTOMER|True|03/01/2024 08:00:00|8000", "RV-2|GARAGE|False|03/01/2024 08:00:00|3000"},
                      jobs.Rows("SELECT UnitCode, LocationType, OnRent, StartDateTime, StartOdometer FROM TrackerMasterTable INNER JOIN UnitMasterTable ON TrackerMasterTable.UnitID = UnitMasterTable.UnitID WHERE TrackerMasterTable.UnitID IN (" & strUnits & ")"))
     End Sub
