@@ -26,7 +26,7 @@ Public Class FluidTimeJobTests
         AddTank("DIESEL TANK", "DIESEL", 3)
         jobs.Execute("INSERT INTO VendorCodeTable (VendorCode) VALUES ('FUEL STOP')")
         jobs.Execute("INSERT INTO ContractCodeTable (SystemID, ContractCode) VALUES (1, 'CITY')")
-        jobs.Execute("UPDATE UnitMasterTable SET ContractID = (SELECT ContractID FROM ContractCodeTable WHERE ContractCode = 'CITY') WHERE UnitCode = 'FT-2'")
+        jobs.Execute("UPDATE UnitMasterTable SET ContractID = (SELECT ContractID FROM ContractCodeTable WHERE ContractCode = 'CITY'), TypeFluidID = (SELECT TypeFluidID FROM TypeFluidCodeTable WHERE TypeFluidCode = 'DIESEL') WHERE UnitCode = 'FT-2'")
         ' The most miles one ticket may add, as set on the System Control screen.
         jobs.Execute("UPDATE SystemControlTable SET FuelMaxMiles = 500 WHERE SystemID = 1")
         Dim strPrinted As String = Nothing
@@ -39,22 +39,24 @@ Public Class FluidTimeJobTests
                    Pick(frm, "numNewReading", "1200")
                    Assert.False(Field(frm, "panelError").Visible)
                    ClickToolbar(tbMain, "cmdSave")
-                   ' Bought outside: the vendor and the fluid are looked up, the price typed.
+                   ' Bought outside: the vendor is looked up, the fluid left as the unit's, the price typed.
                    ClickToolbar(tbMain, "cmdNew")
                    Pick(frm, "lookUnitID", "FT-2")
                    CType(Field(frm, "chkOutsidePurchase"), CheckBox).Checked = True
                    Pick(frm, "lookTankVendor", "FUEL STOP")
-                   Pick(frm, "lookTypeFluid", "DIESEL")
                    Field(frm, "numQuantity").Text = "30"
                    Field(frm, "numUnitCost").Text = "3.5"
                    Pick(frm, "numNewReading", "5300")
                    ClickToolbar(tbMain, "cmdSave")
                    Assert.Equal(New String() {"FT-1|DIESEL TANK|UNKNOWN|DIESEL|FUEL|UNKNOWN|20|3|60|1200|1000|200", "FT-2|UNKNOWN|FUEL STOP|DIESEL|FUEL|CITY|30|3.5|105|5300|5000|300"}, jobs.Rows(strTickets))
 
-                   ' A reading below the unit's last one is shown as a mistake before it is saved.
+                   ' A reading below the unit's last one is shown as a mistake before it is saved, also
+                   ' for fuel bought outside with the unit's fluid (the new reading clicked into
+                   ' straight from the unit).
                    ClickToolbar(tbMain, "cmdNew")
-                   Pick(frm, "lookUnitID", "FT-2")
-                   Pick(frm, "lookTankVendor", "DIESEL TANK")
+                   CType(Field(frm, "chkOutsidePurchase"), CheckBox).Checked = True
+                   Field(frm, "lookUnitID").Focus()
+                   Field(frm, "lookUnitID").Text = "FT-2"
                    Pick(frm, "numNewReading", "4900")
                    Assert.True(Field(frm, "panelError").Visible)
                    Assert.Equal("The new reading is less than the highest recorded reading of 5000!", Field(frm, "lblError").Text.Trim())
@@ -353,15 +355,16 @@ Public Class FluidTimeJobTests
 
     ''' <summary>
     ''' Create Revenue Records closes every unit's period at the date and time given: a unit out on
-    ''' rent the whole month is billed one month at its monthly rate into that month's statistics; a
-    ''' unit in the garage gets its history row and no revenue. Each starts again from that time.
+    ''' rent the whole month is billed one month at its monthly rate, less its discount, into that
+    ''' month's statistics; a unit in the garage gets its history row and no revenue. Each starts
+    ''' again from that time.
     ''' </summary>
     <Fact>
     Public Sub RevenueRecordsBillAMonthOnRentAtTheMonthlyRate()
         Dim intRented As Integer = AddUnit("RV-1", 8000)
         Dim intParked As Integer = AddUnit("RV-2", 3000)
         jobs.Execute("INSERT INTO CustomerCodeTable (SystemID, CustomerCode) VALUES (1, 'RV-CUSTOMER')")
-        jobs.Execute("INSERT INTO TrackerMasterTable (SystemID, UnitID, LocationType, CustomerID, OnRent, StartDateTime, StartOdometer, DailyRate, MonthlyRate) SELECT 1, " & intRented & ", 'CUSTOMER', CustomerID, 1, '2/1/2024 8:00', 7000, 60, 1100 FROM CustomerCodeTable WHERE CustomerCode = 'RV-CUSTOMER'")
+        jobs.Execute("INSERT INTO TrackerMasterTable (SystemID, UnitID, LocationType, CustomerID, OnRent, StartDateTime, StartOdometer, DailyRate, MonthlyRate, DiscountPercent) SELECT 1, " & intRented & ", 'CUSTOMER', CustomerID, 1, '2/1/2024 8:00', 7000, 60, 1100, 0.1 FROM CustomerCodeTable WHERE CustomerCode = 'RV-CUSTOMER'")
         jobs.Execute("INSERT INTO TrackerMasterTable (SystemID, UnitID, LocationType, LocationID, OnRent, StartDateTime, StartOdometer, DailyRate, MonthlyRate) VALUES (1, " & intParked & ", 'GARAGE', 1, 0, '2/1/2024 8:00', 3000, 60, 1100)")
 
         Dim frmMain As New Form
@@ -383,7 +386,7 @@ Public Class FluidTimeJobTests
         Dim strUnits As String = intRented & ", " & intParked
         Assert.Equal(New String() {"RV-1|CUSTOMER|True|02/01/2024 08:00:00|03/01/2024 08:00:00|7000|8000|1|0|0|0", "RV-2|GARAGE|False|02/01/2024 08:00:00|03/01/2024 08:00:00|3000|3000|1|0|0|0"},
                      jobs.Rows("SELECT UnitCode, LocationType, OnRent, StartDateTime, StopDateTime, StartOdometer, StopOdometer, TotalMonths, TotalWeeks, TotalDays, TotalHours FROM TrackerHistoryTable INNER JOIN UnitMasterTable ON TrackerHistoryTable.UnitID = UnitMasterTable.UnitID WHERE TrackerHistoryTable.UnitID IN (" & strUnits & ")"))
-        Assert.Equal(New String() {"RV-1|03/01/2024|1100"}, jobs.Rows("SELECT UnitCode, StatDate, Revenue FROM UnitStatisticsTable INNER JOIN UnitMasterTable ON UnitStatisticsTable.UnitID = UnitMasterTable.UnitID WHERE UnitStatisticsTable.UnitID IN (" & strUnits & ")"))
+        Assert.Equal(New String() {"RV-1|03/01/2024|990"}, jobs.Rows("SELECT UnitCode, StatDate, Revenue FROM UnitStatisticsTable INNER JOIN UnitMasterTable ON UnitStatisticsTable.UnitID = UnitMasterTable.UnitID WHERE UnitStatisticsTable.UnitID IN (" & strUnits & ")"))
         Assert.Equal(New String() {"RV-1|CUSTOMER|True|03/01/2024 08:00:00|8000", "RV-2|GARAGE|False|03/01/2024 08:00:00|3000"},
                      jobs.Rows("SELECT UnitCode, LocationType, OnRent, StartDateTime, StartOdometer FROM TrackerMasterTable INNER JOIN UnitMasterTable ON TrackerMasterTable.UnitID = UnitMasterTable.UnitID WHERE TrackerMasterTable.UnitID IN (" & strUnits & ")"))
     End Sub
