@@ -190,11 +190,8 @@ Public Class frmCustomerCodeTable
         ' to tell which page is showing.
         For Each tp In TabControl1.TabPages
             tp.Visible = True
-            ' Mono ignores TabPage.Visible; selecting the page creates its controls, as making it
-            ' visible does on .NET, before the record fills them.
-            TabControl1.SelectedTab = tp
         Next
-        TabControl1.SelectedIndex = 0
+        CreateTabPages(TabControl1)
         ' The form always opens in criteria mode, with no record loaded for editing.
         Me.FormMode = eFormMode.BrowseMode
     End Sub

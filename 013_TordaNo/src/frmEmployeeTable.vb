@@ -254,11 +254,8 @@ Public Class frmEmployeeTable
         'Loop through tabs and make visible
         For Each objTab As TabPage In tabEmployees.TabPages
             objTab.Visible = True
-            ' Mono ignores TabPage.Visible; selecting the page creates its controls, as making it
-            ' visible does on .NET, before the record fills them.
-            tabEmployees.SelectedTab = objTab
         Next
-        tabEmployees.SelectedIndex = 0
+        CreateTabPages(tabEmployees)
 
         'Set the form mode
         FormMode = eFormMode.BrowseMode

@@ -1308,6 +1308,18 @@ Public Class frmStandard
         If dgLines.DataSource IsNot Nothing AndAlso dgLines.BindingContext(dgLines.DataSource, dgLines.DataMember).Count > 0 Then dgLines.Focus()
     End Sub
 
+    ''' <summary>
+    ''' Creates the controls of every page, as making the pages visible does on .NET, so that a record
+    ''' fills them before the user first shows a page: Mono ignores TabPage.Visible and creates a page
+    ''' only when it is selected. The first page is shown again.
+    ''' </summary>
+    Protected Sub CreateTabPages(ByVal tabPages As TabControl)
+        For Each tpPage As TabPage In tabPages.TabPages
+            tabPages.SelectedTab = tpPage
+        Next
+        tabPages.SelectedIndex = 0
+    End Sub
+
     Protected Sub PrintReport(ByVal clsRpt As FWReportClass.clsStandardReport, _
             ByVal cmdOutPut As String)
         Try

@@ -225,11 +225,8 @@ Public Class frmSystemControlTable
 
         For Each objTab In tabSystemControl.TabPages
             objTab.Visible = True
-            ' Mono ignores TabPage.Visible; selecting the page creates its controls, as making it
-            ' visible does on .NET, before the record fills them.
-            tabSystemControl.SelectedTab = objTab
         Next objTab
-        tabSystemControl.SelectedIndex = 0
+        CreateTabPages(tabSystemControl)
 
         Try
             clsTable.LoadRecordSet(3)

@@ -247,11 +247,8 @@ Public Class frmTireInventoryTable
         '*****************************************************************************************
         For Each TabItem In tabTireInventory.TabPages
             TabItem.Visible = True
-            ' Mono ignores TabPage.Visible; selecting the page creates its controls, as making it
-            ' visible does on .NET, before the record fills them.
-            tabTireInventory.SelectedTab = TabItem
         Next
-        tabTireInventory.SelectedIndex = 0
+        CreateTabPages(tabTireInventory)
         '*****************************************************************************************
         'SET THE FORM MODE
         '*****************************************************************************************

@@ -186,11 +186,8 @@ Public Class frmTrackerHistoryTable
 
         For Each objTab In TabControl1.TabPages
             objTab.Visible = True
-            ' Mono ignores TabPage.Visible; selecting the page creates its controls, as making it
-            ' visible does on .NET, before the record fills them.
-            TabControl1.SelectedTab = objTab
         Next objTab
-        TabControl1.SelectedIndex = 0
+        CreateTabPages(TabControl1)
 
         FormMode = eFormMode.BrowseMode
 

@@ -249,11 +249,8 @@ Public Class frmTrackerMasterTable
 
         For Each objTab In TabControl1.TabPages
             objTab.Visible = True
-            ' Mono ignores TabPage.Visible; selecting the page creates its controls, as making it
-            ' visible does on .NET, before the record fills them.
-            TabControl1.SelectedTab = objTab
         Next objTab
-        TabControl1.SelectedIndex = 0
+        CreateTabPages(TabControl1)
 
         FormMode = eFormMode.BrowseMode
 

@@ -215,11 +215,8 @@ Partial Public Class frmUnitMasterTable
         ' Every tab page is made visible when the form loads.
         For Each Tab In tabUnitMaster.TabPages
             Tab.Visible = True
-            ' Mono ignores TabPage.Visible; selecting the page creates its controls, as making it
-            ' visible does on .NET, before the record fills them.
-            tabUnitMaster.SelectedTab = Tab
         Next Tab
-        tabUnitMaster.SelectedIndex = 0
+        CreateTabPages(tabUnitMaster)
 
         'Synchronise the toolbar constant and the mode
         FormMode = eFormMode.BrowseMode

@@ -219,11 +219,8 @@ Public Class frmUnitStatisticsTable
         Dim objTabPage As TabPage
         For Each objTabPage In TabControl1.TabPages
             objTabPage.Visible = True
-            ' Mono ignores TabPage.Visible; selecting the page creates its controls, as making it
-            ' visible does on .NET, before the record fills them.
-            TabControl1.SelectedTab = objTabPage
         Next
-        TabControl1.SelectedIndex = 0
+        CreateTabPages(TabControl1)
         Me.ResumeLayout()
         TabControl1.Refresh()
         ' The form opens in the unloaded mode, with no record bound.

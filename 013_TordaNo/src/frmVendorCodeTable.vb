@@ -196,11 +196,8 @@ Public Class frmVendorCodeTable
             ' The designer leaves the Notes page hidden. Every page is shown before the form
             ' enters criteria mode.
             tabPage.Visible = True
-            ' Mono ignores TabPage.Visible; selecting the page creates its controls, as making it
-            ' visible does on .NET, before the record fills them.
-            TabControl1.SelectedTab = tabPage
         Next
-        TabControl1.SelectedIndex = 0
+        CreateTabPages(TabControl1)
         FormMode = eFormMode.BrowseMode
     End Sub
 
