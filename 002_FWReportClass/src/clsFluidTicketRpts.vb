@@ -172,6 +172,7 @@ Public Class clsFluidTicketRpts
                     "ON PostedFluidTicketTable.UnitID = UnitMasterTable.UnitID " & _
                     "Inner Join ContractCodeTable On PostedFluidTicketTable.ContractID = ContractCodeTable.ContractID " & _
                     "Where (ContractCodeTable.ContractCode Between '" & SQLText(FirstCode) & "' AND '" & SQLText(LastCode) & "') " & _
+                    "AND (PostedFluidTicketTable.SystemID = " & CStr(Me.SystemID) & ") " & _
                     "AND  (PostedFluidTicketTable.ReadingDate Between " & _
                     "'" & CDate(FirstDate) & "' AND '" & CDate(LastDate) & "') " & _
                     "AND (PostedFluidTicketTable.FluidCategory = '" & "FUEL" & "') " & _
@@ -187,13 +188,14 @@ Public Class clsFluidTicketRpts
                     "FROM PostedFluidTicketTable Inner Join ContractCodeTable " & _
                     "On PostedFluidTicketTable.ContractID = ContractCodeTable.ContractID " & _
                     "Where (ContractCodeTable.ContractCode Between '" & SQLText(FirstCode) & "' AND '" & SQLText(LastCode) & "') " & _
+                    "AND (PostedFluidTicketTable.SystemID = " & CStr(Me.SystemID) & ") " & _
                     "AND (PostedFluidTicketTable.ReadingDate Between " & _
                     "'" & CDate(FirstDate) & "' AND '" & CDate(LastDate) & "') " & _
                     "AND (PostedFluidTicketTable.FluidCategory = '" & "FUEL" & "') " & _
                     "Group By PostedFluidTicketTable.ContractID, ContractCodeTable.ContractCode " & _
                     "Order By ContractCodeTable.ContractCode; " & _
                 "Select #WorkingData.*, ContractCodeTable.ContractCode, " & _
-                    "ContractCodeTable.Allocation * " & dblTotalYears.ToString & " AS Allocation " & _
+                    "ContractCodeTable.Allocation * " & dblTotalYears.ToString(System.Globalization.CultureInfo.InvariantCulture) & " AS Allocation " & _
                     "From #WorkingData " & _
                     "Inner Join ContractCodeTable On #WorkingData.ContractID = ContractCodeTable.ContractID " & _
                     "Order By ContractCodeTable.ContractCode; " & _
@@ -251,29 +253,29 @@ Public Class clsFluidTicketRpts
 
         ' "NO FILTER" matches no case, so every fluid category is included and the filter text
         ' stays as the date range alone. Each matching case adds one category condition and
-        ' appends its description directly to the filter text.
+        ' appends its description to the filter text after a space.
         Select Case Filter
             Case "DIFFERENTIAL FLUID"
                 sWhere = sWhere & " AND FluidTicketEntryTable.FluidCategory = '" & "DIFFERENTIAL FLUID" & "' "
-                ReportFilterText = ReportFilterText & "FLUID CATEGORY = DIFFERENTIAL FLUID"
+                ReportFilterText = ReportFilterText & " FLUID CATEGORY = DIFFERENTIAL FLUID"
             Case "FUEL"
                 sWhere = sWhere & " AND FluidTicketEntryTable.FluidCategory = '" & "FUEL" & "' "
-                ReportFilterText = ReportFilterText & "FLUID CATEGORY = FUEL"
+                ReportFilterText = ReportFilterText & " FLUID CATEGORY = FUEL"
             Case "HYDRAULIC FLUID"
                 sWhere = sWhere & " AND FluidTicketEntryTable.FluidCategory = '" & "HYDRAULIC FLUID" & "' "
-                ReportFilterText = ReportFilterText & "FLUID CATEGORY = HYDRAULIC FLUID"
+                ReportFilterText = ReportFilterText & " FLUID CATEGORY = HYDRAULIC FLUID"
             Case "MOTOR OIL"
                 sWhere = sWhere & " AND FluidTicketEntryTable.FluidCategory = '" & "MOTOR OIL" & "' "
-                ReportFilterText = ReportFilterText & "FLUID CATEGORY = MOTOR OIL"
+                ReportFilterText = ReportFilterText & " FLUID CATEGORY = MOTOR OIL"
             Case "NONE"
                 sWhere = sWhere & " AND FluidTicketEntryTable.FluidCategory = '" & "NONE" & "' "
-                ReportFilterText = ReportFilterText & "FLUID CATEGORY = NONE"
+                ReportFilterText = ReportFilterText & " FLUID CATEGORY = NONE"
             Case "OTHER FLUID"
                 sWhere = sWhere & " AND FluidTicketEntryTable.FluidCategory = '" & "OTHER FLUID" & "' "
-                ReportFilterText = ReportFilterText & "FLUID CATEGORY = OTHER FLUID"
+                ReportFilterText = ReportFilterText & " FLUID CATEGORY = OTHER FLUID"
             Case "TRANSMISSION FLUID"
                 sWhere = sWhere & " AND FluidTicketEntryTable.FluidCategory = '" & "TRANSMISSION FLUID" & "' "
-                ReportFilterText = ReportFilterText & "FLUID CATEGORY = TRANSMISSION FLUID"
+                ReportFilterText = ReportFilterText & " FLUID CATEGORY = TRANSMISSION FLUID"
         End Select
 
         ' Sorting by unit orders by UnitCode first and then by TicketID, so tickets for one unit
@@ -333,25 +335,25 @@ Public Class clsFluidTicketRpts
         Select Case Filter
             Case "DIFFERENTIAL FLUID"
                 sWhere = sWhere & " AND PostedFluidTicketTable.FluidCategory = '" & "DIFFERENTIAL FLUID" & "' "
-                ReportFilterText = ReportFilterText & "FLUID CATEGORY = DIFFERENTIAL FLUID"
+                ReportFilterText = ReportFilterText & " FLUID CATEGORY = DIFFERENTIAL FLUID"
             Case "FUEL"
                 sWhere = sWhere & " AND PostedFluidTicketTable.FluidCategory = '" & "FUEL" & "' "
-                ReportFilterText = ReportFilterText & "FLUID CATEGORY = FUEL"
+                ReportFilterText = ReportFilterText & " FLUID CATEGORY = FUEL"
             Case "HYDRAULIC FLUID"
                 sWhere = sWhere & " AND PostedFluidTicketTable.FluidCategory = '" & "HYDRAULIC FLUID" & "' "
-                ReportFilterText = ReportFilterText & "FLUID CATEGORY = HYDRAULIC FLUID"
+                ReportFilterText = ReportFilterText & " FLUID CATEGORY = HYDRAULIC FLUID"
             Case "MOTOR OIL"
                 sWhere = sWhere & " AND PostedFluidTicketTable.FluidCategory = '" & "MOTOR OIL" & "' "
-                ReportFilterText = ReportFilterText & "FLUID CATEGORY = MOTOR OIL"
+                ReportFilterText = ReportFilterText & " FLUID CATEGORY = MOTOR OIL"
             Case "NONE"
                 sWhere = sWhere & " AND PostedFluidTicketTable.FluidCategory = '" & "NONE" & "' "
-                ReportFilterText = ReportFilterText & "FLUID CATEGORY = NONE"
+                ReportFilterText = ReportFilterText & " FLUID CATEGORY = NONE"
             Case "OTHER FLUID"
                 sWhere = sWhere & " AND PostedFluidTicketTable.FluidCategory = '" & "OTHER FLUID" & "' "
-                ReportFilterText = ReportFilterText & "FLUID CATEGORY = OTHER FLUID"
+                ReportFilterText = ReportFilterText & " FLUID CATEGORY = OTHER FLUID"
             Case "TRANSMISSION FLUID"
                 sWhere = sWhere & " AND PostedFluidTicketTable.FluidCategory = '" & "TRANSMISSION FLUID" & "' "
-                ReportFilterText = ReportFilterText & "FLUID CATEGORY = TRANSMISSION FLUID"
+                ReportFilterText = ReportFilterText & " FLUID CATEGORY = TRANSMISSION FLUID"
         End Select
 
         Select Case SortOrder
@@ -440,25 +442,25 @@ Public Class clsFluidTicketRpts
         Select Case Filter
             Case "DIFFERENTIAL FLUID"
                 sWhere = sWhere & " AND PostedFluidTicketTable.FluidCategory = '" & "DIFFERENTIAL FLUID" & "' "
-                ReportFilterText = ReportFilterText & "FLUID CATEGORY = DIFFERENTIAL FLUID"
+                ReportFilterText = ReportFilterText & " FLUID CATEGORY = DIFFERENTIAL FLUID"
             Case "FUEL"
                 sWhere = sWhere & " AND PostedFluidTicketTable.FluidCategory = '" & "FUEL" & "' "
-                ReportFilterText = ReportFilterText & "FLUID CATEGORY = FUEL"
+                ReportFilterText = ReportFilterText & " FLUID CATEGORY = FUEL"
             Case "HYDRAULIC FLUID"
                 sWhere = sWhere & " AND PostedFluidTicketTable.FluidCategory = '" & "HYDRAULIC FLUID" & "' "
-                ReportFilterText = ReportFilterText & "FLUID CATEGORY = HYDRAULIC FLUID"
+                ReportFilterText = ReportFilterText & " FLUID CATEGORY = HYDRAULIC FLUID"
             Case "MOTOR OIL"
                 sWhere = sWhere & " AND PostedFluidTicketTable.FluidCategory = '" & "MOTOR OIL" & "' "
-                ReportFilterText = ReportFilterText & "FLUID CATEGORY = MOTOR OIL"
+                ReportFilterText = ReportFilterText & " FLUID CATEGORY = MOTOR OIL"
             Case "NONE"
                 sWhere = sWhere & " AND PostedFluidTicketTable.FluidCategory = '" & "NONE" & "' "
-                ReportFilterText = ReportFilterText & "FLUID CATEGORY = NONE"
+                ReportFilterText = ReportFilterText & " FLUID CATEGORY = NONE"
             Case "OTHER FLUID"
                 sWhere = sWhere & " AND PostedFluidTicketTable.FluidCategory = '" & "OTHER FLUID" & "' "
-                ReportFilterText = ReportFilterText & "FLUID CATEGORY = OTHER FLUID"
+                ReportFilterText = ReportFilterText & " FLUID CATEGORY = OTHER FLUID"
             Case "TRANSMISSION FLUID"
                 sWhere = sWhere & " AND PostedFluidTicketTable.FluidCategory = '" & "TRANSMISSION FLUID" & "' "
-                ReportFilterText = ReportFilterText & "FLUID CATEGORY = TRANSMISSION FLUID"
+                ReportFilterText = ReportFilterText & " FLUID CATEGORY = TRANSMISSION FLUID"
         End Select
 
 
