@@ -488,7 +488,7 @@ Public Class clsInventoryMasterRpts
                  & " Set #WorkingData.LastUpdate = #FuelData.LastDate " _
                  & "From #FuelData " _
                  & "Where #WorkingData.InventoryID = #FuelData.InventoryID; " _
-                           & "Select Top " & sngPercent.ToString & " Percent * " _
+                           & "Select Top " & sngPercent.ToString(System.Globalization.CultureInfo.InvariantCulture) & " Percent * " _
                            & "From #WorkingData Where QtyOnHand > 0 " _
                            & "Order By LastUpdate, TotalCost Desc; " _
                            & "Drop Table #FuelData; " _
@@ -545,6 +545,7 @@ Public Class clsInventoryMasterRpts
                 ' the section that prints the filter text.
                 If Filter = "False" Then
                     secTitle = crReport.Sections.Item(5)
+                    secTitle.Suppress = True
                 End If
             Case typeInventoryUssageReport
                 If Filter = "False" Then
