@@ -49,6 +49,8 @@ Public Class clsInvoiceReports
         If FirstCode = Space(0) Or Not IsNumeric(FirstCode) Then
             ' set FirstCode to zero
             FirstCode = "0"
+        Else
+            FirstCode = CDbl(FirstCode).ToString(System.Globalization.CultureInfo.InvariantCulture)
         End If
 
         ' A blank or non-numeric upper bound becomes 999999999, so leaving both bounds blank
@@ -56,6 +58,8 @@ Public Class clsInvoiceReports
         If LastCode = Space(0) Or Not IsNumeric(LastCode) Then
             ' set LastCode to 999999999
             LastCode = "999999999"
+        Else
+            LastCode = CDbl(LastCode).ToString(System.Globalization.CultureInfo.InvariantCulture)
         End If
 
         strSQLCommand = strSQLCommand & " WHERE (InvoiceHeaderTable.SystemID = " & SystemID.ToString & ")  AND "
