@@ -88,9 +88,9 @@ Public Class clsLocationRpts
                 " AND (LocationCode" & " Between '" & Replace(FirstCode, "'", "''") & "' and '" & Replace(LastCode, "'", "''") & "') "
         ' LocationCode is the only ordering, so the single sort option needs no branch.
         strSQLCommand = strSQLCommand & "Order By LocationCode"
-        ' This is assigned after the active filter text, so it replaces that text, and the
-        ' printed filter shows only the code range.
-        ReportFilterText = " - LOCATION CODE BETWEEN " & FirstCode & " AND " & LastCode
+        ' This is appended to the active filter text, so the printed filter shows both the
+        ' active option and the code range.
+        ReportFilterText = ReportFilterText & " - LOCATION CODE BETWEEN " & FirstCode & " AND " & LastCode
 
         'Finally, set the SQLCommand property for the recordclerk to use
         SQLCommand = strSQLCommand
