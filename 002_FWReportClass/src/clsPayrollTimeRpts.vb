@@ -506,10 +506,13 @@ Public Class clsPayrollTimeRpts
                          " AND ROHeaderTable.DateCompleted Between " & _
                           "'" & FirstDate.ToShortDateString & "' and '" & LastDate.ToShortDateString & "' "
 
-                ' The repair code order sorts first by completion date, then by repair code and
-                ' employee.
-                strSQL = strSQL & " Order by ROHeaderTable.DateCompleted, " & _
-                                            "RepairCodeTable.RepairCode, EmployeeMasterTable.EmployeeCode"
+                strSQL = strSQL & _
+                         " AND ROHeaderTable.Status = 'CLOSED' "
+
+                ' The repair code order sorts first by repair code, then by employee and
+                ' completion date.
+                strSQL = strSQL & " Order by RepairCodeTable.RepairCode, " & _
+                                            "EmployeeMasterTable.EmployeeCode, ROHeaderTable.DateCompleted"
 
         End Select
 
