@@ -70,9 +70,10 @@ Public Class clsRepairCodeRpts
         SQLCommand &= " WHERE  "
         If Me.ActiveOnly = True Then
             SQLCommand &= " RepairCodeTable.Active = 1  AND "
-            ' When ActiveOnly is False, ReportFilterText is not set here and keeps any earlier
-            ' value.
+            ' When ActiveOnly is False, ReportFilterText is cleared below.
             Me.ReportFilterText = "ACTIVE ONLY"
+        Else
+            Me.ReportFilterText = Space(0)
         End If
         Select Case Me.SortOrder
             Case Is = sortRepairCode
