@@ -63,7 +63,7 @@ Public Class clsSalesTaxRpts
         ' Lines with zero tax are left out.
         strSQL = strSQL & "WHERE (ROHeaderTable.SystemID = " & Me.SystemID & ") AND (ROInventoryPartsTable.ROTax > 0) "
         strSQL = strSQL & "AND  (ROHeaderTable.Status = 'CLOSED') "
-        strSQL = strSQL & "AND  (ROHeaderTable.DateCompleted BETWEEN '" & Me.FirstDate.ToShortDateString & "' AND '" & Me.LastDate.ToShortDateString & "') "
+        strSQL = strSQL & "AND  (ROHeaderTable.DateCompleted BETWEEN @FirstDate AND @LastDate) "
         strSQL = strSQL & "AND  (TaxCodeTable.TaxCode  BETWEEN @FirstCode AND @LastCode) "
 
         ' UNION ALL keeps duplicate rows across both halves. For outside parts, freight is added
@@ -86,13 +86,15 @@ Public Class clsSalesTaxRpts
         ' These filters repeat the first half's exactly, so both halves cover the same orders.
         strSQL = strSQL & "WHERE (ROHeaderTable.SystemID = " & Me.SystemID & ") AND (ROOutsidePartsTable.ROTax > 0) "
         strSQL = strSQL & "AND  (ROHeaderTable.Status = 'CLOSED') "
-        strSQL = strSQL & "AND  (ROHeaderTable.DateCompleted BETWEEN '" & Me.FirstDate.ToShortDateString & "' AND '" & Me.LastDate.ToShortDateString & "') "
+        strSQL = strSQL & "AND  (ROHeaderTable.DateCompleted BETWEEN @FirstDate AND @LastDate) "
         strSQL = strSQL & "AND  (TaxCodeTable.TaxCode  BETWEEN @FirstCode AND @LastCode) "
         Me.SQLCommand = strSQL
         ' Both halves use the same @FirstCode and @LastCode, so one pair of parameters serves
         ' both. A blank LastCode arrives as the all-Z default.
         Me.SQLParameters.Add(New SqlParameter("@FirstCode", Me.FirstCode))
         Me.SQLParameters.Add(New SqlParameter("@LastCode", Me.LastCode))
+        Me.SQLParameters.Add(New SqlParameter("@FirstDate", Me.FirstDate.Date))
+        Me.SQLParameters.Add(New SqlParameter("@LastDate", Me.LastDate.Date))
 
         ' The header filter line shows only the date range.
         Me.ReportFilterText = "DATE BETWEEN " & Me.FirstDate.ToShortDateString & " AND " & Me.LastDate.ToShortDateString
