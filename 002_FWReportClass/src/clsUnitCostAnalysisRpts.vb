@@ -239,11 +239,11 @@ Public Class clsUnitCostAnalysisRpts
 		dtLastDate = CDate(Me.LastDate.Month.ToString & "/01/" & Me.LastDate.Year.ToString)
 		'Get The End Of the Month
 		dtLTDStartDate = DateAdd(DateInterval.Month,1,dtFirstDate)
-		' Twelve months after LastDate, less the day taken off below, ends the year-to-date
-		' window. That window opens on the first of LastDate's month but ends from LastDate's own
-		' day. A LastDate on the 15th gives a window that ends on the 14th of the same month a
-		' year later.
-		dtLTDEndDate = DateAdd(DateInterval.Year,1,LastDate)
+		' Twelve months after the first of LastDate's month, less the day taken off below, ends
+		' the year-to-date window. That window opens on the first of LastDate's month and ends on
+		' the last day of the twelfth month. A LastDate on the 15th gives a window that ends on
+		' the last day of the month before the same month a year later.
+		dtLTDEndDate = DateAdd(DateInterval.Year,1,dtLastDate)
 		' Together with the month added above, this gives the last day of FirstDate's month, which
 		' closes the month-to-date window. Any FirstDate in February gives February 1 through
 		' February 28, or 29 in a leap year. The name dtLTDStartDate stands as is, but the value
