@@ -118,7 +118,8 @@ Public Class clsUnitLicenseRpts
 			Case rptExpirationList
 				' There is no lower date bound, so licenses that have already expired are
 				' listed as well. ActiveOnly is not applied to this type.
-				strSQL = strSQL & " AND (ExpirationDate <= '" & CStr(LastDate.ToShortDateString) & "') "
+				strSQL = strSQL & " AND (ExpirationDate <= @LastDate) "
+				SQLParameters.Add(New SqlClient.SqlParameter("@LastDate", LastDate.Date))
 				ReportFilterText = "NO FILTER"
 			Case Else
 				If ActiveOnly = True Then
