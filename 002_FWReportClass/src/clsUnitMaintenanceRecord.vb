@@ -55,12 +55,14 @@ Public Class clsUnitMaintenanceRecord
 		strSQL = strSQL & "AND (UnitMasterTable.UnitCode Between '" & Replace(FirstCode, "'", "''") & "' AND '" & Replace(LastCode, "'", "''") & "') "
 
 		' Open and suspended orders are always included. The completion-date range applies
-		' only to orders in other states.
-		strSQL = strSQL & "AND ((ROHeaderTable.Status = 'OPEN' OR ROHeaderTable.Status = 'SUSPENDED') OR (ROHeaderTable.DateCompleted Between '" & CStr(FirstDate) & "' AND '" & CStr(LastDate) & "')) "
+		' only to orders in other states, and takes in the whole of the last day.
+		strSQL = strSQL & "AND ((ROHeaderTable.Status = 'OPEN' OR ROHeaderTable.Status = 'SUSPENDED') OR (ROHeaderTable.DateCompleted >= @FirstDate AND ROHeaderTable.DateCompleted < @LastDate)) "
 
 		strSQL = strSQL & "ORDER BY UnitMasterTable.UnitCode, ROHeaderTable.ROHeaderID "
 
 		SQLCommand = strSQL
+		SQLParameters.Add(New SqlClient.SqlParameter("@FirstDate", FirstDate))
+		SQLParameters.Add(New SqlClient.SqlParameter("@LastDate", LastDate.AddDays(1)))
 		' This text shows only the date range, not the code range or the open and suspended
 		' rule.
 		ReportFilterText = "DATE BETWEEN " & CStr(FirstDate.ToShortDateString) & " AND " & CStr(LastDate.ToShortDateString)
