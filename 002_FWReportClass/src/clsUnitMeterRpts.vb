@@ -118,10 +118,10 @@ Public Class clsUnitMeterRpts
                     "AND PostedFluidTicketTable.MeterType = 'ODOMETER' AND Year(PostedFluidTicketTable.ReadingDate) = " & intYear & _
                     " GROUP BY UnitMasterTable.SystemID, UnitMasterTable.UnitCode, ClassCodeTable.ClassCode, ModelCodeTable.ModelCode, " & _
                     "UnitMasterTable.ModelYear, Year(PostedFluidTicketTable.ReadingDate);"
-            ' ClassCode is grouped and joined but not selected. The inner join still drops units
+            ' ClassCode is grouped, joined and selected. The inner join still drops units
             ' that have no class row.
             Case constMonthHourmeter
-                strSQL = "SELECT UnitMasterTable.SystemID, UnitMasterTable.UnitCode, ModelCodeTable.ModelCode, " & _
+                strSQL = "SELECT UnitMasterTable.SystemID, UnitMasterTable.UnitCode, ClassCodeTable.ClassCode, ModelCodeTable.ModelCode, " & _
                     "UnitMasterTable.ModelYear, Year(PostedFluidTicketTable.ReadingDate) AS FuelYear, Month(PostedFluidTicketTable.ReadingDate) AS " & _
                     "FuelMonth, Min(PostedFluidTicketTable.LastReading) AS MinimumMeter, Max(PostedFluidTicketTable.NewReading) AS MaximumMeter " & _
                     "FROM PostedFluidTicketTable INNER JOIN UnitMasterTable ON PostedFluidTicketTable.UnitID = UnitMasterTable.UnitID " & _
