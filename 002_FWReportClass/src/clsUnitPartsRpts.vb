@@ -87,14 +87,14 @@ Public Class clsUnitPartsRpts
     End Sub
 
     ''' <summary>
-    ''' Only the unit-code summary hides section 5; the part-code summary prints every section.
+    ''' Both summary levels hide section 5; the detail level prints every section.
     ''' </summary>
     Private Sub clsUnitMasterRpts_FormatSections() Handles Me.FormatSections
         Dim crSection As CRAXDRT.Section
 
         If Me.ReportLevel = constSummaryRpt Then
             Select Case Me.SortOrder
-                Case sortUnitCode
+                Case sortUnitCode, sortPartCode
                     crSection = Me.crReport.Sections(5)
                     crSection.Suppress() = True
             End Select
