@@ -311,11 +311,13 @@ Inherits clsStandardReport
         End Select
 
         'Current Tracker Details
-        sSQL = sSQL & " AND GetDate() Between '" & FirstDate & " 11:59:00 PM' AND '" & LastDate & " 11:59:00 PM' "
-        ' Open rentals above are kept only when the current time falls between 11:59 PM on
-        ' FirstDate and 11:59 PM on LastDate. A run at noon on FirstDate leaves them out. A fixed
-        ' time is appended to the date text, so FirstDate and LastDate are expected to hold no
-        ' time of day. UNION ALL keeps every row from both branches without removing duplicates.
+        sSQL = sSQL & " AND GetDate() Between @FirstDate AND @LastDate "
+        SQLParameters.Add(New SqlClient.SqlParameter("@FirstDate", FirstDate))
+        SQLParameters.Add(New SqlClient.SqlParameter("@LastDate", LastDate.AddHours(23).AddMinutes(59)))
+        ' Open rentals above are kept only when the current time falls between 12:00 AM on
+        ' FirstDate and 11:59 PM on LastDate. A run at noon on FirstDate keeps them. The dates go
+        ' as parameters, so no culture's date format is involved. UNION ALL keeps every row from
+        ' both branches without removing duplicates.
         sSQL = sSQL & " UNION ALL "
 
         'All Tracker History Records OR Closed Master Records
@@ -408,9 +410,9 @@ Inherits clsStandardReport
         End Select
 
 
-        ' Closed rentals are picked by stop time, from 11:59 PM on FirstDate through 11:59 PM on
-        ' LastDate. A rental stopped at noon on FirstDate is excluded.
-        sSQL = sSQL & " AND StopDateTime Between '" & FirstDate & " 11:59:00 PM' AND '" & LastDate & " 11:59:00 PM' "
+        ' Closed rentals are picked by stop time, from 12:00 AM on FirstDate through 11:59 PM on
+        ' LastDate. A rental stopped at noon on FirstDate is included.
+        sSQL = sSQL & " AND StopDateTime Between @FirstDate AND @LastDate "
 
         ' This ORDER BY sorts the combined rows of both branches.
         sSQL = sSQL & " Order By UnitMasterTable.UnitCode;"
