@@ -133,7 +133,7 @@ Public Class clsUnitWarrantyRpts
             .Add(constDetailRpt)
         End With
 
-        TypeReport = constSummaryRpt
+        TypeReport = constStandardRpt
         TableName = "UnitMasterTable"
     End Sub
 
