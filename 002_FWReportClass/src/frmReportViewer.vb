@@ -58,12 +58,14 @@ Public Class frmReportViewer
             Dim localfrmDisplayError As New frmDisplayError()
             localfrmDisplayError.SQLError = localFirstSQLException
             localfrmDisplayError.ShowDialog()
+            localfrmDisplayError.Dispose()
             Exit Sub
         Catch except As Exception
             Dim localFirstException As Exception = except
             Dim localfrmDisplayError As New frmDisplayError()
             localfrmDisplayError.SystemError = localFirstException
             localfrmDisplayError.ShowDialog()
+            localfrmDisplayError.Dispose()
             Exit Sub
         Finally
             ' Runs on every path out of the Try, so the wait cursor is cleared even after an
