@@ -74,7 +74,8 @@ Public Class frmSecurity
         Catch sqlEx As SqlClient.SqlException
             MessageBox.Show(sqlEx.ToString, "DrabeDexVB - Security Function", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1, MessageBoxOptions.DefaultDesktopOnly)
         Finally
-
+            sqlCmd.Dispose()
+            sqlCon.Dispose()
         End Try
     End Sub
 
@@ -141,6 +142,7 @@ Public Class frmSecurity
             End If
         Finally
             sqlCmd.Dispose()
+            sqlCon.Dispose()
         End Try
     End Sub
 
