@@ -97,7 +97,8 @@ Public Class FWDate
 			Exit Sub
 		End If
 
-		' Only a disabled box, filled by code, is reformatted and year-checked here.
+		' Only a disabled box, filled by code, is reformatted here; the year warning is for typed dates
+		' (Validated), so a stored date of another year shows no error.
 		If Not Enabled Then
 			FormatNow()
 			If Not Enabled Then
