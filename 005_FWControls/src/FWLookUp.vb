@@ -28,6 +28,7 @@ Public Class FWLookUp
             ' current becomes the value here.
             frmBrowse.BasicTable = clsTable
             frmBrowse.ShowDialog()
+            frmBrowse.Dispose()
             frmBrowse = Nothing
             ' Key and text are read from clsTable after the dialog closes, whichever way it was
             ' closed.
@@ -863,7 +864,7 @@ Public Class FWLookUp
         btnLookup.Height = 16
         btnLookup.TabStop = False
         btnLookup.BackColor = SystemColors.Control
-        btnLookup.Image = ImageList1.Images(0)
+        btnLookup.BackgroundImage = ImageList1.Images(0)
         Me.Text = Space(0)
         ' Upper casing keeps typed text in the same case as the uppercase comparisons in
         ' type-ahead and ValidateCode.
@@ -871,6 +872,7 @@ Public Class FWLookUp
         Me.Refresh()
     End Sub
     Protected Overrides Sub OnGotFocus(ByVal e As System.EventArgs)
+        MyBase.OnGotFocus(e)
         Me.SelectionStart = 0
         Me.SelectAll()
     End Sub
