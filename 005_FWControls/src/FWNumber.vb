@@ -267,10 +267,10 @@ Public Class FWNumber
 				fData = sData
 
 				If (fData >= Me.Min) And (fData <= Me.Max) Then
-					' Entries above 1 are whole percents, e.g. "15" is stored as 0.15; entries
-					' of 1 or less are fractions, so "1" means 100%.
+					' Entries above 1 or showing "%" are whole percents, e.g. "15" is stored as
+					' 0.15; other entries of 1 or less are fractions, so "1" means 100%.
 					If Me.TypeNumber = 3 Then
-						If fData > 1 Then
+						If fData > 1 OrElse InStr(Me.Text, "%") > 0 Then
 							Me.Value = CDec(sData) / 100
 						Else
 							Me.Value = CDec(sData)
@@ -362,7 +362,7 @@ Public Class FWNumber
 	Public Sub New()
 		MyBase.New()
 		InitializeComponent()
-		Me.RightToLeft = Windows.Forms.RightToLeft.Yes
+		Me.TextAlign = Windows.Forms.HorizontalAlignment.Right
 
 	End Sub
 
