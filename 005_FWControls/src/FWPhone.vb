@@ -111,7 +111,7 @@ Public Class FWPhone
                 strPhoneNumber = Replace(strPhoneNumber, ".", "")
                 Select Case Len(Text)
                     Case 6
-                        Text = Strings.Right(strPhoneNumber, 3) & "-" & Strings.Left(Text, 4)
+                        Text = Strings.Left(strPhoneNumber, 3) & "-" & Mid(strPhoneNumber, 4)
                     Case 10
                         ' Ten characters become area code, exchange and line, e.g. "5551234567"
                         ' gives "(555) 123-4567".
