@@ -94,7 +94,7 @@ Public Class FWTime
             If strTime = Space(0) Then
                 e.Cancel = False
                 ErrorProvider1.SetError(Me, Nothing)
-            ElseIf IsDate(strTime) Then
+            ElseIf IsDate(strTime) AndAlso strTime.IndexOfAny(New Char() {"/"c, "-"c}) < 0 Then
                 ' Round-trips through the short time format, which drops seconds and follows the
                 ' current culture, e.g. "14:05:33" shows as "2:05 PM" in US English.
                 strTime = CDate(strTime).ToShortTimeString
