@@ -1004,7 +1004,7 @@ Public Class FWToolbar
             SpecialButtonEnabled = False : FirstButtonEnabled = False
             PreviousButtonEnabled = False : NextButtonEnabled = False
             LastButtonEnabled = False : SortOrderEnabled = False
-            FilterEnabled = False : TypeSearchEnabled = True
+            FilterEnabled = False : TypeSearchEnabled = False
             CriteriaEnabled = False : MaxRecordsEnabled = False
             LoadSQLEnabled = False
         End If
@@ -1175,9 +1175,9 @@ Public Class FWToolbar
         Try
             If bValid Then
                 Select Case e.KeyChar
-                    ' Both keys are consumed rather than typed into the box, and they move focus
+                    ' Enter is consumed rather than typed into the box, and it moves focus
                     ' to txtCriteria. That raises Leave, and so MaxRecordsChanged.
-                    Case ChrW(8), ChrW(13) ' backspace or enter key
+                    Case ChrW(13) ' enter key
                         e.Handled = True
                         txtCriteria.Focus()
                     Case Else
