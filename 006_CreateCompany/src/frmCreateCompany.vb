@@ -20,11 +20,13 @@ Public Class frmCreateCompany
 
         If Me.OpenConnection() Then
             If Me.CreateCompany() Then
+                cnLocal.Close()
                 MessageBox.Show("Company Created successfully")
                 ' Closes the form only on success; after a failure it stays open for another
                 ' attempt.
                 Me.Dispose()
             Else
+                cnLocal.Close()
                 MessageBox.Show("Company Creation Failed")
             End If
         Else
@@ -56,6 +58,7 @@ Public Class frmCreateCompany
             ' Captured here so CreateCompany inserts the trimmed code; the text box already forces
             ' upper case.
             strCompanyName = txtSystemCode.Text.Trim
+            cnLocal.Dispose()
             cnLocal = New Data.SqlClient.SqlConnection
             ' NT-family systems connect with Windows authentication; any other platform uses a SQL
             ' login instead.
