@@ -60,6 +60,7 @@ Public Class frmDetachDB
         Catch ex As System.Data.SqlClient.SqlException
             MessageBox.Show(ex.ToString, "DrabeDexVB - Detach", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1, MessageBoxOptions.DefaultDesktopOnly)
         Finally
+            cnLocal.Close()
 
         End Try
 
