@@ -165,8 +165,8 @@ Public MustInherit Class clsStandardReport
 	'*****METHODS*****
 	Private Function CreateDataTable() As Data.DataTable
 
-		' On any error the error form is shown and the function returns Nothing, which is then
-		' passed to SetDataSource.
+		' On any error the error form is shown and the function returns Nothing, and GenerateReport
+		' then stops without showing the report.
 		Try
             Dim MyDataTable As Data.DataTable = New Data.DataTable
             ' Must run before the event, because the handler adds this run's parameters to the
@@ -368,6 +368,9 @@ Public MustInherit Class clsStandardReport
 		Dim parValue As CRAXDRT.ConnectionProperty
         Dim IniFile As New FWRptShared.clsIniFile
         Dim strActiveServer As String
+        ' A connection handed in open is the form's and stays open. One that the SQLConnection
+        ' property opens for this report is closed after the data and the section handlers read it.
+        Dim bOpened As Boolean = localCN.State <> ConnectionState.Open
 
 		' Use this function to generate the report and display it to the user
 		' cmdoutput arguement from form will determine whether we print the
@@ -395,8 +398,13 @@ Public MustInherit Class clsStandardReport
 
         ' Drops data saved in the report file so only the data table set below is shown.
         crReport.DiscardSavedData()
-        crReport.Database.SetDataSource(CreateDataTable)
-        FormatPageHeader()
+        Dim dtReport As Data.DataTable = CreateDataTable()
+        If dtReport IsNot Nothing Then
+            crReport.Database.SetDataSource(dtReport)
+            FormatPageHeader()
+        End If
+        If bOpened Then localCN.Close()
+        If dtReport Is Nothing Then Exit Sub
 
         If cmdOutput = "cmdPreview" Then
             PreviewReport()
@@ -458,10 +466,9 @@ Public MustInherit Class clsStandardReport
                 strTemp = dlg.FileName
                 dlg = Nothing
                 strFileName = strTemp
-                ' The last 13 characters of the chosen path are cut off, and the rest is saved to
-                ' the INI file so the first search finds it next time.
-                intTemp = strFileName.Length - 13
-                strFileName = strFileName.Substring(0, intTemp)
+                ' The folder of the chosen file, without its trailing separator, is saved to the
+                ' INI file so the first search finds it next time.
+                strFileName = IO.Path.GetDirectoryName(strFileName)
                 iniFile.ConsolidatedLocation = strFileName
                 iniFile.WriteINI()
                 ' INI file write the location of Consolidated
