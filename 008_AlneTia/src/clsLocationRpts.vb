@@ -63,7 +63,7 @@ Public Class clsLocationRpts
 
         strSQL = strSQL & "Order By LocationCode"
 
-        ReportFilterText = " - LOCATION CODE BETWEEN " & FirstCode & " AND " & LastCode
+        ReportFilterText = ReportFilterText & " - LOCATION CODE BETWEEN " & FirstCode & " AND " & LastCode
 		
 		SQLCommand = strSQL
     End Sub
