@@ -391,20 +391,21 @@ Public Class clsPayrollTimeRpts
                 strSQL = strSQL & " AND ROHeaderTable.DateCompleted Between '" & _
                          FirstDate.ToShortDateString & "' and '" & _
                          LastDate.ToShortDateString & "' "
-                ' Only closed repair orders are counted in this sort order.
+                ' Only closed repair orders are counted, in both sort orders.
                 strSQL = strSQL & " AND ROHeaderTable.Status = 'CLOSED' "
                 strSQL = strSQL & " Order by EmployeeMasterTable.EmployeeCode, " & _
                          "ROHeaderTable.DateCompleted"
             ' Here FirstCode and LastCode bound the repair code instead of the employee code. Rows
-            ' are ordered by completion date first.
+            ' are ordered by repair code first.
             Case sortRepairCode
                 strSQL = strSQL & " AND RepairCodeTable.RepairCode Between '" & _
                          SqlQuote(FirstCode) & "' and '" & SqlQuote(LastCode) & "' "
                 strSQL = strSQL & " AND ROHeaderTable.DateCompleted Between '" & _
                          FirstDate.ToShortDateString & "' and '" & _
                          LastDate.ToShortDateString & "' "
-                strSQL = strSQL & " Order by ROHeaderTable.DateCompleted, " & _
-                         "RepairCodeTable.RepairCode, EmployeeMasterTable.EmployeeCode"
+                strSQL = strSQL & " AND ROHeaderTable.Status = 'CLOSED' "
+                strSQL = strSQL & " Order by RepairCodeTable.RepairCode, " & _
+                         "EmployeeMasterTable.EmployeeCode, ROHeaderTable.DateCompleted"
         End Select
         SQLCommand = strSQL
         ReportFilterText = "FILTER:  DATE BETWEEN " & _
