@@ -125,6 +125,9 @@ Public Class clsQuickReceiptInventoryReports
 
 		' Single quotes are doubled so a company code containing one stays inside its literal.
 		tempSQL = tempSQL & " WHERE (SystemControlTable.SystemCode Between '" & Replace(FirstCompany, "'", "''") & "' AND '" & Replace(LastCompany, "'", "''") & "') "
+		tempSQL = tempSQL & " AND (ReceiveInventoryHeaderTable.ReceiptDate BETWEEN @FirstDate AND @LastDate) "
+		AddSQLParameter("@FirstDate", FirstDate)
+		AddSQLParameter("@LastDate", LastDate)
 		tempSQL = tempSQL & " AND (ReceiveInventoryHeaderTable.ReceiveInventoryHeaderID Between " & FirstCode & " and " & LastCode & ") "
 		tempSQL = tempSQL & " Order By ReceiveInventoryHeaderTable.ReceiveInventoryHeaderID"
 
