@@ -92,9 +92,10 @@ Public Class clsRepairCodeRpts
 		tempSQL = tempSQL & " WHERE  "
 		If ActiveOnly Then
 			tempSQL = tempSQL & " RepairCodeTable.Active = 1  AND "
-			' ReportFilterText is set only here, so without ActiveOnly it keeps whatever value
-			' it had.
+			' ReportFilterText is set only here, and is cleared when ActiveOnly is off.
 			ReportFilterText = "ACTIVE ONLY"
+		Else
+			ReportFilterText = ""
 		End If
 
 		tmpSortOrder = SortOrder
