@@ -366,13 +366,13 @@ Public Class clsRepairOrderRpts
             "ON  ROHeaderTable.TaxID = TaxCodeTable.TaxID " & _
             "INNER JOIN LocationCodeTable " & _
             "ON  ROHeaderTable.LocationID = LocationCodeTable.LocationID " & _
-            "INNER JOIN AssemblyCodeTable " & _
+            "LEFT OUTER JOIN AssemblyCodeTable " & _
             " ON AssemblyCodeTable.AssemblyID = RODetailTable.AssemblyID " & _
-            "INNER JOIN CostCodeTable " & _
+            "LEFT OUTER JOIN CostCodeTable " & _
             "ON  RODetailTable.CostID = CostCodeTable.CostID " & _
-            "INNER JOIN LocationCodeTable LocationCodeTable1 " & _
+            "LEFT OUTER JOIN LocationCodeTable LocationCodeTable1 " & _
             "ON  RODetailTable.LocationID = LocationCodeTable1.LocationID " & _
-            "INNER JOIN RepairCodeTable " & _
+            "LEFT OUTER JOIN RepairCodeTable " & _
             "ON RODetailTable.RepairID = RepairCodeTable.RepairID "
 
         pSQLCmd = pSQLCmd + " WHERE (SystemControlTable.SystemCode Between '" & _
@@ -671,13 +671,13 @@ Public Class clsRepairOrderRpts
                 "ON  UnitMasterTable.CustomerID = CustomerCodeTable.CustomerID " & _
                 "INNER JOIN LocationCodeTable " & _
                 "ON  ROHeaderTable.LocationID = LocationCodeTable.LocationID " & _
-            "INNER JOIN AssemblyCodeTable " & _
+            "LEFT OUTER JOIN AssemblyCodeTable " & _
             " ON AssemblyCodeTable.AssemblyID = RODetailTable.AssemblyID " & _
-            "INNER JOIN CostCodeTable " & _
+            "LEFT OUTER JOIN CostCodeTable " & _
             "ON  RODetailTable.CostID = CostCodeTable.CostID " & _
-                "INNER JOIN LocationCodeTable LocationCodeTable1 " & _
+                "LEFT OUTER JOIN LocationCodeTable LocationCodeTable1 " & _
                 "ON  RODetailTable.LocationID = LocationCodeTable1.LocationID " & _
-                "INNER JOIN RepairCodeTable " & _
+                "LEFT OUTER JOIN RepairCodeTable " & _
                 "ON RODetailTable.RepairID = RepairCodeTable.RepairID "
 
         pSQLCmd = pSQLCmd + " WHERE (SystemControlTable.SystemCode Between '" & _
@@ -834,7 +834,7 @@ Public Class clsRepairOrderRpts
                 "From ROInventoryPartsTable Where ROInventoryPartsTable.RODetailID = #WorkingData.RODetailID), 0);"
 
         pSQLCmd = pSQLCmd & "Update #WorkingData " & _
-                "Set InsideParts = InsideParts + ISNull((Select Sum((ROOutsidePartsTable.ROQty * ROOutsidePartsTable.ROCost) +  " & _
+                "Set VendorParts = VendorParts + ISNull((Select Sum((ROOutsidePartsTable.ROQty * ROOutsidePartsTable.ROCost) +  " & _
                 "ROOutsidePartsTable.ROTax  +  " & _
                 "ROOutsidePartsTable.ROFreight) " & _
                 "From ROOutsidePartsTable Where ROOutsidePartsTable.RODetailID = #WorkingData.RODetailID), 0);"
