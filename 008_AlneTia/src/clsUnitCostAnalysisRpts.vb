@@ -263,14 +263,14 @@ Public Class clsUnitCostAnalysisRpts
         'Set Starting Dates.
         SQLMonthBeg = CDate(FirstDate.Month.ToString & "/01/" & FirstDate.Year.ToString)
         ' The year range starts on the 1st of LastDate's month, not FirstDate's. It ends one year
-        ' after LastDate, less a day. For example, a LastDate on the 15th of a month gives the 1st
-        ' of that month through the 14th of the same month a year later.
+        ' after that 1st, less a day. For example, a LastDate on the 15th of a month gives the 1st
+        ' of that month through the last day of the month before it a year later.
         SQLYTDBeg = CDate(LastDate.Month.ToString & "/01/" & LastDate.Year.ToString)
         ' Adding a month to the 1st and then taking off one day always gives the last day of the
         ' month, whatever its length. The 1st of a 30-day month ends on the 30th, and the 1st of a
         ' 31-day month ends on the 31st.
         SQLMonthEnd = DateAdd(DateInterval.Month, 1, SQLMonthBeg)
-        SQLYTDEnd = DateAdd(DateInterval.Year, 1, LastDate)
+        SQLYTDEnd = DateAdd(DateInterval.Year, 1, SQLYTDBeg)
         SQLMonthEnd = DateAdd(DateInterval.Day, -1, SQLMonthEnd)
         SQLYTDEnd = DateAdd(DateInterval.Day, -1, SQLYTDEnd)
         'Select the required data from the database.
