@@ -100,16 +100,17 @@ Public Class clsUnitMaintenanceRecord
 
         ' After this unit range, OPEN and SUSPENDED orders are taken regardless of date, and other
         ' orders only when DateCompleted falls in the date range. The outer parentheses keep the
-        ' company and unit filters applied to both branches. The dates are converted to text in
-        ' the current culture's format.
+        ' company and unit filters applied to both branches. The dates go as parameters, and the
+        ' whole of the last day is included.
         SQL = SQL & "AND (UnitMasterTable.UnitCode Between '" & Replace(FirstCode, "'", "''") & _
             "' AND '" & Replace(LastCode, "'", "''") & "') "
 
         'Always Select Open and Suspended Repair Orders
         SQL &= "AND ((ROHeaderTable.Status = 'OPEN' OR ROHeaderTable.Status = 'SUSPENDED') "
         'Completed RO's will be checked by date range
-        SQL &= "OR (ROHeaderTable.DateCompleted Between '" & CDate(FirstDate) & "' AND '" & _
-                    CDate(LastDate) & "')) "
+        SQL &= "OR (ROHeaderTable.DateCompleted >= @FirstDate AND ROHeaderTable.DateCompleted < @LastDate)) "
+        AddSQLParameter("@FirstDate", FirstDate)
+        AddSQLParameter("@LastDate", LastDate.Date.AddDays(1))
 
         ' Ordering by header ID keeps each order's detail lines together under its unit.
         SQL &= "ORDER BY UnitMasterTable.UnitCode, ROHeaderTable.ROHeaderID "
