@@ -180,7 +180,8 @@ Public Class clsUnitPMScheduleRpts
 			Case rptPMDue
 				'Add some more logic to the WHERE clause that gets all the units that turn out to be due
 				'with respect to the 'buffer' added to the current date
-				SQLBuffy += " AND ((LastOdometer + " & intBufferMiles & " >= (LastMiles + ServiceMiles) AND ServiceMiles > 0) OR (LastHourMeter + " & intBufferHours & " >= (LastHours + ServiceHours) AND ServiceHours > 0) OR (LastFuelMeter + " & intBufferGallons & "  >= (LastGallons + ServiceGallons) AND ServiceGallons > 0) OR (LastOtherMeter + " & intBufferOther & "  >= (LastOther + ServiceOther) AND ServiceOther > 0) OR ('" & DateAdd(DateInterval.Day, intBufferDays, Today) & "' >= DateAdd(day, ServiceDays, LastDate) AND ServiceDays > 0)) "
+				SQLBuffy += " AND ((LastOdometer + " & intBufferMiles & " >= (LastMiles + ServiceMiles) AND ServiceMiles > 0) OR (LastHourMeter + " & intBufferHours & " >= (LastHours + ServiceHours) AND ServiceHours > 0) OR (LastFuelMeter + " & intBufferGallons & "  >= (LastGallons + ServiceGallons) AND ServiceGallons > 0) OR (LastOtherMeter + " & intBufferOther & "  >= (LastOther + ServiceOther) AND ServiceOther > 0) OR (@DueDate >= DateAdd(day, ServiceDays, LastDate) AND ServiceDays > 0)) "
+				AddSQLParameter("@DueDate", DateAdd(DateInterval.Day, intBufferDays, Today))
 
 				' Same range and filter as the list, and both sort orders use the same ORDER BY
 				' pairs.
@@ -318,7 +319,8 @@ Public Class clsUnitPMScheduleRpts
 
 		'Add some more logic to the WHERE clause that gets all the units that turn out to be due
 		'with respect to the 'buffer' added to the current date
-		SQLBuffy += " AND (((LastOdometer + " & intBufferMiles & " >= (LastMiles + ServiceMiles) AND ServiceMiles > 0) OR (LastHourMeter + " & intBufferHours & " >= (LastHours + ServiceHours) AND ServiceHours > 0) OR (LastFuelMeter + " & intBufferGallons & "  >= (LastGallons + ServiceGallons) AND ServiceGallons > 0) OR (LastOtherMeter + " & intBufferOther & "  >= (LastOther + ServiceOther) AND ServiceOther > 0) OR ('" & DateAdd(DateInterval.Day, intBufferDays, Today) & "' >= DateAdd(day, ServiceDays, LastDate) AND ServiceDays > 0))) "
+		SQLBuffy += " AND (((LastOdometer + " & intBufferMiles & " >= (LastMiles + ServiceMiles) AND ServiceMiles > 0) OR (LastHourMeter + " & intBufferHours & " >= (LastHours + ServiceHours) AND ServiceHours > 0) OR (LastFuelMeter + " & intBufferGallons & "  >= (LastGallons + ServiceGallons) AND ServiceGallons > 0) OR (LastOtherMeter + " & intBufferOther & "  >= (LastOther + ServiceOther) AND ServiceOther > 0) OR (@DueDate >= DateAdd(day, ServiceDays, LastDate) AND ServiceDays > 0))) "
+		AddSQLParameter("@DueDate", DateAdd(DateInterval.Day, intBufferDays, Today))
 
 		'Active PM's Selection
 		If Filter = filterActivePMsOnly Then
