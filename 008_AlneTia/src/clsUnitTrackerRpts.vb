@@ -361,10 +361,11 @@ Public Class clsUnitTrackerRpts
         End Select
 
         ' Active rentals have no stop date, so they are kept or dropped as a block by the server's
-        ' current time. They are included only if the report runs between FirstDate 11:59 PM and
-        ' LastDate 11:59 PM. With a range of the 1st to the 31st, a run at 10:00 AM on the 1st
-        ' falls before the window and returns no active rows.
-        strSQL = strSQL & " AND GetDate() Between '" & FirstDate & " 11:59:00 PM' AND '" & LastDate & " 11:59:00 PM' "
+        ' current time. They are included only if the report runs between FirstDate 12:00 AM and
+        ' LastDate 11:59 PM. The dates go as parameters, so no culture's date format is involved.
+        strSQL = strSQL & " AND GetDate() Between @FirstDate AND @LastDate "
+        AddSQLParameter("@FirstDate", FirstDate.Date)
+        AddSQLParameter("@LastDate", LastDate.Date.AddHours(23).AddMinutes(59))
 
         'TRACKER HISTORY
         strSQL = strSQL & " UNION ALL "
@@ -496,10 +497,8 @@ Public Class clsUnitTrackerRpts
 
         End Select
 
-        ' History rows are kept when StopDateTime falls in the same 11:59 PM to 11:59 PM window.
-        ' The dates are joined into the text through implicit Date to String conversion, so the
-        ' literal follows the current culture's date format.
-        strSQL = strSQL & " AND StopDateTime Between '" & FirstDate & " 11:59:00 PM' AND '" & LastDate & " 11:59:00 PM' "
+        ' History rows are kept when StopDateTime falls in the same 12:00 AM to 11:59 PM window.
+        strSQL = strSQL & " AND StopDateTime Between @FirstDate AND @LastDate "
 
         ' This ORDER BY sorts the combined result of both SELECTs, not only the history part.
         strSQL = strSQL & " Order By " & _
