@@ -146,7 +146,7 @@ Public Class frmMain
                     Panel1.Controls.Clear()
                     Panel1.Controls.Add(clsReport.FormToolBar)
                     clsReport.FormToolBar.Dock = DockStyle.Top
-                    If Not IsNothing(Me.ActiveControl) Then
+                    If Not IsNothing(clsReport.ActiveControl) Then
                         clsReport.ActiveControl.Focus()
                     End If
             End Select
