@@ -45,6 +45,7 @@ Partial Public Class frmMain
                     Dim frmAbout As New frmAboutDrabeDex
                     ' This dialog opens without an owner window, unlike the others, which pass Me.
                     frmAbout.ShowDialog()
+                    frmAbout.Dispose()
                     Exit Sub
                 Case "Automated Purchase Order"
                     Dim frmAPO As New TordaNo.frmAutomatedPO()
@@ -72,6 +73,7 @@ Partial Public Class frmMain
                     ' ShowDialog blocks until the screen closes. The main window is its owner, and
                     ' it is not an MDI child.
                     frmRC.ShowDialog(Me)
+                    frmRC.Dispose()
                     frmRC = Nothing
                     Exit Sub
                 Case "Due PMs Table Menu Option"
@@ -85,6 +87,7 @@ Partial Public Class frmMain
                     frmUpcomingPMs.StartPosition = FormStartPosition.CenterScreen
                     frmUpcomingPMs.ReadOnlyForm = bIsReadOnly
                     frmUpcomingPMs.ShowDialog(Me)
+                    frmUpcomingPMs.Dispose()
                     frmUpcomingPMs = Nothing
                     Exit Sub
                 Case "Maintenance History Review"
@@ -164,6 +167,7 @@ Partial Public Class frmMain
                     frmDU.SQLConnection = Me.SQLConnection
                     frmDU.HelpPath = strHelpPath
                     frmDU.ShowDialog(Me)
+                    frmDU.Dispose()
                     Exit Sub
                 Case "Create New Meter"
                     Dim frmNewMeter As New TordaNo.frmNewMeter
@@ -174,12 +178,14 @@ Partial Public Class frmMain
                     frmNewMeter.HelpPath = strHelpPath
                     frmNewMeter.SecurityID = Me.SecurityID
                     frmNewMeter.ShowDialog(Me)
+                    frmNewMeter.Dispose()
                     Exit Sub
                 Case "Change Software Key"
                     Dim frmChangeSoftwareKey As New TordaNo.frmChangeSoftwareKey
                     frmChangeSoftwareKey.Name = strFormName
                     frmChangeSoftwareKey.HelpPath = strHelpPath
                     frmChangeSoftwareKey.ShowDialog(Me)
+                    frmChangeSoftwareKey.Dispose()
                     ' ShowDialog blocks, so this runs only after the key dialog has closed.
                     ' Security is then set again for whatever key was entered.
                     SetSecurity()
@@ -191,6 +197,7 @@ Partial Public Class frmMain
                     frmCreateRevenueRecords.SQLConnection = Me.SQLConnection
                     frmCreateRevenueRecords.HelpPath = strHelpPath
                     frmCreateRevenueRecords.ShowDialog(Me)
+                    frmCreateRevenueRecords.Dispose()
                     Exit Sub
                 Case "Purge Tables"
                     Dim frmPurgeTables As New TordaNo.frmPurgeTables
@@ -199,6 +206,7 @@ Partial Public Class frmMain
                     frmPurgeTables.SQLConnection = Me.SQLConnection
                     frmPurgeTables.HelpPath = strHelpPath
                     frmPurgeTables.ShowDialog(Me)
+                    frmPurgeTables.Dispose()
                     Exit Sub
                 Case "Adjustment Entry Table"
                     frm = New TordaNo.frmAdjustmentEntry
@@ -289,7 +297,7 @@ Partial Public Class frmMain
                     frm = New TordaNo.frmUnitMeterTable
                 Case "Unit Parts Table"
                     frm = New TordaNo.frmUnitPartsTable
-                    frm.ReadOnlyForm = True
+                    bIsReadOnly = True
                 Case "Unit PM Schedule Table"
                     frm = New TordaNo.frmUnitPMScheduleTable
                 Case "Unit Recurring Charge Table"
