@@ -339,7 +339,7 @@ Partial Class frmMain
         '
         Me.mnuPrint.Enabled = False
         Me.mnuPrint.Index = 10
-        Me.mnuPrint.Shortcut = System.Windows.Forms.Shortcut.Ins
+        Me.mnuPrint.Shortcut = System.Windows.Forms.Shortcut.CtrlP
         Me.mnuPrint.Text = "&Print"
         '
         'mnuPreview
