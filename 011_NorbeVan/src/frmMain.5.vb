@@ -387,7 +387,7 @@ Partial Public Class frmMain
                     mnuDatabaseUtility.PerformClick()
                 End If
             End If
-        ElseIf BackupDatabase Then
+        ElseIf BackupDatabase AndAlso mnuDatabaseUtility.Enabled Then
             If MessageBox.Show( _
             "You should backup your database at the next opportunity. Do you want to display the Database Utility at this time?", _
             "DrabeDexVB.Net", MessageBoxButtons.YesNo, _
@@ -395,7 +395,7 @@ Partial Public Class frmMain
             MessageBoxDefaultButton.Button1) = Windows.Forms.DialogResult.Yes Then
                 mnuDatabaseUtility.PerformClick()
             End If
-        ElseIf ShrinkDatabase Then
+        ElseIf ShrinkDatabase AndAlso mnuDatabaseUtility.Enabled Then
             If MessageBox.Show( _
             "You should shrink your database at the next opportunity. Do you want to display the Database Utility at this time?", _
             "DrabeDexVB.Net", MessageBoxButtons.YesNo, _
