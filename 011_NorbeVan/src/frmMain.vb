@@ -108,6 +108,9 @@ Partial Public Class frmMain
         Finally
             ' The cursor is reset on every path, including after an error dialog.
             Me.Cursor = Cursors.Default
+            If IsNothing(cnMainFormSQL) = False Then
+                cnMainFormSQL.Close()
+            End If
         End Try
     End Sub
 
@@ -175,7 +178,7 @@ Partial Public Class frmMain
                         Panel1.Controls.Add(rptChild.FormToolBar)
                         'dock it, no delete from the panel
                         .FormToolBar.Dock = DockStyle.Top
-                        If IsNothing(Me.ActiveControl) = False Then
+                        If IsNothing(rptChild.ActiveControl) = False Then
                             rptChild.ActiveControl.Focus()
                         End If
                     End With
