@@ -49,7 +49,7 @@ Public Class frmSignOn
             frmPleaseWait.Show()
             frmPleaseWait.Refresh()
 
-            'Try and open the connection to Local Host
+            'Try and open the connection to the chosen server
             If Not OpenConnection() Then
                 Me.DialogResult = DialogResult.None
                 Exit Try
@@ -104,6 +104,11 @@ Public Class frmSignOn
             frmShowError.ShowDialog()
             Me.DialogResult = DialogResult.None
         Finally
+            'close the please wait form if it is still open
+            If frmPleaseWait IsNot Nothing Then
+                frmPleaseWait.Close()
+                frmPleaseWait = Nothing
+            End If
             ' turn off the wait cursor
             Me.Cursor = Cursors.Default
         End Try
@@ -158,8 +163,10 @@ Public Class frmSignOn
 
     Private Sub frmSignOn_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles MyBase.Paint
         'Set the User Name Text Box and Select it
-        txtUserName.Focus()
-        txtUserName.SelectAll()
+        If Not txtPassword.Focused Then
+            txtUserName.Focus()
+            txtUserName.SelectAll()
+        End If
     End Sub
 
 
@@ -217,8 +224,10 @@ Public Class frmSignOn
 
     Private Sub frmSignOn_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.MouseEnter
         'Set the User Name Text Box and
-        txtUserName.Focus()
-        txtUserName.SelectAll()
+        If Not txtPassword.Focused Then
+            txtUserName.Focus()
+            txtUserName.SelectAll()
+        End If
     End Sub
 
 
@@ -390,11 +399,6 @@ Public Class frmSignOn
 
         Try
 
-            ' if this is a master login don't do any security checks.
-            If txtUserName.Text = "MASTERUSER" AndAlso txtPassword.Text = "<master-password>" Then
-                Return True
-            End If
-
             'initialize the class 
             clsSecurity = New GarroRo.clsSecurityCodeTable
             With clsSecurity
@@ -467,6 +471,11 @@ Public Class frmSignOn
         Dim strComputerName, strConnectionString, strComputerPath As String
         'Set any local variables.
         strComputerName = System.Windows.Forms.SystemInformation.ComputerName & "\DrabeDexNet"
+        If InStr(strServer, "\") > 0 Then
+            strComputerName = strServer
+        ElseIf strServer <> "" Then
+            strComputerName = strServer & "\DrabeDexNet"
+        End If
         strComputerPath = System.Reflection.Assembly.GetExecutingAssembly.Location
 
         Try
@@ -483,6 +492,7 @@ Public Class frmSignOn
             UserName = txtUserName.Text.Trim
 
             'open the connection
+            If cnLocal IsNot Nothing Then cnLocal.Dispose()
             cnLocal = New SqlClient.SqlConnection
             strConnectionString = "packet size=4096;user id=sa;password=<sa-password>;data source=""ReplaceName"";" & _
                                     "Connect Timeout=10;persist security info=False;"
@@ -506,6 +516,7 @@ Public Class frmSignOn
             End If
 
             'Reopen Connnection, so Server will be instanced properly
+            If cnLocal IsNot Nothing Then cnLocal.Dispose()
             cnLocal = New SqlClient.SqlConnection
             strConnectionString = "packet size=4096;user id=sa;password=<sa-password>;initial catalog=DrabeDexVB;data source=""ReplaceName"";" & _
                                     "Connect Timeout=30;persist security info=True;"
@@ -561,6 +572,7 @@ Public Class frmSignOn
             UserName = txtUserName.Text.Trim
 
             'open the connection
+            If cnLocal IsNot Nothing Then cnLocal.Dispose()
             cnLocal = New SqlClient.SqlConnection
             strConnectionString = "user id=sa;password=<sa-password>;initial catalog=Master;" & _
                                     "integrated security=False;persist security info=True;" & _
@@ -584,6 +596,7 @@ Public Class frmSignOn
             End If
 
             'Reopen Connnection, so Server will be instanced properly
+            If cnLocal IsNot Nothing Then cnLocal.Dispose()
             cnLocal = New SqlClient.SqlConnection
             strConnectionString = "user id=sa;password=<sa-password>;initial catalog=DrabeDexVB;" & _
                                     "integrated security=False;persist security info=True;" & _
