@@ -475,7 +475,7 @@ Public Class clsAutomatedPurchaseOrder
         'Get the vendor for the current position
         intRow = dataBM.Position
         ' With no rows Position is -1 and this lookup throws, so a row must be current.
-        drFillIn = dtMaster.Rows(intRow)
+        drFillIn = CType(dataBM.Current, DataRowView).Row
         intVendor = drFillIn("PrimaryVendorID")
         intLoc = drFillIn("LocationID")
 
@@ -563,6 +563,10 @@ Public Class clsAutomatedPurchaseOrder
         ' The first statement keeps active items below a nonzero LowLevel for this SystemID, so
         ' items with LowLevel 0 never appear. Rows are ordered by location, vendor and part.
         Dim strSQL As String = Space(0)
+        Dim strFilter As String = Space(0)
+
+        If intLocation <> 0 Then strFilter = strFilter & "AND (InventoryMasterTable.LocationID = @LocationID) "
+        If intVendor <> 0 Then strFilter = strFilter & "AND (InventoryMasterTable.PrimaryVendorID = @VendorID) "
 
         'Build the Select Command
         strSQL = "SELECT InventoryMasterTable.InventoryID, InventoryMasterTable.SystemID, " & _
@@ -587,7 +591,7 @@ Public Class clsAutomatedPurchaseOrder
                         "AND (InventoryMasterTable.QtyOnHand < InventoryMasterTable.LowLevel)  " & _
                         "AND (InventoryMasterTable.LowLevel <> 0)  " & _
                         "AND (InventoryMasterTable.SystemID = " & _
-                            SystemID & ") " & _
+                            SystemID & ") " & strFilter & _
                         "ORDER BY LocationCode, VendorCode, PartCode;"
 
         ' On-order is what is still outstanding on OPEN or ISSUED lines. For example, 10 ordered
@@ -617,12 +621,14 @@ Public Class clsAutomatedPurchaseOrder
         strSQL = strSQL & "Update #AutomatedPOQuery Set CostToOrder = QtyToOrder * PartCost;"
 
 
-        strSQL = strSQL & "Select * From #AutomatedPOQuery;"
+        strSQL = strSQL & "Select * From #AutomatedPOQuery ORDER BY LocationCode, LocationID, VendorCode, PrimaryVendorID, PartCode;"
         strSQL = strSQL & "Drop Table #AutomatedPOQuery;"
         strSQL = strSQL & "Drop Table #OnOrderQuery;"
 
         With cmdSQLSelect
             .Parameters.Clear()
+            .Parameters.AddWithValue("@LocationID", intLocation)
+            .Parameters.AddWithValue("@VendorID", intVendor)
             .CommandType = CommandType.Text
             .CommandText = strSQL
         End With
