@@ -54,7 +54,7 @@ Public Class clsBasicMasterTables
             ' The delete matches the ID, code and active flag as they were when loaded, so a row
             ' changed by someone else since then is left alone and the adapter sees zero rows
             ' affected.
-            .CommandText = "DELETE FROM " & strTargetField & "CodeTable" & _
+            .CommandText = "DELETE FROM " & TableName & _
                 " WHERE (" & strTargetField & "ID = @Original_" & strTargetField & constSortID & ") " & _
                 "AND (" & strTargetField & "Code = @Original_" & strTargetField & "Code)" & _
                 " AND (Active = @Original_Active);"
@@ -75,7 +75,7 @@ Public Class clsBasicMasterTables
         With cmdSQLInsert
             ' After inserting, the select on @@IDENTITY returns the new row so the ID the database
             ' assigned can be read back into the dataset row.
-            .CommandText = "INSERT INTO " & strTargetField & "CodeTable" & _
+            .CommandText = "INSERT INTO " & TableName & _
                                "(" & strTargetField & "Code, Active) VALUES (@Code, @Active); " _
                                & GetBasicSelectCommand() & " WHERE (" & strTargetField & "ID = @@IDENTITY)"
             .Parameters.Add("@Code", System.Data.SqlDbType.VarChar, 30, strTargetField & "Code")
