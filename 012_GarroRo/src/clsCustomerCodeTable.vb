@@ -94,7 +94,7 @@ Public Class clsCustomerCodeTable
             .Add("State", Type.GetType("System.String"))
             .Add("PostalCode", Type.GetType("System.String"))
             .Add("Country", Type.GetType("System.String"))
-            .Add("PriceID", Type.GetType("System.String"))
+            .Add("PriceID", Type.GetType("System.Int32"))
             .Add("TaxID", Type.GetType("System.Int32"))
             .Add("TermsID", Type.GetType("System.Int32"))
             .Add("Contact", Type.GetType("System.String"))
