@@ -287,8 +287,6 @@ Public Class clsDuePMs
             drCurrentRow = Nothing
         End If
 
-        drCurrentRow = dtMaster.Rows(dataBM.Position)
-
         Return drCurrentRow
 
     End Function
@@ -841,6 +839,8 @@ Public Class clsDuePMs
         If dtMaster.Rows.Count > 0 Then
             drCurrent = GetRow()
             intLastUnit = CInt(drCurrent.Item("UnitID"))
+        Else
+            Exit Sub
         End If
         'create new ro for this unit
         parHtemp = cmdH.Parameters
@@ -941,7 +941,7 @@ Public Class clsDuePMs
                 blnDuePM = True
             ElseIf CStr(drCurrent.Item("ServiceLevel")) = "0 - NO OTHER LEVELS INCLUDED" Then
                 blnDuePM = False
-            ElseIf GetServiceLevel(strlevelDone) < GetServiceLevel(CStr(drCurrent.Item("ServiceLevel"))) Then
+            ElseIf GetServiceLevel(strlevelDone) > 0 AndAlso GetServiceLevel(strlevelDone) < GetServiceLevel(CStr(drCurrent.Item("ServiceLevel"))) Then
                 blnDuePM = True
             End If
 
@@ -962,7 +962,7 @@ Public Class clsDuePMs
                     .Item("@RepairID").Value = CInt(drCurrent.Item("RepairID"))
                     .Item("@AssemblyID").Value = CInt(drCurrent.Item("AssemblyID"))
                     .Item("@CostID").Value = CInt(drCurrent.Item("CostID"))
-                    .Item("@DetailMemo").Value = CStr(drCurrent.Item("Notes"))
+                    .Item("@DetailMemo").Value = drCurrent.Item("Notes").ToString
                 End With
 
                 cmdD.ExecuteNonQuery()
@@ -990,7 +990,7 @@ Public Class clsDuePMs
     End Function
     ''' <summary>
     ''' Adds the unit's due schedules to an existing header, so no header is inserted here.
-    ''' AddPMForUnit runs once for each dtMaster row, each time for intUnitID.
+    ''' AddPMForUnit runs once for intUnitID when dtMaster has rows.
     ''' </summary>
     Public Sub AddAllPMsToCurrentRO(ByVal intUnitID As Integer, ByVal intROHeaderID As Integer)
         Dim drCurrent As DataRow
@@ -1002,7 +1002,7 @@ Public Class clsDuePMs
         For Each drCurrent In dtMaster.Rows
 
             AddPMForUnit(intUnitID, intROHeaderID)
-
+            Exit For
 
         Next
 
@@ -1019,7 +1019,7 @@ Public Class clsDuePMs
         cmdD.Transaction = Me.Transaction
         clsUpdatePM.Transaction = Me.Transaction
         cmdAllSelect.Transaction = Me.Transaction
-        drCurrent = DataTable.Rows(BindMgr.Position)
+        drCurrent = GetRow()
         parDtemp = cmdD.Parameters
         With parDtemp
             .Item("@ROHeaderID").Value = intROHeaderID
@@ -1028,7 +1028,7 @@ Public Class clsDuePMs
             .Item("@RepairID").Value = CInt(drCurrent.Item("RepairID"))
             .Item("@AssemblyID").Value = CInt(drCurrent.Item("AssemblyID"))
             .Item("@CostID").Value = CInt(drCurrent.Item("CostID"))
-            .Item("@DetailMemo").Value = CStr(drCurrent.Item("Notes"))
+            .Item("@DetailMemo").Value = drCurrent.Item("Notes").ToString
         End With
 
         cmdD.ExecuteNonQuery()
