@@ -447,6 +447,7 @@ Public Class clsEmployeeLicenseTable
 
         ' The grid must already hold at least one table style, or Item(0) throws.
         ts = dg.TableStyles.Item(0)
+        ts.GridColumnStyles.Clear()
 
         cs = New DataGridTextBoxColumn
         With cs
@@ -550,7 +551,7 @@ Public Class clsEmployeeLicenseTable
         ' Must equal the dtMaster.TableName set in CreateTable, or the grid ignores this
         ' style.
         ts.MappingName = "EmployeeLicenseTable"
-        dg.TableStyles.Add(ts)
+        If Not dg.TableStyles.Contains(ts) Then dg.TableStyles.Add(ts)
     End Sub
 
     Public Overrides ReadOnly Property TypeCriteria() As Integer
