@@ -371,8 +371,10 @@ Public Class clsGetLastMeter
             fldStrUnitFluidCode = dtaUnit.Rows(0).Item("TypeFluidCode")
         Else
             ' The fallback reuses the unit-code command with "UNKNOWN" rather than searching fuel
-            ' cards. It runs on whatever connection and transaction that command was last given.
+            ' cards. It runs on the current connection and transaction.
             ' It also leaves @UnitCode set to "UNKNOWN".
+            cmdUnitCode.Connection = Me.SQLConnection
+            cmdUnitCode.Transaction = Me.tranSQL
             cmdUnitCode.Parameters.Item("@SystemID").Value = Me.SystemID
             cmdUnitCode.Parameters.Item("@UnitCode").Value = "UNKNOWN"
 
@@ -435,11 +437,11 @@ Public Class clsGetLastMeter
             Me.fldStrFluidCategoryCode = dtaTank.Rows(0).Item("FluidCategory")
             Me.fldSngPartCost = dtaTank.Rows(0).Item("PartCost")
         Else
-            cmdTank.Connection = Me.SQLConnection
-            cmdTank.Transaction = Me.tranSQL
-            cmdTank.Parameters.Item("@TankID").Value = "UNKNOWN"
-            cmdTank.Parameters.Item("@SystemID").Value = Me.SystemID
-            dtaAdapter.SelectCommand = cmdTank
+            cmdTankCode.Connection = Me.SQLConnection
+            cmdTankCode.Transaction = Me.tranSQL
+            cmdTankCode.Parameters.Item("@TankCode").Value = "UNKNOWN"
+            cmdTankCode.Parameters.Item("@SystemID").Value = Me.SystemID
+            dtaAdapter.SelectCommand = cmdTankCode
             dtaAdapter.Fill(dtaTank)
 
             Me.fldIntTypeFluidID = dtaTank.Rows(0).Item("TypeFluidID")
