@@ -63,8 +63,8 @@ Public Class clsHoseCodeTable
             pColumn = .Add(New SqlClient.SqlParameter("@HoseNo", SqlDbType.Int, 4, "HoseNo"))
         End With
         ' The appended SELECT returns the saved row joined to TankCodeTable so its TankCode can be
-        ' read back, but it matches on HoseNo alone.
-        Me.cmdSQLInsert.CommandText = "INSERT INTO HoseCodeTable" & "(SystemID, TankID, HoseNO ) VALUES " & "(@SystemID, @TankID, @HoseNo); " & GetBasicSelectCommand() & " WHERE (HoseNo = @HoseNo)"
+        ' read back, matching on HoseNo, SystemID and TankID together.
+        Me.cmdSQLInsert.CommandText = "INSERT INTO HoseCodeTable" & "(SystemID, TankID, HoseNO ) VALUES " & "(@SystemID, @TankID, @HoseNo); " & GetBasicSelectCommand() & " WHERE (HoseCodeTable.HoseNo = @HoseNo) AND (HoseCodeTable.SystemID = @SystemID) AND (HoseCodeTable.TankID = @TankID)"
     End Sub
     Protected Overrides Sub CreateSelectCommand()
         Dim strWhere As String
@@ -103,7 +103,7 @@ Public Class clsHoseCodeTable
         End With
         ' The WHERE clause uses the original column values, so a row whose HoseNo or TankID was
         ' edited is still matched by what was stored before the edit.
-        Me.cmdSQLUpdate.CommandText = "UPDATE HoseCodeTable" & " SET SystemID = @SystemID,  TankID = @TankID, HoseNo = @HoseNo" & " WHERE (SystemID = @Original_SystemID) AND  (HoseNo = @Original_HoseNo) AND (TankID = @Original_TankID);" & GetBasicSelectCommand() & " WHERE (HoseNo = @HoseNo)"
+        Me.cmdSQLUpdate.CommandText = "UPDATE HoseCodeTable" & " SET SystemID = @SystemID,  TankID = @TankID, HoseNo = @HoseNo" & " WHERE (SystemID = @Original_SystemID) AND  (HoseNo = @Original_HoseNo) AND (TankID = @Original_TankID);" & GetBasicSelectCommand() & " WHERE (HoseCodeTable.HoseNo = @HoseNo) AND (HoseCodeTable.SystemID = @SystemID) AND (HoseCodeTable.TankID = @TankID)"
     End Sub
     Protected Overrides Sub CreateLookForward()
     End Sub
@@ -213,7 +213,9 @@ Public Class clsHoseCodeTable
         dgts.GridColumnStyles.Add(dgCol)
 
         dgts.MappingName = "HoseCodeTable"
-        dg.TableStyles.Add(dgts)
+        If Not dg.TableStyles.Contains(dgts) Then
+            dg.TableStyles.Add(dgts)
+        End If
     End Sub
     Public Overrides ReadOnly Property TypeCriteria() As Integer
         Get
