@@ -176,14 +176,14 @@ Public Class clsInventoryCommonCommands
             End With
 
             ' Outstanding quantity per line. Example: 10 ordered and 4 received leaves 6. Every
-            ' status except 'RECEIVED' counts, so 'VOID' lines are included.
+            ' status except 'RECEIVED' and 'VOID' counts.
             .CommandText = "Select Sum(Quantity - QtyReceived) AS QtyOnOrder " & _
                 "From PODetailTable " & _
                 "Where (InventoryID = @InventoryID) " & _
-                "AND (ItemStatus <> 'RECEIVED') " & _
+                "AND (ItemStatus <> 'RECEIVED') AND (ItemStatus <> 'VOID') " & _
                 "Group By InventoryID;"
-            cmdInvTran.CommandTimeout = 60
-            cmdInvTran.Connection = SQLConnection
+            .CommandTimeout = 60
+            .Connection = SQLConnection
         End With
 
     End Sub
@@ -510,8 +510,8 @@ Public Class clsInventoryCommonCommands
     End Sub
 
     ''' <summary>
-    ''' Sets Quantity to 0 as well as 'VOID', so a voided line with nothing received adds 0 to
-    ''' QtyOnOrder.
+    ''' Sets Quantity to 0 as well as 'VOID'. QtyOnOrder leaves 'VOID' lines out, so a voided line
+    ''' adds nothing to it, whatever was received.
     ''' </summary>
     Public Sub VoidPurchaseOrder(ByVal intPOHeaderID As Integer)
 
