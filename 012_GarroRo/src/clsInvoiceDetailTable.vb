@@ -40,7 +40,7 @@ Public Class clsInvoiceDetailTable
         With dtMaster.Columns
             .Add("InvoiceDetailID", Type.GetType("System.Int32"))
             .Add("InvoiceHeaderID", Type.GetType("System.Int32"))
-            .Add("InvoiceeiveInvoiceDetailID", Type.GetType("System.Int32"))
+            .Add("ReceivePODetailID", Type.GetType("System.Int32"))
             .Add("PartCode", Type.GetType("System.String"))
             .Add("InvoiceQuantity", Type.GetType("System.Double"))
             .Add("InvoicePartCost", Type.GetType("System.Double"))
@@ -134,7 +134,7 @@ Public Class clsInvoiceDetailTable
 		If Not blnNewItem Then
             fldIntInvoiceDetailID = drCurrentRow("InvoiceDetailID")
             fldIntInvoiceHeaderID = drCurrentRow("InvoiceHeaderID")
-            fldIntInvoiceDetailID = drCurrentRow("InvoiceDetailID")
+            fldIntReceivePODetailID = drCurrentRow("ReceivePODetailID")
             fldStrPartCode = drCurrentRow("PartCode")
             fldStrDescription = drCurrentRow("Description")
             ' Each value is read through CDec and then stored in a Single. A DBNull in any of
@@ -152,7 +152,8 @@ Public Class clsInvoiceDetailTable
         Else
             fldIntInvoiceDetailID = 0
             fldIntInvoiceHeaderID = 0
-            fldIntInvoiceDetailID = 0
+            fldIntReceivePODetailID = 0
+            fldIntInventoryID = 0
             fldStrPartCode = Space(0)
             fldStrDescription = Space(0)
             fldSngInvoiceQuantity = 0
