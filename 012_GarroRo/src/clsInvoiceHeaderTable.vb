@@ -284,7 +284,9 @@ Public Class clsInvoiceHeaderTable
 			fldSngInvoiceTotalPartCost = 0
 			fldSngInvoiceTotalSalesTax = 0
 			fldSngInvoiceTotal = 0
-			fldDInvoiceDate = Today
+			fldDDueDate = Today
+			fldStrVendorInvoiceNumber = Space(0)
+			fldIntReceivePOHeaderID = 0
 			fldIntVendorID = 0
 			fldStrVendorCode = Space(0)
 		End If
