@@ -429,9 +429,10 @@ Public Class clsJobCodeTable
     Dim dgcbcCol As DataGridBoolColumn
 
     strCaption = FieldName
-    ' The grid must already hold a table style at index 0. The column styles below are added to
-    ' it.
+    ' The grid must already hold a table style at index 0. Its column styles are replaced by the
+    ' ones below.
     dgTs = dg.TableStyles(0)
+    dgTs.GridColumnStyles.Clear()
 
     dgtcCol = New DataGridTextBoxColumn
     With dgtcCol
@@ -493,7 +494,9 @@ Public Class clsJobCodeTable
 
     ' Binds the style to dtMaster by its table name.
     dgTs.MappingName = "JobCodeTable"
-    dg.TableStyles.Add(dgTs)
+    If Not dg.TableStyles.Contains(dgTs) Then
+      dg.TableStyles.Add(dgTs)
+    End If
 
   End Sub
 
