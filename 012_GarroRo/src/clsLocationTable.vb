@@ -316,6 +316,7 @@ Public Class clsLocationTable
             ' record are not shown or saved as if they belonged to this one.
             fldIntLocationID = 0
             fldStrLocationCode = Space(0)
+            fldB_Active = True
             fldBInventory = True
             fldBShop = True
             fldStrCompanyName = Space(0)
@@ -424,7 +425,7 @@ Public Class clsLocationTable
 
         strColumnMapping = FieldName
         'This will ensure that only our settings set the table style for this grid
-        dgMainTableStyle = dg.TableStyles(0)
+        If dg.TableStyles.Count > 0 Then dgMainTableStyle = dg.TableStyles(0)
 
         dgTextColumnStyle = New DataGridTextBoxColumn
         With dgTextColumnStyle
@@ -511,7 +512,7 @@ Public Class clsLocationTable
         ' This must equal dtMaster.TableName, "LocationCodeTable", or the grid will not apply
         ' these column styles to the table.
         dgMainTableStyle.MappingName = "LocationCodeTable"
-        dg.TableStyles.Add(dgMainTableStyle)
+        If Not dg.TableStyles.Contains(dgMainTableStyle) Then dg.TableStyles.Add(dgMainTableStyle)
     End Sub
     Public Overrides ReadOnly Property TypeCriteria() As Integer
         Get
