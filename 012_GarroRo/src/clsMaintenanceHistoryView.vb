@@ -80,16 +80,18 @@ Public Class clsMaintenanceHistoryView
     Public Sub BindDetail(ByVal intRow As Integer)
         ' Fills the detail table for header row intRow, which must be a valid index while
         ' HeaderTable has rows. Labor and parts then follow the first detail row. With no header
-        ' rows, only the detail table is emptied, and labor and parts keep their previous rows.
+        ' rows, the detail, labor and parts tables are all emptied.
         Dim intHeaderID As Integer
         Dim rowHead As DataRow
         Dim bInside As Boolean = True
         cmdSQL.Connection = SQLConnection
         cmdSQL.CommandTimeout = 60
         daSQL.SelectCommand = cmdSQL
-        ' The detail table is cleared before the row check, so an empty header list leaves an
-        ' empty detail table.
+        ' The detail, labor and parts tables are cleared before the row check, so an empty header
+        ' list leaves them all empty.
         dtDetail.Clear()
+        dtLabor.Clear()
+        dtParts.Clear()
         If dtHeader.Rows.Count > 0 Then
             rowHead = dtHeader.Rows(intRow)
             ' Item returns Object, and the assignment converts it to Integer implicitly. A DBNull
@@ -1543,8 +1545,8 @@ Public Class clsMaintenanceHistoryView
 
     ''' <summary>
     ''' The connection opens as soon as the string is set, and any open failure surfaces from this
-    ''' setter. A SqlConnection rejects a new ConnectionString while open, so setting this twice
-    ''' without closing first throws.
+    ''' setter. A SqlConnection rejects a new ConnectionString while open, so an open connection is
+    ''' closed first.
     ''' </summary>
     Public Property ConnectionString() As String
         Get
@@ -1552,6 +1554,7 @@ Public Class clsMaintenanceHistoryView
         End Get
         Set(ByVal Value As String)
             strConnectionString = Value
+            cnLocal.Close()
             cnLocal.ConnectionString = Value
             cnLocal.Open()
         End Set
