@@ -359,7 +359,7 @@ Public Class clsPMGroupScheduleTable
         ' This filters on PMGroupID, so it returns every schedule line of one group, not a single
         ' row.
         cmdSQLSelect.CommandText = GetBasicSelectCommand() + _
-                                   " Where PMGroupID = " + _
+                                   " Where PMGroupScheduleTable.PMGroupID = " + _
                                    LookupID.ToString + ";"
 
     End Sub 'CreateLookCode
@@ -617,7 +617,9 @@ Public Class clsPMGroupScheduleTable
 
             .MappingName = "PMGroupScheduleTable"
         End With 'With tsPMGroupSchedule
-        dg.TableStyles.Add(tsPMGroupSchedule)
+        If Not dg.TableStyles.Contains(tsPMGroupSchedule) Then
+            dg.TableStyles.Add(tsPMGroupSchedule)
+        End If 'If Not dg.TableStyles.Contains(tsPMGroupSchedule)
 
     End Sub 'SetDataGrid
 
