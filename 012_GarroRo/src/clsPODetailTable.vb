@@ -480,9 +480,10 @@ Public Class clsPODetailTable
     Public Overrides Sub SetDataGrid(ByVal dg As DataGrid)
         Dim grid As New DataGridTableStyle
         Dim strMap As String = FieldName
-        ' The grid must already hold at least one table style. Item(0) is changed in place here
-        ' and then added again below.
+        ' The grid must already hold at least one table style. Item(0) is changed in place here,
+        ' its column styles are built again, and it is added below only if not already present.
         grid = dg.TableStyles.Item(0)
+        grid.GridColumnStyles.Clear()
 
 
         ' PODetail Setup Data Grid
@@ -592,7 +593,9 @@ Public Class clsPODetailTable
             ' This ties the style to PODetailTable, the name set in CreateTable.
             .MappingName = dtMaster.TableName
         End With
-        dg.TableStyles.Add(grid)
+        If Not dg.TableStyles.Contains(grid) Then
+            dg.TableStyles.Add(grid)
+        End If
 
         ' PODetail Data Grid Security
         dg.AllowSorting = False
