@@ -48,7 +48,7 @@ Public Class clsPayrollTimeTable
             .Add(New System.Data.SqlClient.SqlParameter("@Original_PayrollID", System.Data.SqlDbType.Int, 4, System.Data.ParameterDirection.Input, False, CType(0, Byte), CType(0, Byte), "PayrollID", System.Data.DataRowVersion.Original, Nothing))
             .Add(New System.Data.SqlClient.SqlParameter("@Original_SystemID", System.Data.SqlDbType.Int, 4, System.Data.ParameterDirection.Input, False, CType(0, Byte), CType(0, Byte), "SystemID", System.Data.DataRowVersion.Original, Nothing))
             .Add(New System.Data.SqlClient.SqlParameter("@Original_BeginningDate", System.Data.SqlDbType.DateTime, 8, System.Data.ParameterDirection.Input, False, CType(0, Byte), CType(0, Byte), "BeginningDate", System.Data.DataRowVersion.Original, Nothing))
-            .Add(New System.Data.SqlClient.SqlParameter("@Original_Comments", System.Data.SqlDbType.Text, 60, System.Data.ParameterDirection.Input, False, CType(0, Byte), CType(0, Byte), "Comments", System.Data.DataRowVersion.Original, Nothing))
+            .Add(New System.Data.SqlClient.SqlParameter("@Original_Comments", System.Data.SqlDbType.VarChar, 60, System.Data.ParameterDirection.Input, False, CType(0, Byte), CType(0, Byte), "Comments", System.Data.DataRowVersion.Original, Nothing))
             .Add(New System.Data.SqlClient.SqlParameter("@Original_EmployeeID", System.Data.SqlDbType.Int, 4, System.Data.ParameterDirection.Input, False, CType(0, Byte), CType(0, Byte), "EmployeeID", System.Data.DataRowVersion.Original, Nothing))
             .Add(New System.Data.SqlClient.SqlParameter("@Original_EndingDate", System.Data.SqlDbType.DateTime, 8, System.Data.ParameterDirection.Input, False, CType(0, Byte), CType(0, Byte), "EndingDate", System.Data.DataRowVersion.Original, Nothing))
             .Add(New System.Data.SqlClient.SqlParameter("@Original_Hours", System.Data.SqlDbType.[Decimal], 9, System.Data.ParameterDirection.Input, False, CType(18, Byte), CType(2, Byte), "Hours", System.Data.DataRowVersion.Original, Nothing))
@@ -97,10 +97,11 @@ Public Class clsPayrollTimeTable
                 ' Only EXACT differs here. FIND FIRST and CONTAINS both return dates on or after
                 ' the criteria.
                 If strTypeSearch = "EXACT" Then
-                    strFilter = "Where PayRollTimeTable.BeginningDate  = '" & dtDate.ToShortDateString & "' "
+                    strFilter = "Where PayRollTimeTable.BeginningDate  = @BeginningDate "
                 Else
-                    strFilter = "Where PayRollTimeTable.BeginningDate  >= '" & dtDate.ToShortDateString & "' "
+                    strFilter = "Where PayRollTimeTable.BeginningDate  >= @BeginningDate "
                 End If
+                cmdSQLSelect.Parameters.AddWithValue("@BeginningDate", dtDate)
                 strSort = "PayRollTimeTable.BeginningDate, EmployeeMasterTable.EmployeeCode"
             Case Else
                 ' With empty criteria, no WHERE is built and no @Criteria parameter is added.
@@ -138,7 +139,7 @@ Public Class clsPayrollTimeTable
             .Add(New System.Data.SqlClient.SqlParameter("@Original_PayrollID", System.Data.SqlDbType.Int, 4, System.Data.ParameterDirection.Input, False, CType(0, Byte), CType(0, Byte), "PayrollID", System.Data.DataRowVersion.Original, Nothing))
             .Add(New System.Data.SqlClient.SqlParameter("@Original_SystemID", System.Data.SqlDbType.Int, 4, System.Data.ParameterDirection.Input, False, CType(0, Byte), CType(0, Byte), "SystemID", System.Data.DataRowVersion.Original, Nothing))
             .Add(New System.Data.SqlClient.SqlParameter("@Original_BeginningDate", System.Data.SqlDbType.DateTime, 8, System.Data.ParameterDirection.Input, False, CType(0, Byte), CType(0, Byte), "BeginningDate", System.Data.DataRowVersion.Original, Nothing))
-            .Add(New System.Data.SqlClient.SqlParameter("@Original_Comments", System.Data.SqlDbType.Text, 60, System.Data.ParameterDirection.Input, False, CType(0, Byte), CType(0, Byte), "Comments", System.Data.DataRowVersion.Original, Nothing))
+            .Add(New System.Data.SqlClient.SqlParameter("@Original_Comments", System.Data.SqlDbType.VarChar, 60, System.Data.ParameterDirection.Input, False, CType(0, Byte), CType(0, Byte), "Comments", System.Data.DataRowVersion.Original, Nothing))
             .Add(New System.Data.SqlClient.SqlParameter("@Original_EmployeeID", System.Data.SqlDbType.Int, 4, System.Data.ParameterDirection.Input, False, CType(0, Byte), CType(0, Byte), "EmployeeID", System.Data.DataRowVersion.Original, Nothing))
             .Add(New System.Data.SqlClient.SqlParameter("@Original_EndingDate", System.Data.SqlDbType.DateTime, 8, System.Data.ParameterDirection.Input, False, CType(0, Byte), CType(0, Byte), "EndingDate", System.Data.DataRowVersion.Original, Nothing))
             .Add(New System.Data.SqlClient.SqlParameter("@Original_Hours", System.Data.SqlDbType.[Decimal], 9, System.Data.ParameterDirection.Input, False, CType(18, Byte), CType(2, Byte), "Hours", System.Data.DataRowVersion.Original, Nothing))
