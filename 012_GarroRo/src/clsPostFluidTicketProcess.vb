@@ -298,7 +298,7 @@ Public Class clsPostFluidTicketProcess
         "DifferentialCost = DifferentialCost + @DifferentialCost, DifferentialQty = DifferentialQty + @DifferentialQty, " & _
         "HydraulicCost = HydraulicCost + @HydraulicCost, HydraulicQty = HydraulicQty + @HydraulicQty, " & _
         "Miles = Miles + @Miles, Hours = Hours + @Hours, Other = Other + @Other " & _
-        "WHERE UnitID = @UnitID AND StatDate = @StatDate;"
+        "WHERE SystemID = @SystemID AND UnitID = @UnitID AND StatDate = @StatDate;"
 
 
         statsInsert.Connection = cnLocal
@@ -859,6 +859,9 @@ Public Class clsPostFluidTicketProcess
                 strHolder = "Select LastOtherMeter "
             Case "FUEL METER"
                 strHolder = "Select LastFuelMeter "
+            Case Else
+                sngStatsUnitMeterChange = 0
+                Exit Sub
         End Select
 
         strHolder = strHolder & "From UnitMasterTable  Where (UnitID = @UnitID) AND (SystemID = @SystemID);"
