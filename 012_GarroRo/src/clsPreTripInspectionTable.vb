@@ -55,7 +55,7 @@ Public Class clsPreTripInspectionTable
             .Add("Comments", Type.GetType("System.String"))
             .Add("SystemID", Type.GetType("System.Int32"))
         End With
-        dtMaster.TableName = "RepairCodeTable"
+        dtMaster.TableName = "PreTripInspectionTable"
         dsMaster1.Tables.Add(dtMaster)
     End Sub
     Protected Overrides Function GetBasicSelectCommand() As String
@@ -111,9 +111,11 @@ Public Class clsPreTripInspectionTable
                         ' FIND FIRST returns codes at or after the criteria in string order, so
                         ' "T1" returns T1, T2, V5 and so on.
                         strSearchSyntax = "Where UnitMasterTable.UnitCode  >= " & "'" & strCriteria & "' "
+                    ElseIf strTypeSearch = "EXACT" Then
+                        strSearchSyntax = "Where UnitMasterTable.UnitCode = '" & strCriteria & "' "
                     Else
-                        ' Any search type other than FIND FIRST matches the criteria anywhere in
-                        ' the code.
+                        ' Any search type other than FIND FIRST and EXACT matches the criteria
+                        ' anywhere in the code.
                         strSearchSyntax = "Where UnitMasterTable.UnitCode Like '%" & strCriteria & "%' "
                     End If
                 End If
@@ -124,12 +126,18 @@ Public Class clsPreTripInspectionTable
                 If Criteria <> Space(0) Then
                     If strTypeSearch = "FIND FIRST" Then
                         strSearchSyntax = "Where EmployeeMasterTable.EmployeeCode  >= " & "'" & strCriteria & "' "
+                    ElseIf strTypeSearch = "EXACT" Then
+                        strSearchSyntax = "Where EmployeeMasterTable.EmployeeCode = '" & strCriteria & "' "
                     Else
                         strSearchSyntax = "Where EmployeeMasterTable.EmployeeCode Like '%" & strCriteria & "%' "
                     End If
                 End If
                 strSortSyntax = "EmployeeMasterTable.EmployeeCode, PreTripInspectionTable.InspectionDateTime"
         End Select
+
+        If strSearchSyntax = Space(0) Then
+            strSearchSyntax = "Where (1 = 1) "
+        End If
 
         Select Case Filter
             Case filterFailedInspections
@@ -330,7 +338,9 @@ Public Class clsPreTripInspectionTable
         End With
         dgTable2.GridColumnStyles.Add(dgTextStyle)
         dgTable2.MappingName = "PreTripInspectionTable"
-        dg.TableStyles.Add(dgTable2)
+        If Not dg.TableStyles.Contains(dgTable2) Then
+            dg.TableStyles.Add(dgTable2)
+        End If
     End Sub
 
     Public Overrides ReadOnly Property TypeCriteria() As Integer
