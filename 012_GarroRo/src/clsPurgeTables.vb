@@ -48,6 +48,17 @@ Public Class clsPurgeTables
 
 
     ''' <summary>
+    ''' Rolls back the purge's transaction. There is none when BeginTransaction failed, and the
+    ''' server may have ended it already; an error here would hide the one being shown.
+    ''' </summary>
+    Private Sub RollbackTransaction()
+        Try
+            If sqlTran IsNot Nothing Then sqlTran.Rollback()
+        Catch
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' Removes every posted fluid ticket for the site read before the purge date. There is no
     ''' status check, and rows with a NULL ReadingDate are kept because the comparison is not true
     ''' for NULL.
@@ -96,7 +107,7 @@ Public Class clsPurgeTables
 
         Catch sqlError As SqlException
             ' rollback transaction
-            sqlTran.Rollback()
+            RollbackTransaction()
 
             ' Rolling back first undoes every statement in the batch, so a failure part way
             ' through never leaves a half purged set of rows. The modal error form blocks until
@@ -107,7 +118,7 @@ Public Class clsPurgeTables
             End With
         Catch goodError As Exception
             ' rollback transaction
-            sqlTran.Rollback()
+            RollbackTransaction()
 
             With New frmDisplayError
                 .SystemError = goodError
@@ -116,7 +127,7 @@ Public Class clsPurgeTables
         Finally
             ' This runs after either Commit or Rollback and releases the transaction before the
             ' next purge begins a new one.
-            sqlTran.Dispose()
+            If sqlTran IsNot Nothing Then sqlTran.Dispose()
         End Try
 
     End Sub
@@ -153,7 +164,7 @@ Public Class clsPurgeTables
 
         Catch sqlError As SqlException
             ' rollback transaction
-            sqlTran.Rollback()
+            RollbackTransaction()
 
             With New frmDisplayError
                 .SQLError = sqlError
@@ -161,14 +172,14 @@ Public Class clsPurgeTables
             End With
         Catch goodError As Exception
             ' rollback transaction
-            sqlTran.Rollback()
+            RollbackTransaction()
 
             With New frmDisplayError
                 .SystemError = goodError
                 .ShowDialog()
             End With
         Finally
-            sqlTran.Dispose()
+            If sqlTran IsNot Nothing Then sqlTran.Dispose()
         End Try
 
     End Sub
@@ -206,7 +217,7 @@ Public Class clsPurgeTables
 
         Catch sqlError As SqlException
             ' rollback transaction
-            sqlTran.Rollback()
+            RollbackTransaction()
 
             With New frmDisplayError
                 .SQLError = sqlError
@@ -214,14 +225,14 @@ Public Class clsPurgeTables
             End With
         Catch goodError As Exception
             ' rollback transaction
-            sqlTran.Rollback()
+            RollbackTransaction()
 
             With New frmDisplayError
                 .SystemError = goodError
                 .ShowDialog()
             End With
         Finally
-            sqlTran.Dispose()
+            If sqlTran IsNot Nothing Then sqlTran.Dispose()
         End Try
 
     End Sub
@@ -302,7 +313,7 @@ Public Class clsPurgeTables
 
         Catch sqlError As SqlException
             ' rollback transaction
-            sqlTran.Rollback()
+            RollbackTransaction()
 
             With New frmDisplayError
                 .SQLError = sqlError
@@ -310,14 +321,14 @@ Public Class clsPurgeTables
             End With
         Catch goodError As Exception
             ' rollback transaction
-            sqlTran.Rollback()
+            RollbackTransaction()
 
             With New frmDisplayError
                 .SystemError = goodError
                 .ShowDialog()
             End With
         Finally
-            sqlTran.Dispose()
+            If sqlTran IsNot Nothing Then sqlTran.Dispose()
         End Try
 
     End Sub
@@ -363,7 +374,7 @@ Public Class clsPurgeTables
 
         Catch sqlError As SqlException
             ' rollback transaction
-            sqlTran.Rollback()
+            RollbackTransaction()
 
             With New frmDisplayError
                 .SQLError = sqlError
@@ -371,14 +382,14 @@ Public Class clsPurgeTables
             End With
         Catch goodError As Exception
             ' rollback transaction
-            sqlTran.Rollback()
+            RollbackTransaction()
 
             With New frmDisplayError
                 .SystemError = goodError
                 .ShowDialog()
             End With
         Finally
-            sqlTran.Dispose()
+            If sqlTran IsNot Nothing Then sqlTran.Dispose()
         End Try
 
     End Sub
@@ -449,7 +460,7 @@ Public Class clsPurgeTables
 
         Catch sqlError As SqlException
             ' rollback transaction
-            sqlTran.Rollback()
+            RollbackTransaction()
 
             With New frmDisplayError
                 .SQLError = sqlError
@@ -457,14 +468,14 @@ Public Class clsPurgeTables
             End With
         Catch goodError As Exception
             ' rollback transaction
-            sqlTran.Rollback()
+            RollbackTransaction()
 
             With New frmDisplayError
                 .SystemError = goodError
                 .ShowDialog()
             End With
         Finally
-            sqlTran.Dispose()
+            If sqlTran IsNot Nothing Then sqlTran.Dispose()
         End Try
 
     End Sub
@@ -509,7 +520,7 @@ Public Class clsPurgeTables
 
         Catch sqlError As SqlException
             ' rollback transaction
-            sqlTran.Rollback()
+            RollbackTransaction()
 
             With New frmDisplayError
                 .SQLError = sqlError
@@ -517,14 +528,14 @@ Public Class clsPurgeTables
             End With
         Catch goodError As Exception
             ' rollback transaction
-            sqlTran.Rollback()
+            RollbackTransaction()
 
             With New frmDisplayError
                 .SystemError = goodError
                 .ShowDialog()
             End With
         Finally
-            sqlTran.Dispose()
+            If sqlTran IsNot Nothing Then sqlTran.Dispose()
         End Try
 
     End Sub
@@ -567,7 +578,7 @@ Public Class clsPurgeTables
 
         Catch sqlError As SqlException
             ' rollback transaction
-            sqlTran.Rollback()
+            RollbackTransaction()
 
             With New frmDisplayError
                 .SQLError = sqlError
@@ -575,14 +586,14 @@ Public Class clsPurgeTables
             End With
         Catch goodError As Exception
             ' rollback transaction
-            sqlTran.Rollback()
+            RollbackTransaction()
 
             With New frmDisplayError
                 .SystemError = goodError
                 .ShowDialog()
             End With
         Finally
-            sqlTran.Dispose()
+            If sqlTran IsNot Nothing Then sqlTran.Dispose()
         End Try
 
     End Sub
@@ -625,7 +636,7 @@ Public Class clsPurgeTables
 
         Catch sqlError As SqlException
             ' rollback transaction
-            sqlTran.Rollback()
+            RollbackTransaction()
 
             With New frmDisplayError
                 .SQLError = sqlError
@@ -633,14 +644,14 @@ Public Class clsPurgeTables
             End With
         Catch goodError As Exception
             ' rollback transaction
-            sqlTran.Rollback()
+            RollbackTransaction()
 
             With New frmDisplayError
                 .SystemError = goodError
                 .ShowDialog()
             End With
         Finally
-            sqlTran.Dispose()
+            If sqlTran IsNot Nothing Then sqlTran.Dispose()
         End Try
 
     End Sub
@@ -683,7 +694,7 @@ Public Class clsPurgeTables
 
         Catch sqlError As SqlException
             ' rollback transaction
-            sqlTran.Rollback()
+            RollbackTransaction()
 
             With New frmDisplayError
                 .SQLError = sqlError
@@ -691,14 +702,14 @@ Public Class clsPurgeTables
             End With
         Catch goodError As Exception
             ' rollback transaction
-            sqlTran.Rollback()
+            RollbackTransaction()
 
             With New frmDisplayError
                 .SystemError = goodError
                 .ShowDialog()
             End With
         Finally
-            sqlTran.Dispose()
+            If sqlTran IsNot Nothing Then sqlTran.Dispose()
         End Try
 
     End Sub
