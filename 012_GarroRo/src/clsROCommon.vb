@@ -1023,11 +1023,10 @@ Public Class clsROCommon
         Dim intScheduleIDs() As Integer = New Integer(0) {}
         Dim sngOdometer, sngHourMeter, sngOtherMeter As Single
         Dim sngRunningTotal As Single
-        ' The completion date is rebuilt as "month/01/year" and converted to Date, so every RO
-        ' completed in the same month posts to one UnitStatisticsTable row per unit. The
-        ' conversion reads the string with the current culture and depends on month-first order. A
+        ' The completion date is reduced to the first day of its month, so every RO
+        ' completed in the same month posts to one UnitStatisticsTable row per unit. A
         ' completion on the 17th of March gives the 1st of March.
-        Dim dtStatMonth As Date = dtCompleted.Month.ToString & "/01/" & dtCompleted.Year.ToString
+        Dim dtStatMonth As Date = New Date(dtCompleted.Year, dtCompleted.Month, 1)
         Dim sqlTrans As SqlTransaction
 
         dt = New DataTable
@@ -1247,8 +1246,9 @@ Public Class clsROCommon
         ' statistics month and the down time to subtract come from these copies, so they must be
         ' read before the reset.
         Dim intDownTime As Integer = clsRO.fldIntDownTime
+        Dim strStatus As String = clsRO.fldStrStatus
         Dim bStats As Boolean = True
-        Dim dtStatMonth As Date = dtCompleted.Month.ToString & "/01/" & dtCompleted.Year.ToString
+        Dim dtStatMonth As Date = New Date(dtCompleted.Year, dtCompleted.Month, 1)
         Dim intStoredStat As Object
         Dim sqlTrans As SqlTransaction
 
@@ -1347,11 +1347,21 @@ Public Class clsROCommon
             ' As in CloseRO, the header save and any statistics change are undone together, and
             ' the error is shown but not rethrown.
             sqlTrans.Rollback()
+            With clsRO
+                .fldD_DateCompleted = dtCompleted
+                .fldStrStatus = strStatus
+                .fldIntDownTime = intDownTime
+            End With
             Dim frmErrorDisplay As New FWShared.frmDisplayError
             frmErrorDisplay.SQLError = eSQLError
             frmErrorDisplay.ShowDialog()
         Catch eTemp As Exception
             sqlTrans.Rollback()
+            With clsRO
+                .fldD_DateCompleted = dtCompleted
+                .fldStrStatus = strStatus
+                .fldIntDownTime = intDownTime
+            End With
             Dim frmErrorDisplay As New FWShared.frmDisplayError
             frmErrorDisplay.SystemError = eTemp
             frmErrorDisplay.ShowDialog()
@@ -1404,6 +1414,7 @@ Public Class clsROCommon
             fldWarrantyDate = Nothing
             fldWarrantyHour = 0
             fldWarrantyMile = 0
+            fldWarrantyRONumber = 0
 
             Return False
         End If
