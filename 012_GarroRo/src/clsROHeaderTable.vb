@@ -765,7 +765,9 @@ Public Class clsROHeaderTable
             fldD_DateScheduled = Me.LastAddDate
             fldD_EstimatedComplete = Nothing
             fldD_DateCompleted = Nothing
+            fldD_DateCreated = Nothing
             fldIntDownTime = 0
+            GetDownTimeString()
             fldStrStatus = "OPEN"
             fldIntUnitID = 0
             fldStrUnitCode = Space(0)
@@ -778,6 +780,7 @@ Public Class clsROHeaderTable
             fldStrEmployeeCode = Space(0)
             fldIntTaxID = 0
             fldStrTaxCode = Space(0)
+            fldStrCustomerCode = Space(0)
             fldStrHeaderMemo = Space(0)
             fldSngHourMeter = 0
             fldSngOdometer = 0
