@@ -219,9 +219,12 @@ Public Class clsROLaborTable
     Public Overrides Sub SetDataGrid(ByVal dg As DataGrid)
         Dim tblGr As New DataGridTableStyle
         Dim strID As String = FieldName
-        ' This works on the style already held by the grid under ROLaborTable, not on the new one
-        ' made above.
-        tblGr = dg.TableStyles.Item("ROLaborTable")
+        ' If the grid already holds a style under ROLaborTable, that style is emptied of its columns
+        ' and reused in place of the new one made above.
+        If dg.TableStyles.Contains("ROLaborTable") Then
+            tblGr = dg.TableStyles.Item("ROLaborTable")
+            tblGr.GridColumnStyles.Clear()
+        End If
 
         With tblGr.GridColumnStyles
             Dim Col As New System.Windows.Forms.DataGridTextBoxColumn
@@ -315,7 +318,7 @@ Public Class clsROLaborTable
         ' The mapping name must equal the DataTable's TableName, or the grid will not apply these
         ' columns.
         tblGr.MappingName = "ROLaborTable"
-        dg.TableStyles.Add(tblGr)
+        If Not dg.TableStyles.Contains(tblGr) Then dg.TableStyles.Add(tblGr)
         dg.Refresh()
     End Sub
 
