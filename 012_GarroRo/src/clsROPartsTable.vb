@@ -614,8 +614,8 @@ Public Class clsROPartsTable
     End Sub
 
     ''' <summary>
-    ''' This adds read-only column styles to the grid's existing style for this table, which is
-    ''' taken from the grid by name and replaces the one made with New. Columns show left to right
+    ''' This adds read-only column styles to the grid's style for this table. When the grid holds
+    ''' one, it is taken by name and replaces the one made with New. Columns show left to right
     ''' in the order they are added.
     ''' </summary>
     Public Overrides Sub SetDataGrid(ByVal dg As System.Windows.Forms.DataGrid)
@@ -628,8 +628,10 @@ Public Class clsROPartsTable
         Dim dgTableStyle As New DataGridTableStyle
         Dim dgBoolColumn As DataGridBoolColumn
 
-        'Gets the existing table style of the Data Grid.
-        dgTableStyle = dg.TableStyles.Item("ROInventoryPartsTable")
+        'Gets the existing table style of the Data Grid, if it has one.
+        If dg.TableStyles.Contains("ROInventoryPartsTable") Then
+            dgTableStyle = dg.TableStyles.Item("ROInventoryPartsTable")
+        End If
 
         'The following With Endwith statements set the 
         'Column Style Properties for each Column.
@@ -821,8 +823,10 @@ Public Class clsROPartsTable
         ' The MappingName must equal the DataTable name for the grid to apply this style.
         dgTableStyle.MappingName = "ROInventoryPartsTable"
 
-        'Adds the table style to the Table Styles collection.
-        dg.TableStyles.Add(dgTableStyle)
+        'Adds the table style to the Table Styles collection unless it is already there.
+        If Not dg.TableStyles.Contains(dgTableStyle) Then
+            dg.TableStyles.Add(dgTableStyle)
+        End If
         ' This redraws the grid so the new column styles show at once.
         dg.Refresh()
     End Sub
