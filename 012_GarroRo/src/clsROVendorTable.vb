@@ -226,9 +226,13 @@ Public Class clsROVendorTable
         drCurrentRow("VendorID") = fldIntVendorID
         drCurrentRow("InvoiceNumber") = fldStrInvoiceNumber
         drCurrentRow("Comment") = fldStrComment
-        drCurrentRow("VendorAmount") = fldSngVendorAmount
+        If IsDBNull(drCurrentRow("VendorAmount")) OrElse CSng(drCurrentRow("VendorAmount")) <> fldSngVendorAmount Then
+            drCurrentRow("VendorAmount") = fldSngVendorAmount
+        End If
         drCurrentRow("Taxable") = fldBTaxable
-        drCurrentRow("ROVendorTax") = fldSngROVendorTax
+        If IsDBNull(drCurrentRow("ROVendorTax")) OrElse CSng(drCurrentRow("ROVendorTax")) <> fldSngROVendorTax Then
+            drCurrentRow("ROVendorTax") = fldSngROVendorTax
+        End If
     End Sub
 
     Public Overrides Sub AddCodeFromLookup(ByVal Value As String)
@@ -250,15 +254,16 @@ Public Class clsROVendorTable
 
     End Sub
     ''' <summary>
-    ''' Adds display columns to the "ROVendorTable" style already held by the grid. Every column is
-    ''' read-only, so edits go through the fields and SaveCurrentRow rather than the grid.
+    ''' Adds display columns to the "ROVendorTable" style held by the grid, or to a new one when it
+    ''' holds none. Every column is read-only, so edits go through the fields and SaveCurrentRow
+    ''' rather than the grid.
     ''' </summary>
     Public Overrides Sub SetDataGrid(ByVal dg As System.Windows.Forms.DataGrid)
 
         Dim dt As String
         Dim ts As New DataGridTableStyle
         dt = FieldName
-        ts = dg.TableStyles("ROVendorTable")
+        If dg.TableStyles.Contains("ROVendorTable") Then ts = dg.TableStyles("ROVendorTable")
 
         Dim tcName As New DataGridTextBoxColumn
 
@@ -349,7 +354,7 @@ Public Class clsROVendorTable
         ts.GridColumnStyles.Add(tcName)
 
         ts.MappingName = "ROVendorTable"
-        dg.TableStyles.Add(ts)
+        If Not dg.TableStyles.Contains(ts) Then dg.TableStyles.Add(ts)
         dg.Refresh()
 
     End Sub
