@@ -124,7 +124,7 @@ Public Class clsReceivePOCommon
         "@ReceivePOHeaderID)"
 
         With cmdCalculateFreight.Parameters
-            .Add(New SqlParameter("@FreightFactor", SqlDbType.Money, 18, "FreightFactor"))
+            .Add(New SqlParameter("@FreightFactor", SqlDbType.Float, 8, "FreightFactor"))
             .Add(New SqlParameter("@ReceivePOHeaderID", SqlDbType.Int, 4, "ReceivePOHeaderID"))
         End With
 
@@ -232,7 +232,7 @@ Public Class clsReceivePOCommon
             .Transaction = Transaction
             With .Parameters
                 .Item("@ReceivePOHeaderID").Value = intReceivePOHeaderID
-                ' The Double is sent as a Money parameter.
+                ' The Double is sent as a Float parameter.
                 .Item("@FreightFactor").Value = dblFreightFactor
             End With
             .ExecuteNonQuery()
