@@ -352,6 +352,7 @@ Public Class clsReceivePODetailTable
             fldStrDescription = Space(0)
 
             fldSngRecQuantity = 0
+            fldSngQtyBackOrdered = 0
             fldSngRecPartCost = 0
             ' Taxable is reset to True, not False, to match the declared defaults.
             fldBRecTaxable = True
