@@ -188,7 +188,7 @@ Public Class clsReceivePOHeaderTable
                     Case ("EXACT")
                         ' Single quotes are doubled so a quote stays inside the literal. For
                         ' example, O'Neil becomes 'O''Neil'.
-                        sCriteria = " Where (POHeaderTable.PONumber  >= '" & Replace(Me.Criteria, "'", "''") & "') "
+                        sCriteria = " Where (POHeaderTable.PONumber  = '" & Replace(Me.Criteria, "'", "''") & "') "
                     Case ("CONTAINS")
                         sCriteria = " Where (POHeaderTable.PONumber Like '%" & Replace(Me.Criteria, "'", "''") & "%') "
                     ' FIND FIRST, the default search type, is not matched by name and falls
