@@ -327,6 +327,8 @@ Public Class clsReturnHeaderTable
             fldIntLocationID = 0
             fldStrLocationCode = Space(0)
             fldStrContact = Space(0)
+            fldSngReturnPartCost = 0
+            fldSngReturnSalesTax = 0
             fldSngReturnFreight = 0
             fldSngPartsTaxRate = 0
         Else
