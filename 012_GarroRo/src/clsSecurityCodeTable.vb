@@ -138,7 +138,7 @@ Public Class clsSecurityCodeTable
     'THIS SUBROUTINE BUILDS THE SELECT COMMAND USED BY THE
     'LOOKFORWARD FUNCTION
     Protected Overrides Sub CreateLookForward()
-        cmdSQLSelect.CommandText = "Select Top 1 SecurityCodeTable.SecurityID, SecurityCodeTable.SystemID, SecurityCodeTable.UserName From SecurityCodeTable  Where SecurityCodeTable.UserName > '" & Replace(Criteria, "'", "''") & "' Order By SecurityCodeTable.UserName"
+        cmdSQLSelect.CommandText = "Select Top 1 SecurityCodeTable.SecurityID, SecurityCodeTable.SystemID, SecurityCodeTable.UserName From SecurityCodeTable  Where SecurityCodeTable.UserName > '" & Replace(Criteria, "'", "''") & "' AND SecurityCodeTable.SystemID = " & SystemID & " Order By SecurityCodeTable.UserName"
     End Sub
 
     '*************************************************************
@@ -146,7 +146,7 @@ Public Class clsSecurityCodeTable
     'THIS SUBROUTINE BUILDS THE SELECT COMMAND USED BY THE
     'LOOKBACKWARD FUNCTION
     Protected Overrides Sub CreateLookBackward()
-        cmdSQLSelect.CommandText = "Select Top 1 SecurityCodeTable.SecurityID, SecurityCodeTable.SystemID, SecurityCodeTable.UserName From SecurityCodeTable  Where SecurityCodeTable.UserName < '" & Replace(Criteria, "'", "''") & "' Order By SecurityCodeTable.UserName DESC"
+        cmdSQLSelect.CommandText = "Select Top 1 SecurityCodeTable.SecurityID, SecurityCodeTable.SystemID, SecurityCodeTable.UserName From SecurityCodeTable  Where SecurityCodeTable.UserName < '" & Replace(Criteria, "'", "''") & "' AND SecurityCodeTable.SystemID = " & SystemID & " Order By SecurityCodeTable.UserName DESC"
     End Sub
 
     '*************************************************************
@@ -155,7 +155,7 @@ Public Class clsSecurityCodeTable
     'LOOKCODE FUNCTION
     Protected Overrides Sub CreateLookCode()
 
-        cmdSQLSelect.CommandText = "Select Top 1 SecurityCodeTable.SecurityID, SecurityCodeTable.SystemID, SecurityCodeTable.UserName From SecurityCodeTable  Where SecurityCodeTable.UserName >= '" & Replace(Criteria, "'", "''") & "' Order By SecurityCodeTable.UserName"
+        cmdSQLSelect.CommandText = "Select Top 1 SecurityCodeTable.SecurityID, SecurityCodeTable.SystemID, SecurityCodeTable.UserName From SecurityCodeTable  Where SecurityCodeTable.UserName >= '" & Replace(Criteria, "'", "''") & "' AND SecurityCodeTable.SystemID = " & SystemID & " Order By SecurityCodeTable.UserName"
 
     End Sub
 
@@ -165,7 +165,7 @@ Public Class clsSecurityCodeTable
     'LOOKID FUNCTION
     Protected Overrides Sub CreateLookID()
 
-        cmdSQLSelect.CommandText = "Select Top 1 SecurityCodeTable.SecurityID, SecurityCodeTable.SystemID, SecurityCodeTable.UserName From SecurityCodeTable  Where SecurityCodeTable.SecurityID >= " & LookupID.ToString & " Order By SecurityID"
+        cmdSQLSelect.CommandText = "Select Top 1 SecurityCodeTable.SecurityID, SecurityCodeTable.SystemID, SecurityCodeTable.UserName From SecurityCodeTable  Where SecurityCodeTable.SecurityID >= " & LookupID.ToString & " AND SecurityCodeTable.SystemID = " & SystemID & " Order By SecurityID"
     End Sub
 
     '*************************************************************
