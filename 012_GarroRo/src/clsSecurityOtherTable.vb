@@ -57,11 +57,11 @@ Public Class clsSecurityOtherTable
 
         With cmdSQLDelete.Parameters
 
-            .Add(New SqlClient.SqlParameter("@SecurityID", SqlDbType.Int, 4, ParameterDirection.Input, False, CType(0, Byte), CType(0, Byte), "SecurityID", DataRowVersion.Original, Nothing))
+            .Add(New SqlClient.SqlParameter("@Original_OtherID", SqlDbType.Int, 4, ParameterDirection.Input, False, CType(0, Byte), CType(0, Byte), "OtherID", DataRowVersion.Original, Nothing))
 
         End With
 
-        cmdSQLDelete.CommandText = "DELETE FROM SecurityOtherTable WHERE (SecurityID = @SecurityID)"
+        cmdSQLDelete.CommandText = "DELETE FROM SecurityOtherTable WHERE (OtherID = @Original_OtherID)"
 
     End Sub
 
