@@ -60,11 +60,11 @@ Public Class clsSecurityPermissionTable
 
         With cmdSQLDelete.Parameters
 
-            .Add(New SqlClient.SqlParameter("@SecurityID", SqlDbType.Int, 4, ParameterDirection.Input, False, CType(0, Byte), CType(0, Byte), "SecurityID", DataRowVersion.Original, Nothing))
+            .Add(New SqlClient.SqlParameter("@Original_PermissionID", SqlDbType.Int, 4, ParameterDirection.Input, False, CType(0, Byte), CType(0, Byte), "PermissionID", DataRowVersion.Original, Nothing))
 
         End With
 
-        cmdSQLDelete.CommandText = "DELETE FROM SecurityPermissionTable WHERE (SecurityID = @SecurityID)"
+        cmdSQLDelete.CommandText = "DELETE FROM SecurityPermissionTable WHERE (PermissionID = @Original_PermissionID)"
 
     End Sub
 
