@@ -38,11 +38,10 @@ Public Class clsSecurityReportsTable
 
     Protected Overrides Sub CreateDeleteCommand()
         With cmdSQLDelete.Parameters
-            .Add(New System.Data.SqlClient.SqlParameter("@SecurityID", System.Data.SqlDbType.Int, 4, System.Data.ParameterDirection.Input, False, CType(0, Byte), CType(0, Byte), "SecurityID", System.Data.DataRowVersion.Original, Nothing))
+            .Add(New System.Data.SqlClient.SqlParameter("@Original_ReportID", System.Data.SqlDbType.Int, 4, System.Data.ParameterDirection.Input, False, CType(0, Byte), CType(0, Byte), "ReportID", System.Data.DataRowVersion.Original, Nothing))
         End With
-        ' This deletes every row of the group by its original SecurityID, not just one report
-        ' row.
-        cmdSQLDelete.CommandText = "DELETE FROM SecurityReportsTable WHERE (SecurityID = @SecurityID)"
+        ' This deletes the one report row keyed by its original ReportID.
+        cmdSQLDelete.CommandText = "DELETE FROM SecurityReportsTable WHERE (ReportID = @Original_ReportID)"
     End Sub
     Protected Overrides Sub CreateInsertCommand()
         With cmdSQLInsert.Parameters
