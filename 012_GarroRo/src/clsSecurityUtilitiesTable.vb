@@ -55,12 +55,11 @@ Public Class clsSecurityUtilitiesTable
 
     Protected Overrides Sub CreateDeleteCommand()
         With cmdSQLDelete.Parameters
-            ' The delete is keyed on SecurityID alone, so it removes every utility row for that
-            ' security ID, not just one.
-            .Add(New SqlParameter("@SecurityID", SqlDbType.Int, 4, ParameterDirection.Input, False, CType(0, Byte), CType(0, Byte), "SecurityID", DataRowVersion.Original, Nothing))
+            ' The delete is keyed on UtilityID, so it removes only the one utility row.
+            .Add(New SqlParameter("@Original_UtilityID", SqlDbType.Int, 4, ParameterDirection.Input, False, CType(0, Byte), CType(0, Byte), "UtilityID", DataRowVersion.Original, Nothing))
         End With
 
-        cmdSQLDelete.CommandText = "DELETE FROM SecurityUtilitiesTable WHERE (SecurityID = @SecurityID)"
+        cmdSQLDelete.CommandText = "DELETE FROM SecurityUtilitiesTable WHERE (UtilityID = @Original_UtilityID)"
     End Sub
 
     Protected Overrides Sub CreateInsertCommand()
@@ -193,9 +192,9 @@ Public Class clsSecurityUtilitiesTable
         Dim ColBool As DataGridBoolColumn
 
         strName = FieldName
-        ' This reuses the grid's first existing table style, so the grid must already have at
-        ' least one. The style created on the declaration line is replaced.
-        tsDefault = dg.TableStyles.Item(0)
+        ' The grid's first table style, when it has one, replaces the style created on the
+        ' declaration line.
+        If dg.TableStyles.Count > 0 Then tsDefault = dg.TableStyles.Item(0)
 
         With tsDefault
             .ReadOnly = False
@@ -229,7 +228,7 @@ Public Class clsSecurityUtilitiesTable
         tsDefault.MappingName = "SecurityUtilitiesTable"
 
         'Add this table style to the Grid's table styles
-        dg.TableStyles.Add(tsDefault)
+        If Not dg.TableStyles.Contains(tsDefault) Then dg.TableStyles.Add(tsDefault)
 
     End Sub
 
