@@ -452,7 +452,11 @@ Public Class clsSuppliesHeaderTable
     Public Overrides ReadOnly Property LookupCode() As String
         Get
             If Not IsNothing(drCurrentRow) Then
-                Return CType(drCurrentRow.Item("SuppliesHeaderID"), String)
+                If Not IsDBNull(drCurrentRow.Item("SuppliesHeaderID")) Then
+                    Return CType(drCurrentRow.Item("SuppliesHeaderID"), String)
+                Else
+                    Return Space(0)
+                End If
             Else
                 Return Space(0)
             End If
