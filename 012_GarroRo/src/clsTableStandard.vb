@@ -392,6 +392,7 @@ Public MustInherit Class clsTableStandard
         ' While this flag is set, PositionChanged does not raise BindRow, so each load raises
         ' BindRow only once, below, after the count and position are final.
         bLoadingRecordset = True
+        Try
         sngSQLTime = 0
         ' Type 1 looks forward, 0 looks backward, 2 looks by code and 4 by ID. Any other value,
         ' including 3, runs the full select and clears PerformingLookup.
@@ -447,7 +448,9 @@ Public MustInherit Class clsTableStandard
         ' The load time is kept in whole seconds, so a load shorter than a second is reported as
         ' 0.
         sngSQLTime = DateDiff(DateInterval.Second, sngTime, System.DateTime.Now)
-        bLoadingRecordset = False
+        Finally
+            bLoadingRecordset = False
+        End Try
     End Sub
 
     Public Property SQLConnection() As SqlConnection
@@ -854,7 +857,7 @@ Public MustInherit Class clsTableStandard
         For Each dg As DataGrid In colGrids
             LeaveGrid(dg)
         Next
-        dtMaster.Rows(dataBM.Position).Delete()
+        If dataBM.Count > 0 Then CType(dataBM.Current, DataRowView).Row.Delete()
         daMaster.Update(dtMaster)
         dtMaster.AcceptChanges()
         ' AcceptChanges detaches the deleted row. These branches move the buffers to row 0, or
