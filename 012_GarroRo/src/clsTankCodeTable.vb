@@ -261,6 +261,7 @@ Public Class clsTankCodeTable
             fldB_Active = True
             fldIntTypeFluidID = 0
             fldStrTypeFluidCode = Space(0)
+            fldStrFluidCategory = Space(0)
             fldIntInventoryID = 0
             fldIntLocationID = 0
             fldStrLocationCode = Space(0)
