@@ -390,7 +390,9 @@ Public Class clsTaxCodeTable
         ' This must equal dtMaster.TableName from CreateTable, or the grid does not apply these
         ' column styles.
         ts.MappingName = "TaxCodeTable"
-        dg.TableStyles.Add(ts)
+        If Not dg.TableStyles.Contains(ts) Then
+            dg.TableStyles.Add(ts)
+        End If
     End Sub
 
     ' Defines what type of search will be used by a criteria.
