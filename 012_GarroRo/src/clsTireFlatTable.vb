@@ -532,7 +532,7 @@ Public Class clsTireFlatTable
             .Format = "c2"
             .Alignment = HorizontalAlignment.Right
             .FormatInfo = Nothing
-            .MappingName = "Miles"
+            .MappingName = "FlatMiles"
             .HeaderText = "Miles"
             .TextBox.Enabled = False
             .ReadOnly = True
@@ -556,7 +556,7 @@ Public Class clsTireFlatTable
         With dgTableStyle
             .MappingName = "TireFlatTable"
         End With
-        dg.TableStyles.Add(dgTableStyle)
+        If Not dg.TableStyles.Contains(dgTableStyle) Then dg.TableStyles.Add(dgTableStyle)
 
     End Sub 'SetDataGrid
 
