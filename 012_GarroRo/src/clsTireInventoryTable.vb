@@ -82,8 +82,8 @@ Public Class clsTireInventoryTable
             .Add("LastUpdate", System.Type.GetType("System.DateTime"))
             .Add("WarrantyDate", System.Type.GetType("System.DateTime"))
             .Add("WarrantyMiles", System.Type.GetType("System.Double"))
-            .Add("PercentMiles", System.Type.GetType("System.Double"))
-            .Add("PercentDepth", System.Type.GetType("System.Double"))
+            .Add("PercentMiles", System.Type.GetType("System.Double"), "IIF(AnticipatedMiles = 0, 0, ActualMiles / AnticipatedMiles)")
+            .Add("PercentDepth", System.Type.GetType("System.Double"), "IIF(StartDepth = EndDepth, 0, (StartDepth - TreadDepth) / (StartDepth - EndDepth))")
             .Add("SystemID", System.Type.GetType("System.Int32"))
         End With
         ' This name must match the MappingName given to the grid style in SetDataGrid, or the grid
