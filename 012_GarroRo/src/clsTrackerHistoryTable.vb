@@ -526,8 +526,11 @@ Public Class clsTrackerHistoryTable
         ' 12.3000001907. The update parameters declare scale 1 for meters and 2 for rates, so
         ' finer digits do not reach the database.
         drCurrentRow("StartOdometer") = fldSngStartOdometer
+        drCurrentRow("StopOdometer") = fldSngStopOdometer
         drCurrentRow("StartHourMeter") = fldSngStartHourMeter
+        drCurrentRow("StopHourMeter") = fldSngStopHourMeter
         drCurrentRow("StartOtherMeter") = fldSngStartOtherMeter
+        drCurrentRow("StopOtherMeter") = fldSngStopOtherMeter
         drCurrentRow("HourlyRate") = fldSngHourlyRate
         drCurrentRow("DailyRate") = fldSngDailyRate
         drCurrentRow("WeeklyRate") = fldSngWeeklyRate
