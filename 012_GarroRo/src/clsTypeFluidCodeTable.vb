@@ -362,7 +362,7 @@ Public Class clsTypeFluidCodeTable
         Dim boolColumn As DataGridBoolColumn
 
         'Setup Grid TableStyle
-        myTableStyle = dg.TableStyles(0)
+        If dg.TableStyles.Count > 0 Then myTableStyle = dg.TableStyles(0)
 
         'Setup each Field mapping, header text and width
         txtColumn = New DataGridTextBoxColumn
@@ -435,7 +435,7 @@ Public Class clsTypeFluidCodeTable
 
         With dg
             'Set grid table style
-            .TableStyles.Add(myTableStyle)
+            If Not .TableStyles.Contains(myTableStyle) Then .TableStyles.Add(myTableStyle)
         End With
     End Sub
 	
