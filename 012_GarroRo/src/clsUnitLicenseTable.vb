@@ -356,9 +356,12 @@ Public Class clsUnitLicenseTable
         Dim strFieldName As String
 
         strFieldName = FieldName
-        ' The first existing table style replaces the new one created above, so the grid must
-        ' already have at least one style.
-        tsTA = dg.TableStyles.Item(0)
+        ' When the grid already has a table style, the first one replaces the new one created
+        ' above and its columns are rebuilt.
+        If dg.TableStyles.Count > 0 Then
+            tsTA = dg.TableStyles.Item(0)
+            tsTA.GridColumnStyles.Clear()
+        End If
 
         With tsTA
             colColumn = New DataGridTextBoxColumn
@@ -465,7 +468,9 @@ Public Class clsUnitLicenseTable
 
         End With
 
-        dg.TableStyles.Add(tsTA)
+        If Not dg.TableStyles.Contains(tsTA) Then
+            dg.TableStyles.Add(tsTA)
+        End If
 
     End Sub
 
