@@ -492,7 +492,7 @@ Public Class clsUnitPMScheduleTable
     '     These are fields which are specific to this table
     Protected Overrides Sub SaveCurrentRow()
 
-        If IsNothing(fldDateLastDate) Or IsDBNull(fldDateLastDate) Then
+        If fldDateLastDate = Nothing Or IsDBNull(fldDateLastDate) Then
             fldDateLastDate = Today.ToShortDateString
         End If
 
@@ -606,9 +606,11 @@ Public Class clsUnitPMScheduleTable
         Dim NumberCol As DataGridTextBoxColumn
         Dim BoolCol As DataGridBoolColumn
 
-        ' The first existing table style is reused and the columns below are added to it, so the
-        ' grid shows only these columns in this order.
-        ts = dg.TableStyles(0)
+        ' The first existing table style, if any, is reused and the columns below are added to it,
+        ' so the grid shows only these columns in this order.
+        If dg.TableStyles.Count > 0 Then
+            ts = dg.TableStyles(0)
+        End If
 
         '
         '  UnitCode
@@ -882,7 +884,9 @@ Public Class clsUnitPMScheduleTable
         ' This must equal dtMaster.TableName, "UnitPMScheduleTable", for the style to take effect.
         ts.MappingName = "UnitPMScheduleTable"
 
-        dg.TableStyles.Add(ts)
+        If Not dg.TableStyles.Contains(ts) Then
+            dg.TableStyles.Add(ts)
+        End If
     End Sub
 
     ''' <summary>
