@@ -281,7 +281,7 @@ Public Class clsUnitPartsTable
 
         strName = FieldName
 
-        MyTableStyle = dg.TableStyles.Item(0)
+        If dg.TableStyles.Count > 0 Then MyTableStyle = dg.TableStyles.Item(0)
         Dim FormatColumn As New DataGridTextBoxColumn
 
         With FormatColumn
@@ -414,7 +414,7 @@ Public Class clsUnitPartsTable
 
         ' This must equal dtMaster.TableName so the style binds to this table.
         MyTableStyle.MappingName = "UnitPartsTable"
-        dg.TableStyles.Add(MyTableStyle)
+        If Not dg.TableStyles.Contains(MyTableStyle) Then dg.TableStyles.Add(MyTableStyle)
 
     End Sub
 	
