@@ -302,6 +302,7 @@ Public Class clsUnitPictureTable
         ' Requires the grid to already hold at least one table style. The first one gets these
         ' columns.
         tsBanding = dg.TableStyles.Item(0)
+        tsBanding.GridColumnStyles.Clear()
 
         With tsBanding
             Dim tcId As New DataGridTextBoxColumn
@@ -354,7 +355,7 @@ Public Class clsUnitPictureTable
             .MappingName = "UnitPictureTable"
 
         End With
-        dg.TableStyles.Add(tsBanding)
+        If Not dg.TableStyles.Contains(tsBanding) Then dg.TableStyles.Add(tsBanding)
 
     End Sub
 
