@@ -34,7 +34,7 @@ Public Class clsUnitRecurringChargeTable
     Public fldDStartDate As Date
     Public fldDStopDate As Date
     Public fldStrDescription As String
-    Public fldSngAmount As Single
+    Public fldSngAmount As Double
 
     Public Sub New()
         MyBase.New()
@@ -336,9 +336,7 @@ Public Class clsUnitRecurringChargeTable
 
 
             fldStrDescription = CType(drCurrentRow("Description"), String)
-            ' The Amount column is a Double but the field is a Single, so the value is
-            ' narrowed to about seven significant digits.
-            fldSngAmount = CType(drCurrentRow("Amount"), Single)
+            fldSngAmount = CType(drCurrentRow("Amount"), Double)
 
         Else
             'Initialize Public variables to default values.
@@ -386,7 +384,11 @@ Public Class clsUnitRecurringChargeTable
             drCurrentRow("StopDate") = DBNull.Value
         End If
         drCurrentRow("Description") = fldStrDescription
-        drCurrentRow("Amount") = fldSngAmount
+        ' The stored amount is kept when the field holds it narrowed to a Single (as the form
+        ' sets it).
+        If IsDBNull(drCurrentRow("Amount")) OrElse CSng(drCurrentRow("Amount")) <> fldSngAmount Then
+            drCurrentRow("Amount") = fldSngAmount
+        End If
 
     End Sub
 
