@@ -374,6 +374,7 @@ Public Class clsUnitStatusCodeTable
         ' The grid must already hold at least one table style. The new style declared above is
         ' replaced by that existing one.
         grTableStyle = dg.TableStyles.Item(0)
+        grTableStyle.GridColumnStyles.Clear()
 
         With grTableStyle
 
@@ -420,7 +421,9 @@ Public Class clsUnitStatusCodeTable
             .MappingName = "UnitStatusCodeTable"
         End With
 
-        dg.TableStyles.Add(grTableStyle)
+        If Not dg.TableStyles.Contains(grTableStyle) Then
+            dg.TableStyles.Add(grTableStyle)
+        End If
 
     End Sub
     Public Overrides ReadOnly Property TypeCriteria() As Integer
