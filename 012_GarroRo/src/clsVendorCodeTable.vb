@@ -640,6 +640,7 @@ Public Class clsVendorCodeTable
 
         Dim ts1 As New DataGridTableStyle
         ts1 = dg.TableStyles(0)
+        ts1.GridColumnStyles.Clear()
 
         'Column styles for the grid
         Dim TextCol As DataGridTextBoxColumn
@@ -749,7 +750,7 @@ Public Class clsVendorCodeTable
         'This line causes the table style to be associated with 
         '     the DataGrid
         ts1.MappingName = "VendorCodeTable"
-        dg.TableStyles.Add(ts1)
+        If Not dg.TableStyles.Contains(ts1) Then dg.TableStyles.Add(ts1)
     End Sub
 
     'UPDATE THIS IF YOUR UNIQUE KEY IS NOT A STRING
