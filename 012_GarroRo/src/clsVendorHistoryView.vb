@@ -502,9 +502,10 @@ Public Class clsVendorHistoryView
         End Get
         Set(ByVal Value As String)
             strConnectionString = Value
+            cnLocal.Close()
             cnLocal.ConnectionString = Value
-            ' Opens at once, so an unreachable server fails here rather than in BindHeader. The
-            ' connection must be closed when a new string is assigned.
+            ' Opens at once, so an unreachable server fails here rather than in BindHeader. An open
+            ' connection is closed first, as its string cannot change while it is open.
             cnLocal.Open()
         End Set
     End Property
