@@ -49,7 +49,7 @@ Public Class frmChangeSoftwareKey : Inherits System.Windows.Forms.Form
             HelpProvider1.SetShowHelp(Me, True)
             HelpProvider1.HelpNamespace = strHelpPath
             HelpProvider1.SetHelpNavigator(Me, HelpNavigator.KeywordIndex)
-            HelpProvider1.SetHelpKeyword(Me, "Purge Tables")
+            HelpProvider1.SetHelpKeyword(Me, "Change Software Key")
         Catch SQLErr As SqlException
             Dim frmError As New frmDisplayError
             frmError.SQLError = SQLErr
