@@ -21,7 +21,7 @@ Public Class frmChangeUnitID : Inherits System.Windows.Forms.Form
 	
 	Private Sub btnChangeID_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btnChangeID.Click
 
-        Dim SQLTransaction As SqlTransaction
+        Dim SQLTransaction As SqlTransaction = Nothing
 
         If txtNewUnitID.Text <> Space(0) Then
             ' The new code goes on the table object before the transaction starts, so a rollback
@@ -40,17 +40,17 @@ Public Class frmChangeUnitID : Inherits System.Windows.Forms.Form
                 Me.Close()
                 Me.Dispose()
             Catch SQLErr As SqlException
-                SQLTransaction.Rollback()
+                If SQLTransaction IsNot Nothing Then SQLTransaction.Rollback()
                 Dim frmError As New frmDisplayError
                 frmError.SQLError = SQLErr
                 frmError.ShowDialog()
             Catch Err As Exception
-                SQLTransaction.Rollback()
+                If SQLTransaction IsNot Nothing Then SQLTransaction.Rollback()
                 Dim frmError As New frmDisplayError()
                 frmError.SystemError = Err
                 frmError.ShowDialog()
             Finally
-                SQLTransaction.Dispose()
+                If SQLTransaction IsNot Nothing Then SQLTransaction.Dispose()
             End Try
 
         Else
