@@ -138,7 +138,7 @@ Public Class frmCheckTicklers
         Finally
             Me.Cursor = Cursors.Default
         End Try
-        btnCancel.Focus()
+        If Not Me.IsDisposed Then btnCancel.Focus()
     End Sub
 
     Private Sub btnSelectedTickler_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSelectedTickler.Click
