@@ -115,6 +115,8 @@ Public Class frmCreateRevenueRecords
             HelpProvider1.HelpNamespace = strHelpPath
             HelpProvider1.SetHelpNavigator(Me, HelpNavigator.Topic)
             HelpProvider1.SetHelpKeyword(Me, "Create Unit Tracker Revenue Records")
+            Help.ShowHelp(Me, strHelpPath, HelpNavigator.Topic, "Create Unit Tracker Revenue Records")
+            hlpevent.Handled = True
 
         Catch SQLExcept As SqlClient.SqlException
             Dim frmErr As New FWShared.frmDisplayError
