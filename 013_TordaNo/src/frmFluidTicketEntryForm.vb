@@ -310,8 +310,8 @@ Public Class frmFluidTicketEntryForm
         StrFluidUnitOfMeasure = clsTable.fldStrFluidUnitOfMeasure
         lookContractNo.PrimaryKey = clsTable.fldIntContractID
         lookContractNo.Text = clsTable.fldStrContractCode
-        ' Recomputes the derived readings and warnings for the shown record. This also replaces
-        ' the type-use text with the unit's current value.
+        ' Recomputes the derived readings and warnings for the shown record. This also fills an
+        ' empty type-use text with the unit's current value.
         ValidateReading()
         GetTrackerLocation()
     End Sub
@@ -750,7 +750,9 @@ Public Class frmFluidTicketEntryForm
                 sngMaxMeter = clsGetMeter.sngLastOtherMeter
                 intMeterID = clsGetMeter.intOtherMeterID
         End Select
-        cmbNormalUse.Text = clsGetMeter.strOnOffRoadUse
+        If cmbNormalUse.Text.Length = 0 Then
+            cmbNormalUse.Text = clsGetMeter.strOnOffRoadUse
+        End If
 
         ' A ticket ID of 0 is passed to the lookup as 999999999.
         If numTicketID.Value = 0 Then
