@@ -232,12 +232,12 @@ Public Class frmPMGroupScheduleTable
                 cnTransaction = Nothing
 
             Catch SQLEx As SqlClient.SqlException
-                cnTransaction.Rollback()
+                If cnTransaction IsNot Nothing Then cnTransaction.Rollback()
                 Dim frmErr As New FWShared.frmDisplayError
                 frmErr.SQLError = SQLEx
                 frmErr.ShowDialog()
             Catch ex As Exception
-                cnTransaction.Rollback()
+                If cnTransaction IsNot Nothing Then cnTransaction.Rollback()
                 Dim frmErr As New FWShared.frmDisplayError
                 frmErr.SystemError = ex
                 frmErr.ShowDialog()
