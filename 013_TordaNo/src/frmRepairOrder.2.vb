@@ -192,16 +192,16 @@ Partial Public Class frmRepairOrder
                 End If
             End If
 
-            If clsDetail.fldB_InsideRepair Then
-                objTable = clsLabor
-            Else
-                objTable = clsVendor
-            End If
             ' Moves the detail binding to the grid's selected row so the criteria below use the
             ' repair code the user picked.
             If iPreviousPanel = 1 Then
                 'perform a load recordset here also
                 clsDetail.BindMgr.Position = dgRepairCodes.CurrentRowIndex
+            End If
+            If clsDetail.fldB_InsideRepair Then
+                objTable = clsLabor
+            Else
+                objTable = clsVendor
             End If
             ' One grid and one set of controls serve both labor and vendor rows, so labels, lookup
             ' source and enabled fields are switched on every entry.
