@@ -498,6 +498,8 @@ Partial Public Class frmRepairOrder
                 clsROCommon.Transaction = sqlTrans
                 clsParts.Transaction = sqlTrans
 
+                clsDetail.BindMgr.Position = dgRepairCodes.CurrentRowIndex
+
                 If clsDetail.fldB_InsideRepair Then
                     clsParts.Criteria = clsDetail.fldIntRODetailID.ToString
                     clsParts.LoadRecordSet(3)
