@@ -695,7 +695,7 @@ Partial Public Class frmRepairOrder
     Private Sub chkFromInventory_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkFromInventory.CheckedChanged
 
         ' Without inventory, the taxable flag follows the checkbox only while the checkbox is
-        ' enabled. With inventory, it is always set from fldB_TaxNonStock. Changing it fires
+        ' enabled. With inventory, it always follows the checkbox. Changing it fires
         ' chkPartTaxable_CheckedChanged, which recalculates the tax.
         If Not Me.HasInventory Then
 
@@ -712,8 +712,13 @@ Partial Public Class frmRepairOrder
             End If
 
         Else
-            '// Check the vendor tax status.
-            Me.chkPartTaxable.Checked = clsROCommon.fldB_TaxNonStock
+            If Me.chkFromInventory.Checked Then
+                '// Use the Unit taxable status.
+                Me.chkPartTaxable.Checked = clsROCommon.fldB_TaxOnInventory
+            Else
+                '// Check the vendor tax status.
+                Me.chkPartTaxable.Checked = clsROCommon.fldB_TaxNonStock
+            End If
         End If
 
     End Sub
