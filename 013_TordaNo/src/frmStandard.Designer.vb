@@ -126,7 +126,7 @@ Partial Class frmStandard
         '
         Me.mnuDelete.Enabled = False
         Me.mnuDelete.Index = 6
-        Me.mnuDelete.Shortcut = System.Windows.Forms.Shortcut.CtrlX
+        Me.mnuDelete.Shortcut = System.Windows.Forms.Shortcut.CtrlD
         Me.mnuDelete.Text = "&Delete"
         '
         'MenuItem11
@@ -157,7 +157,7 @@ Partial Class frmStandard
         '
         Me.mnuPreview.Enabled = False
         Me.mnuPreview.Index = 11
-        Me.mnuPreview.Shortcut = System.Windows.Forms.Shortcut.CtrlV
+        Me.mnuPreview.Shortcut = System.Windows.Forms.Shortcut.CtrlShiftP
         Me.mnuPreview.Text = "&Preview"
         '
         'MenuItem16
