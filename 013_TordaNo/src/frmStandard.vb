@@ -290,6 +290,7 @@ Public Class frmStandard
 
             'Have all items on the form refresh themselves.
             Me.Refresh()
+            frmReturn.Dispose()
             frmReturn = Nothing
 
         Catch SQLErr As SqlException
@@ -301,6 +302,7 @@ Public Class frmStandard
             frmErr.SystemError = SystemErr
             frmErr.ShowDialog()
         Finally
+            If Not IsNothing(frmReturn) Then frmReturn.Dispose()
             Cursor = Cursors.Default
         End Try
     End Sub
@@ -1508,11 +1510,14 @@ Public Class frmStandard
     End Sub
 
     ''' <summary>
-    ''' The form must be an MDI child, because MdiParent is dereferenced; no value is assigned, so
-    ''' the function always returns False whatever the parent returns.
+    ''' An MDI parent, when present, sees the message first; if it does not handle it, the form's own
+    ''' preprocessing runs.
     ''' </summary>
     Overrides Function PreProcessMessage(ByRef msg As System.Windows.Forms.Message) As Boolean
-        MyBase.MdiParent.PreProcessMessage(msg)
+        If Not IsNothing(MyBase.MdiParent) AndAlso MyBase.MdiParent.PreProcessMessage(msg) Then
+            Return True
+        End If
+        Return MyBase.PreProcessMessage(msg)
     End Function
 
     ''' <summary>
