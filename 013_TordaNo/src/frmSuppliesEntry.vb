@@ -151,7 +151,7 @@ Public Class frmSuppliesEntry
     '*******************************************************************************************
     Private Sub frmSuppliesEntry_SaveRecord() Handles MyBase.SaveRecord
 
-        Dim trnFleet As SqlClient.SqlTransaction
+        Dim trnFleet As SqlClient.SqlTransaction = Nothing
         Try
             trnFleet = SQLConnection.BeginTransaction() 'Begin SQL Transaction 
 
@@ -216,17 +216,17 @@ Public Class frmSuppliesEntry
                 FocusGrid(dgParts) 'Set focus on datagrid control 
             End If
         Catch ex As SqlClient.SqlException
-            trnFleet.Rollback()
+            If Not trnFleet Is Nothing Then trnFleet.Rollback()
             Dim frmError As New frmDisplayError 'Display SaveRecord SQL error
             frmError.SQLError = ex
             frmError.ShowDialog()
         Catch objException As System.Exception
-            trnFleet.Rollback()
+            If Not trnFleet Is Nothing Then trnFleet.Rollback()
             Dim frmError As New frmDisplayError 'Display SaveRecord general error
             frmError.SystemError = objException
             frmError.ShowDialog()
         Finally 'Finally, dispose of transaction 
-            trnFleet.Dispose()
+            If Not trnFleet Is Nothing Then trnFleet.Dispose()
         End Try
 
     End Sub
@@ -237,7 +237,7 @@ Public Class frmSuppliesEntry
     '*******************************************************************************************
     Private Sub frmSuppliesEntry_DeleteRecord() Handles MyBase.DeleteRecord
 
-        Dim trnFleet As SqlClient.SqlTransaction 'SQL Transaction object 
+        Dim trnFleet As SqlClient.SqlTransaction = Nothing 'SQL Transaction object 
         If ActivePanel = panelLocationInformation.Name Then 'Write current panel information 
 
             ' A header whose status is not "OPEN" cannot be deleted.
@@ -260,17 +260,17 @@ Public Class frmSuppliesEntry
                 ' This reloads the grid for the header ID still held on clsHeader.
                 GetDetail()
             Catch ex As SqlClient.SqlException
-                trnFleet.Rollback()
+                If Not trnFleet Is Nothing Then trnFleet.Rollback()
                 Dim frmError As New frmDisplayError
                 frmError.SQLError = ex
                 frmError.ShowDialog()
             Catch objException As System.Exception
-                trnFleet.Rollback()
+                If Not trnFleet Is Nothing Then trnFleet.Rollback()
                 Dim frmError As New frmDisplayError
                 frmError.SystemError = objException
                 frmError.ShowDialog()
             Finally
-                trnFleet.Dispose()
+                If Not trnFleet Is Nothing Then trnFleet.Dispose()
             End Try
         Else 'Write current panel information 
 
@@ -653,7 +653,7 @@ Public Class frmSuppliesEntry
     ''' </summary>
     Private Sub PostSupplies()
 
-        Dim trnExpense As SqlClient.SqlTransaction
+        Dim trnExpense As SqlClient.SqlTransaction = Nothing
         Dim SngQuantityTemp, SngTotalSupplies As Single
         Dim intTransactionsToPost As Integer = 0
         Dim intCounter As Integer = 0
@@ -719,17 +719,17 @@ Public Class frmSuppliesEntry
             MessageBoxOptions.ServiceNotification)
             FormMode = 0 'Set form mode
         Catch ex As SqlClient.SqlException
-            trnExpense.Rollback()
+            If Not trnExpense Is Nothing Then trnExpense.Rollback()
             Dim frmError As New frmDisplayError
             frmError.SQLError = ex
             frmError.ShowDialog()
         Catch objException As System.Exception
-            trnExpense.Rollback()
+            If Not trnExpense Is Nothing Then trnExpense.Rollback()
             Dim frmError As New frmDisplayError
             frmError.SystemError = objException
             frmError.ShowDialog()
         Finally
-            trnExpense.Dispose()
+            If Not trnExpense Is Nothing Then trnExpense.Dispose()
         End Try
     End Sub
 
