@@ -264,7 +264,7 @@ Partial Public Class frmUnitMasterTable
         Me.lookPMGroupCode.Enabled = bEnabled
         Me.lookTaxCode.Enabled = bEnabled
         Me.chkCompanyOwned.Enabled = bEnabled
-        Me.lookCustomer.Enabled = bEnabled
+        Me.lookCustomer.Enabled = bEnabled AndAlso Not Me.chkCompanyOwned.Checked
 
         ' Meter IDs and reading dates are always read-only. Only the reading values follow
         ' bEnabled, and those are what the Validated handlers watch.
