@@ -11,7 +11,7 @@ Partial Public Class frmUnitMasterTable
     Private components As System.ComponentModel.IContainer
 
     Private Sub frmUnitMasterTable_SpecialFunction() Handles Me.SpecialFunction
-        Dim frmNew As New frmChangeUnitID
+        Using frmNew As New frmChangeUnitID
         If clsTable.fldIntUnitID = 1 Then
             MessageBox.Show("You can not change the system constant UNKNOWN code.", "DrabeDex VB.Net", MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1, MessageBoxOptions.DefaultDesktopOnly)
             Me.FormMode = eFormMode.BrowseMode
@@ -21,5 +21,6 @@ Partial Public Class frmUnitMasterTable
             frmNew.ShowDialog()
             Exit Sub
         End If
+        End Using
     End Sub
 End Class
