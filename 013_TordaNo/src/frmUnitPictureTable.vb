@@ -35,12 +35,12 @@ Public Class frmUnitPictureTable
             ' Dir returns an empty string when the file is not found, so a missing picture clears
             ' the preview instead of throwing.
             If Dir(strPath) <> Space(0) Then
-                picImage.Image = System.Drawing.Image.FromFile(strPath)
+                Call ShowPicture(strPath)
             Else
-                picImage.Image = Nothing
+                Call ShowPicture(Space(0))
             End If
         Else
-            picImage.Image = Nothing
+            Call ShowPicture(Space(0))
         End If
     End Sub
 
@@ -208,7 +208,7 @@ Public Class frmUnitPictureTable
             oResults = cmd.ExecuteScalar()
 
             ' No matching row returns Nothing and leaves the folder path empty.
-            If Not IsNothing(oResults) Then
+            If Not IsNothing(oResults) AndAlso Not IsDBNull(oResults) Then
                 strPictureFilePath = CStr(oResults)
             End If
 
@@ -224,6 +224,17 @@ Public Class frmUnitPictureTable
 
         End Try
 
+    End Sub
+
+    Private Sub ShowPicture(ByVal strFile As String)
+        Dim imgOld As System.Drawing.Image = Me.picImage.Image
+        Me.picImage.Image = Nothing
+        If imgOld IsNot Nothing Then imgOld.Dispose()
+        If strFile <> Space(0) Then
+            Using imgFile As System.Drawing.Image = System.Drawing.Image.FromFile(strFile)
+                Me.picImage.Image = New System.Drawing.Bitmap(imgFile)
+            End Using
+        End If
     End Sub
 
     Private Sub btnPicPicture_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnPicPicture.Click
@@ -276,7 +287,7 @@ Public Class frmUnitPictureTable
             strFilePath = strFilePath.Remove(strFilePath.Length - strTemp.Length, strTemp.Length)
 
             'display picture
-            Me.picImage.Image = System.Drawing.Image.FromFile(dlgOpenDialog.FileName)
+            Call ShowPicture(dlgOpenDialog.FileName)
 
         End If
 
