@@ -43,6 +43,7 @@ Public Class frmAdjustmentReports
         Me.chkIncludeDescription.Checked = False
 
         Me.FormMode = 3
+        Me.ResumeLayout()
 
     End Sub
 
