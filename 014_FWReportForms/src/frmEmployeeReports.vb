@@ -140,6 +140,7 @@ Public Class frmEmployeeReports
 		cmb = Nothing
 
 		Me.FormMode = 3
+		ResumeLayout()
 	End Sub
 
 
