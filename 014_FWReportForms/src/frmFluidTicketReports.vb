@@ -161,15 +161,15 @@ Public Class frmFluidTicketReports
                     .Items.Add("DETAIL REPORT")
                     .Text = "SUMMARY REPORT"
                 End With
+                ' The contract report always runs with the FUEL filter. The combo is disabled so
+                ' the user cannot change it.
+                cmbFilter.Enabled = False
+                cmbFilter.Text = "FUEL"
                 With cmbSortOrder
                     .Sorted = False
                     .Items.Add("CONTRACT CODE")
                     .Text = "CONTRACT CODE"
                 End With
-                ' The contract report always runs with the FUEL filter. The combo is disabled so
-                ' the user cannot change it.
-                cmbFilter.Enabled = False
-                cmbFilter.Text = "FUEL"
             Case "TICKET ENTRY LIST", "POSTED FLUID TICKET LIST"
                 With cmbReportLevel
                     .Items.Add("SUMMARY REPORT")
@@ -301,10 +301,12 @@ Public Class frmFluidTicketReports
             Dim frmError As New frmDisplayError
             frmError.SQLError = mySQLError
             frmError.ShowDialog()
+            frmError.Dispose()
         Catch myException As Exception
             Dim frmError As New frmDisplayError
             frmError.SystemError = myException
             frmError.ShowDialog()
+            frmError.Dispose()
         Finally
             ' The wait cursor is reset here so it clears even when generation fails or an error
             ' dialog was shown.
