@@ -103,6 +103,7 @@ Public Class frmInventoryTransactionReports
         chkIncludeDescription.Checked = False
 
         FormMode = 3
+        Me.ResumeLayout()
 
     End Sub
 
