@@ -46,6 +46,7 @@ Public Class frmInvoiceReports
         chkIncludeDescription.Checked = False
 
         FormMode = 3
+        ResumeLayout()
     End Sub
 
     Private Sub frmInvoiceReports_PrintReport(ByVal cmdOutPut As String) Handles MyBase.PrintReport
