@@ -120,12 +120,14 @@ Partial Public Class frmPartUsageReports
             Dim dlgError As New FWShared.frmDisplayError
             dlgError.SQLError = SQLError
             dlgError.ShowDialog()
+            dlgError.Dispose()
 
         Catch SystemError As System.Exception
             'Display Errors
             Dim dlgError As New FWShared.frmDisplayError
             dlgError.SystemError = SystemError
             dlgError.ShowDialog()
+            dlgError.Dispose()
         Finally
             ' Runs after success and after either error dialog, so the wait cursor never stays on.
             Me.Cursor = Cursors.Default
