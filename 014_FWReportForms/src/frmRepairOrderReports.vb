@@ -288,6 +288,8 @@ Public Class frmRepairOrderReports
         '   none
         'MODIFICATIONS:
         ' 08/13/2002        Added code to clean up code - no changes needed to lookup values
+        lookFirst.Enabled = True
+        lookLast.Enabled = True
         Select Case cmbSortOrder.Text
             Case "RO NUMBER"
                 ' An RO number range is used instead of the date range, so the date boxes are
