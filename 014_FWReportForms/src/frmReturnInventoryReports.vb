@@ -115,6 +115,8 @@ Partial Public Class frmReturnInventoryReports
         ' Set the form mode to a SELECTION mode
         FormMode = 3
 
+        Me.ResumeLayout()
+
     End Sub
 
     ''' <summary>
