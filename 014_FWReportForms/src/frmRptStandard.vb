@@ -173,7 +173,8 @@ Public Class frmRptStandard
     Public Overrides Function PreProcessMessage(ByRef msg As System.Windows.Forms.Message) As Boolean
 
         'Make sure the shortcut keys active even when the focus isn't set to the MDI container
-        MdiParent.PreProcessMessage(msg)
+        If MdiParent.PreProcessMessage(msg) Then Return True
+        Return MyBase.PreProcessMessage(msg)
 
     End Function
 
