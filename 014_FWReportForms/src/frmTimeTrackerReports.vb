@@ -173,10 +173,12 @@ Partial Public Class frmTimeTrackerReports
                 .SQLError = ex
             }
             x.ShowDialog()
+            x.Dispose()
         Catch ex As Exception
             Dim x As New FWShared.frmDisplayError
             x.SystemError = ex
 			x.ShowDialog()
+			x.Dispose()
 		Finally
 			' The cursor is restored whether or not the report or the error display fails.
 			Me.Cursor = Cursors.Default
