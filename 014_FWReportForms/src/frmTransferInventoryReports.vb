@@ -6,7 +6,7 @@ Public Class frmTransferInventoryReports
 
 	Private clsRpt As New clsTransferRpts
 
-	Private Sub chkIncludeDescription_Click(sender As System.Object, e As System.EventArgs)
+	Private Sub chkIncludeDescription_Click(sender As System.Object, e As System.EventArgs) Handles chkIncludeDescription.Click
 		If chkIncludeDescription.Checked = True Then
 			clsRpt.IncludeDescription = True
 		Else
@@ -37,6 +37,7 @@ Public Class frmTransferInventoryReports
 		lookLast.GetLastCode()
 		chkIncludeDescription.Checked = False
 		FormMode = 3
+		Me.ResumeLayout()
 
 	End Sub
 
