@@ -160,10 +160,12 @@ Public Class frmUnitLicenseReports
             Dim ErrorForm As New FWShared.frmDisplayError
             ErrorForm.SQLError = ex
             ErrorForm.ShowDialog()
+            ErrorForm.Dispose()
         Catch ex As Exception
             Dim ErrorForm As New FWShared.frmDisplayError
             ErrorForm.SystemError = ex
             ErrorForm.ShowDialog()
+            ErrorForm.Dispose()
         Finally
             Me.Cursor = Cursors.Default
         End Try
