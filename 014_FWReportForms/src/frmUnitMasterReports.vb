@@ -48,6 +48,8 @@ Public Class frmUnitMasterReports
 
         Me.FormMode = 3
 
+        Me.ResumeLayout()
+
     End Sub
     ''' <summary>
     ''' Copies the form's choices into clsRpt and generates the report. SQL and other errors are
@@ -55,7 +57,7 @@ Public Class frmUnitMasterReports
     ''' </summary>
     Private Sub frmUnitMasterReports_PrintReport(ByVal cmdOutPut As String) Handles Me.PrintReport
         Try
-            Me.Cursor = Cursors.Default
+            Me.Cursor = Cursors.WaitCursor
 
             With clsRpt
                 .SystemID = SystemID
