@@ -116,7 +116,7 @@ Public Class frmUnitMeterReports
     Private Sub frmUnitMeterReports_PrintReport(ByVal cmdOutPut As String) Handles MyBase.PrintReport
         ' SqlException is caught before Exception so SQL errors reach the SQL error display.
         Try
-            Me.Cursor = Cursors.Default
+            Me.Cursor = Cursors.WaitCursor
 
             clsRpt.SystemID = SystemID
             clsRpt.Company = Company
