@@ -93,6 +93,7 @@ Public Class frmUnitPMReports
 #End Region
 
         FormMode = 3
+        Me.ResumeLayout()
     End Sub
 #End Region
 
