@@ -80,6 +80,7 @@ Public Class frmUnitPictureReports
         cbx.Text = clsRpt.SortOrder
 
         FormMode = 3
+        Me.ResumeLayout()
 
     End Sub
 
