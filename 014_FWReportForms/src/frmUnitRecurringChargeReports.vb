@@ -86,7 +86,7 @@ Public Class frmUnitRecurringChargeReports
     Private Sub frmUnitRecurringChargeReports_PrintReport(ByVal cmdOutPut As String) Handles Me.PrintReport
 
         Try
-            Me.Cursor = System.Windows.Forms.Cursors.Default
+            Me.Cursor = System.Windows.Forms.Cursors.WaitCursor
 
             ' Values are copied in on every print, so the reused report object runs with the
             ' current choices.
