@@ -63,6 +63,7 @@ Public Class frmAdjustmentReports
         lookLast.GetLastCode()
 
         chkIncludeDescription.Checked = False
+        Me.ResumeLayout()
     End Sub
 
     Private Sub frmAdjustmentReports_PrintReport(ByVal cmdOutPut As String) Handles MyBase.PrintReport
