@@ -296,10 +296,12 @@ Inherits frmRptStandard
             Dim DispError As New FWRptShared.frmDisplayError
             DispError.SQLError = SQLErr
             DispError.ShowDialog()
+            DispError.Dispose()
         Catch generalException As System.Exception
             Dim DispError As New FWRptShared.frmDisplayError
             DispError.SystemError = generalException
             DispError.ShowDialog()
+            DispError.Dispose()
         Finally
             Me.Cursor = Cursors.Default
         End Try
