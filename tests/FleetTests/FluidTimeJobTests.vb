@@ -193,6 +193,19 @@ Public Class FluidTimeJobTests
         Dim strPrinted As String = jobs.PrintList(New FWReportForms.frmMasterTableReports, "Contract Code List")
         Assert.Contains("K-WEST", CodeTableFormTests.Listed(strPrinted))
         Assert.DoesNotContain("K-EAST", CodeTableFormTests.Listed(strPrinted))
+
+        ' Its contract report totals the company's own fuel on it, not another company's K-WEST.
+        jobs.Execute("INSERT INTO ContractCodeTable (SystemID, ContractCode, Allocation) VALUES (2, 'K-WEST', 900)")
+        For Each intSystem As Integer In {1, 2}
+            jobs.Execute("INSERT INTO PostedFluidTicketTable (SystemID, UnitID, ContractID, FluidCategory, ReadingDate, Quantity, ReadingChange) SELECT SystemID, 1, ContractID, 'FUEL', '" & Today.ToString("M/d/yyyy", Globalization.CultureInfo.InvariantCulture) & "', " & intSystem * 20 & ", 100 FROM ContractCodeTable WHERE ContractCode = 'K-WEST' AND SystemID = " & intSystem)
+        Next
+        strPrinted = jobs.PrintList(New FWReportForms.frmFluidTicketReports, "Fluid Ticket Reports",
+                                    Sub(frmReports)
+                                        CType(Field(frmReports, "cmbTypeReport"), ComboBox).SelectedItem = "CONTRACT REPORT"
+                                        Field(frmReports, "lookFirst").Text = "K-WEST"
+                                        Field(frmReports, "lookLast").Text = "K-WEST"
+                                    End Sub)
+        Assert.Equal(New String() {"K-WEST|20|100"}, ManagementReportJobTests.Figures(strPrinted, "ContractCode", "Qty", "Miles"))
     End Sub
 
     <Fact>
