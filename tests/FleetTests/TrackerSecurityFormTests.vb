@@ -56,6 +56,15 @@ Public Class TrackerSecurityFormTests
                 Assert.Contains("SUMMARY TRACKER LOCATION LIST", strPrinted)
                 Assert.Contains("VAN 1", strPrinted)
                 Assert.Contains("VAN 2", strPrinted)
+                ' The revenue of today alone: the periods still open are in it.
+                strPrinted = PrintListReport(New FWReportForms.frmUnitTrackerReports, "Unit Tracker Reports",
+                                             Sub(colChoices)
+                                                 CType(colChoices.Single(Function(c) c.Name = "cmbTypeReport"), ComboBox).SelectedItem = "TRACKER REVENUE REPORT"
+                                                 CType(colChoices.Single(Function(c) c.Name = "cmbReportLevel"), ComboBox).SelectedItem = "DETAIL REPORT"
+                                                 colChoices.Single(Function(c) c.Name = "dFirstDate").Text = Today.ToShortDateString
+                                             End Sub)
+                Assert.Contains("DETAIL TRACKER REVENUE REPORT", strPrinted)
+                Assert.Contains("VAN 1", strPrinted)
             Finally
                 frmParent.Close()
             End Try
