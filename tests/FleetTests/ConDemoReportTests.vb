@@ -304,7 +304,7 @@ Public Class ConDemoReportTests
     <InlineData("&Return  Reports", "ReturnHeaderTable", "ReturnDetailTable", "LocationID", "VendorID", 1)>
     <InlineData("&Supplies Reports", "SuppliesHeaderTable", "SuppliesDetailTable", "LocationID")>
     <InlineData("&Transfer Reports", "TransferHeaderTable", "TransferDetailTable", "FromLocationID")>
-    <InlineData("&Quick Receipt Inventory Reports", "ReceiveInventoryHeaderTable", "ReceiveInventoryDetailTable", "LocationID", "VendorID", 1)>
+    <InlineData("&Quick Receipt Inventory Reports", "ReceiveInventoryHeaderTable", "ReceiveInventoryDetailTable", "LocationID", "VendorID", 1, "ReceiptDate", "2000-01-03")>
     <InlineData("&Purchase Order Reports", "POHeaderTable", "PODetailTable", "LocationID", "VendorID", 1, "Status", "ISSUED")>
     Public Sub AnInventoryDocumentListPrintsTheDocumentsOfTheCompaniesInRange(ByVal strMenuItem As String, ByVal strHeader As String, ByVal strDetail As String, ByVal strLocationColumn As String, ByVal ParamArray objHeaderPairs() As Object)
         Dim strHeaderKey As String = strHeader.Replace("Table", "ID")
