@@ -214,12 +214,12 @@ Public Class ConDemoReportTests
 
     ' ---- Repair order and fluid reports ----
 
-    ''' <summary>A unit of each company with a closed repair order completed yesterday, one repair
-    ''' line, and on it a part from inventory with its tax.</summary>
-    Private Sub AddClosedRepairOrders(ByVal strPrefix As String)
+    ''' <summary>A unit of each company with a closed repair order completed yesterday (or at the
+    ''' given time), one repair line, and on it a part from inventory with its tax.</summary>
+    Private Sub AddClosedRepairOrders(ByVal strPrefix As String, Optional ByVal dCompleted As Date = Nothing)
         ForEachCompany(strPrefix, Sub(intSystemID, strCode)
                                       Dim intUnit As Integer = Unit(intSystemID, strCode)
-                                      Dim intRO As Integer = Add("ROHeaderTable", "SystemID", intSystemID, "UnitID", intUnit, "Status", "CLOSED", "DateCompleted", Today.AddDays(-1), "DepartmentID", 1, "TaxID", 1)
+                                      Dim intRO As Integer = Add("ROHeaderTable", "SystemID", intSystemID, "UnitID", intUnit, "Status", "CLOSED", "DateCompleted", If(dCompleted = Nothing, Today.AddDays(-1), dCompleted), "DepartmentID", 1, "TaxID", 1)
                                       Dim intLine As Integer = Add("RODetailTable", "ROHeaderID", intRO, "RepairID", 1, "AssemblyID", 1, "CostID", 1)
                                       Add("ROInventoryPartsTable", "RODetailID", intLine, "InventoryID", 1, "ROQty", 2, "ROCost", 5, "ROTax", 1)
                                   End Sub)
@@ -234,6 +234,14 @@ Public Class ConDemoReportTests
         AddClosedRepairOrders("RC-")
 
         AssertListsCompaniesInRange(PrintReport(strMenuItem), "RC-")
+    End Sub
+
+    ''' <summary>The record reaches to the end of the form's last date, today.</summary>
+    <Fact>
+    Public Sub AMaintenanceRecordPrintsTheOrdersCompletedOnItsLastDate()
+        AddClosedRepairOrders("RL-", Today.AddHours(1))
+
+        AssertListsCompaniesInRange(PrintReport("Unit &Maintenance Record"), "RL-")
     End Sub
 
     <Fact>
