@@ -244,6 +244,14 @@ Public Class ConDemoReportTests
         AssertListsCompaniesInRange(PrintReport("Unit &Maintenance Record"), "RL-")
     End Sub
 
+    ''' <summary>A repair order with no repair lines yet is still an order of the list.</summary>
+    <Fact>
+    Public Sub ASummaryRepairOrderListPrintsTheOrdersWithoutRepairLines()
+        ForEachCompany("RN-", Sub(intSystemID, strCode) Add("ROHeaderTable", "SystemID", intSystemID, "UnitID", Unit(intSystemID, strCode), "DateScheduled", Today.AddDays(-1), "DepartmentID", 1, "LocationID", 1, "EmployeeID", 1, "TaxID", 1))
+
+        AssertListsCompaniesInRange(PrintReport("Repair Order Reports", Sub(ctl) Choose(ctl, "cmbTypeReport", "SUMMARY RO LIST")), "RN-")
+    End Sub
+
     <Fact>
     Public Sub AFluidTicketListPrintsTheTicketsOfTheCompaniesInRange()
         AddUnits("FT-", "FluidTicketEntryTable", "ReadingDate", Today.AddDays(-1), "TankID", 1, "VendorID", 1, "TypeFluidID", 1, "TaxID", 1, "DepartmentID", 1, "EmployeeID", 1)
