@@ -57,8 +57,10 @@ Public Class InventoryJobTests
             Answered("Cancel", Sub() CType(Field(frm, "btnSelectedVendor"), Button).PerformClick())
             Assert.Equal(1, CInt(Scalar("SELECT COUNT(*) FROM POHeaderTable")))
 
-            ' The clamp's vendor and location alone; the list then leaves it out, as it is on order.
-            dgLow.CurrentRowIndex = 2
+            ' The clamp's vendor and location alone, picked on the list sorted by part code (the clamp
+            ' second); the list then leaves it out, as it is on order.
+            CType(dgLow.DataSource, DataTable).DefaultView.Sort = "PartCode"
+            dgLow.CurrentRowIndex = 1
             Dim strShown As String = Answered("OK", Sub() CType(Field(frm, "btnSelectedVendor"), Button).PerformClick())
             Assert.Contains("created for the selected location/vendor", strShown)
             Assert.Equal(New String() {"OPEN|" & intClamp & "|4|2|0"}, Rows("SELECT ItemStatus, InventoryID, Quantity, PODetailTable.PartCost, SalesTax FROM PODetailTable INNER JOIN POHeaderTable ON PODetailTable.POHeaderID = POHeaderTable.POHeaderID WHERE VendorID = " & intBolt & " AND LocationID = " & intSouth))
