@@ -225,6 +225,43 @@ Public Class InventoryJobTests
     End Sub
 
     <Fact>
+    Public Sub TheLineChosenInAGridSortedByTheUserIsTheOneDeleted()
+        Dim intShop As Integer = NewCode("LocationCodeTable", "LocationCode", "SRT-SHOP", "SystemID", 1)
+        Dim intFilter As Integer = Stock("SRT-FILTER", intShop, 1, 10, 2.5, 0, 0)
+        Dim intClamp As Integer = Stock("SRT-CLAMP", intShop, 1, 3, 1, 0, 0)
+        Dim frmParent As Form = Nothing
+        Dim frm As TordaNo.frmStandard = OpenForm(cn, New TordaNo.frmAdjustmentEntry, "Adjustment Entry Table", frmParent)
+        Try
+            Dim tbMain As FWControls.FWToolbar = frm.FormToolBar
+            ' The lines in the order they were entered, then sorted by part code (as a click on its
+            ' header does): the first row is the clamps', and that line is deleted, not the first
+            ' line of the table.
+            Answered("Yes", Sub()
+                                ClickToolbar(tbMain, "cmdNew")
+                                InventoryFormTests.SetLookup(frm, "lookLocationCode", "SRT-SHOP", intShop)
+                                ClickToolbar(tbMain, "cmdSave")
+                                CType(Field(frm, "btnPartInfo"), Button).PerformClick()
+                                ClickToolbar(tbMain, "cmdNew")
+                                PartChosen(frm, "SRT-FILTER", PartID(intFilter))
+                                Field(frm, "numNewQuantity").Text = "8"
+                                ClickToolbar(tbMain, "cmdSave")
+                                ClickToolbar(tbMain, "cmdNew")
+                                PartChosen(frm, "SRT-CLAMP", PartID(intClamp))
+                                Field(frm, "numNewQuantity").Text = "2"
+                                ClickToolbar(tbMain, "cmdSave")
+                                Dim dgParts As DataGrid = CType(Field(frm, "dgParts"), DataGrid)
+                                CType(dgParts.DataSource, DataTable).DefaultView.Sort = "PartCode"
+                                dgParts.CurrentRowIndex = 1
+                                dgParts.CurrentRowIndex = 0
+                                ClickToolbar(tbMain, "cmdDelete")
+                            End Sub)
+            Assert.Equal(New String() {"SRT-FILTER"}, Rows("SELECT PartCode FROM AdjustmentDetailTable INNER JOIN InventoryMasterTable ON AdjustmentDetailTable.InventoryID = InventoryMasterTable.InventoryID INNER JOIN PartCodeTable ON InventoryMasterTable.PartID = PartCodeTable.PartID WHERE LocationID = " & intShop))
+        Finally
+            frmParent.Close()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub AReturnToTheVendorTakesOutStockWithItsCostFreightAndTax()
         Dim intYard As Integer = NewCode("LocationCodeTable", "LocationCode", "RET-YARD", "SystemID", 1)
         Dim intVendor As Integer = NewCode("VendorCodeTable", "VendorCode", "RET-VENDOR", "PartsTaxRate", 0.1)
