@@ -265,6 +265,31 @@ Public Class RepairOrderJobTests
             Assert.Equal("10", Stock(intInventory))
             Assert.Equal("A-20|0|0", Row("SELECT MIN(AlternateRONumber), (SELECT COUNT(*) FROM RODetailTable INNER JOIN RepairCodeTable ON RODetailTable.RepairID = RepairCodeTable.RepairID WHERE RepairCode = 'OIL CHANGE'), " &
                                          "(SELECT COUNT(*) FROM ROInventoryPartsTable WHERE InventoryID = @p0) FROM ROHeaderTable WHERE AlternateRONumber LIKE 'A-%'", intInventory))
+
+            ' The other order takes an oil change (a filter) and a brake job (four belts); the oil
+            ' change, picked in the grid while the brake job is the line last saved, is deleted:
+            ' its filter comes back and the belts stay out.
+            Dim intBelt As Integer = NewStock("BELT", 10, 2)
+            NewRow("RepairCodeTable", "RepairCode", "BRAKE JOB")
+            Answered("Yes",
+                Sub()
+                    Find(frm.FormToolBar, "A-20", "ALT. RO NUMBER")
+                    For Each strLine As String() In {New String() {"OIL CHANGE", "FILTER", "1"}, New String() {"BRAKE JOB", "BELT", "4"}}
+                        Panel(frm, "btnRepairCodes")
+                        Click(frm, "cmdNew")
+                        Enter(frm, "lookRepairCode", strLine(0))
+                        Click(frm, "cmdSave")
+                        Panel(frm, "btnPartInfo")
+                        Click(frm, "cmdNew")
+                        Enter(frm, "lookPartCode", strLine(1))
+                        Enter(frm, "numPartQty", strLine(2))
+                        Click(frm, "cmdSave")
+                    Next
+                    Panel(frm, "btnRepairCodes")
+                    CType(Field(frm, "dgRepairCodes"), DataGrid).CurrentRowIndex = 0
+                    Click(frm, "cmdDelete")
+                End Sub)
+            Assert.Equal("10|6", Stock(intInventory) & "|" & Stock(intBelt))
         Finally
             frmParent.Close()
         End Try
