@@ -140,6 +140,7 @@ Public Class frmEmployeeReports
             .Enabled = True
             .Text = clsRpt.SortOrder
         End With
+        Me.ResumeLayout()
 
     End Sub
 
