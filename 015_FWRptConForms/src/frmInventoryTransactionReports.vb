@@ -103,6 +103,7 @@ Public Class frmInventoryTransactionReports
 
         'Include Description default = no
         chkIncludeDescription.Checked = False
+        Me.ResumeLayout()
 
     End Sub
 
