@@ -37,6 +37,7 @@ Partial Public Class frmInvoiceReports
 		lookLast.InitializeLookup(SQLConnection, "InvoiceHeaderTable", Me, "INVOICE #")
 		lookLast.GetLastCode()
 		chkIncludeDescription.Checked = False
+		Me.ResumeLayout()
 	End Sub
 
 	Private Sub frmInvoiceReports_PrintReport(ByVal cmdOutPut As String) Handles Me.PrintReport
