@@ -51,6 +51,7 @@ Public Class frmReturnInventoryReports
 
         'RESET THE CHECK BOX
         chkIncludeDescription.Checked = False
+        Me.ResumeLayout()
     End Sub
 
     Private Sub frmReturnInventoryReports_PrintReport(ByVal cmdOutPut As String) Handles Me.PrintReport
