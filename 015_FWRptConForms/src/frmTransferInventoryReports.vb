@@ -40,6 +40,7 @@ Public Class frmTransferInventoryReports
         lookLast.GetLastCode()
 
         chkIncludeDescription.Checked = False
+        Me.ResumeLayout()
 
     End Sub
 
