@@ -189,11 +189,12 @@ Public Class frmUnitMasterReports
         lookFirstCompany.GetFirstCode()
         lookLastCompany.InitializeLookup(Me.SQLConnection, "SystemControlTable", Me, "NONE")
         lookLastCompany.GetLastCode()
+        Me.ResumeLayout()
 
     End Sub
     Private Sub frmUnitMasterReports_PrintReport(ByVal cmdOutPut As String) Handles MyBase.PrintReport
         Try
-            Me.Cursor = System.Windows.Forms.Cursors.Default
+            Me.Cursor = System.Windows.Forms.Cursors.WaitCursor
             clsRpt.Company = Company
             clsRpt.SQLConnection = SQLConnection
             clsRpt.FormName = Me.Name
