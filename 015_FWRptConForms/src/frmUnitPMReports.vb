@@ -156,6 +156,7 @@ Public Class frmUnitPMReports
 
         lookLastCompany.InitializeLookup(Me.SQLConnection, "SystemControlTable", Me, "NONE")
         lookLastCompany.GetLastCode()
+        Me.ResumeLayout()
 
     End Sub
 
