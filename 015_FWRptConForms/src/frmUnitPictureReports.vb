@@ -40,6 +40,7 @@ Partial Public Class frmUnitPictureReports
         lookFirstCompany.GetFirstCode()
         lookLastCompany.InitializeLookup(SQLConnection, "SystemControlTable", Me, "NONE")
         lookLastCompany.GetLastCode()
+        Me.ResumeLayout()
     End Sub
 	Private Sub frmUnitPictureReports_PrintReport(ByVal cmdOutPut As String) Handles Me.PrintReport
 		Dim SqlError As System.Data.SqlClient.SqlException
