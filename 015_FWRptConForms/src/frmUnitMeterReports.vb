@@ -99,7 +99,7 @@ Public Class frmUnitMeterReports
 
     Private Sub frmUnitMeterReports_PrintReport(ByVal cmdOutPut As String) Handles MyBase.PrintReport
         Try
-            Me.Cursor = Cursors.Default
+            Me.Cursor = Cursors.WaitCursor
             clsRpt.Company = Company
             clsRpt.SQLConnection = SQLConnection
             clsRpt.FormName = Me.Name
