@@ -83,7 +83,7 @@ Inherits frmRptStandard
 
     Private Sub frmUnitRecurringChargeReports_PrintReport(ByVal cmdOutPut As String) Handles Me.PrintReport
         Try
-            Me.Cursor = Cursors.Default
+            Me.Cursor = Cursors.WaitCursor
             clsRpt.Company = Company
             clsRpt.SQLConnection = SQLConnection    ' passes a reference so a connection isn't opened for every call
             clsRpt.FormName = Me.Name
