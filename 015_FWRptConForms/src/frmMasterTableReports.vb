@@ -63,10 +63,12 @@ Public Class frmMasterTableReports
             Dim frmError As New FWRptShared.frmDisplayError
             frmError.SQLError = err
             frmError.ShowDialog()
+            frmError.Dispose()
         Catch ex As Exception
             Dim frmError As New FWRptShared.frmDisplayError
             frmError.SystemError = ex
             frmError.ShowDialog()
+            frmError.Dispose()
         Finally
             ' Runs on success and on error, so the wait cursor never stays on.
             Me.Cursor = Cursors.Default
