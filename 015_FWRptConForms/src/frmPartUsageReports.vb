@@ -107,6 +107,7 @@ Public Class frmPartUsageReports
             Dim oErrorForm As New FWRptShared.frmDisplayError()
             oErrorForm.SQLError = SQLError
             oErrorForm.ShowDialog()
+            oErrorForm.Dispose()
             ' Exit Sub still runs Finally, so the cursor is restored.
             Exit Sub
         Catch ex As Exception
@@ -114,6 +115,7 @@ Public Class frmPartUsageReports
             Dim oErrorForm As New FWRptShared.frmDisplayError()
             oErrorForm.SystemError = SystemError
             oErrorForm.ShowDialog()
+            oErrorForm.Dispose()
             Exit Sub
         Finally
             Me.Cursor = Cursors.Default
