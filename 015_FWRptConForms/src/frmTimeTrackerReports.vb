@@ -161,10 +161,12 @@ Public Class frmTimeTrackerReports
 			Dim dispError As New FWRptShared.frmDisplayError
 			dispError.SQLError = ex
 			dispError.ShowDialog()
+			dispError.Dispose()
 		Catch ex As Exception
 			Dim dispError As New FWRptShared.frmDisplayError
 			dispError.SystemError = ex
 			dispError.ShowDialog()
+			dispError.Dispose()
 		Finally
 			Me.Cursor = System.Windows.Forms.Cursors.Default
 		End Try
