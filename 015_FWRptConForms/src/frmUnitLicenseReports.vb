@@ -151,11 +151,13 @@ Public Class frmUnitLicenseReports
             Dim sysError As New frmDisplayError
             sysError.SQLError = ex
             sysError.ShowDialog()
+            sysError.Dispose()
         Catch ex As Exception
             ' System error display form (SYSERR).
             Dim sysError As New frmDisplayError
             sysError.SystemError = ex
             sysError.ShowDialog()
+            sysError.Dispose()
         Finally
             ' The cursor is restored even after an error dialog.
             Me.Cursor = System.Windows.Forms.Cursors.Default
