@@ -86,7 +86,8 @@ Public Class frmRptStandard
     End Sub
 
     Public Overrides Function PreProcessMessage(ByRef msg As System.Windows.Forms.Message) As Boolean
-		MdiParent.PreProcessMessage(msg)
+		If MdiParent.PreProcessMessage(msg) Then Return True
+		Return MyBase.PreProcessMessage(msg)
 	End Function
 
 	Public Property SecurityID() As Integer
