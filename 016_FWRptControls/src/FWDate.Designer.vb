@@ -19,7 +19,8 @@ Partial Class FWDate
 	'It can be modified using the Windows Form Designer.
 	'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
-        Me.ErrorProvider1 = New System.Windows.Forms.ErrorProvider
+        Me.components = New System.ComponentModel.Container
+        Me.ErrorProvider1 = New System.Windows.Forms.ErrorProvider(Me.components)
         '
         'ErrorProvider1
         '
