@@ -19,8 +19,8 @@ Partial Class FWNumber
     'It can be modified using the Component Designer.
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
-        Me.ErrorProvider1 = New System.Windows.Forms.ErrorProvider
         Me.components = New System.ComponentModel.Container
+        Me.ErrorProvider1 = New System.Windows.Forms.ErrorProvider(Me.components)
         Me.Text = "0"
     End Sub
 
