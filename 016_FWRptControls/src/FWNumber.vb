@@ -5,7 +5,7 @@ Public Class FWNumber
         'This call is required by the Component Designer.
         InitializeComponent()
         'Add any initialization after the InitializeComponent() call
-        Me.RightToLeft = RightToLeft.Yes
+        Me.TextAlign = HorizontalAlignment.Right
     End Sub
 
 #Region "Member Data"
@@ -95,10 +95,10 @@ Public Class FWNumber
 
                 If dblResult >= Me.Min And dblResult <= Me.Max Then
                     If TypeNumber = 3 Then
-                        ' For percent, a number above 1 is read as a whole percent and one of 1 or
-                        ' less as a fraction: 25 becomes 0.25, 0.5 stays 0.5. The range check runs
-                        ' on the number as typed.
-                        If dblResult > 1 Then
+                        ' For percent, a number above 1 or showing "%" is read as a whole percent and
+                        ' any other of 1 or less as a fraction: 25 becomes 0.25, 0.5 stays 0.5. The
+                        ' range check runs on the number as typed.
+                        If dblResult > 1 OrElse InStr(Me.Text, "%") > 0 Then
                             Value = CDec(strResult) / 100
                         Else
                             Value = CDec(strResult)
