@@ -43,6 +43,7 @@ Public Class FWLookUp
             clsTable.LoadRecordSet(eLookType.eBrowse)
             frmLookup.BasicTable = clsTable
             frmLookup.ShowDialog()
+            frmLookup.Dispose()
             frmLookup = Nothing
             Me.PrimaryKey = clsTable.LookupID
             Me.Text = clsTable.LookupCode
@@ -623,7 +624,7 @@ Public Class FWLookUp
         btnLookup.TabStop = False
 
         btnLookup.BackColor = System.Drawing.SystemColors.Control
-        btnLookup.Image = ImageList1.Images.Item(0)
+        btnLookup.BackgroundImage = ImageList1.Images.Item(0)
         Me.Text = Space(0)
         Me.CharacterCasing = CharacterCasing.Upper
         Me.Refresh()
@@ -632,6 +633,7 @@ Public Class FWLookUp
     ''' Selecting everything on focus lets the first key replace the whole code.
     ''' </summary>
     Protected Overrides Sub OnGotFocus(ByVal e As System.EventArgs)
+        MyBase.OnGotFocus(e)
         Me.SelectionStart = 0
         Me.SelectAll()
     End Sub
