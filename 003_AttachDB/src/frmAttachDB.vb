@@ -100,7 +100,7 @@ Public Class frmAttachDB
             ' Only SqlException is caught here; other exceptions leave this handler.
             MessageBox.Show(ex.ToString, "DrabeDexVB - Attach Database", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1, MessageBoxOptions.ServiceNotification)
         Finally
-
+            cnLocal.Close()
         End Try
     End Sub
 
