@@ -29,4 +29,17 @@ Public Class ControlTests
         Next
         Assert.Equal(New Integer() {FWRptShared.eCommands.cmdPrint, FWRptShared.eCommands.cmdPreview}, colClicked.ToArray())
     End Sub
+
+    ''' <summary>A percent box leaves a small percent as it is when it is validated again (tabbed through
+    ''' in edit): its "1%" is one percent, not the fraction 1 (100%).</summary>
+    <Fact>
+    Public Sub APercentBoxKeepsOnePercentWhenItIsValidatedAgain()
+        Dim miValidating = GetType(Control).GetMethod("OnValidating", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+        For Each numPercent As TextBox In New TextBox() {New FWControls.FWNumber With {.TypeNumber = 3}, New FWRptControls.FWNumber With {.TypeNumber = 3}}
+            numPercent.Text = "0.01"
+            Assert.Equal("1%", numPercent.Text.Replace(" ", ""))
+            miValidating.Invoke(numPercent, New Object() {New System.ComponentModel.CancelEventArgs})
+            Assert.Equal(0.01D, CDec(CallByName(numPercent, "Value", CallType.Get)))
+        Next
+    End Sub
 End Class
