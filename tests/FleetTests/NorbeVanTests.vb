@@ -98,16 +98,17 @@ Public Class NorbeVanTests
     <Fact>
     Public Sub TheAboutBoxShowsTheVersionOfTheProgramAndOfEachOfItsParts()
         Dim frmMain As NorbeVan.frmMain = ShowMainWindow()
-        Dim frmAbout As Form
+        ' Read while the box is open: once closed it is disposed.
+        Dim colLabels As New Dictionary(Of String, String)
         Using watch As New ModalWatch(frmMain)
+            watch.FillIn = Sub(frmOpen) SharedTests.AllControls(frmOpen).ForEach(Sub(c) colLabels(c.Name) = c.Text)
             Dim mnuHelp As MenuItem = frmMain.Menu.MenuItems.Cast(Of MenuItem)().Single(Function(m) m.Text = "Help")
             MenuLeaves(mnuHelp).Single(Function(m) m.Text = "About DrabeDex VB.Net").PerformClick()
-            frmAbout = watch.Closed.Single()
+            watch.Closed.Single()
         End Using
         frmMain.Close()
-        Dim colLabels As List(Of Control) = SharedTests.AllControls(frmAbout)
         For Each strLabel As String In {"lblVersion", "lblControlsVersion", "lblDataClass", "lblForms", "lblReportClass", "lblReportForms", "lblShared"}
-            Assert.StartsWith("4.3.1.", colLabels.Single(Function(c) c.Name = strLabel).Text)
+            Assert.StartsWith("4.3.1.", colLabels(strLabel))
         Next
     End Sub
 
