@@ -121,7 +121,7 @@ Partial Public Class frmRptStandard
         '
         Me.mnuDelete.Enabled = False
         Me.mnuDelete.Index = 6
-        Me.mnuDelete.Shortcut = System.Windows.Forms.Shortcut.CtrlX
+        Me.mnuDelete.Shortcut = System.Windows.Forms.Shortcut.CtrlD
         Me.mnuDelete.Text = "&Delete"
         '
         'MenuItem11
@@ -152,7 +152,7 @@ Partial Public Class frmRptStandard
         '
         Me.mnuPreview.Enabled = False
         Me.mnuPreview.Index = 11
-        Me.mnuPreview.Shortcut = System.Windows.Forms.Shortcut.CtrlV
+        Me.mnuPreview.Shortcut = System.Windows.Forms.Shortcut.CtrlShiftP
         Me.mnuPreview.Text = "&Preview"
         '
         'MenuItem16

@@ -53,7 +53,7 @@ Partial Public Class frmRptStandard
         '
         Me.mnuPreview.Enabled = False
         Me.mnuPreview.Index = 1
-        Me.mnuPreview.Shortcut = System.Windows.Forms.Shortcut.CtrlV
+        Me.mnuPreview.Shortcut = System.Windows.Forms.Shortcut.CtrlShiftP
         Me.mnuPreview.Text = "&Preview"
         '
         'frmRptStandard
