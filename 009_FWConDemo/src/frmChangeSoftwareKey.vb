@@ -38,7 +38,7 @@ Public Class frmChangeSoftwareKey
             HelpProvider1.SetShowHelp(Me, True)
             HelpProvider1.HelpNamespace = strHelpPath
             HelpProvider1.SetHelpNavigator(Me, HelpNavigator.KeywordIndex)
-            HelpProvider1.SetHelpKeyword(Me, "Purge Tables")
+            HelpProvider1.SetHelpKeyword(Me, "Change Software Key")
         Catch excpt As SqlException
             Dim frmErr As New FWRptShared.frmDisplayError
             frmErr.SQLError = excpt
