@@ -138,7 +138,7 @@ Public Class frmUnitRecurringChargeTable
             clsTable.fldIntCostID = lookCostCode.PrimaryKey
             clsTable.fldDStartDate = dStartDate.DateValue
             clsTable.fldDStopDate = dStopDate.DateValue
-            clsTable.fldSngAmount = CSng(numAmount.Value)
+            clsTable.fldSngAmount = CDbl(numAmount.Value)
             clsTable.fldStrDescription = txtDescription.Text
             ' Goes through objTable, which holds clsTable only after InitializeControls has run.
             objTable.SaveRecord()
