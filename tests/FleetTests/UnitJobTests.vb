@@ -286,11 +286,11 @@ Public Class UnitJobTests
                    Assert.Equal("RC-2", Field(frm, "lookUnitID").Text)
                    Find(tbMain, "RC-1", "UNIT CODE")
                    ClickToolbar(tbMain, "cmdEdit")
-                   Field(frm, "numAmount").Text = "975"
+                   Field(frm, "numAmount").Text = "234567.12"
                    ClickToolbar(tbMain, "cmdSave")
                    Find(tbMain, "RC-2", "UNIT CODE")
                    ClickToolbar(tbMain, "cmdDelete")
-                   Assert.Equal(New String() {"RC-1|LEASE|01/01/2024|12/31/2026|975|MONTHLY LEASE", "RC-9|UNKNOWN|||0|OUT OF RANGE"}, jobs.Rows("SELECT UnitCode, CostCode, StartDate, StopDate, Amount, Description FROM UnitRecurringChargeTable INNER JOIN UnitMasterTable ON UnitRecurringChargeTable.UnitID = UnitMasterTable.UnitID INNER JOIN CostCodeTable ON UnitRecurringChargeTable.CostID = CostCodeTable.CostID WHERE UnitCode LIKE 'RC-%'"))
+                   Assert.Equal(New String() {"RC-1|LEASE|01/01/2024|12/31/2026|234567.12|MONTHLY LEASE", "RC-9|UNKNOWN|||0|OUT OF RANGE"}, jobs.Rows("SELECT UnitCode, CostCode, StartDate, StopDate, Amount, Description FROM UnitRecurringChargeTable INNER JOIN UnitMasterTable ON UnitRecurringChargeTable.UnitID = UnitMasterTable.UnitID INNER JOIN CostCodeTable ON UnitRecurringChargeTable.CostID = CostCodeTable.CostID WHERE UnitCode LIKE 'RC-%'"))
                End Sub)
 
         Dim strPrinted As String = PrintList(New FWReportForms.frmUnitRecurringChargeReports, "Unit Recurring Charge List", "RC-1", "RC-2")
