@@ -377,12 +377,15 @@ Public MustInherit Class clsStandardReport
 
     ''' <summary>
     ''' cmdOutput "cmdPreview" previews the report. Any other value prints it. If no report file is
-    ''' found, the method exits and nothing is shown or printed.
+    ''' found, or the data cannot be read, the method exits and nothing is shown or printed.
     ''' </summary>
     Public Sub GenerateReport(ByVal cmdOutput As String)
         Dim appReport As New CRAXDRT.Application
         Dim objIniFile As New FWShared.clsIniFile
         Dim strServerName As String = objIniFile.ActiveServer
+        ' A connection handed in open is the form's and stays open. One that the SQLConnection
+        ' property opens for this report is closed after the data and the section handlers read it.
+        Dim bOpened As Boolean = localCN.State <> ConnectionState.Open
         ' This must run before ReportLocation, because the handler sets ReportName.
         RaiseEvent GetReport()
         Dim strReportLocation As String = Me.ReportLocation(ReportName)
@@ -402,8 +405,13 @@ Public MustInherit Class clsStandardReport
         ConnectProp.Value = "DrabeDexVB"
         ' This drops the data saved in the .rpt file, so only the new DataTable below is shown.
         crReport.DiscardSavedData()
-        crReport.Database.SetDataSource(CreateDataTable)
-        Call FormatPageHeader()
+        Dim dtReport As DataTable = CreateDataTable()
+        If dtReport IsNot Nothing Then
+            crReport.Database.SetDataSource(dtReport)
+            Call FormatPageHeader()
+        End If
+        If bOpened Then localCN.Close()
+        If dtReport Is Nothing Then Exit Sub
         If cmdOutput = "cmdPreview" Then
             Call PreviewReport()    'Output to Screen
         Else
