@@ -333,8 +333,8 @@ Public Class clsRepairOrderRpts
 
 
     ''' <summary>
-    ''' Every join after RODetailTable here is INNER, and several match on RODetailTable columns. An
-    ''' order with no detail lines, or with any referenced code row missing, therefore produces no
+    ''' The joins on RODetailTable's codes are LEFT OUTER, so an order with no detail lines still
+    ''' gives one row with NULL detail columns. An order whose header code row is missing gives no
     ''' row.
     ''' </summary>
     Private Sub SummaryROList_SQLCommand()
@@ -371,13 +371,13 @@ Public Class clsRepairOrderRpts
                     "TaxCodeTable ON " & _
                     " ROHeaderTable.TaxID = TaxCodeTable.TaxID INNER JOIN " & _
                     "LocationCodeTable ON " & _
-                    " ROHeaderTable.LocationID = LocationCodeTable.LocationID INNER JOIN " & _
+                    " ROHeaderTable.LocationID = LocationCodeTable.LocationID LEFT OUTER JOIN " & _
                     "AssemblyCodeTable " & _
-                    " ON AssemblyCodeTable.AssemblyID = RODetailTable.AssemblyID INNER JOIN " & _
+                    " ON AssemblyCodeTable.AssemblyID = RODetailTable.AssemblyID LEFT OUTER JOIN " & _
                     "CostCodeTable ON " & _
-                    " RODetailTable.CostID = CostCodeTable.CostID INNER JOIN " & _
+                    " RODetailTable.CostID = CostCodeTable.CostID LEFT OUTER JOIN " & _
                     "LocationCodeTable LocationCodeTable1 ON " & _
-                    " RODetailTable.LocationID = LocationCodeTable1.LocationID INNER JOIN " & _
+                    " RODetailTable.LocationID = LocationCodeTable1.LocationID LEFT OUTER JOIN " & _
                     "RepairCodeTable ON RODetailTable.RepairID = RepairCodeTable.RepairID "
 
         ' Build WHERE clause
@@ -644,8 +644,8 @@ Public Class clsRepairOrderRpts
 
     ''' <summary>
     ''' Used for both the STANDARD and DETAIL cost lists; only the template chosen in GetReport
-    ''' differs. It gives one row per detail line. Because the INNER JOINs after RODetailTable match
-    ''' on its columns, an order without detail lines gives no row.
+    ''' differs. It gives one row per detail line. The joins on RODetailTable's codes are LEFT
+    ''' OUTER, so an order without detail lines still gives one row with NULL detail columns.
     ''' </summary>
     Private Sub DetailROCostList_SQLCommand()
 
@@ -676,13 +676,13 @@ Public Class clsRepairOrderRpts
                   "CustomerCodeTable ON " & _
                   " UnitMasterTable.CustomerID = CustomerCodeTable.CustomerID INNER JOIN " & _
                   "LocationCodeTable ON " & _
-                  " ROHeaderTable.LocationID = LocationCodeTable.LocationID INNER JOIN " & _
+                  " ROHeaderTable.LocationID = LocationCodeTable.LocationID LEFT OUTER JOIN " & _
                   "AssemblyCodeTable " & _
-                  " ON AssemblyCodeTable.AssemblyID = RODetailTable.AssemblyID INNER JOIN " & _
+                  " ON AssemblyCodeTable.AssemblyID = RODetailTable.AssemblyID LEFT OUTER JOIN " & _
                   "CostCodeTable ON " & _
-                  " RODetailTable.CostID = CostCodeTable.CostID INNER JOIN " & _
+                  " RODetailTable.CostID = CostCodeTable.CostID LEFT OUTER JOIN " & _
                   "LocationCodeTable LocationCodeTable1 ON " & _
-                  " RODetailTable.LocationID = LocationCodeTable1.LocationID INNER JOIN " & _
+                  " RODetailTable.LocationID = LocationCodeTable1.LocationID LEFT OUTER JOIN " & _
                   "RepairCodeTable ON RODetailTable.RepairID = RepairCodeTable.RepairID "
 
         ' Build WHERE clause
@@ -864,7 +864,7 @@ Public Class clsRepairOrderRpts
         ' vendor lines, e.g. 200.00 + 16.00 = 216.00.
         strSQL &= " Order By UnitMasterTable.UnitCode, ROHeaderTable.ROHeaderID, RepairCodeTable.RepairCode;"
 
-        ' Update VendorAmount, LaborAmount, InsideParts in #WorkingData.
+        ' Update VendorAmount, LaborAmount, InsideParts, VendorParts in #WorkingData.
 
         strSQL &= "Update #WorkingData " & _
                        "Set VendorAmount = ISNull((Select Sum(ROVendorTable.VendorAmount + " & _
@@ -888,9 +888,9 @@ Public Class clsRepairOrderRpts
                                                              "From ROInventoryPartsTable Where ROInventoryPartsTable.RODetailID = " & _
                                                                  "#WorkingData.RODetailID), 0);"
 
-        ' Add another insideparts amount into #WorkingData.
+        ' Outside parts are the vendor parts amount of #WorkingData.
         strSQL &= "Update #WorkingData " & _
-                        "Set InsideParts = InsideParts + ISNull((Select Sum((ROOutsidePartsTable.ROQty * " & _
+                        "Set VendorParts = VendorParts + ISNull((Select Sum((ROOutsidePartsTable.ROQty * " & _
                                                                                       "ROOutsidePartsTable.ROCost)" & _
                                                                         " +  " & _
                                                                               "ROOutsidePartsTable.ROTax " & _
@@ -902,10 +902,10 @@ Public Class clsRepairOrderRpts
         ' Print data from #WorkingData.
         strSQL &= "Select * From #WorkingData"
 
-        ' InsideParts now holds inventory and outside part costs together. For example, 2 × 15.00
-        ' + 2.40 tax = 32.40 from inventory parts, plus 1 × 50.00 + 4.00 tax + 6.00 freight =
-        ' 60.00 from outside parts, gives 92.40. Both part Updates add to the column rather than
-        ' set it, so each must run exactly once after the zeroed SELECT INTO.
+        ' InsideParts holds the inventory part costs, e.g. 2 × 15.00 + 2.40 tax = 32.40, and
+        ' VendorParts the outside part costs, e.g. 1 × 50.00 + 4.00 tax + 6.00 freight = 60.00.
+        ' Both part Updates add to their column rather than set it, so each must run exactly once
+        ' after the zeroed SELECT INTO.
         SQLCommand = strSQL
         ' The report reads #WorkingData for this report instead of ROHeaderTable. Nothing in this
         ' class sets TableName back to ROHeaderTable afterward.
