@@ -331,7 +331,8 @@ Public Class clsUnitPMScheduleRpts
                           "(LastHourMeter + " & intBufferHours & " >= (LastHours + ServiceHours) AND ServiceHours > 0) OR " & _
                           "(LastFuelMeter + " & intBufferGallons & "  >= (LastGallons + ServiceGallons) AND ServiceGallons > 0) OR " & _
                           "(LastOtherMeter + " & intBufferOther & "  >= (LastOther + ServiceOther) AND ServiceOther > 0) OR " & _
-                          "('" & DateAdd(DateInterval.Day, intBufferDays, Today) & "' >= DateAdd(day, ServiceDays, LastDate) AND ServiceDays > 0)) "
+                          "(@DueDate >= DateAdd(day, ServiceDays, LastDate) AND ServiceDays > 0)) "
+                SQLParameters.Add(New SqlClient.SqlParameter("@DueDate", DateAdd(DateInterval.Day, intBufferDays, Today)))
 
                 Select Case SortOrder
                     Case sortUnitCode
@@ -459,7 +460,8 @@ Public Class clsUnitPMScheduleRpts
                           "(LastHourMeter + " & intBufferHours & " >= (LastHours + ServiceHours) AND ServiceHours > 0) OR " & _
                           "(LastFuelMeter + " & intBufferGallons & "  >= (LastGallons + ServiceGallons) AND ServiceGallons > 0) OR " & _
                           "(LastOtherMeter + " & intBufferOther & "  >= (LastOther + ServiceOther) AND ServiceOther > 0) OR " & _
-                          "('" & DateAdd(DateInterval.Day, intBufferDays, Today) & "' >= DateAdd(day, ServiceDays, LastDate) AND ServiceDays > 0))) "
+                          "(@DueDate >= DateAdd(day, ServiceDays, LastDate) AND ServiceDays > 0))) "
+        SQLParameters.Add(New SqlClient.SqlParameter("@DueDate", DateAdd(DateInterval.Day, intBufferDays, Today)))
         If Filter = filterActivePMsOnly Then
             strSQL = strSQL & " AND (UnitStatusCodeTable.ActivePMs = 1) "
         End If
@@ -495,7 +497,8 @@ Public Class clsUnitPMScheduleRpts
         ' ServiceMiles, or the buffered date reaches LastDate plus ServiceDays. Hour, fuel and
         ' other intervals play no part here.
         strSQL = strSQL & " AND ((LastOdometer + " & intBufferMiles & " >= (LastMiles + ServiceMiles) AND ServiceMiles > 0) OR " & _
-                      "('" & DateAdd(DateInterval.Day, intBufferDays, Today) & "' >= DateAdd(day, ServiceDays, LastDate) AND ServiceDays > 0)) "
+                      "(@DueDate >= DateAdd(day, ServiceDays, LastDate) AND ServiceDays > 0)) "
+        SQLParameters.Add(New SqlClient.SqlParameter("@DueDate", DateAdd(DateInterval.Day, intBufferDays, Today)))
 
         Select Case SortOrder
             Case sortUnitCode
@@ -539,7 +542,8 @@ Public Class clsUnitPMScheduleRpts
         ' This uses the same two-way test with the hour meter and intBufferHours in place of
         ' miles.
         strSQL = strSQL & " AND ((LastHourMeter + " & intBufferHours & " >= (LastHours + ServiceHours) AND ServiceHours > 0) OR " & _
-                      "('" & DateAdd(DateInterval.Day, intBufferDays, Today) & "' >= DateAdd(day, ServiceDays, LastDate) AND ServiceDays > 0)) "
+                      "(@DueDate >= DateAdd(day, ServiceDays, LastDate) AND ServiceDays > 0)) "
+        SQLParameters.Add(New SqlClient.SqlParameter("@DueDate", DateAdd(DateInterval.Day, intBufferDays, Today)))
 
         Select Case SortOrder
             Case sortUnitCode
@@ -582,7 +586,8 @@ Public Class clsUnitPMScheduleRpts
 
         ' This uses the same two-way test with the other meter and intBufferOther.
         strSQL = strSQL & " AND ((LastOtherMeter + " & intBufferOther & " >= (LastOther + ServiceOther) AND ServiceOther > 0) OR " & _
-                         "('" & DateAdd(DateInterval.Day, intBufferDays, Today) & "' >= DateAdd(day, ServiceDays, LastDate) AND ServiceDays > 0)) "
+                         "(@DueDate >= DateAdd(day, ServiceDays, LastDate) AND ServiceDays > 0)) "
+        SQLParameters.Add(New SqlClient.SqlParameter("@DueDate", DateAdd(DateInterval.Day, intBufferDays, Today)))
 
         Select Case SortOrder
             Case sortUnitCode
@@ -625,7 +630,8 @@ Public Class clsUnitPMScheduleRpts
 
         ' This uses the same two-way test with the fuel meter and intBufferGallons.
         strSQL = strSQL & " AND ((LastFuelMeter + " & intBufferGallons & " >= (LastGallons + ServiceGallons) AND ServiceGallons > 0) OR " & _
-                         "('" & DateAdd(DateInterval.Day, intBufferDays, Today) & "' >= DateAdd(day, ServiceDays, LastDate) AND ServiceDays > 0)) "
+                         "(@DueDate >= DateAdd(day, ServiceDays, LastDate) AND ServiceDays > 0)) "
+        SQLParameters.Add(New SqlClient.SqlParameter("@DueDate", DateAdd(DateInterval.Day, intBufferDays, Today)))
 
         Select Case SortOrder
             Case sortUnitCode
