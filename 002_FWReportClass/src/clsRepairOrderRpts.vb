@@ -784,9 +784,9 @@ Public Class clsRepairOrderRpts
     ''' <summary>
     ''' Builds one batch of several statements. SELECT ... INTO creates the session temp table
     ''' #WorkingData with one row per detail line, the Update statements fill in its amount columns,
-    ''' and the closing Select returns it. The whole string must run as one command on one
-    ''' connection, because a # table exists only for the session that created it. If #WorkingData
-    ''' already exists on that session, SELECT INTO fails. The amount columns start as Cast(0 AS
+    ''' the closing Select returns it and the Drop removes it. The whole string must run as one
+    ''' command on one connection, because a # table exists only for the session that created it. If
+    ''' #WorkingData already exists on that session, SELECT INTO fails. The amount columns start as Cast(0 AS
     ''' decimal(18, 2)), which gives them a numeric type and a zero base for the later Updates to
     ''' add to.
     ''' </summary>
@@ -899,8 +899,9 @@ Public Class clsRepairOrderRpts
                                                             "From ROOutsidePartsTable Where ROOutsidePartsTable.RODetailID = " & _
                                                                  "#WorkingData.RODetailID), 0);"
 
-        ' Print data from #WorkingData.
-        strSQL &= "Select * From #WorkingData"
+        ' Print data from #WorkingData, then drop it so the next report of the session can make it.
+        strSQL &= "Select * From #WorkingData;"
+        strSQL &= "Drop Table #WorkingData;"
 
         ' InsideParts holds the inventory part costs, e.g. 2 × 15.00 + 2.40 tax = 32.40, and
         ' VendorParts the outside part costs, e.g. 1 × 50.00 + 4.00 tax + 6.00 freight = 60.00.
