@@ -657,6 +657,12 @@ Public Class RepairOrderJobTests
         ' The closed orders of the range; then every order of the range printed with its lines.
         Dim strPrinted As String = codetables.PrintList(New FWReportForms.frmRepairOrderReports, "Repair Order Reports", Sub(f) SetRange(f, "SUMMARY RO LIST", "CLOSED"))
         Assert.Equal(New String() {CStr(intClosed)}, PrintedColumn(strPrinted, "ROHeaderID"))
+        ' An order without repair lines yet is listed too.
+        strPrinted = codetables.PrintList(New FWReportForms.frmRepairOrderReports, "Repair Order Reports", Sub(f)
+                                                                                                   SetRange(f, "SUMMARY RO LIST", "CLOSED")
+                                                                                                   Field(f, "lookLast").Text = CStr(intAfter)
+                                                                                               End Sub)
+        Assert.Equal(New String() {CStr(intClosed), CStr(intAfter)}, PrintedColumn(strPrinted, "ROHeaderID"))
         strPrinted = codetables.PrintList(New FWReportForms.frmRepairOrderReports, "Repair Order Reports", Sub(f) SetRange(f, "PRINT REPAIR ORDERS", "NO FILTER"))
         Assert.Equal(New String() {CStr(intClosed), CStr(intOpen)}, PrintedColumn(strPrinted, "ROHeaderID").Distinct().ToArray())
         Assert.Contains("HOSES 95", strPrinted)
