@@ -149,13 +149,13 @@ Public Class clsUnitLicenseRpts
         SQL = SQL & " WHERE (SystemControlTable.SystemCode Between '" & Replace(FirstCompany, "'", "''") & "' AND '" & Replace(LastCompany, "'", "''") & "') "
 
         ' The expiration list has only an upper bound, so licenses that have already expired are
-        ' included. It ignores ActiveOnly and FirstDate. The date text follows the current
-        ' culture's short date pattern, which the database must be able to parse.
+        ' included. It ignores ActiveOnly and FirstDate.
         If TypeReport = rptExpirationList Then
             'Check the License Expirations
 
             'Include the Expiration Date
-            SQL &= " AND (ExpirationDate <= '" & LastDate.ToShortDateString & "') "
+            SQL &= " AND (ExpirationDate <= @LastDate) "
+            AddSQLParameter("@LastDate", LastDate.Date)
 
             'Update filter text
             ReportFilterText = "NO FILTER"
