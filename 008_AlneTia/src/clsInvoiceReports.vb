@@ -30,10 +30,14 @@ Public Class clsInvoiceReports
         ' non-numeric bound widens to the full range of 0 to 999999999.
         If FirstCode = Space(0) Or Not IsNumeric(FirstCode) Then
             FirstCode = "0"
+        Else
+            FirstCode = CDbl(FirstCode).ToString(System.Globalization.CultureInfo.InvariantCulture)
         End If
 
         If LastCode = Space(0) Or Not IsNumeric(LastCode) Then
             LastCode = "999999999"
+        Else
+            LastCode = CDbl(LastCode).ToString(System.Globalization.CultureInfo.InvariantCulture)
         End If
 
         ' Single quotes are doubled so that a company code such as AB'C is sent as 'AB''C' and
