@@ -46,11 +46,13 @@ Public Class frmReportViewer
 			Dim frmError As New FWRptShared.frmDisplayError
 			frmError.SQLError = excptSQL
 			frmError.ShowDialog()
+			frmError.Dispose()
 
 		Catch excptSys As Exception
 			Dim frmError As New FWRptShared.frmDisplayError
 			frmError.SystemError = excptSys
 			frmError.ShowDialog()
+			frmError.Dispose()
 
 		Finally
 			Me.Cursor = System.Windows.Forms.Cursors.Default
