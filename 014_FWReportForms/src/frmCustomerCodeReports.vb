@@ -57,10 +57,12 @@ Public Class frmCustomerCodeReports
             Dim SqlErrorForm As New FWShared.frmDisplayError
             SqlErrorForm.SQLError = sqlEx
             SqlErrorForm.ShowDialog()
+            SqlErrorForm.Dispose()
         Catch SysEx As Exception
             Dim SystemExForm As New FWShared.frmDisplayError
             SystemExForm.SystemError = SysEx
             SystemExForm.ShowDialog()
+            SystemExForm.Dispose()
         Finally
             Me.Cursor = System.Windows.Forms.Cursors.Default
         End Try

@@ -173,11 +173,13 @@ Public Class frmEmployeeReports
 			Dim frmErrorMessage As New frmDisplayError
 			frmErrorMessage.SQLError = gstrExcept
 			frmErrorMessage.ShowDialog()
+			frmErrorMessage.Dispose()
 
 		Catch exError As Exception
 			Dim frmErrorMessage As New frmDisplayError
 			frmErrorMessage.SystemError = exError
 			frmErrorMessage.ShowDialog()
+			frmErrorMessage.Dispose()
 
 		Finally
 			Me.Cursor = Cursors.Default

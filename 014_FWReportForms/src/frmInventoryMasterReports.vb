@@ -238,11 +238,13 @@ Partial Public Class frmInventoryMasterReports
             Dim ErrorDialog As New FWShared.frmDisplayError
             ErrorDialog.SQLError = ex
             ErrorDialog.ShowDialog()
+            ErrorDialog.Dispose()
 
         Catch ex As Exception
             Dim ErrorDialog As New FWShared.frmDisplayError
             ErrorDialog.SystemError = ex
             ErrorDialog.ShowDialog()
+            ErrorDialog.Dispose()
 
         Finally
             ' Runs on success and after either error dialog closes, so the wait cursor never stays

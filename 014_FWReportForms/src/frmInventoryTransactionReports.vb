@@ -133,10 +133,12 @@ Public Class frmInventoryTransactionReports
             Dim dspError As New frmDisplayError
             dspError.SQLError = ex
             dspError.ShowDialog()
+            dspError.Dispose()
         Catch ex As Exception
             Dim dspError As New frmDisplayError
             dspError.SystemError = ex
             dspError.ShowDialog()
+            dspError.Dispose()
         Finally
             Me.Cursor = Cursors.Default
         End Try

@@ -71,10 +71,12 @@ Public Class frmInvoiceReports
             Dim dspErr As New frmDisplayError
             dspErr.SQLError = SQLex
             dspErr.ShowDialog()
+            dspErr.Dispose()
         Catch ex As Exception
             Dim dspErr As New frmDisplayError
             dspErr.SystemError = ex
             dspErr.ShowDialog()
+            dspErr.Dispose()
         Finally
             Cursor = Cursors.Default
         End Try

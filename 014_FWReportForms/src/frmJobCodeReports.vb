@@ -94,10 +94,12 @@ Public Class frmJobCodeReports
             Dim dspError As New FWShared.frmDisplayError
             dspError.SQLError = errSQL
             dspError.ShowDialog()
+            dspError.Dispose()
         Catch myError As Exception
             Dim dspError As New FWShared.frmDisplayError
             dspError.SystemError = myError
             dspError.ShowDialog()
+            dspError.Dispose()
         Finally
             Cursor = Cursors.Default
         End Try

@@ -80,10 +80,12 @@ Public Class frmLocationReports : Inherits frmRptStandard
             Dim frmE As New FWShared.frmDisplayError
             frmE.SQLError = ex
             frmE.ShowDialog()
+            frmE.Dispose()
         Catch ex As Exception
             Dim frmE As New FWShared.frmDisplayError
             frmE.SystemError = ex
             frmE.ShowDialog()
+            frmE.Dispose()
         Finally
             ' This runs on success and on both error paths, so the wait cursor never stays on.
             Cursor = Cursors.Default

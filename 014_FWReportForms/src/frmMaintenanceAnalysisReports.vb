@@ -160,12 +160,14 @@ Public Class frmMaintenanceAnalysisReports
             Dim frmErr As New FWShared.frmDisplayError
             frmErr.SQLError = ex
             frmErr.ShowDialog()
+            frmErr.Dispose()
 
         Catch ex As Exception
             ' Unexpected error.
             Dim frmErr As New FWShared.frmDisplayError
             frmErr.SystemError = ex
             frmErr.ShowDialog()
+            frmErr.Dispose()
 
         Finally
             ' Restored on every path, including errors.

@@ -87,11 +87,13 @@ Public Class frmOperatingCostAnalysisReports : Inherits FWReportForms.frmRptStan
             Dim frmError As New FWShared.frmDisplayError
             frmError.SQLError = ex
             frmError.ShowDialog()
+            frmError.Dispose()
             Exit Sub
         Catch ex As Exception
             Dim frmError As New FWShared.frmDisplayError
             frmError.SystemError = ex
             frmError.ShowDialog()
+            frmError.Dispose()
             Exit Sub
         Finally
             ' Runs after success and after either error dialog, so the wait cursor never stays on.

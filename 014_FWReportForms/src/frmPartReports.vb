@@ -65,10 +65,12 @@ Public Class frmPartReports
             Dim frmErrDisp As New FWShared.frmDisplayError
             frmErrDisp.SQLError = oexcept
             frmErrDisp.ShowDialog()
+            frmErrDisp.Dispose()
         Catch oexcept As Exception
             Dim frmErrDisp As New FWShared.frmDisplayError
             frmErrDisp.SystemError = oexcept
             frmErrDisp.ShowDialog()
+            frmErrDisp.Dispose()
         Finally
             Me.Cursor = Cursors.Default
         End Try

@@ -58,10 +58,12 @@ Public Class frmPreTripInspectionReports
             Dim ErrorForm As New FWShared.frmDisplayError
             ErrorForm.SQLError = SQLexcept
             ErrorForm.ShowDialog()
+            ErrorForm.Dispose()
         Catch excpt As Exception
             Dim ErrorForm As New FWShared.frmDisplayError
             ErrorForm.SystemError = excpt
             ErrorForm.ShowDialog()
+            ErrorForm.Dispose()
         Finally
             ' Restore the cursor even when the report fails.
             Me.Cursor = Cursors.Default

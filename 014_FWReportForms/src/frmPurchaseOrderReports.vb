@@ -206,10 +206,12 @@ Public Class frmPurchaseOrderReports : Inherits frmRptStandard
 			Dim setError As New FWShared.frmDisplayError
 			setError.SQLError = ex
 			setError.ShowDialog()
+			setError.Dispose()
 		Catch ex As Exception
 			Dim setError As New FWShared.frmDisplayError
 			setError.SystemError = ex
 			setError.ShowDialog()
+			setError.Dispose()
 		Finally
 			Me.Cursor = Cursors.Default
 		End Try

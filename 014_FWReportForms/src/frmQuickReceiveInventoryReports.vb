@@ -155,6 +155,7 @@ Public Class frmQuickReceiveInventoryReports
             Dim frmSQLErrors As New FWShared.frmDisplayError
             frmSQLErrors.SQLError = sqlDBError
             frmSQLErrors.ShowDialog()
+            frmSQLErrors.Dispose()
 
         Catch ex As Exception
             ' all other errors
@@ -163,6 +164,7 @@ Public Class frmQuickReceiveInventoryReports
             Dim frmErrors As New FWShared.frmDisplayError
             frmErrors.SystemError = ex
             frmErrors.ShowDialog()
+            frmErrors.Dispose()
 
 
         Finally

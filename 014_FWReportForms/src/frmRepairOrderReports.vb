@@ -95,11 +95,13 @@ Public Class frmRepairOrderReports
             ' Swapping them would send SQL errors to the general error display.
             frmE.SQLError = Ex
             frmE.ShowDialog()
+            frmE.Dispose()
         Catch Ex As Exception
             ' General error
             Dim frmE As New FWShared.frmDisplayError()
             frmE.SystemError = Ex
             frmE.ShowDialog()
+            frmE.Dispose()
 
         Finally
             ' This runs whether the report succeeds or fails, so the wait cursor never stays on.

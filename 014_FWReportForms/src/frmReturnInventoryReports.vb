@@ -70,10 +70,12 @@ Partial Public Class frmReturnInventoryReports
             Dim frmError As New FWShared.frmDisplayError
             frmError.SQLError = SQLe
             frmError.ShowDialog()
+            frmError.Dispose()
         Catch Ex As Exception
             Dim frmError As New FWShared.frmDisplayError
             frmError.SystemError = Ex
             frmError.ShowDialog()
+            frmError.Dispose()
         Finally
             ' Restores the cursor on success and on error alike, so a failed report cannot leave
             ' the wait cursor showing.

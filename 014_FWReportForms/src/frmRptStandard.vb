@@ -152,10 +152,12 @@ Public Class frmRptStandard
             Dim dg As New Global.fwshared.frmDisplayError()
             dg.SQLError = oSQLException
             dg.ShowDialog()
+            dg.Dispose()
         Catch oException As Exception
             Dim dg As New Global.fwshared.frmDisplayError()
             dg.SystemError = oException
             dg.ShowDialog()
+            dg.Dispose()
         Finally
 
             'Return the mouse to the default "pointer" image
@@ -369,12 +371,14 @@ Public Class frmRptStandard
             Dim dg As New Global.fwshared.frmDisplayError()
             dg.SQLError = oSQLException
             dg.ShowDialog()
+            dg.Dispose()
 
         Catch oException As Exception
 
             Dim dg As New Global.fwshared.frmDisplayError()
             dg.SystemError = oException
             dg.ShowDialog()
+            dg.Dispose()
 
         Finally
 
@@ -397,12 +401,14 @@ Public Class frmRptStandard
             Dim dg As New Global.fwshared.frmDisplayError()
             dg.SQLError = oSQLException
             dg.ShowDialog()
+            dg.Dispose()
 
         Catch oException As Exception
 
             Dim dg As New Global.fwshared.frmDisplayError()
             dg.SystemError = oException
             dg.ShowDialog()
+            dg.Dispose()
 
         Finally
 

@@ -60,10 +60,12 @@ Public Class frmSalesTaxReports
             Dim Disp As New FWShared.frmDisplayError
             Disp.SQLError = Sqlex
             Disp.ShowDialog()
+            Disp.Dispose()
         Catch ex As Exception
             Dim disp As New FWShared.frmDisplayError
             disp.SystemError = ex
             disp.ShowDialog()
+            disp.Dispose()
         Finally
             Cursor = Cursors.Default
         End Try

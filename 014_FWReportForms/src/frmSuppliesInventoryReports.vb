@@ -55,10 +55,12 @@ Public Class frmSuppliesInventoryReports
 			Dim pClass As New FWShared.frmDisplayError
 			pClass.SQLError = ex
 			pClass.ShowDialog()
+			pClass.Dispose()
 		Catch ex As Exception
 			Dim pClass As New FWShared.frmDisplayError
 			pClass.SystemError = ex
 			pClass.ShowDialog()
+			pClass.Dispose()
 		Finally
 			' Resets the cursor on success and after any error dialog closes.
 			Me.Cursor = System.Windows.Forms.Cursors.Default

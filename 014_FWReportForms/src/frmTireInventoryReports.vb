@@ -170,10 +170,12 @@ Public Class frmTireInventoryReports
             Dim frmError As New FWShared.frmDisplayError
             frmError.SQLError = Excep 'pass SQL error object to error form
             frmError.ShowDialog()
+            frmError.Dispose()
         Catch Excep As Exception
             Dim frmError As New FWShared.frmDisplayError
             frmError.SystemError = Excep 'pass system error object to error form
             frmError.ShowDialog()
+            frmError.Dispose()
         Finally
             ' The cursor is restored whether the report succeeded or the error form was shown.
             Me.Cursor = Cursors.Default

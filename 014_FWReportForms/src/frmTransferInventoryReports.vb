@@ -63,10 +63,12 @@ Public Class frmTransferInventoryReports
 			Dim e As New frmDisplayError
 			e.SQLError = excpt
 			e.ShowDialog()
+			e.Dispose()
 		Catch excpt As Exception
 			Dim e As New frmDisplayError
 			e.SystemError = excpt
 			e.ShowDialog()
+			e.Dispose()
 		Finally
 			Me.Cursor = Cursors.Default
 		End Try

@@ -111,6 +111,7 @@ Public Class frmUnitComponentReports
             frmReportError.SQLError = er
             'activate the form
             frmReportError.ShowDialog()
+            frmReportError.Dispose()
 
         Catch err As System.Exception
 
@@ -120,6 +121,7 @@ Public Class frmUnitComponentReports
             frmGenError.SystemError = err
             'activate the form
             frmGenError.ShowDialog()
+            frmGenError.Dispose()
 
         Finally
 

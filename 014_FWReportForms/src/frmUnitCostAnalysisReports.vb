@@ -254,12 +254,14 @@ Partial Public Class frmUnitCostAnalysisReports
 			Dim frmErr As New FWShared.frmDisplayError
 			frmErr.SQLError = SqlEx
 			frmErr.ShowDialog()
+			frmErr.Dispose()
 
 		Catch Ex As Exception
 
 			Dim frmErr As New FWShared.frmDisplayError
 			frmErr.SystemError = Ex
 			frmErr.ShowDialog()
+			frmErr.Dispose()
 
 		Finally
 

@@ -65,10 +65,12 @@ Public Class frmUnitMaintenanceRecord
             Dim frmE As New FWShared.frmDisplayError
             frmE.SQLError = Excep
             frmE.ShowDialog()
+            frmE.Dispose()
         Catch Excep As Exception
             Dim frmE As New FWShared.frmDisplayError
             frmE.SystemError = Excep
             frmE.ShowDialog()
+            frmE.Dispose()
         Finally
             ' Restores the cursor whether the report succeeds or an error dialog was shown.
             Me.Cursor = Cursors.Default

@@ -95,10 +95,12 @@ Public Class frmUnitMasterReports
             Dim frmDisplayError As New FWShared.frmDisplayError
             frmDisplayError.SQLError = SQLerror
             frmDisplayError.ShowDialog()
+            frmDisplayError.Dispose()
         Catch SystemError As Exception
             Dim frmDisplayError As New FWShared.frmDisplayError
             frmDisplayError.SystemError = SystemError
             frmDisplayError.ShowDialog()
+            frmDisplayError.Dispose()
         Finally
             'return the mouse cursor to normal
             Me.Cursor = Cursors.Default

@@ -138,12 +138,14 @@ Public Class frmUnitMeterReports
             Dim frmError As New frmDisplayError
             frmError.SQLError = ex
             frmError.ShowDialog()
+            frmError.Dispose()
 
         Catch ex As Exception
 
             Dim frmError As New frmDisplayError
             frmError.SystemError = ex
             frmError.ShowDialog()
+            frmError.Dispose()
 
         Finally
 

@@ -131,10 +131,12 @@ Public Class frmUnitPMReports
             clsError = New FWShared.frmDisplayError
             clsError.SQLError = ex
             clsError.ShowDialog()
+            clsError.Dispose()
         Catch ex As Exception
             clsError = New FWShared.frmDisplayError
             clsError.SystemError = ex
             clsError.ShowDialog()
+            clsError.Dispose()
         Finally
             ' Runs on success or error, so the wait cursor never stays on.
             Me.Cursor = Cursors.Default

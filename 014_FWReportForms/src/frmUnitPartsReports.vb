@@ -90,10 +90,12 @@ Public Class frmUnitPartsReports
             Dim frmDisplayErrorInstance As New frmDisplayError
             frmDisplayErrorInstance.SQLError = SQLErrorEx
             frmDisplayErrorInstance.ShowDialog()
+            frmDisplayErrorInstance.Dispose()
         Catch SysErrorEx As Exception
             Dim frmDisplayErrorInstance As New frmDisplayError
             frmDisplayErrorInstance.SystemError = SysErrorEx
             frmDisplayErrorInstance.ShowDialog()
+            frmDisplayErrorInstance.Dispose()
         Finally
             Me.Cursor = Cursors.Default
         End Try

@@ -104,10 +104,12 @@ Public Class frmUnitPictureReports
             Dim frm As New FWShared.frmDisplayError
             frm.SQLError = sqlEx
             frm.ShowDialog()
+            frm.Dispose()
         Catch ex As Exception
             Dim frm As New FWShared.frmDisplayError
             frm.SystemError = ex
             frm.ShowDialog()
+            frm.Dispose()
         Finally
             Me.Cursor = System.Windows.Forms.Cursors.Default
         End Try

@@ -107,11 +107,13 @@ Public Class frmUnitRecurringChargeReports
             Dim SQLError As New FWShared.frmDisplayError
             SQLError.SQLError = SQLErr
             SQLError.ShowDialog()
+            SQLError.Dispose()
 
         Catch Err As Exception
             Dim ApplicationError As New FWShared.frmDisplayError
             ApplicationError.SystemError = Err
             ApplicationError.ShowDialog()
+            ApplicationError.Dispose()
         Finally
             Me.Cursor = System.Windows.Forms.Cursors.Default
         End Try

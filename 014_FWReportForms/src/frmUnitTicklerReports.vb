@@ -116,11 +116,13 @@ Public Class frmUnitTicklerReports
             Dim frmErr As New frmDisplayError
             frmErr.SQLError = ex
             frmErr.ShowDialog()
+            frmErr.Dispose()
 
         Catch ex As Exception
             Dim frmErr As New frmDisplayError
             frmErr.SystemError = ex
             frmErr.ShowDialog()
+            frmErr.Dispose()
         Finally
             Me.Cursor = Cursors.Default
         End Try

@@ -187,10 +187,12 @@ Public Class frmUnitTrackerReports
             Dim frmErr As New FWShared.frmDisplayError
             frmErr.SQLError = Ex
             frmErr.ShowDialog()
+            frmErr.Dispose()
         Catch Ex As Exception
             Dim frmErr As New FWShared.frmDisplayError
             frmErr.SystemError = Ex
             frmErr.ShowDialog()
+            frmErr.Dispose()
         Finally
             ' This restores the cursor even when the report fails.
             Me.Cursor = Cursors.Default

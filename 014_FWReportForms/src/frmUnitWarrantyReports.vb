@@ -114,10 +114,12 @@ Public Class frmUnitWarrantyReports
             Dim frmError As New frmDisplayError
             frmError.SQLError = ex
             frmError.ShowDialog()
+            frmError.Dispose()
         Catch ex As Exception
             Dim frmError As New frmDisplayError
             frmError.SystemError = ex
             frmError.ShowDialog()
+            frmError.Dispose()
         Finally
             Cursor = Cursors.Default
         End Try

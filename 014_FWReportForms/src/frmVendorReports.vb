@@ -55,11 +55,13 @@ Public Class frmVendorReports
             Dim dspError As New FWShared.frmDisplayError
             dspError.SQLError = SQLExcept
             dspError.ShowDialog()
+            dspError.Dispose()
 
         Catch Except As Exception
             Dim dspError As New FWShared.frmDisplayError
             dspError.SystemError = Except
             dspError.ShowDialog()
+            dspError.Dispose()
 
         Finally
             ' Restores the cursor whether or not the report failed.

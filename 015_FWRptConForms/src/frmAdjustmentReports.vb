@@ -96,11 +96,13 @@ Public Class frmAdjustmentReports
             Dim frmError As New frmDisplayError
             frmError.SQLError = ex1
             frmError.ShowDialog()
+            frmError.Dispose()
 
         Catch ex2 As Exception
             Dim frmError As New frmDisplayError
             frmError.SystemError = ex2
             frmError.ShowDialog()
+            frmError.Dispose()
 
         Finally
             ' Change the cursor

@@ -86,10 +86,12 @@ Public Class frmCustomerCodeReports
             Dim frmError As New FWRptShared.frmDisplayError
             frmError.SQLError = ex
             frmError.ShowDialog()
+            frmError.Dispose()
         Catch ex As Exception
             Dim frmError As New FWRptShared.frmDisplayError
             frmError.SystemError = ex
             frmError.ShowDialog()
+            frmError.Dispose()
         Finally
             ' Runs after the error dialog closes, so the wait cursor is cleared on every path.
             Me.Cursor = Cursors.Default

@@ -173,10 +173,12 @@ Public Class frmEmployeeReports
             Dim ShowError As New frmDisplayError
             ShowError.SQLError = SQLErr
             ShowError.ShowDialog()
+            ShowError.Dispose()
         Catch SysErr As Exception
             Dim ShowError As New frmDisplayError
             ShowError.SystemError = SysErr
             ShowError.ShowDialog()
+            ShowError.Dispose()
         Finally
             Me.Cursor = Cursors.Default
         End Try

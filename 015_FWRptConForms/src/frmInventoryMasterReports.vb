@@ -189,10 +189,12 @@ Public Class frmInventoryMasterReports : Inherits frmRptStandard
             Dim frmErr As New FWRptShared.frmDisplayError
             frmErr.SQLError = ex
             frmErr.ShowDialog()
+            frmErr.Dispose()
         Catch ex As Exception
             Dim frmErr As New FWRptShared.frmDisplayError
             frmErr.SystemError = ex
             frmErr.ShowDialog()
+            frmErr.Dispose()
         Finally
             Me.Cursor = System.Windows.Forms.Cursors.Default
         End Try

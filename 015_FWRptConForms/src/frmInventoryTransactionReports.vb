@@ -137,16 +137,19 @@ Public Class frmInventoryTransactionReports
             Dim frmError As New frmDisplayError
             frmError.SystemError = ex
             frmError.ShowDialog()
+            frmError.Dispose()
 
         Catch sqlEx As SqlException
             Dim frmError As New frmDisplayError
             frmError.SQLError = sqlEx
             frmError.ShowDialog()
+            frmError.Dispose()
 
         Catch exErr As Exception
             Dim frmError As New frmDisplayError
             frmError.SystemError = exErr
             frmError.ShowDialog()
+            frmError.Dispose()
         Finally
             ' Runs on success and on error, so the wait cursor never stays.
             Me.Cursor = Cursors.Default

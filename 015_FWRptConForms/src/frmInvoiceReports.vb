@@ -56,10 +56,12 @@ Partial Public Class frmInvoiceReports
 			Dim frmError As New FWRptShared.frmDisplayError
 			frmError.SQLError = ex
 			frmError.ShowDialog()
+			frmError.Dispose()
 		Catch ex As Exception
 			Dim frmError As New FWRptShared.frmDisplayError
 			frmError.SystemError = ex
 			frmError.ShowDialog()
+			frmError.Dispose()
 		Finally
 			' Restores the cursor even after an error dialog.
 			Me.Cursor = Cursors.Default

@@ -96,6 +96,7 @@ Public Class frmJobCodeReports
 
             frmError.SQLError = SQLCtrlError
             frmError.ShowDialog()
+            frmError.Dispose()
 
         Catch SystemError As Exception
 
@@ -103,6 +104,7 @@ Public Class frmJobCodeReports
 
             frmError.SystemError = SystemError
             frmError.ShowDialog()
+            frmError.Dispose()
 
         Finally
             ' Runs after success or after the error dialog closes.

@@ -95,6 +95,7 @@ Public Class frmLocationReports
             Dim DispErr1 As frmDisplayError = New frmDisplayError
             DispErr1.SQLError = error1
             DispErr1.ShowDialog()
+            DispErr1.Dispose()
             'Shows the SQL error and the Error Number
             Exit Sub
         Catch ex As System.Exception
@@ -102,6 +103,7 @@ Public Class frmLocationReports
             Dim DispErr2 As frmDisplayError = New frmDisplayError
             DispErr2.SystemError = error2
             DispErr2.ShowDialog()
+            DispErr2.Dispose()
             'Shows the system error and the Error Number
             Exit Sub
         Finally

@@ -169,10 +169,12 @@ Public Class frmMaintenanceAnalysisReports
 			Dim frmE As New frmDisplayError
 			frmE.SQLError = ex
 			frmE.ShowDialog()
+			frmE.Dispose()
 		Catch ex As Exception
 			Dim frmE As New frmDisplayError
 			frmE.SystemError = ex
 			frmE.ShowDialog()
+			frmE.Dispose()
 		Finally
 			Cursor = Cursors.Default
 		End Try

@@ -108,11 +108,13 @@ Public Class frmOperatingCostAnalysisReports
 			Dim rptError As New FWRptShared.frmDisplayError
 			rptError.SQLError = exSQL
 			rptError.ShowDialog()
+			rptError.Dispose()
 
 		Catch ex As Exception
 			Dim rptError As New FWRptShared.frmDisplayError
 			rptError.SystemError = ex
 			rptError.ShowDialog()
+			rptError.Dispose()
 
 		Finally
 			Me.Cursor = Cursors.Default

@@ -71,10 +71,12 @@ Public Class frmPartReports
             Dim frmErrDisp As New FWRptShared.frmDisplayError
             frmErrDisp.SQLError = oexcept
             frmErrDisp.ShowDialog()
+            frmErrDisp.Dispose()
         Catch oexcept As Exception
             Dim frmErrDisp As New FWRptShared.frmDisplayError
             frmErrDisp.SystemError = oexcept
             frmErrDisp.ShowDialog()
+            frmErrDisp.Dispose()
         Finally
             Me.Cursor = Cursors.Default
         End Try

@@ -80,10 +80,12 @@ Public Class frmPreTripInspectionReports
             Dim sqlError As New FWRptShared.frmDisplayError
             sqlError.SQLError = exSQL
             sqlError.ShowDialog()
+            sqlError.Dispose()
         Catch ex As Exception
             Dim SystemError As New FWRptShared.frmDisplayError
             SystemError.SystemError = ex
             SystemError.ShowDialog()
+            SystemError.Dispose()
         Finally
             ' Restores the cursor even when the report fails.
             Me.Cursor = Cursors.Default

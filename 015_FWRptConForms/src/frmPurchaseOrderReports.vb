@@ -179,10 +179,12 @@ Public Class frmPurchaseOrderReports
             Dim copy As New FWRptShared.frmDisplayError
             copy.SQLError = se
             copy.ShowDialog()
+            copy.Dispose()
         Catch ex As Exception
             Dim copy As New FWRptShared.frmDisplayError
             copy.SystemError = ex
             copy.ShowDialog()
+            copy.Dispose()
         Finally
             Me.Cursor = Cursors.Default
         End Try

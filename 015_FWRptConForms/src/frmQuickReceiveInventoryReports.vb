@@ -111,10 +111,12 @@ Public Class frmQuickReceiveInventoryReports
 			Dim SQLError As New FWRptShared.frmDisplayError
 			SQLError.SQLError = ex
 			SQLError.ShowDialog()
+			SQLError.Dispose()
 		Catch ex As Exception
 			Dim SystemError As New FWRptShared.frmDisplayError
 			SystemError.SystemError = ex
 			SystemError.ShowDialog()
+			SystemError.Dispose()
 		Finally
 			Me.Cursor = System.Windows.Forms.Cursors.Default
 		End Try

@@ -124,12 +124,14 @@ Partial Public Class frmRepairCodeReports
             Dim frmError As New frmDisplayError
             frmError.SQLError = ex
             frmError.ShowDialog()
+            frmError.Dispose()
 
         Catch ex As Exception
 
             Dim frmError As New frmDisplayError
             frmError.SystemError = ex
             frmError.ShowDialog()
+            frmError.Dispose()
 
         Finally
 

@@ -361,10 +361,12 @@ Public Class frmRepairOrderReports
             Dim frm As New FWRptShared.frmDisplayError
             frm.SQLError = SQLError
             frm.ShowDialog()
+            frm.Dispose()
         Catch SystemError As Exception
             Dim frm As New FWRptShared.frmDisplayError
             frm.SystemError = SystemError
             frm.ShowDialog()
+            frm.Dispose()
         Finally
             Me.Cursor = Cursors.Default
 		End Try

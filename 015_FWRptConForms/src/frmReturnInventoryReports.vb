@@ -91,10 +91,12 @@ Public Class frmReturnInventoryReports
             Dim frmError As FWRptShared.frmDisplayError = New FWRptShared.frmDisplayError
             frmError.SQLError = ex
             frmError.ShowDialog()
+            frmError.Dispose()
         Catch ex As Exception
             Dim frmError As FWRptShared.frmDisplayError = New FWRptShared.frmDisplayError
             frmError.SystemError = ex
             frmError.ShowDialog()
+            frmError.Dispose()
         Finally
             'RESET THE CURSOR
             Me.Cursor = System.Windows.Forms.Cursors.Default

@@ -75,11 +75,13 @@ Public Class frmRptStandard
             Dim frmTemp As New FWRptShared.frmDisplayError
             frmTemp.SQLError = sqlErr
             frmTemp.ShowDialog()
+            frmTemp.Dispose()
 
         Catch SysErr As Exception
             Dim frmTemp As New FWRptShared.frmDisplayError
             frmTemp.SystemError = SysErr
             frmTemp.ShowDialog()
+            frmTemp.Dispose()
         Finally
             Me.Cursor = System.Windows.Forms.Cursors.Default
         End Try
@@ -194,11 +196,13 @@ Public Class frmRptStandard
             Dim frmTemp As New FWRptShared.frmDisplayError
             frmTemp.SQLError = sqlErr
             frmTemp.ShowDialog()
+            frmTemp.Dispose()
 
         Catch SysErr As Exception
             Dim frmTemp As New FWRptShared.frmDisplayError
             frmTemp.SystemError = SysErr
             frmTemp.ShowDialog()
+            frmTemp.Dispose()
         Finally
             ' Runs even after an error, so a wait cursor set by a handler is cleared.
             Me.Cursor = System.Windows.Forms.Cursors.Default
@@ -212,11 +216,13 @@ Public Class frmRptStandard
             Dim frmTemp As New FWRptShared.frmDisplayError
             frmTemp.SQLError = sqlErr
             frmTemp.ShowDialog()
+            frmTemp.Dispose()
 
         Catch SysErr As Exception
             Dim frmTemp As New FWRptShared.frmDisplayError
             frmTemp.SystemError = SysErr
             frmTemp.ShowDialog()
+            frmTemp.Dispose()
         Finally
             Me.Cursor = System.Windows.Forms.Cursors.Default
         End Try

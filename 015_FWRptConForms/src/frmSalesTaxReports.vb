@@ -84,10 +84,12 @@ Partial Public Class frmSalesTaxReports
 			Dim sqlerr As New FWRptShared.frmDisplayError
 			sqlerr.SQLError = ex
 			sqlerr.ShowDialog()
+			sqlerr.Dispose()
 		Catch ex As System.Exception
 			Dim syserr As New FWRptShared.frmDisplayError
 			syserr.SystemError = ex
 			syserr.ShowDialog()
+			syserr.Dispose()
 		Finally
 			' Runs after the error dialog closes, so the wait cursor is cleared on every path.
 			Me.Cursor = System.Windows.Forms.Cursors.Default

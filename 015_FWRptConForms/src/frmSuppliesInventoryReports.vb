@@ -62,10 +62,12 @@ Public Class frmSuppliesInventoryReports
             Dim eMsg As New FWRptShared.frmDisplayError
             eMsg.SQLError = ex
             eMsg.ShowDialog()
+            eMsg.Dispose()
         Catch sysEx
             Dim eMsg As New FWRptShared.frmDisplayError
             eMsg.SystemError = sysEx
             eMsg.ShowDialog()
+            eMsg.Dispose()
         Finally
             ' The cursor is restored on success and after either error dialog closes.
             Me.Cursor = System.Windows.Forms.Cursors.Default

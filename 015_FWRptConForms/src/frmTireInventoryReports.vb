@@ -191,11 +191,13 @@ Public Class frmTireInventoryReports
             Dim frmDE As New FWRptShared.frmDisplayError
 			frmDE.SQLError = eX
 			frmDE.ShowDialog()
+			frmDE.Dispose()
 			
 		Catch eX As Exception
             Dim frmDE As New FWRptShared.frmDisplayError
 			frmDE.SystemError = eX
 			frmDE.ShowDialog()
+			frmDE.Dispose()
 			
 		Finally
 			Me.Cursor = Cursors.Default

@@ -70,12 +70,14 @@ Public Class frmTransferInventoryReports
             Dim frmError As New FWRptShared.frmDisplayError
             frmError.SQLError = ex
             frmError.ShowDialog()
+            frmError.Dispose()
 
         Catch ex As System.Exception
 
             Dim frmError As New FWRptShared.frmDisplayError
             frmError.SystemError = ex
             frmError.ShowDialog()
+            frmError.Dispose()
 
         Finally
 

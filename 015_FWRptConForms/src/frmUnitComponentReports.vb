@@ -110,10 +110,12 @@ Public Class frmUnitComponentReports
             Dim fErr As New FWRptShared.frmDisplayError
             fErr.SQLError = SQLException
             fErr.ShowDialog()
+            fErr.Dispose()
         Catch excep As Exception
             Dim fErr As New FWRptShared.frmDisplayError
             fErr.SystemError = excep
             fErr.ShowDialog()
+            fErr.Dispose()
         Finally
             ' The cursor is restored even when report generation fails.
             Me.Cursor = Cursors.Default

@@ -167,10 +167,12 @@ Public Class frmUnitCostAnalysisReports
             Dim dlgErr As New frmDisplayError
             dlgErr.SQLError = SQLError
             dlgErr.ShowDialog()
+            dlgErr.Dispose()
         Catch Excep As Exception
             Dim dlgErr As New frmDisplayError
             dlgErr.SystemError = Excep
             dlgErr.ShowDialog()
+            dlgErr.Dispose()
         Finally
             Me.Cursor = Cursors.Default
         End Try

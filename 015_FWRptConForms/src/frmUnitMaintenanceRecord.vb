@@ -72,10 +72,12 @@ Public Class frmUnitMaintenanceRecord
       Dim DisplayError As New FWRptShared.frmDisplayError
       DisplayError.SQLError = ex
       DisplayError.ShowDialog()
+      DisplayError.Dispose()
     Catch ex As Exception
       Dim DisplayError As New FWRptShared.frmDisplayError
       DisplayError.SystemError = ex
       DisplayError.ShowDialog()
+      DisplayError.Dispose()
     Finally
       ' This runs even when generation fails or an error dialog is shown.
       Me.Cursor = Cursors.Default

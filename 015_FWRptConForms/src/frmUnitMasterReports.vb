@@ -222,10 +222,12 @@ Public Class frmUnitMasterReports
             Dim fmDisplay1 As New frmDisplayError
             fmDisplay1.SQLError = ex
             fmDisplay1.ShowDialog()
+            fmDisplay1.Dispose()
         Catch ex As System.Exception
             Dim fmDisplay1 As New frmDisplayError
             fmDisplay1.SystemError = ex
             fmDisplay1.ShowDialog()
+            fmDisplay1.Dispose()
         Finally
             Me.Cursor = System.Windows.Forms.Cursors.Default
         End Try

@@ -121,10 +121,12 @@ Public Class frmUnitMeterReports
             Dim frmErr As New FWRptShared.frmDisplayError
             frmErr.SQLError = ex
             frmErr.ShowDialog()
+            frmErr.Dispose()
         Catch ex As Exception
             Dim frmErr As New FWRptShared.frmDisplayError
             frmErr.SystemError = ex
             frmErr.ShowDialog()
+            frmErr.Dispose()
         Finally
             Me.Cursor = Cursors.Default
         End Try

@@ -186,10 +186,12 @@ Public Class frmUnitPMReports
             Dim frmError As New FWRptShared.frmDisplayError
             frmError.SQLError = ex
             frmError.ShowDialog()
+            frmError.Dispose()
         Catch ex As Exception
             Dim frmError As New FWRptShared.frmDisplayError
             frmError.SystemError = ex
             frmError.ShowDialog()
+            frmError.Dispose()
         Finally
             Cursor = Cursors.Default
         End Try

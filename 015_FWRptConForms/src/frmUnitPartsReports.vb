@@ -128,12 +128,14 @@ Public Class frmUnitPartsReports
             Dim frmTemp As New frmDisplayError
             frmTemp.SQLError = ex
             frmTemp.ShowDialog()
+            frmTemp.Dispose()
             Exit Sub
 
         Catch ex As Exception               ' Other Error
             Dim frmTemp As New frmDisplayError
             frmTemp.SystemError = ex
             frmTemp.ShowDialog()
+            frmTemp.Dispose()
             Exit Sub
         Finally
             ' Restores the cursor on success and after either error dialog.

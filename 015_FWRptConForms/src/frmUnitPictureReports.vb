@@ -67,11 +67,13 @@ Partial Public Class frmUnitPictureReports
 			frmDisplay = New FWRptShared.frmDisplayError()
 			frmDisplay.SQLError = SqlError
 			frmDisplay.ShowDialog()
+			frmDisplay.Dispose()
 		Catch ex As System.Exception
 			SysError = ex
 			frmDisplay = New FWRptShared.frmDisplayError()
 			frmDisplay.SystemError = SysError
 			frmDisplay.ShowDialog()
+			frmDisplay.Dispose()
 		Finally
 			' Set the mouse pointer to the regular state  
 			Me.Cursor = System.Windows.Forms.Cursors.Default

@@ -101,10 +101,12 @@ Inherits frmRptStandard
             Dim frmErr As New FWRptShared.frmDisplayError
             frmErr.SQLError = ex
             frmErr.ShowDialog()
+            frmErr.Dispose()
         Catch ex As Exception
             Dim frmErr As New FWRptShared.frmDisplayError
             frmErr.SystemError = ex
             frmErr.ShowDialog()
+            frmErr.Dispose()
         Finally
             Me.Cursor = Cursors.Default
         End Try

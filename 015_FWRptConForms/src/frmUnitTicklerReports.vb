@@ -151,12 +151,14 @@ Public Class frmUnitTicklerReports
             Dim frmError As New FWRptShared.frmDisplayError
             frmError.SQLError = SqlExcept
             frmError.ShowDialog()
+            frmError.Dispose()
 
         Catch Except As Exception
 
             Dim FormError As New FWRptShared.frmDisplayError
             FormError.SystemError = Except
             FormError.ShowDialog()
+            FormError.Dispose()
 
         Finally
 

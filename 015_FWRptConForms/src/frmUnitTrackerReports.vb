@@ -201,12 +201,14 @@ Public Class frmUnitTrackerReports
             Dim frmTemp As New FWRptShared.frmDisplayError
             frmTemp.SQLError = se
             frmTemp.ShowDialog()
+            frmTemp.Dispose()
             Exit Sub
 
         Catch ex As Exception
             Dim frmTemp As New FWRptShared.frmDisplayError
             frmTemp.SystemError = ex
             frmTemp.ShowDialog()
+            frmTemp.Dispose()
             Exit Sub
 
         Finally

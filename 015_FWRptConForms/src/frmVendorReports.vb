@@ -60,11 +60,13 @@ Public Class frmVendorReports
             Dim dspError As New FWRptShared.frmDisplayError
             dspError.SQLError = SQLExcept
             dspError.ShowDialog()
+            dspError.Dispose()
 
         Catch Except As Exception
             Dim dspError As New FWRptShared.frmDisplayError
             dspError.SystemError = Except
             dspError.ShowDialog()
+            dspError.Dispose()
 
         Finally
             ' Restores the cursor whether or not the report failed.
