@@ -200,6 +200,7 @@ Partial Public Class frmInventoryMasterReports
         chkIncludeDescription.Checked = True
         FormMode = FWShared.eFormMode.ReportMode
 
+        Me.ResumeLayout()
     End Sub
 
     Private Sub frmInventoryMasterReports_PrintReport(ByVal cmdOutPut As String) Handles MyBase.PrintReport

@@ -181,6 +181,7 @@ Public Class frmPurchaseOrderReports : Inherits frmRptStandard
 		chkIncludeDescription.Checked = False
 
 		FormMode = 3
+		Me.ResumeLayout()
 	End Sub
 
 	Private Sub frmPurchaseOrderReports_PrintReport(ByVal cmdOutPut As String) Handles MyBase.PrintReport

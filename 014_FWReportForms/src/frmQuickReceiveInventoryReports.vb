@@ -121,6 +121,7 @@ Public Class frmQuickReceiveInventoryReports
         Me.FormMode = FWShared.eFormMode.ReportMode
 
 
+        Me.ResumeLayout()
     End Sub
 
     Private Sub frmQuickReceiveInventoryReports_PrintReport(ByVal cmdOutPut As System.String) Handles Me.PrintReport

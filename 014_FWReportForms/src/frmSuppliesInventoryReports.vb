@@ -32,6 +32,7 @@ Public Class frmSuppliesInventoryReports
 		chkIncludeDescription.Checked = False
 
 		FormMode = 3
+		Me.ResumeLayout()
 	End Sub
 
 	Private Sub frmSuppliesInventoryReports_PrintReport(ByVal strTo As String) Handles MyBase.PrintReport

@@ -131,6 +131,7 @@ Public Class frmUnitLicenseReports
 
         FormMode = FWShared.eFormMode.ReportMode
 
+        Me.ResumeLayout()
     End Sub
 
     Private Sub frmUnitLicenseReports_PrintReport(ByVal cmdOutPut As String) Handles Me.PrintReport

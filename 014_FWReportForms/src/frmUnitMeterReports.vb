@@ -111,6 +111,7 @@ Public Class frmUnitMeterReports
 
         FormMode() = 3
 
+        Me.ResumeLayout()
     End Sub
 
     Private Sub frmUnitMeterReports_PrintReport(ByVal cmdOutPut As String) Handles MyBase.PrintReport

@@ -68,6 +68,7 @@ Public Class frmUnitPartsReports
             .Text = clsRpt.SortOrder
         End With
         FormMode = FWShared.eFormMode.ReportMode
+        ResumeLayout()
     End Sub
 
     Private Sub frmUnitPartsReports_PrintReport(ByVal cmdOutPut As String) Handles MyBase.PrintReport

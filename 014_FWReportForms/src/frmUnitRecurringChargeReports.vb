@@ -81,6 +81,7 @@ Public Class frmUnitRecurringChargeReports
         End With
         FormMode = FWShared.eFormMode.ReportMode
 
+        Me.ResumeLayout()
     End Sub
 
     Private Sub frmUnitRecurringChargeReports_PrintReport(ByVal cmdOutPut As String) Handles Me.PrintReport

@@ -147,6 +147,7 @@ Public Class frmInventoryMasterReports : Inherits frmRptStandard
 
         chkIncludeDescription.Checked = True
 
+		Me.ResumeLayout()
     End Sub
 
     ''' <summary>

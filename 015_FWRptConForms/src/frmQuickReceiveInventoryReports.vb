@@ -87,6 +87,7 @@ Public Class frmQuickReceiveInventoryReports
 		dLastDate.Text = Today.ToShortDateString
 		
 		chkIncludeDescription.Checked = False
+		Me.ResumeLayout()
 	End Sub
 	
 	Private Sub frmQuickReceiveInventoryReports_PrintReport(ByVal cmdOutPut As String) Handles MyBase.PrintReport

@@ -40,6 +40,7 @@ Public Class frmSuppliesInventoryReports
         lookLast.GetLastCode()
 
         chkIncludeDescription.Checked = False
+        Me.ResumeLayout()
     End Sub
 
     Private Sub frmSuppliesInventoryReports_PrintReport(ByVal cmdOutPut As String) Handles MyClass.PrintReport

@@ -88,6 +88,7 @@ Public Class frmUnitComponentReports
         lookFirstCompany.GetFirstCode()
         lookLastCompany.InitializeLookup(Me.SQLConnection, "SystemControlTable", Me, "NONE")
         lookLastCompany.GetLastCode()
+        ResumeLayout()
     End Sub
 
     Private Sub frmUnitComponentReports_PrintReport(ByVal cmdOutPut As String) Handles Me.PrintReport

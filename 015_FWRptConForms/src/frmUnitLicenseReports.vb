@@ -123,6 +123,7 @@ Public Class frmUnitLicenseReports
         lookFirstCompany.GetFirstCode()
         lookLastCompany.InitializeLookup(SQLConnection, "SystemControlTable", Me, "NONE")
         lookLastCompany.GetLastCode()
+        Me.ResumeLayout()
     End Sub
 
     Private Sub frmUnitLicenseReports_PrintReport(ByVal cmdOutPut As String) Handles Me.PrintReport

@@ -95,6 +95,7 @@ Public Class frmUnitMeterReports
             .SelectedIndex = Today.Month - 1
         End With
 
+        Me.ResumeLayout()
     End Sub
 
     Private Sub frmUnitMeterReports_PrintReport(ByVal cmdOutPut As String) Handles MyBase.PrintReport

@@ -96,6 +96,7 @@ Public Class frmUnitPartsReports
         lookLastCompany.InitializeLookup(Me.SQLConnection, "SystemControlTable", Me, "NONE")
         lookLastCompany.GetLastCode()
 
+        Me.ResumeLayout()
     End Sub
 
     Private Sub frmUnitPartsReports_PrintReport(cmdOutPut As String) Handles Me.PrintReport

@@ -79,6 +79,7 @@ Inherits frmRptStandard
         lookFirstCompany.GetFirstCode()
         lookLastCompany.InitializeLookup(SQLConnection, "SystemControlTable", Me, "NONE")
         lookLastCompany.GetLastCode()
+        Me.ResumeLayout()
     End Sub
 
     Private Sub frmUnitRecurringChargeReports_PrintReport(ByVal cmdOutPut As String) Handles Me.PrintReport

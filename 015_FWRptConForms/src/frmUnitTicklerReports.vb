@@ -124,6 +124,7 @@ Public Class frmUnitTicklerReports
         Call lookLastCompany.GetLastCode()
 
 
+        Me.ResumeLayout()
     End Sub
 
     Private Sub frmUnitTicklerReports_PrintReport(ByVal cmdOutPut As String) Handles MyBase.PrintReport
