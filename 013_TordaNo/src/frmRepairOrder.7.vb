@@ -697,21 +697,7 @@ Partial Public Class frmRepairOrder
         ' Without inventory, the taxable flag follows the checkbox only while the checkbox is
         ' enabled. With inventory, it always follows the checkbox. Changing it fires
         ' chkPartTaxable_CheckedChanged, which recalculates the tax.
-        If Not Me.HasInventory Then
-
-            If Me.chkFromInventory.Enabled = True Then
-
-                If Me.chkFromInventory.Checked Then
-                    '// Use the Unit taxable status.
-                    Me.chkPartTaxable.Checked = clsROCommon.fldB_TaxOnInventory
-                Else
-                    '// Check the vendor tax status.
-                    Me.chkPartTaxable.Checked = clsROCommon.fldB_TaxNonStock
-                End If
-
-            End If
-
-        Else
+        If Me.HasInventory OrElse Me.chkFromInventory.Enabled = True Then
             If Me.chkFromInventory.Checked Then
                 '// Use the Unit taxable status.
                 Me.chkPartTaxable.Checked = clsROCommon.fldB_TaxOnInventory
