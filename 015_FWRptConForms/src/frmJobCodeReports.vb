@@ -37,7 +37,7 @@ Public Class frmJobCodeReports
 		Dim strTemp As String = Space(0)
 		Me.SuspendLayout()
 
-        Me.Text = "Customer Code List"
+        Me.Text = "Job Code Reports"
         chkActiveOnly.Checked = True
 
         lookFirstCompany.InitializeLookup(SQLConnection, "SystemControlTable", Me, "NONE")
