@@ -226,7 +226,7 @@ Public Class clsAdjustmentHeaderTable
 
         Get
             'Save on typing...easier to read
-            If Not IsNothing(drCurrentRow) Then
+            If Not IsNothing(drCurrentRow) AndAlso Not IsDBNull(drCurrentRow(0)) Then
                 'Add any special processing for specified field LOOKUP CODE here
                 Return drCurrentRow("AdjustmentHeaderID")
             Else
