@@ -382,7 +382,9 @@ Public Class clsInventoryMasterTable
         ' This must match dtMaster.TableName, or the grid ignores these column styles.
         newTable.MappingName = "InventoryMasterTable"
 
-        dg.TableStyles.Add(newTable)
+        If Not dg.TableStyles.Contains(newTable) Then
+            dg.TableStyles.Add(newTable)
+        End If
     End Sub
 
     Public Overrides ReadOnly Property TypeCriteria() As Integer
