@@ -336,6 +336,8 @@ Public Class clsInvoiceHeaderTable
             Me.fldSngInvoiceTotalSalesTax = 0
             Me.fldSngInvoiceTotal = 0
             Me.fldDInvoiceDate = Today
+            Me.fldDDueDate = Today
+            Me.fldStrVendorInvoiceNumber = Space(0)
             Me.fldIntVendorID = 0
             Me.fldStrVendorCode = Space(0)
 
@@ -390,9 +392,12 @@ Public Class clsInvoiceHeaderTable
         Dim strColTitle As String
 
         strColTitle = FieldName
-        ' This reuses the grid's first table style in place of the new one, so dg must already
-        ' have at least one style.
-        dgTableStyle = dg.TableStyles(0)
+        ' This reuses the grid's first table style in place of the new one when dg already
+        ' has at least one style.
+        If dg.TableStyles.Count > 0 Then
+            dgTableStyle = dg.TableStyles(0)
+            dgTableStyle.GridColumnStyles.Clear()
+        End If
 
         Dim dgTextBoxColumn As New DataGridTextBoxColumn
         With dgTextBoxColumn
@@ -509,7 +514,9 @@ Public Class clsInvoiceHeaderTable
 
         ' The style is used only when its MappingName matches the DataTable name.
         dgTableStyle.MappingName = "InvoiceHeaderTable"
-        dg.TableStyles.Add(dgTableStyle)
+        If Not dg.TableStyles.Contains(dgTableStyle) Then
+            dg.TableStyles.Add(dgTableStyle)
+        End If
 
     End Sub
 
