@@ -176,8 +176,8 @@ Public Class clsJobCodeTable
         Dim strColTitle As String
 
         strColTitle = FieldName
-        ' This reuses the grid's first table style, so dg must already have one.
-        dgTableStyle = dg.TableStyles(0)
+        ' This reuses the grid's first table style when it has one.
+        If dg.TableStyles.Count > 0 Then dgTableStyle = dg.TableStyles(0)
 
         Dim dgTextBoxColumn As New DataGridTextBoxColumn
         With dgTextBoxColumn
@@ -234,7 +234,7 @@ Public Class clsJobCodeTable
         dgTableStyle.GridColumnStyles.Add(dgTextBoxColumn)
 
         dgTableStyle.MappingName = "JobCodeTable"
-        dg.TableStyles.Add(dgTableStyle)
+        If Not dg.TableStyles.Contains(dgTableStyle) Then dg.TableStyles.Add(dgTableStyle)
 
     End Sub
 
