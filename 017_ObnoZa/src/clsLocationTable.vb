@@ -349,7 +349,9 @@ Public Class clsLocationTable
             .MappingName = "LocationCodeTable"
         End With
 
-        dg.TableStyles.Add(tsTable)
+        If Not dg.TableStyles.Contains(tsTable) Then
+            dg.TableStyles.Add(tsTable)
+        End If
 
     End Sub
 
