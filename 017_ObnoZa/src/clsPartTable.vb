@@ -283,6 +283,8 @@ Public Class clsPartTable
 
         With tsTable
 
+            .GridColumnStyles.Clear()
+
             'Field name column
 
             tbColumn = New DataGridTextBoxColumn
@@ -405,7 +407,9 @@ Public Class clsPartTable
 
         End With
 
-        dg.TableStyles.Add(tsTable)
+        If Not dg.TableStyles.Contains(tsTable) Then
+            dg.TableStyles.Add(tsTable)
+        End If
 
     End Sub
 
