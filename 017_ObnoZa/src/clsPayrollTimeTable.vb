@@ -131,7 +131,7 @@ Public Class clsPayrollTimeTable
     End Sub
 
     ''' <summary>
-    ''' The row is treated as new when it is missing, detached or its second column is null. The
+    ''' The row is treated as new when it is missing, detached, deleted or its second column is null. The
     ''' fields then get blank defaults.
     ''' </summary>
     Protected Overrides Sub GetCurrentRow()
@@ -140,7 +140,7 @@ Public Class clsPayrollTimeTable
 
         If IsNothing(drCurrentRow) Then
             bNewRecord = True
-        ElseIf drCurrentRow.RowState = DataRowState.Detached Then
+        ElseIf drCurrentRow.RowState = DataRowState.Detached OrElse drCurrentRow.RowState = DataRowState.Deleted Then
             bNewRecord = True
         ElseIf IsDBNull(drCurrentRow.Item(1)) Then
             bNewRecord = True
