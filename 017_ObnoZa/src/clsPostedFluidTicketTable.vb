@@ -323,7 +323,7 @@ Public Class clsPostedFluidTicketTable
 	End Property
 	Public Overrides ReadOnly Property LookupCode() As String
 		Get
-			If Not IsNothing(drCurrentRow) Then
+			If Not IsNothing(drCurrentRow) AndAlso Not IsDBNull(drCurrentRow("TicketID")) Then
 				' The Int32 value is converted to String implicitly, e.g. 1042 becomes "1042".
 				Return drCurrentRow("TicketID")
 			Else
