@@ -40,7 +40,7 @@ Public Class clsPreTripInspectionTable
             .Add("Comments", Type.GetType("System.String"))
             .Add("SystemID", Type.GetType("System.Int32"))
         End With
-        dtMaster.TableName = "RepairCodeTable"
+        dtMaster.TableName = "PreTripInspectionTable"
         dsMaster1.Tables.Add(dtMaster)
 
     End Sub
@@ -69,6 +69,8 @@ Public Class clsPreTripInspectionTable
                 If strCriteria <> Strings.Space(0) Then
                     If strTypeSearch = "FIND FIRST" Then
                         StrWhere = "Where UnitMasterTable.UnitCode  >= '" & strSafeCriteria & "' "
+                    ElseIf strTypeSearch = "EXACT" Then
+                        StrWhere = "Where UnitMasterTable.UnitCode = @Criteria "
                     Else
                         StrWhere = "Where UnitMasterTable.UnitCode Like '%" & strSafeCriteria & "%' "
                     End If
@@ -80,6 +82,8 @@ Public Class clsPreTripInspectionTable
                 If strCriteria <> Strings.Space(0) Then
                     If strTypeSearch = "FIND FIRST" Then
                         StrWhere = "Where EmployeeMasterTable.EmployeeCode  >= '" & strSafeCriteria & "' "
+                    ElseIf strTypeSearch = "EXACT" Then
+                        StrWhere = "Where EmployeeMasterTable.EmployeeCode = @Criteria "
                     Else
                         StrWhere = "Where EmployeeMasterTable.EmployeeCode Like '%" & strSafeCriteria & "%' "
                     End If
@@ -104,6 +108,8 @@ Public Class clsPreTripInspectionTable
             Case filterPassedInspections
                 StrWhere = StrWhere & strJoin & "PreTripInspectionTable.PassedInspection = 1 "
         End Select
+        cmdSQLSelect.Parameters.Clear()
+        cmdSQLSelect.Parameters.AddWithValue("@Criteria", If(strCriteria, Space(0)))
         cmdSQLSelect.CommandText = GetBasicSelectCommand() & StrWhere & " Order By " & strOrder & ";"
     End Sub
     Protected Overrides Sub CreateLookForward()
@@ -142,7 +148,7 @@ Public Class clsPreTripInspectionTable
                 Else
                     fldBPassedInspection = True
                 End If
-                fldStrComments = drCurrentRow("Comments")
+                fldStrComments = drCurrentRow("Comments").ToString
                 fld_DInspectionDateTime = drCurrentRow("InspectionDateTime")
             End If
         Else
