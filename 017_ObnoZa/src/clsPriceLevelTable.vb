@@ -192,8 +192,8 @@ Public Class clsPriceLevelTable
 
         strFirstColumn = FieldName
 
-        ' This requires the grid to already have at least one table style.
-        tsGrid = dg.TableStyles(0)
+        ' The grid's first table style is reused when there is one.
+        If dg.TableStyles.Count > 0 Then tsGrid = dg.TableStyles(0)
 
         tcGrid = New System.Windows.Forms.DataGridTextBoxColumn
         With tcGrid
@@ -241,7 +241,7 @@ Public Class clsPriceLevelTable
         tsGrid.GridColumnStyles.Add(tcGrid)
 
         tsGrid.MappingName = "PriceLevelTable"
-        dg.TableStyles.Add(tsGrid)
+        If Not dg.TableStyles.Contains(tsGrid) Then dg.TableStyles.Add(tsGrid)
 
     End Sub
 
