@@ -180,7 +180,12 @@ Public Class clsROHeaderTable
         ' The ID branches compare against a number, so non-numeric criteria become "0". With FIND
         ' FIRST this means every ID >= 0, and with EXACT it looks for ID 0.
         Dim strNumCriteria As String = strCriteria
-        If Not IsNumeric(strNumCriteria) Then strNumCriteria = "0"
+        Dim decNumCriteria As Decimal
+        If Decimal.TryParse(strNumCriteria, System.Globalization.NumberStyles.Number, System.Globalization.CultureInfo.CurrentCulture, decNumCriteria) Then
+            strNumCriteria = decNumCriteria.ToString(System.Globalization.CultureInfo.InvariantCulture)
+        Else
+            strNumCriteria = "0"
+        End If
 
         'Build the Order By Clause
         Select Case strSortOrder
@@ -558,6 +563,7 @@ Public Class clsROHeaderTable
             fldIntROHeaderID = 0
             fldStrUserName = Space(0)
             fldStrAltRONumber = Space(0)
+            fldD_DateCreated = Nothing
             fldD_DateScheduled = Today
             fldD_EstimatedComplete = Nothing
             fldD_DateCompleted = Nothing
@@ -574,6 +580,7 @@ Public Class clsROHeaderTable
             fldStrEmployeeCode = Space(0)
             fldIntTaxID = 0
             fldStrTaxCode = Space(0)
+            fldStrCustomerCode = Space(0)
             fldStrHeaderMemo = Space(0)
 
             fldSngHourMeter = 0
@@ -922,7 +929,7 @@ Public Class clsROHeaderTable
         ' The style is matched to the data by this name, which must equal dtMaster.TableName set
         ' in CreateTable.
         DGTableStyle.MappingName = "ROHeaderTable"
-        dg.TableStyles.Add(DGTableStyle)
+        If Not dg.TableStyles.Contains(DGTableStyle) Then dg.TableStyles.Add(DGTableStyle)
     End Sub
 
     ''' <summary>
