@@ -225,9 +225,12 @@ Public Class clsRepairCodeTable
 
         Dim gcsStyle As New DataGridTableStyle
         Dim strFieldname As String = FieldName
-        ' The first existing table style is reused, so the new instance created above is
+        ' When a table style exists, the first one is reused, so the new instance created above is
         ' discarded.
-        gcsStyle = dg.TableStyles(0)
+        If dg.TableStyles.Count > 0 Then
+            gcsStyle = dg.TableStyles(0)
+            gcsStyle.GridColumnStyles.Clear()
+        End If
 
         'Repair Code
         Dim tbcStyle As New DataGridTextBoxColumn
@@ -313,7 +316,7 @@ Public Class clsRepairCodeTable
         gcsStyle.GridColumnStyles.Add(tbcStyle)
 
         gcsStyle.MappingName = "RepairCodeTable"
-        dg.TableStyles.Add(gcsStyle)
+        If Not dg.TableStyles.Contains(gcsStyle) Then dg.TableStyles.Add(gcsStyle)
 
     End Sub
 
