@@ -83,12 +83,12 @@ Public Class clsReturnHeaderTable
     End Function
 
     ''' <summary>
-    ''' Criteria that IsNumeric accepts go into the SQL exactly as typed. Anything else becomes
+    ''' Criteria that IsNumeric accepts go into the SQL as a plain number. Anything else becomes
     ''' "0", so a blank or text criterion still yields valid SQL.
     ''' </summary>
     Private Function SqlNumber(ByVal strValue As String) As String
         If IsNumeric(strValue) Then
-            Return strValue
+            Return CDec(strValue).ToString(System.Globalization.CultureInfo.InvariantCulture)
         Else
             Return "0"
         End If
@@ -124,8 +124,20 @@ Public Class clsReturnHeaderTable
                     Case Else
                         strTemp = " Where VendorCodeTable.VendorCode  >= '" & SqlText(strCriteria) & "' "
                 End Select
+            Case sortLocationCode, sortLocationCode.ToUpper
+                strOrderBy = " Order By LocationCodeTable.LocationCode, ReturnHeaderTable.PONumber, ReturnHeaderTable.ReturnDate"
+                cmdSQLSelect.Parameters.Clear()
+                cmdSQLSelect.Parameters.AddWithValue("@Criteria", strCriteria & "")
+                Select Case strTypeSearch
+                    Case "EXACT"
+                        strTemp = " Where LocationCodeTable.LocationCode  = @Criteria "
+                    Case "CONTAINS"
+                        strTemp = " Where LocationCodeTable.LocationCode Like '%' + @Criteria + '%' "
+                    Case Else
+                        strTemp = " Where LocationCodeTable.LocationCode  >= @Criteria "
+                End Select
             Case Else
-                ' Every sort order other than PO number and vendor code searches numerically
+                ' Every sort order other than PO number, vendor code and location code searches numerically
                 ' on the transaction number. Non-numeric criteria become 0, so "abc" gives
                 ' ReturnHeaderID >= 0 and the list starts at the lowest ID.
                 strTemp = " Where ReturnHeaderTable.ReturnHeaderID  >= " & SqlNumber(strCriteria) & " "
