@@ -185,7 +185,9 @@ Public Class clsSuppliesHeaderTable
         Dim strField As String = Me.FieldName
         Dim tsTableStyle As New DataGridTableStyle
 
-        tsTableStyle = dg.TableStyles.Item(0)
+        If dg.TableStyles.Count > 0 Then
+            tsTableStyle = dg.TableStyles.Item(0)
+        End If
 
         Dim tscPermitID As New DataGridTextBoxColumn
         With tscPermitID
@@ -252,7 +254,9 @@ Public Class clsSuppliesHeaderTable
 
         tsTableStyle.MappingName = "SuppliesHeaderTable"
 
-        dg.TableStyles.Add(tsTableStyle)
+        If Not dg.TableStyles.Contains(tsTableStyle) Then
+            dg.TableStyles.Add(tsTableStyle)
+        End If
 
     End Sub
     Public Overrides ReadOnly Property TypeCriteria() As Integer
