@@ -95,11 +95,11 @@ Public Class clsSystemControlTable
 				' Lookup results carry no company or address columns, so during a lookup those
 				' fields keep their previous values.
 				If Not PerformingLookup Then
-					fldStrAddress1 = CStr(drCurrentRow.Item("Address1"))
-					fldStrAddress2 = CStr(drCurrentRow.Item("Address2"))
-					fldStrAddress3 = CStr(drCurrentRow.Item("Address3"))
-					fldStrCompanyName = CStr(drCurrentRow.Item("CompanyName"))
-					fldStrPhoneNumber = CStr(drCurrentRow.Item("PhoneNumber"))
+					fldStrAddress1 = drCurrentRow.Item("Address1").ToString()
+					fldStrAddress2 = drCurrentRow.Item("Address2").ToString()
+					fldStrAddress3 = drCurrentRow.Item("Address3").ToString()
+					fldStrCompanyName = drCurrentRow.Item("CompanyName").ToString()
+					fldStrPhoneNumber = drCurrentRow.Item("PhoneNumber").ToString()
 				End If
 			End With
 		Else
@@ -158,7 +158,9 @@ Public Class clsSystemControlTable
 		End With
 		' This must equal dtMaster.TableName, or the grid does not apply these columns.
 		dgs.MappingName = "SystemControlTable"
-		dg.TableStyles.Add(dgs)
+		If Not dg.TableStyles.Contains(dgs) Then
+			dg.TableStyles.Add(dgs)
+		End If
 	End Sub
 
 	Public Overrides ReadOnly Property TypeCriteria() As Integer
