@@ -223,7 +223,7 @@ Public MustInherit Class clsTableStandard
 		Get
 			If Not IsNothing(dtMaster) Then Return dtMaster
 			dtMaster = New DataTable
-			Return Nothing
+			Return dtMaster
 		End Get
 	End Property
 
