@@ -235,7 +235,10 @@ Public Class clsTankCodeTable
         strMappingName = Me.FieldName
         ' Get Table Style from DataGrid
         ' Retrieve the TableStyles object.
-        tsGrid = dg.TableStyles(0)
+        If dg.TableStyles.Count > 0 Then
+            tsGrid = dg.TableStyles(0)
+        End If
+        tsGrid.GridColumnStyles.Clear()
 
         ' ID column
         dgTextBoxColTankCode = New DataGridTextBoxColumn
@@ -299,7 +302,9 @@ Public Class clsTankCodeTable
 
         ' Add our datagridcolumn to DatagridTableStyle
         tsGrid.MappingName = "TankCodeTable"
-        dg.TableStyles.Add(tsGrid)
+        If Not dg.TableStyles.Contains(tsGrid) Then
+            dg.TableStyles.Add(tsGrid)
+        End If
 
     End Sub
 
