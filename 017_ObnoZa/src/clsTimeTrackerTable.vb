@@ -95,13 +95,13 @@ Public Class clsTimeTrackerTable
                 End If
                 ' EXACT matches a single day. Every other search type lists that date and later.
                 If strTypeSearch = "EXACT" Then
-                    ' The date is written into the SQL text in the local short date format, so the
-                    ' server must read dates in that same order.
+                    ' The date is passed as a typed parameter, so the server reads it the same way
+                    ' whatever the local date order.
                     strWhere = "Where TimeTrackerTable.TrackDate " _
-                             & " = '" & dtUseDate.ToShortDateString & "' "
+                             & " = @TrackDate "
                 Else
                     strWhere = "Where TimeTrackerTable.TrackDate " _
-                             & " >= '" & dtUseDate.ToShortDateString & "' "
+                             & " >= @TrackDate "
                 End If
 
                 ' Employee code is the second key, so records within one day keep a stable order.
@@ -132,6 +132,7 @@ Public Class clsTimeTrackerTable
         ' The parameter is added on every path, so the command always carries @Criteria whichever
         ' Where clause was built.
         cmdSQLSelect.Parameters.AddWithValue("@Criteria", strCriteria & "")
+        cmdSQLSelect.Parameters.AddWithValue("@TrackDate", dtUseDate.Date)
     End Sub
 
     Protected Overrides Sub CreateLookForward()
@@ -252,7 +253,10 @@ Public Class clsTimeTrackerTable
         strMappingName = Me.FieldName
         ' Get Table Style from DataGrid
         ' Retrieve the TableStyles object.
-        tsGrid = dg.TableStyles(0)
+        If dg.TableStyles.Count > 0 Then
+            tsGrid = dg.TableStyles(0)
+            tsGrid.GridColumnStyles.Clear()
+        End If
 
         ' ID column
         dgTextBoxColEmployeeCode = New DataGridTextBoxColumn
@@ -319,7 +323,7 @@ Public Class clsTimeTrackerTable
 
         ' Add our datagridcolumn to DatagridTableStyle
         tsGrid.MappingName = "TimeTrackerTable"
-        dg.TableStyles.Add(tsGrid)
+        If Not dg.TableStyles.Contains(tsGrid) Then dg.TableStyles.Add(tsGrid)
 
     End Sub
 
