@@ -225,6 +225,7 @@ Public Class clsTireFlatTable
         If Not blnEmpty Then
             ' Only FlatDate is null-checked. The other columns must hold values, because a DBNull
             ' cannot convert to these field types and the assignment throws.
+            fldIntTireFlatID = drCurrentRow.Item("TireFlatID")
             fldIntTireID = drCurrentRow.Item("TireID")
             fldStrTireCode = drCurrentRow.Item("TireCode")
             fldIntTireLocationID = drCurrentRow.Item("TireLocationID")
@@ -332,9 +333,12 @@ Public Class clsTireFlatTable
 
         strNameField = Me.FieldName
 
-        ' The grid must already hold a table style at index 0, or Item(0) throws. The columns
-        ' below are appended to that style.
-        mytablestyle = dg.TableStyles.Item(0)
+        ' If the grid already holds a table style at index 0, that style is reused with its
+        ' columns cleared.
+        If dg.TableStyles.Count > 0 Then
+            mytablestyle = dg.TableStyles.Item(0)
+            mytablestyle.GridColumnStyles.Clear()
+        End If
 
         ' Define the table style
         With mytablestyle
@@ -450,7 +454,7 @@ Public Class clsTireFlatTable
 
         'Add the table style to the Table Styles.  This identifies the table style
         ' for this particular table grid.
-        dg.TableStyles.Add(mytablestyle)
+        If Not dg.TableStyles.Contains(mytablestyle) Then dg.TableStyles.Add(mytablestyle)
 
     End Sub
 
