@@ -361,6 +361,7 @@ Public Class clsTireInventoryTable
 		Dim strTable As String = FieldName
 		
 		tsTable = dg.TableStyles.Item(0)
+		tsTable.GridColumnStyles.Clear()
 		
 		theTextCol = New DataGridTextBoxColumn
 		With theTextCol
@@ -475,7 +476,7 @@ Public Class clsTireInventoryTable
 		' The style applies only to a table named TireInventoryTable, the name CreateTable gives
 		' dtMaster.
 		tsTable.MappingName = "TireInventoryTable"
-		dg.TableStyles.Add(tsTable)
+		If Not dg.TableStyles.Contains(tsTable) Then dg.TableStyles.Add(tsTable)
 		
 	End Sub
 	
