@@ -132,6 +132,7 @@ Public Class clsTireRetreadTable
             blnParameter = True
         End If
         If blnParameter = False Then
+            fldIntTireRetreadID = drCurrentRow.Item("TireRetreadID")
             fldIntTireID = drCurrentRow.Item("TireID")
             fldStrTireCode = drCurrentRow.Item("TireCode")
             fldIntVendorID = drCurrentRow("VendorID")
@@ -148,11 +149,12 @@ Public Class clsTireRetreadTable
             fldSngRetreadCost = drCurrentRow("RetreadCost")
             fldSngRetreadMiles = drCurrentRow("RetreadMiles")
 
-            fldStrRetreadInvoice = drCurrentRow("RetreadInvoice")
-            fldStrRetreadNote = drCurrentRow.Item("RetreadNote")
+            fldStrRetreadInvoice = IIf(IsDBNull(drCurrentRow("RetreadInvoice")), Space(0), drCurrentRow("RetreadInvoice"))
+            fldStrRetreadNote = IIf(IsDBNull(drCurrentRow.Item("RetreadNote")), Space(0), drCurrentRow.Item("RetreadNote"))
 
 
         Else
+            fldIntTireRetreadID = 0
             fldIntTireID = 0
             fldStrTireCode = Space(0)
             fldIntVendorID = 0
