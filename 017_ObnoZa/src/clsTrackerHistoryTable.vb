@@ -365,8 +365,11 @@ Public Class clsTrackerHistoryTable
             fldD_StartDateTime = CDate(drCurrentRow.Item("StartDateTime"))
             fldD_StopDateTime = CDate(drCurrentRow.Item("StopDateTime"))
             fldSngStartOdometer = CSng(drCurrentRow.Item("StartOdometer"))
+            fldSngStopOdometer = CSng(drCurrentRow.Item("StopOdometer"))
             fldSngStartHourMeter = CSng(drCurrentRow.Item("StartHourMeter"))
+            fldSngStopHourMeter = CSng(drCurrentRow.Item("StopHourMeter"))
             fldSngStartOtherMeter = CSng(drCurrentRow.Item("StartOtherMeter"))
+            fldSngStopOtherMeter = CSng(drCurrentRow.Item("StopOtherMeter"))
             fldSngHourlyRate = CSng(drCurrentRow.Item("HourlyRate"))
             fldSngDailyRate = CSng(drCurrentRow.Item("DailyRate"))
             fldSngWeeklyRate = CSng(drCurrentRow.Item("WeeklyRate"))
@@ -412,8 +415,11 @@ Public Class clsTrackerHistoryTable
             fldD_StartDateTime = Today
             fldD_StopDateTime = Today
             fldSngStartOdometer = 0
+            fldSngStopOdometer = 0
             fldSngStartHourMeter = 0
+            fldSngStopHourMeter = 0
             fldSngStartOtherMeter = 0
+            fldSngStopOtherMeter = 0
             fldSngHourlyRate = 0
             fldSngDailyRate = 0
             fldSngWeeklyRate = 0
@@ -455,6 +461,7 @@ Public Class clsTrackerHistoryTable
             .Add(sortJobCode)
             .Add(sortLocationCode)
             .Add(sortVendorCode)
+            .Add(sortOtherCode)
         End With
         ' The default sort is by unit code.
         SortOrder = sortUnitID
@@ -482,9 +489,12 @@ Public Class clsTrackerHistoryTable
         Dim tsMaster As DataGridTableStyle = New DataGridTableStyle
 
         MasterTableName = FieldName()
-        ' This replaces the style created above with the grid's first existing style. The grid
-        ' must already hold at least one table style.
-        tsMaster = dg.TableStyles.Item(0)
+        ' If the grid already holds a table style, this replaces the style created above with the
+        ' grid's first existing style, whose columns are rebuilt below.
+        If dg.TableStyles.Count > 0 Then
+            tsMaster = dg.TableStyles.Item(0)
+            tsMaster.GridColumnStyles.Clear()
+        End If
 
         'unit id column
         Dim csMaster As DataGridTextBoxColumn = New DataGridTextBoxColumn
@@ -576,7 +586,7 @@ Public Class clsTrackerHistoryTable
 
         cbcActive = New DataGridBoolColumn
         With cbcActive
-            .MappingName = "ON RENT"
+            .MappingName = "OnRent"
             .HeaderText = "ON RENT"
             .ReadOnly = True
             .Width = 60
@@ -622,7 +632,9 @@ Public Class clsTrackerHistoryTable
 
         ' This must equal the name of the table that is bound to the grid.
         tsMaster.MappingName = "TrackerHistoryTable"
-        dg.TableStyles.Add(tsMaster)
+        If Not dg.TableStyles.Contains(tsMaster) Then
+            dg.TableStyles.Add(tsMaster)
+        End If
     End Sub
 
     Public Overrides ReadOnly Property TypeCriteria() As Integer
