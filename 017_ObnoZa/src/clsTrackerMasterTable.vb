@@ -406,6 +406,7 @@ Public Class clsTrackerMasterTable
             .Add(sortJobCode)
             .Add(sortLocationCode)
             .Add(sortVendorCode)
+            .Add(sortOtherCode)
 
         End With
         ' SortOrder and TypeSearch are given values before InitializeDataTable runs, so the
@@ -520,7 +521,7 @@ Public Class clsTrackerMasterTable
         chkActive = New DataGridBoolColumn()
 
         With chkActive
-            .MappingName = "ON RENT"
+            .MappingName = "OnRent"
             .HeaderText = "ON RENT"
             .ReadOnly = True
             .Width = 60
