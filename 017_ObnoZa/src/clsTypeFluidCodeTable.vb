@@ -292,7 +292,7 @@ Public Class clsTypeFluidCodeTable
             End With
             .GridColumnStyles.Add(TextCol7)
             .MappingName = "TypeFluidCodeTable"
-            dg.TableStyles.Add(ts1)
+            If Not dg.TableStyles.Contains(ts1) Then dg.TableStyles.Add(ts1)
         End With
     End Sub
     ''' <summary>
