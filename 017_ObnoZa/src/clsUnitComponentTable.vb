@@ -309,9 +309,10 @@ Public Class clsUnitComponentTable
         Dim strMapName As String = FieldName
         Dim tsInvoice As New DataGridTableStyle
 
-        ' The grid must already hold a table style at index 0, and the new columns are added to
-        ' that style.
+        ' The grid must already hold a table style at index 0, and the new columns replace that
+        ' style's columns.
         tsInvoice = dg.TableStyles(0)
+        tsInvoice.GridColumnStyles.Clear()
 
         Dim txtUnitCode As New DataGridTextBoxColumn
         With txtUnitCode
@@ -421,7 +422,9 @@ Public Class clsUnitComponentTable
         ' This must match the table name in CreateTable and InitializeClass, or the grid will not
         ' apply these column styles.
         tsInvoice.MappingName = "UnitComponentTable"
-        dg.TableStyles.Add(tsInvoice)
+        If Not dg.TableStyles.Contains(tsInvoice) Then
+            dg.TableStyles.Add(tsInvoice)
+        End If
 
     End Sub
 
