@@ -317,9 +317,12 @@ Public Class clsUnitMasterTable
 
         Dim strPK As String '--Name of the field for the primary key
         strPK = FieldName
-        ' The grid must already have at least one table style. That style is used here instead of
-        ' the new one declared above.
-        tsDetail = dg.TableStyles.Item(0)
+        ' If the grid already has a table style, that style is reused and its columns are rebuilt.
+        ' Otherwise the new one declared above is used.
+        If dg.TableStyles.Count > 0 Then
+            tsDetail = dg.TableStyles.Item(0)
+            tsDetail.GridColumnStyles.Clear()
+        End If
 
         ' Columns appear left to right in the order they are added here. Each MappingName must
         ' name a column returned by the select query.
@@ -521,7 +524,9 @@ Public Class clsUnitMasterTable
         ' The mapping name must equal the DataTable name set in CreateTable, or the grid shows its
         ' default columns.
         tsDetail.MappingName = "UnitMasterTable"
-        dg.TableStyles.Add(tsDetail)
+        If Not dg.TableStyles.Contains(tsDetail) Then
+            dg.TableStyles.Add(tsDetail)
+        End If
 
     End Sub
     Public Overrides ReadOnly Property TypeCriteria() As Integer
