@@ -299,7 +299,7 @@ Public Class clsUnitMeterTable
 
         gridTextColumn = New System.Windows.Forms.DataGridTextBoxColumn
         With gridTextColumn
-            .Format = "c"
+            .Format = ""
             .FormatInfo = Nothing
             .MappingName = "Reading"
             .HeaderText = "Reading"
