@@ -308,12 +308,14 @@ Public Class clsUnitPMScheduleTable
             fldIntLastOther = drCurrentRow.Item("LastOther")
 
         Else
-            ' The unit status code and ActivePMs fields are not set in this branch, so they keep
-            ' whatever the previous row or the initializers left.
+            ' The unit status code and ActivePMs fields are reset to the same values as their
+            ' initializers.
             fldIntScheduleID = 0
             fldIntUnitID = 0
             fldStrUnitCode = Space(0)
             fldB_Active = True
+            fldStrUnitStatusCode = Space(0)
+            fldBActivePMs = True
             ' New rows start with RepairID 1, not the 0 used by the field initializer.
             fldIntRepairID = 1
             fldStrRepairCode = Space(0)
