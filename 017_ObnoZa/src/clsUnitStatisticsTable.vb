@@ -256,10 +256,9 @@ Public Class clsUnitStatisticsTable
             fldIntUnitID = 0
             fldStrUnitCode = Space(0)
             fldB_Active = True
-            ' The default date is the first of the current month, built as month/day/year text:
-            ' month 7 gives "7/01/" followed by the year. The String-to-Date conversion uses the
-            ' current culture.
-            fldDStatDate = CStr(Today.Month) & "/01/" & CStr(Today.Year)
+            ' The default date is the first of the current month, built from the year and month
+            ' numbers, so the current culture does not affect it.
+            fldDStatDate = New Date(Today.Year, Today.Month, 1)
             fldSngPartCost = 0
             fldSngLaborCost = 0
             fldSngOtherCost = 0
