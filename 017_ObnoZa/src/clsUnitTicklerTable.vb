@@ -100,6 +100,9 @@ Public Class clsUnitTicklerTable
                         strWhereClause = " Where UnitMasterTable.UnitCode  >= @Criteria "
                 End Select
         End Select
+        If Filter = "ACTIVE" Then
+            strWhereClause = strWhereClause & If(strWhereClause.Trim.Length = 0, " Where ", " And ") & "UnitMasterTable.Active = 1 "
+        End If
         ' The same command is rebuilt on every search. Clearing first keeps @Criteria from being
         ' added a second time.
         cmdSQLSelect.Parameters.Clear()
@@ -156,7 +159,11 @@ Public Class clsUnitTicklerTable
             Else
                 fldDScheduledDate = Nothing
             End If
-            fldStrNotes = drCurrentRow.Item("Notes")
+            If Not IsDBNull(drCurrentRow.Item("Notes")) Then
+                fldStrNotes = drCurrentRow.Item("Notes")
+            Else
+                fldStrNotes = Space(0)
+            End If
             ' The meters are Double columns stored in Integer fields. With Option Strict Off they
             ' are rounded to the nearest even integer on ties, so 1234.5 gives 1234 and 1235.5
             ' gives 1236. A value beyond the Int32 range raises an OverflowException.
