@@ -29,9 +29,9 @@ Public Class frmUnitPMReports
                 lookFirstCode.InitializeLookup(Me.SQLConnection, FirstCodeLook, Me, "NONE")
                 lookLastCode.InitializeLookup(Me.SQLConnection, LastCodeLook, Me, "NONE")
                 lookFirstCode.GetFirstCode()
-                lookFirstCode.Enabled = True
+                lookFirstCode.Enabled = cmbSelectReport.Text <> "TRACKER PM SCHEDULE LIST"
                 lookLastCode.GetLastCode()
-                lookLastCode.Enabled = True
+                lookLastCode.Enabled = cmbSelectReport.Text <> "TRACKER PM SCHEDULE LIST"
 
             Case "BY REPAIR CODE" 'Can sort by Repair Code, Description
                 FirstCodeLook = "RepairCodeTable"
@@ -39,9 +39,9 @@ Public Class frmUnitPMReports
                 lookFirstCode.InitializeLookup(Me.SQLConnection, FirstCodeLook, Me, "NONE")
                 lookLastCode.InitializeLookup(Me.SQLConnection, LastCodeLook, Me, "NONE")
                 lookFirstCode.GetFirstCode()
-                lookFirstCode.Enabled = True
+                lookFirstCode.Enabled = cmbSelectReport.Text <> "TRACKER PM SCHEDULE LIST"
                 lookLastCode.GetLastCode()
-                lookLastCode.Enabled = True
+                lookLastCode.Enabled = cmbSelectReport.Text <> "TRACKER PM SCHEDULE LIST"
 
             Case Else
 
@@ -81,9 +81,8 @@ Public Class frmUnitPMReports
                     .Items.Add("DETAIL REPORT")
                     .Text = "SUMMARY REPORT"
                 End With
-                ' The code range is disabled for this report type.
-                lookFirstCode.Enabled = False
-                lookLastCode.Enabled = False
+                lookFirstCode.Enabled = True
+                lookLastCode.Enabled = True
 
 
             Case "TRACKER PM SCHEDULE LIST"
