@@ -169,9 +169,9 @@ Public Class frmUnitPMReports
         lookFirstCode.InitializeLookup(Me.SQLConnection, strTempName, Me, Me.SecurityID, Me.SystemID, "NONE")
         lookLastCode.InitializeLookup(Me.SQLConnection, strTempName, Me, Me.SecurityID, Me.SystemID, "NONE")
         lookFirstCode.GetFirstCode()
-        lookFirstCode.Enabled = True
+        lookFirstCode.Enabled = cmbSelectReport.Text <> "TRACKER PM SCHEDULE LIST"
         lookLastCode.GetLastCode()
-        lookLastCode.Enabled = True
+        lookLastCode.Enabled = cmbSelectReport.Text <> "TRACKER PM SCHEDULE LIST"
         Me.ResumeLayout()
     End Sub
     Private Sub cmbSelectReport_SelectedValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbSelectReport.SelectedValueChanged
