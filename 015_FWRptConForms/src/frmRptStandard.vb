@@ -34,6 +34,8 @@ Public Class frmRptStandard
         strFormName = Me.Name
         Try
             Me.Tag = "frmReport"
+            HelpProvider1.SetShowHelp(Me, True)
+            HelpProvider1.SetHelpNavigator(Me, HelpNavigator.KeywordIndex)
             Me.Top = FWRptShared.modWindowLocation.Top(strFormName)
             Me.Left = FWRptShared.modWindowLocation.Left(strFormName)
             MainToolBar.PrintButtonEnabled = True
@@ -67,10 +69,8 @@ Public Class frmRptStandard
 
     Private Sub frmRptStandard_HelpRequested(ByVal sender As Object, ByVal hlpevent As System.Windows.Forms.HelpEventArgs) Handles MyBase.HelpRequested
         Try
-            ' Help is set up on request, so HelpPath can change after the form is created.
-            HelpProvider1.SetShowHelp(Me, True)
+            ' The help file is set on request, so HelpPath can change after the form is created.
             HelpProvider1.HelpNamespace = strHelpPath
-            HelpProvider1.SetHelpNavigator(Me, HelpNavigator.KeywordIndex)
         Catch sqlErr As SqlException
             Dim frmTemp As New FWRptShared.frmDisplayError
             frmTemp.SQLError = sqlErr
@@ -88,7 +88,7 @@ Public Class frmRptStandard
     End Sub
 
     Public Overrides Function PreProcessMessage(ByRef msg As System.Windows.Forms.Message) As Boolean
-		If MdiParent.PreProcessMessage(msg) Then Return True
+		If Not IsNothing(MdiParent) AndAlso MdiParent.PreProcessMessage(msg) Then Return True
 		Return MyBase.PreProcessMessage(msg)
 	End Function
 
