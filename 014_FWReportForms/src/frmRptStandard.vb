@@ -101,6 +101,8 @@ Public Class frmRptStandard
             ' The tag is set before the position is read, so it is applied even when reading the
             ' position fails.
             Me.Tag = "frmReport"
+            HelpProvider1.SetShowHelp(Me, True)
+            HelpProvider1.SetHelpNavigator(Me, Windows.Forms.HelpNavigator.KeywordIndex)
 
             'Set window location
             Top = CInt(FWShared.modWindowLocation.Top(strFormName))
@@ -143,11 +145,9 @@ Public Class frmRptStandard
     Private Sub frmRptStandard_HelpRequested(ByVal sender As Object, ByVal hlpevent As System.Windows.Forms.HelpEventArgs) Handles MyBase.HelpRequested
 
         Try
-            HelpProvider1.SetShowHelp(Me, True)
             ' The help file path is read on every help request, so a change to HelpPath takes
             ' effect without reloading the form.
             HelpProvider1.HelpNamespace = strHelpPath
-            HelpProvider1.SetHelpNavigator(Me, Windows.Forms.HelpNavigator.KeywordIndex)
         Catch oSQLException As SqlClient.SqlException
             Dim dg As New Global.fwshared.frmDisplayError()
             dg.SQLError = oSQLException
@@ -168,14 +168,13 @@ Public Class frmRptStandard
     End Sub
 
     ''' <summary>
-    ''' This form must be shown as an MDI child, because MdiParent is used here without a check.
-    ''' Forwarding the message lets the parent's shortcut keys work while focus is inside this
-    ''' window.
+    ''' Forwarding the message to the MDI parent, when there is one, lets the parent's shortcut
+    ''' keys work while focus is inside this window.
     ''' </summary>
     Public Overrides Function PreProcessMessage(ByRef msg As System.Windows.Forms.Message) As Boolean
 
         'Make sure the shortcut keys active even when the focus isn't set to the MDI container
-        If MdiParent.PreProcessMessage(msg) Then Return True
+        If Not IsNothing(MdiParent) AndAlso MdiParent.PreProcessMessage(msg) Then Return True
         Return MyBase.PreProcessMessage(msg)
 
     End Function
