@@ -188,6 +188,20 @@ Public Class ConDemoReportTests
     End Sub
 
     <Fact>
+    Public Sub ADuePMListPrintsTheDuePMsOfTheUnitsInTheCodeRangeTypedOnItsForm()
+        AddUnits("DP-", "UnitPMScheduleTable", "ServiceDays", 30, "LastDate", Today.AddDays(-60))
+
+        Dim strPrinted As String = PrintReport("&PM Schedule Reprorts", Sub(ctl)
+                                                                           Choose(ctl, "cmbSelectReport", "DUE PM LIST")
+                                                                           Assert.True(ctl("lookFirstCode").Enabled AndAlso ctl("lookLastCode").Enabled)
+                                                                           ctl("lookFirstCode").Text = "DP-EAST"
+                                                                           ctl("lookLastCode").Text = "DP-EAST"
+                                                                       End Sub)
+
+        Assert.Equal(New String() {"DP-EAST"}, Listed(strPrinted, "DP-"))
+    End Sub
+
+    <Fact>
     Public Sub APreTripInspectionListPrintsTheFailedInspectionsOfTheCompaniesInRange()
         AddUnits("PF-", "PreTripInspectionTable", "InspectionDateTime", Today.AddDays(-1), "PassedInspection", False)
         AddUnits("PP-", "PreTripInspectionTable", "InspectionDateTime", Today.AddDays(-1), "PassedInspection", True)
