@@ -189,11 +189,11 @@ Public Class FWNumber
     End Sub
 
     ''' <summary>
-    ''' Through TextChanged this also sets Value to 0, replacing any value assigned before the
+    ''' Shows the current Value in the field's format, keeping any value assigned before the
     ''' control was created.
     ''' </summary>
     Protected Overrides Sub OnCreateControl()
-        Me.Text = "0"
+        Me.FormatNow(Me.Value)
         Me.Refresh()
     End Sub
 
