@@ -137,8 +137,8 @@ Public Class FWNumber
 		bHasFocus = False
 	End Sub
 	''' <summary>
-	''' Setting Text to "0" also sets Value to 0 through TextChanged, so any Value or Text set
-	''' before creation is lost.
+	''' Shows the current Value in the field's format, keeping any Value or Text set before
+	''' creation.
 	''' </summary>
 	Protected Overrides Sub OnCreateControl()
 		'*************************************************************
@@ -147,7 +147,7 @@ Public Class FWNumber
 		'				default here has more priority than setting it
 		'				in properties
 		'*************************************************************
-		Me.Text = "0"
+		FormatNow(Me.Value)
 		Me.Refresh()
 	End Sub
 	''' <summary>
