@@ -6,6 +6,9 @@ Partial Class FWTextBox
             If Not (components Is Nothing) Then
                 components.Dispose()
             End If
+            If Not (ErrorProvider1 Is Nothing) Then
+                ErrorProvider1.Dispose()
+            End If
         End If
         MyBase.Dispose(disposing)
     End Sub
