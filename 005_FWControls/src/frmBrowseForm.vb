@@ -268,9 +268,11 @@ Public Class frmBrowseForm
 				FWShared.modWindowLocation.Height(strTitle) = Me.Height.ToString
 			End If
 
-			' State is written only when the form is not Normal.
+			' State is written on every close, so a Normal close replaces an earlier saved state.
 			If Me.WindowState <> System.Windows.Forms.FormWindowState.Normal Then
 				FWShared.modWindowLocation.State(strTitle) = Me.WindowState
+			Else
+				FWShared.modWindowLocation.State(strTitle) = System.Windows.Forms.FormWindowState.Normal
 			End If
 
 		Catch excpt As SqlClient.SqlException
