@@ -42,4 +42,27 @@ Public Class ControlTests
             Assert.Equal(0.01D, CDec(CallByName(numPercent, "Value", CallType.Get)))
         Next
     End Sub
+
+    ''' <summary>A number box on a tab page not shown yet keeps the figure put in it when the user turns
+    ''' to that page (as on the tabs of the system control and tire screens).</summary>
+    <Fact>
+    Public Sub ANumberBoxOnALaterTabPageKeepsItsFigureWhenThePageIsShown()
+        For Each numAmount As TextBox In New TextBox() {New FWControls.FWNumber, New FWRptControls.FWNumber}
+            Using frm As New Form
+                Dim tabMain As New TabControl
+                Dim tpFirst As New TabPage
+                Dim tpSecond As New TabPage
+                tabMain.TabPages.Add(tpFirst)
+                tabMain.TabPages.Add(tpSecond)
+                tpSecond.Controls.Add(numAmount)
+                frm.Controls.Add(tabMain)
+                frm.Show()
+                numAmount.Text = "25"
+                tabMain.SelectedTab = tpSecond
+                Application.DoEvents()
+                Assert.Equal(25D, CDec(CallByName(numAmount, "Value", CallType.Get)))
+                Assert.Contains("25", numAmount.Text)
+            End Using
+        Next
+    End Sub
 End Class
