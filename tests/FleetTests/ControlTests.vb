@@ -66,3 +66,41 @@ Public Class ControlTests
         Next
     End Sub
 End Class
+
+''' <summary>The browse windows of the lookups of both families, opened from the lookup's button.</summary>
+Public Class BrowseWindowTests
+    Implements IClassFixture(Of TestDatabase)
+
+    Private ReadOnly cn As SqlClient.SqlConnection
+
+    Public Sub New(ByVal db As TestDatabase)
+        cn = db.Connection
+    End Sub
+
+    ''' <summary>A browse window closed maximized once (its stored state MAXIMIZED) and then closed in
+    ''' normal state stores NORMAL, so it no longer reopens maximized.</summary>
+    <Fact>
+    Public Sub ABrowseWindowClosedInNormalStateNoLongerReopensMaximized()
+        Using frm As New Form
+            Dim lookB As New FWRptControls.FWLookUp
+            Dim lookA As New FWControls.FWLookUp
+            frm.Controls.Add(lookB)
+            frm.Controls.Add(lookA)
+            frm.Show()
+            lookB.InitializeLookup(cn, "SystemControlTable", frm, "NONE")
+            lookA.InitializeLookup(cn, "CustomerCodeTable", frm, 0, 1, "NONE")
+            Dim strTitleB As String = lookB.TableClass.TableName & "BrowseWindow"
+            Dim strTitleA As String = lookA.TableClass.TableName & "BrowseWindow"
+            FWRptShared.modWindowLocation.State(strTitleB) = FormWindowState.Maximized
+            FWShared.modWindowLocation.State(strTitleA) = FormWindowState.Maximized
+            Using watch As New ModalWatch(frm)
+                watch.FillIn = Sub(frmBrowse) frmBrowse.WindowState = FormWindowState.Normal
+                CType(FormSteps.FindControl(lookB, "btnLookup"), Button).PerformClick()
+                CType(FormSteps.FindControl(lookA, "btnLookup"), Button).PerformClick()
+                Assert.True(watch.Closed.Count = 2, watch.Shown)
+            End Using
+            Assert.Equal(FormWindowState.Normal, FWRptShared.modWindowLocation.State(strTitleB))
+            Assert.Equal(FormWindowState.Normal, FWShared.modWindowLocation.State(strTitleA))
+        End Using
+    End Sub
+End Class
