@@ -501,7 +501,7 @@ Public Class clsAdjustmentHeaderTable
 
     Public Overrides ReadOnly Property LookupCode() As String
         Get
-            If Not IsNothing(drCurrentRow) Then
+            If Not IsNothing(drCurrentRow) AndAlso Not IsDBNull(drCurrentRow(0)) Then
                 Return drCurrentRow.Item("AdjustmentHeaderID")
             Else
                 Return Space(0)
