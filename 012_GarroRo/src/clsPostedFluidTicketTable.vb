@@ -893,8 +893,8 @@ Public Class clsPostedFluidTicketTable
 	'''Return the current row LookupCode
 	Public Overrides ReadOnly Property LookupCode As String
 		Get
-            If Not IsNothing(drCurrentRow) Then
-                ' Gives the ticket ID as text, and "0" when there is no current row.
+            If Not IsNothing(drCurrentRow) AndAlso Not IsDBNull(drCurrentRow.Item("TicketID")) Then
+                ' Gives the ticket ID as text, and "0" when there is no current row or no ID yet.
                 Return CType(drCurrentRow.Item("TicketID"), String)
             Else
                 Return "0"
