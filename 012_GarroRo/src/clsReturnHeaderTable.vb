@@ -201,8 +201,23 @@ Public Class clsReturnHeaderTable
                         strWhereClause = " Where VendorCodeTable.VendorCode  >= '" & SqlText(Me.Criteria) & "' "
                 End Select
 
-            ' Any sort without a case of its own lands here and lists by transaction number,
-            ' including LOCATION CODE.
+            Case sortLocationCode, sortLocationCode.ToUpper()
+                'sort by location code
+                strOrderClause = " Order By LocationCodeTable.LocationCode, ReturnHeaderTable.PONumber, ReturnHeaderTable.ReturnDate"
+                cmdSQLSelect.Parameters.Clear()
+                cmdSQLSelect.Parameters.AddWithValue("@Criteria", Me.Criteria & "")
+
+                'now create WHERE clause
+                Select Case strTypeSearch
+                    Case "EXACT"
+                        strWhereClause = " Where LocationCodeTable.LocationCode  = @Criteria "
+                    Case "CONTAINS"
+                        strWhereClause = " Where LocationCodeTable.LocationCode Like '%' + @Criteria + '%' "
+                    Case Else
+                        strWhereClause = " Where LocationCodeTable.LocationCode  >= @Criteria "
+                End Select
+
+            ' Any sort without a case of its own lands here and lists by transaction number.
             Case Else
                 'sort by ID
                 strWhereClause = " Where ReturnHeaderTable.ReturnHeaderID  >= " & Str(Val(Me.Criteria)) & " "
