@@ -343,11 +343,12 @@ Public Class clsROHeaderTable
                 strOrderCriteria = " Order By ROHeaderTable.ROHeaderID"
                 'Make sure we have a number
                 If Not IsNumeric(Criteria) Then Criteria = "0"
+                Dim strNumCriteria As String = CDec(Criteria).ToString(System.Globalization.CultureInfo.InvariantCulture)
                 Select Case strTypeSearch
                     Case "EXACT"
-                        strWhereCriteria = " Where (ROHeaderTable.ROHeaderID  = " & Criteria & ") "
+                        strWhereCriteria = " Where (ROHeaderTable.ROHeaderID  = " & strNumCriteria & ") "
                     Case Else
-                        strWhereCriteria = " Where (ROHeaderTable.ROHeaderID  >= " & Criteria & ") "
+                        strWhereCriteria = " Where (ROHeaderTable.ROHeaderID  >= " & strNumCriteria & ") "
                 End Select
         End Select
 
