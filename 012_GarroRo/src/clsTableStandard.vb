@@ -286,13 +286,12 @@ Public MustInherit Class clsTableStandard
         'Accepts: Nothing.
         'Returns: DataTable variable.
         Get
-            ' When no table exists, the first call creates one but still returns Nothing. Only
-            ' later calls return the new table.
+            ' When no table exists, a new one is created and returned.
             If Not IsNothing(dtMaster) Then
                 Return dtMaster
             Else
                 dtMaster = New DataTable
-                Return Nothing
+                Return dtMaster
             End If
         End Get
     End Property
