@@ -323,6 +323,7 @@ Public Class clsTireFlatTable
 
         If blnNothingData = False Then
             '-- Поле, идентифицирующие шину на унита
+            fldIntTireFlatID = CType(drCurrentRow("TireFlatID"), Integer)
             fldIntTireID = CType(drCurrentRow("TireID"), Integer)
             fldStrTireCode = CType(drCurrentRow("TireCode"), String)
             fldIntTireLocationID = CType(drCurrentRow("TireLocationID"), Integer)
