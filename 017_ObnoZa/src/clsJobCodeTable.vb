@@ -41,7 +41,7 @@ Public Class clsJobCodeTable
 
     Protected Overrides Function GetBasicSelectCommand() As String
         ' You can limit the number of records here
-        Return "SELECT TOP " & intMaxRecords.ToString & " JobCodeTable.Active, JobCodeTable.JobCode, JobCodeTable.Phone, JobCodeTable.Fax, CustomerCodeTable.CustomerCode " & _
+        Return "SELECT TOP " & intMaxRecords.ToString & " JobCodeTable.JobID, JobCodeTable.Active, JobCodeTable.JobCode, JobCodeTable.Phone, JobCodeTable.Fax, CustomerCodeTable.CustomerCode " & _
                 "FROM JobCodeTable INNER JOIN " & _
                 "CustomerCodeTable ON JobCodeTable.CustomerID = CustomerCodeTable.CustomerID "
     End Function
