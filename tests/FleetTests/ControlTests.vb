@@ -103,4 +103,21 @@ Public Class BrowseWindowTests
             Assert.Equal(FormWindowState.Normal, FWShared.modWindowLocation.State(strTitleA))
         End Using
     End Sub
+
+    ''' <summary>The job code lookup of the job code report form (015) opens its browse list and takes
+    ''' the job picked there.</summary>
+    <Fact>
+    Public Sub AJobCodePickedInTheBrowseListOfItsLookupFillsTheLookup()
+        Using frm As New Form
+            Dim lookJob As New FWRptControls.FWLookUp
+            frm.Controls.Add(lookJob)
+            frm.Show()
+            lookJob.InitializeLookup(cn, "JobCodeTable", frm, "NONE")
+            Using watch As New ModalWatch(frm)
+                CType(FormSteps.FindControl(lookJob, "btnLookup"), Button).PerformClick()
+                Assert.True(watch.Closed.Count = 1, watch.Shown)
+            End Using
+            Assert.Equal("UNKNOWN", lookJob.Text)
+        End Using
+    End Sub
 End Class
