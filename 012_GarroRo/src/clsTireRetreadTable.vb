@@ -166,12 +166,13 @@ Public Class clsTireRetreadTable
         End If
 
         If Not blnNewRow Then
+            Me.fldIntTireRetreadID = drCurrentRow.Item("TireRetreadID")
             Me.fldIntTireID = drCurrentRow.Item("TireID")
             Me.fldStrTireCode = drCurrentRow.Item("TireCode")
             Me.fldIntVendorID = drCurrentRow.Item("VendorID")
             Me.fldStrVendorCode = drCurrentRow.Item("VendorCode")
-            ' RetreadDate is the only column checked for DBNull. The other columns must hold
-            ' values, or these assignments throw.
+            ' RetreadDate, RetreadInvoice and RetreadNote are checked for DBNull. The other
+            ' columns must hold values, or these assignments throw.
             If Not IsDBNull(drCurrentRow.Item("RetreadDate")) Then
                 Me.fldDRetreadDate = drCurrentRow.Item("RetreadDate")
             Else
@@ -180,9 +181,10 @@ Public Class clsTireRetreadTable
             ' The table holds cost and miles as Double, and they are narrowed to Single here.
             Me.fldSngRetreadCost = drCurrentRow.Item("RetreadCost")
             Me.fldSngRetreadMiles = drCurrentRow.Item("RetreadMiles")
-            Me.fldStrRetreadInvoice = drCurrentRow.Item("RetreadInvoice")
-            Me.fldStrRetreadNote = drCurrentRow.Item("RetreadNote")
+            Me.fldStrRetreadInvoice = IIf(IsDBNull(drCurrentRow.Item("RetreadInvoice")), Space(0), drCurrentRow.Item("RetreadInvoice"))
+            Me.fldStrRetreadNote = IIf(IsDBNull(drCurrentRow.Item("RetreadNote")), Space(0), drCurrentRow.Item("RetreadNote"))
         Else
+            Me.fldIntTireRetreadID = 0
             Me.fldIntTireID = 0
             Me.fldStrTireCode = Space(0)
             Me.fldIntVendorID = 0
