@@ -570,6 +570,7 @@ Public Class clsTrackerHistoryTable
             .Add(sortJobCode)
             .Add(sortLocationCode)
             .Add(sortVendorCode)
+            .Add(sortOtherCode)
         End With
         ' SortOrder and TypeSearch must hold the exact strings CreateSelectCommand compares. The
         ' defaults give a FIND FIRST search by unit code. InitializeDataTable runs last, after
