@@ -554,6 +554,7 @@ Public Class clsTrackerMasterTable
             .Add(sortJobCode)
             .Add(sortLocationCode)
             .Add(sortVendorCode)
+            .Add(sortOtherCode)
 
         End With
         SortOrder = sortUnitID
