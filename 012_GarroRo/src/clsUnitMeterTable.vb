@@ -369,8 +369,7 @@ Public Class clsUnitMeterTable
 
         col1 = New DataGridTextBoxColumn
         With col1
-            ' The "c" format shows Reading as currency in the current culture.
-            .Format = "c"
+            .Format = ""
             .FormatInfo = Nothing
             .MappingName = "Reading"
             .HeaderText = "Reading"
