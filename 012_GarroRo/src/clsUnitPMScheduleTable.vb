@@ -467,6 +467,8 @@ Public Class clsUnitPMScheduleTable
             fldIntUnitID = 0
             fldStrUnitCode = Space(0)
             fldB_Active = True
+            fldStrUnitStatusCode = Space(0)
+            fldBActivePMs = True
             fldIntRepairID = 1
             fldStrRepairCode = Space(0)
             fldStrFrequency = "EACH"
