@@ -182,6 +182,7 @@ Public Class clsUnitTicklerTable
         End Select
         ' strSortOrder must match one of the three cases above. This AND needs the WHERE built
         ' there, and strOrder must be non-empty for the Order By.
+        If Filter = "ACTIVE" Then strWhere &= " AND UnitMasterTable.Active = 1 "
         strWhere &= " AND (UnitTicklerTable.SystemID = " & SystemID & ") "
         'Build the command.
         cmdSQLSelect.CommandText = GetBasicSelectCommand() & strWhere & " Order By " & strOrder & ";"
@@ -283,8 +284,8 @@ Public Class clsUnitTicklerTable
 
         'Load the current property values based on the current data row.
         If blnAddRecord = False Then
-            ' Only UnitCode, RepairCode and the dates are checked for DBNull. UnitTicklerID,
-            ' Active, Notes and the meters must hold values, since CType of DBNull throws
+            ' Only UnitCode, RepairCode, the dates and Notes are checked for DBNull. UnitTicklerID,
+            ' Active and the meters must hold values, since CType of DBNull throws
             ' InvalidCastException.
             fldIntUnitTicklerID = CType(drCurrentRow("UnitTicklerID"), Integer)
             fldIntUnitID = CType(drCurrentRow("UnitID"), Integer)
@@ -311,7 +312,11 @@ Public Class clsUnitTicklerTable
             Else
                 fldDScheduledDate = Nothing
             End If
-            fldStrNotes = CType(drCurrentRow("Notes"), String)
+            If IsDBNull(drCurrentRow("Notes")) = False Then
+                fldStrNotes = CType(drCurrentRow("Notes"), String)
+            Else
+                fldStrNotes = Space(0)
+            End If
             ' The meter columns are Double, and CType to Integer rounds to the nearest even
             ' number, so 1234.5 reads as 1234 and 1235.5 as 1236.
             fldIntOdometer = CType(drCurrentRow("Odometer"), Integer)
