@@ -24,7 +24,7 @@ Partial Class FWLookUp
         Dim resources As System.Resources.ResourceManager = New System.Resources.ResourceManager(GetType(FWLookUp))
         Me.btnLookup = New System.Windows.Forms.Button
         Me.ImageList1 = New System.Windows.Forms.ImageList(Me.components)
-        Me.ErrorProvider1 = New System.Windows.Forms.ErrorProvider
+        Me.ErrorProvider1 = New System.Windows.Forms.ErrorProvider(Me.components)
         Me.SuspendLayout()
         '
         'btnLookup
