@@ -343,7 +343,7 @@ Public Class clsROHeaderTable
                 strOrderCriteria = " Order By ROHeaderTable.ROHeaderID"
                 'Make sure we have a number
                 If Not IsNumeric(Criteria) Then Criteria = "0"
-                Dim strNumCriteria As String = CDec(Criteria).ToString(System.Globalization.CultureInfo.InvariantCulture)
+                Dim strNumCriteria As String = CDbl(Criteria).ToString(System.Globalization.CultureInfo.InvariantCulture)
                 Select Case strTypeSearch
                     Case "EXACT"
                         strWhereCriteria = " Where (ROHeaderTable.ROHeaderID  = " & strNumCriteria & ") "

@@ -88,7 +88,7 @@ Public Class clsReturnHeaderTable
     ''' </summary>
     Private Function SqlNumber(ByVal strValue As String) As String
         If IsNumeric(strValue) Then
-            Return CDec(strValue).ToString(System.Globalization.CultureInfo.InvariantCulture)
+            Return CDbl(strValue).ToString(System.Globalization.CultureInfo.InvariantCulture)
         Else
             Return "0"
         End If
