@@ -2,7 +2,7 @@ Imports System.Data.SqlClient
 Imports Xunit
 
 ''' <summary>
-''' NorbeVan's inventory and purchasing jobs (issue 12): the automated purchase order, receiving a
+''' NorbeVan's inventory and purchasing jobs: the automated purchase order, receiving a
 ''' purchase order, adjustments, returns, supplies and transfers, part codes and the inventory
 ''' reports, each opened as frmMain.CreateForm / CreateReportForm opens it and driven through its
 ''' own buttons and toolbar; then the stock and cost rules they rest on.

@@ -3,7 +3,7 @@ Imports GarroRo
 Imports Xunit
 
 ''' <summary>
-''' The DrabeDexVB schema (011_NorbeVan/src/DrabeDexVB.sql) against the table classes of each area:
+''' The DrabeDexVB schema (NorbeVan/DrabeDexVB.sql) against the table classes of each area:
 ''' each class initializes, saves a new record as the forms do (NewRecord, fields, SaveRecord) and
 ''' finds it again with LoadRecordSet. A missing or mistyped column fails the save or the load.
 ''' </summary>
