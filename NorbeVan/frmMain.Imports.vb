@@ -1,3 +1,6 @@
+Imports FWShared.SharedData
+Imports System.Data.OleDb
+Imports FWControls.modControls
 Imports System.Data.SqlClient
 Imports FWDataModule.SharedFunctions
 Imports FWShared.Utility
