@@ -35,7 +35,7 @@ Public Class ControlTests
     <Fact>
     Public Sub APercentBoxKeepsOnePercentWhenItIsValidatedAgain()
         Dim miValidating = GetType(Control).GetMethod("OnValidating", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
-        For Each numPercent As TextBox In New TextBox() {New FWControls.FWNumber With {.TypeNumber = 3}, New FWRptControls.FWNumber With {.TypeNumber = 3}}
+        For Each numPercent As TextBox In New TextBox() {New FWControls.FWNumber With {.TypeNumber = FWShared.eTypeNumber.ePercent}, New FWRptControls.FWNumber With {.TypeNumber = FWRptShared.eTypeNumber.ePercent}}
             numPercent.Text = "0.01"
             Assert.Equal("1%", numPercent.Text.Replace(" ", ""))
             miValidating.Invoke(numPercent, New Object() {New System.ComponentModel.CancelEventArgs})

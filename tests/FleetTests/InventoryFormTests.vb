@@ -303,7 +303,7 @@ Public Class InventoryFormTests
         clsInvoice.SQLConnection = Db()
         clsInvoice.SystemID = 1
         clsInvoice.InitializeClass()
-        clsInvoice.LoadRecordSet(3)
+        clsInvoice.LoadRecordSet(FWShared.eLookType.eBrowse)
         clsInvoice.NewRecord()
         clsInvoice.fldIntPOHeaderID = intPO
         clsInvoice.fldIntReceivePOHeaderID = intReceipt

@@ -11,7 +11,7 @@ Public Class ObnoZaTests
     End Sub
 
     ' Searches of the browse window (016 frmBrowseForm), which sets the typed text as Criteria and
-    ' loads with LoadRecordSet(3) on Enter.
+    ' loads with LoadRecordSet(eLookType.eBrowse) on Enter.
     <Fact>
     Public Sub ARepairOrderNumberTypedWithAThousandsSeparatorIsSearchedAsANumber()
         Dim ciSaved As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
@@ -23,7 +23,7 @@ Public Class ObnoZaTests
                 clsTable.InitializeClass()
                 clsTable.SortOrder = "RO NUMBER"
                 clsTable.Criteria = "1,000"
-                clsTable.LoadRecordSet(3)
+                clsTable.LoadRecordSet(FWRptShared.eLookType.eBrowse)
                 Assert.Equal(0, clsTable.RecordCount)
             End Using
         Finally
@@ -47,14 +47,14 @@ Public Class ObnoZaTests
                 clsTable.SortOrder = "LOCATION CODE"
                 clsTable.TypeSearch = "CONTAINS"
                 clsTable.Criteria = "north"
-                clsTable.LoadRecordSet(3)
+                clsTable.LoadRecordSet(FWRptShared.eLookType.eBrowse)
                 Assert.Equal(1, clsTable.RecordCount)
                 Assert.Equal("NORTH", clsTable.fldStrLocationCode)
 
                 clsTable.SortOrder = "TRANSACTION #"
                 clsTable.TypeSearch = "FIND FIRST"
                 clsTable.Criteria = "1,000"
-                clsTable.LoadRecordSet(3)
+                clsTable.LoadRecordSet(FWRptShared.eLookType.eBrowse)
                 Assert.Equal(0, clsTable.RecordCount)
             End Using
         Finally

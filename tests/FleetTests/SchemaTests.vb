@@ -27,7 +27,7 @@ Public Class SchemaTests
     ''' <summary>Saves a new record the way a form does after a search: NewRecord, the fields,
     ''' SaveRecord.</summary>
     Private Function Add(Of T As clsTableStandard)(ByVal clsTable As T, ByVal setFields As Action(Of T)) As T
-        Open(clsTable).LoadRecordSet(3)
+        Open(clsTable).LoadRecordSet(FWShared.eLookType.eBrowse)
         clsTable.NewRecord()
         setFields(clsTable)
         clsTable.SaveRecord()
@@ -37,7 +37,7 @@ Public Class SchemaTests
     ''' <summary>Runs the class's search for the criteria; the count of rows found.</summary>
     Private Function Find(ByVal clsTable As clsTableStandard, ByVal strCriteria As String) As Integer
         clsTable.Criteria = strCriteria
-        clsTable.LoadRecordSet(3)
+        clsTable.LoadRecordSet(FWShared.eLookType.eBrowse)
         Return clsTable.RecordCount
     End Function
 
@@ -59,12 +59,12 @@ Public Class SchemaTests
         ' CheckCompany's [DEFAULT] choice and the company by name, then an edit of the company.
         Dim clsCompany As clsSystemControlTable = Open(New clsSystemControlTable)
         clsCompany.Criteria = ""
-        clsCompany.LoadRecordSet(1)
+        clsCompany.LoadRecordSet(FWShared.eLookType.eForward)
         Assert.Equal(1, clsCompany.fldIntSystemID)
         clsCompany.Criteria = "default"
-        clsCompany.LoadRecordSet(2)
+        clsCompany.LoadRecordSet(FWShared.eLookType.eCode)
         Assert.Equal("DEFAULT", clsCompany.fldStrSystemCode)
-        clsCompany.LoadRecordSet(3)
+        clsCompany.LoadRecordSet(FWShared.eLookType.eBrowse)
         clsCompany.EditRecord()
         clsCompany.fldStrCompanyName = "FLEET SERVICES"
         clsCompany.SaveRecord()

@@ -79,7 +79,7 @@ Public Class TordaNoTests
         clsUnit.SQLConnection = cn
         clsUnit.SystemID = 1
         clsUnit.InitializeClass()
-        clsUnit.LoadRecordSet(3)
+        clsUnit.LoadRecordSet(FWShared.eLookType.eBrowse)
         clsUnit.NewRecord()
         clsUnit.fldStrUnitCode = "TRUCK 7"
         clsUnit.fldIntEmployeeID = 1
@@ -92,7 +92,7 @@ Public Class TordaNoTests
         clsHeader.SQLConnection = cn
         clsHeader.SystemID = 1
         clsHeader.InitializeClass()
-        clsHeader.LoadRecordSet(3)
+        clsHeader.LoadRecordSet(FWShared.eLookType.eBrowse)
         clsHeader.NewRecord()
         clsHeader.fldIntUnitID = clsUnit.fldIntUnitID
         clsHeader.fldStrStatus = "OPEN"

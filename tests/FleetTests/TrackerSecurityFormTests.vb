@@ -137,7 +137,7 @@ Public Class TrackerSecurityFormTests
         clsMaster.InitializeClass()
         clsMaster.TypeSearch = "EXACT"
         clsMaster.Criteria = "TRUCK 12"
-        clsMaster.LoadRecordSet(3)
+        clsMaster.LoadRecordSet(FWShared.eLookType.eBrowse)
         clsMaster.fldSngDailyRate = 50
         Dim datOut As Date = Today.AddDays(1).AddHours(9)
         For Each objMove In {New With {.Type = "CUSTOMER", .ID = CInt(Scalar("SELECT CustomerID FROM CustomerCodeTable WHERE CustomerCode = 'BETA CO'")), .At = datOut, .Odometer = 2000},
@@ -456,7 +456,7 @@ Public Class TrackerSecurityFormTests
         clsUnit.SQLConnection = cn
         clsUnit.SystemID = 1
         clsUnit.InitializeClass()
-        clsUnit.LoadRecordSet(3)
+        clsUnit.LoadRecordSet(FWShared.eLookType.eBrowse)
         clsUnit.NewRecord()
         clsUnit.fldStrUnitCode = strUnitCode
         clsUnit.fldIntEmployeeID = 1
