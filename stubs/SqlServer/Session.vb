@@ -43,14 +43,14 @@ Public Class Session
                         Case PktSqlBatch : SqlBatch(msg.Data)
                         Case PktRpc : Rpc(msg.Data)
                         Case PktTransMgr : TransactionRequest(msg.Data)
-                        Case PktAttention : _w.Done(TokDone, DoneAttn, 0, 0)
+                        Case PktAttention : _w.Done(TokDone, DoneAttn, CmdNone, 0)
                         Case Else
                             Program.Log("unexpected packet type " & msg.Type & " from " & _appName)
                             Exit Do
                     End Select
                 Catch ex As Exception
                     WriteError(AsTSql(ex))
-                    _w.Done(TokDone, DoneError, 0, 0)
+                    _w.Done(TokDone, DoneError, CmdNone, 0)
                 End Try
                 _chan.WriteMessage(PktReply, _w.ToArray())
             Loop
@@ -155,7 +155,7 @@ Public Class Session
         w.Message(False, 5703, 1, 0, "Changed language setting to us_english.", _serverName)
         w.LoginAck("Microsoft SQL Server")
         w.EnvChange(4, CStr(_chan.PacketSize), CStr(_chan.PacketSize))
-        w.Done(TokDone, DoneFinal, 0, 0)
+        w.Done(TokDone, DoneFinal, CmdNone, 0)
         _chan.WriteMessage(PktReply, w.ToArray())
         Program.Log("login '" & login.Name & "' database '" & _engine.Database & "' (" & _appName & ")")
         Return True
@@ -165,7 +165,7 @@ Public Class Session
         Dim w As New TdsWriter
         If firstMessage IsNot Nothing Then w.Message(True, 4060, 1, 11, firstMessage, _serverName)
         w.Message(True, 18456, 1, 14, "Login failed for user '" & user & "'.", _serverName)
-        w.Done(TokDone, DoneError, 0, 0)
+        w.Done(TokDone, DoneError, CmdNone, 0)
         _chan.WriteMessage(PktReply, w.ToArray())
     End Sub
 
@@ -292,9 +292,9 @@ Public Class Session
             _engine.ExecuteBatch(sql, Nothing)
         Catch ex As Exception
             WriteError(AsTSql(ex))
-            _w.Done(TokDone, DoneError, 0, 0)
+            _w.Done(TokDone, DoneError, CmdNone, 0)
         End Try
-        If _w.EndsWithDone Then _w.FinishLastDone() Else _w.Done(TokDone, DoneFinal, 0, 0)
+        If _w.EndsWithDone Then _w.FinishLastDone() Else _w.Done(TokDone, DoneFinal, CmdNone, 0)
     End Sub
 
     ''' <summary>Any fault while running a request goes to the client as an error; the session goes on.</summary>
@@ -338,7 +338,7 @@ Public Class Session
             Dim last = r.AtEnd OrElse Not ok
             If ok Then ok = RunProcedure(procName, params)
             _w.ReturnStatus(If(ok, 0, -6))
-            _w.Done(TokDoneProc, If(ok, 0, DoneError) Or If(last, 0, DoneMore), 0, 0)
+            _w.Done(TokDoneProc, If(ok, 0, DoneError) Or If(last, DoneFinal, DoneMore), CmdNone, 0)
             If last Then Exit Do
             r.U8()  ' batch separator
             If r.AtEnd Then Exit Do
@@ -395,10 +395,10 @@ Public Class Session
                 Case Else
                     Throw New TSqlException(8509, "Distributed transactions are not supported by the stand-in.")
             End Select
-            _w.Done(TokDone, DoneFinal, 0, 0)
+            _w.Done(TokDone, DoneFinal, CmdNone, 0)
         Catch ex As Exception
             WriteError(AsTSql(ex))
-            _w.Done(TokDone, DoneError, 0, 0)
+            _w.Done(TokDone, DoneError, CmdNone, 0)
         End Try
     End Sub
 
