@@ -288,7 +288,7 @@ Public Module DateText
         End If
         If m.Groups(4).Success Then h = CInt(m.Groups(4).Value) : mi = CInt(m.Groups(5).Value)
         If m.Groups(6).Success Then s = CInt(m.Groups(6).Value)
-        If m.Groups(7).Success Then ms = CInt(CStr(m.Groups(7).Value & "00").Substring(0, 3))
+        If m.Groups(7).Success Then ms = CInt((m.Groups(7).Value & "00").Substring(0, 3))
         If m.Groups.Count > 8 AndAlso m.Groups(8).Success Then
             Dim pm = m.Groups(8).Value.ToUpperInvariant() = "PM"
             If h > 12 Then Return False
