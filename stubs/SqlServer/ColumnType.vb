@@ -122,9 +122,9 @@ Public Class ColumnType
         Dim m = DeclPattern.Match(text)
         If Not m.Success Then Return Nothing
         Dim name = m.Groups(1).Value.Trim().ToLowerInvariant()
-        Dim a1 As Integer = -2, a2 As Integer = -2
-        If m.Groups(2).Success Then a1 = If(m.Groups(2).Value.ToLowerInvariant() = "max", -1, CInt(m.Groups(2).Value))
-        If m.Groups(3).Success Then a2 = CInt(m.Groups(3).Value)
+        Dim sizeArg As Integer = -2, scaleArg As Integer = -2
+        If m.Groups(2).Success Then sizeArg = If(m.Groups(2).Value.ToLowerInvariant() = "max", -1, CInt(m.Groups(2).Value))
+        If m.Groups(3).Success Then scaleArg = CInt(m.Groups(3).Value)
         Select Case name
             Case "int", "integer", "int identity" : Return New ColumnType(SqlKind.Int)
             Case "bigint" : Return New ColumnType(SqlKind.BigInt)
@@ -136,24 +136,24 @@ Public Class ColumnType
             Case "money" : Return New ColumnType(SqlKind.Money, 0, 19, 4)
             Case "smallmoney" : Return New ColumnType(SqlKind.SmallMoney, 0, 10, 4)
             Case "decimal", "numeric", "dec"
-                Return New ColumnType(SqlKind.Decimal, 0, If(a1 > 0, Math.Min(a1, 38), 18), If(a2 >= 0, a2, 0))
+                Return New ColumnType(SqlKind.Decimal, 0, If(sizeArg > 0, Math.Min(sizeArg, 38), 18), If(scaleArg >= 0, scaleArg, 0))
             Case "datetime", "datetime2", "date", "datetimeoffset" : Return New ColumnType(SqlKind.DateTime)
             Case "smalldatetime" : Return New ColumnType(SqlKind.SmallDateTime)
             Case "nvarchar", "national varchar", "national character varying", "sysname", "uniqueidentifier", "sql_variant"
-                If name = "sysname" Then a1 = 128
-                If name = "uniqueidentifier" Then a1 = 36
-                Return New ColumnType(SqlKind.NVarChar, If(a1 = -2, 4000, a1))
+                If name = "sysname" Then sizeArg = 128
+                If name = "uniqueidentifier" Then sizeArg = 36
+                Return New ColumnType(SqlKind.NVarChar, If(sizeArg = -2, 4000, sizeArg))
             Case "varchar", "character varying", "char varying"
-                Return New ColumnType(SqlKind.VarChar, If(a1 = -2, 8000, a1))
+                Return New ColumnType(SqlKind.VarChar, If(sizeArg = -2, 8000, sizeArg))
             Case "nchar", "national char", "national character"
-                Return New ColumnType(SqlKind.NChar, If(a1 > 0, a1, 1))
+                Return New ColumnType(SqlKind.NChar, If(sizeArg > 0, sizeArg, 1))
             Case "char", "character"
-                Return New ColumnType(SqlKind.Char, If(a1 > 0, a1, 1))
+                Return New ColumnType(SqlKind.Char, If(sizeArg > 0, sizeArg, 1))
             Case "ntext", "xml" : Return New ColumnType(SqlKind.NText, -1)
             Case "text", "clob" : Return New ColumnType(SqlKind.Text, -1)
             Case "image", "blob" : Return New ColumnType(SqlKind.Image, -1)
-            Case "varbinary" : Return New ColumnType(SqlKind.VarBinary, If(a1 = -2, 8000, a1))
-            Case "binary", "timestamp", "rowversion" : Return New ColumnType(SqlKind.Binary, If(a1 > 0, a1, 8))
+            Case "varbinary" : Return New ColumnType(SqlKind.VarBinary, If(sizeArg = -2, 8000, sizeArg))
+            Case "binary", "timestamp", "rowversion" : Return New ColumnType(SqlKind.Binary, If(sizeArg > 0, sizeArg, 8))
         End Select
         Return Nothing
     End Function
