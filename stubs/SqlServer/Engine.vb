@@ -1250,8 +1250,8 @@ Public Class Engine
             Return New TSqlException(547, "The " & verb & " statement conflicted with the CHECK constraint. " & detail)
         End If
         If detail.Contains("already exists") Then
-            Dim name = Text.RegularExpressions.Regex.Match(detail, "(?:table|index|view) ""?([^""]+)""? already exists")
-            Return New TSqlException(2714, "There is already an object named '" & If(name.Success, name.Groups(1).Value, detail) & "' in the database.")
+            Dim nameMatch = Text.RegularExpressions.Regex.Match(detail, "(?:table|index|view) ""?([^""]+)""? already exists")
+            Return New TSqlException(2714, "There is already an object named '" & If(nameMatch.Success, nameMatch.Groups(1).Value, detail) & "' in the database.")
         End If
         If detail.Contains("syntax error") OrElse detail.StartsWith("incomplete input") Then
             Dim near = Text.RegularExpressions.Regex.Match(detail, "near ""(.*)"": syntax error")

@@ -576,9 +576,9 @@ Public Class Translator
                         If k > 0 AndAlso out(k - 1).Kind = TokKind.Word AndAlso TextFunctions.Contains(out(k - 1).Text) Then Return True
                         If k > 0 AndAlso out(k - 1).IsWord("ifnull", "coalesce") AndAlso k + 1 < out.Count Then
                             Dim inner = out.GetRange(k + 1, out.Count - k - 2)
-                            Dim firstArg = SplitCommas(inner, 0, inner.Count)
-                            If firstArg.Count > 0 Then
-                                Dim ty = InferType(firstArg(0))
+                            Dim args = SplitCommas(inner, 0, inner.Count)
+                            If args.Count > 0 Then
+                                Dim ty = InferType(args(0))
                                 Return ty IsNot Nothing AndAlso ty.IsText
                             End If
                         End If
