@@ -342,7 +342,7 @@ Partial Public Class clsAdjustmentDetailTable
 
     Public Overrides ReadOnly Property TypeCriteria() As Integer
         Get
-            Return 1
+            Return eTypeCriteria.NumericCriteria
         End Get
     End Property
 End Class

@@ -475,11 +475,11 @@ Public Class clsAdjustmentHeaderTable
         Get
             Select Case SortOrder
                 Case sortAdjustmentDate
-                    Return 2
+                    Return eTypeCriteria.DateCriteria
                 Case sortLocationCode
-                    Return 0
+                    Return eTypeCriteria.StringCriteria
                 Case Else 'sortAdjustmentID
-                    Return 1
+                    Return eTypeCriteria.NumericCriteria
             End Select
         End Get
     End Property

@@ -387,9 +387,9 @@ Public Class clsBasicMasterTables
             ' TypeCriteria is 1 only when SortOrder is exactly "ID".
             Select Case SortOrder
                 Case constSortID
-                    TypeCriteria = 1
+                    TypeCriteria = eTypeCriteria.NumericCriteria
                 Case Else
-                    TypeCriteria = 0
+                    TypeCriteria = eTypeCriteria.StringCriteria
             End Select
         End Get
     End Property

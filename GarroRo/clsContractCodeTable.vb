@@ -339,9 +339,9 @@ Public Class clsContractCodeTable
         Get
             Select Case Me.SortOrder
                 Case sortContractID
-                    Return 1
+                    Return eTypeCriteria.NumericCriteria
                 Case Else '  sortContractCode
-                    Return 0
+                    Return eTypeCriteria.StringCriteria
             End Select
         End Get
     End Property

@@ -591,9 +591,9 @@ Public Class clsCustomerCodeTable
             ' selects sortCustomerCode, which gives 0.
             Select Case SortOrder
                 Case sortCustomerID
-                    Return 1
+                    Return eTypeCriteria.NumericCriteria
                 Case Else
-                    Return 0
+                    Return eTypeCriteria.StringCriteria
             End Select
         End Get
     End Property

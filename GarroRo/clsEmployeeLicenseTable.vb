@@ -559,9 +559,9 @@ Public Class clsEmployeeLicenseTable
             ' Only the expiration sort returns 2. Every other sort order returns 0.
             Select Case SortOrder
                 Case sortExpiration
-                    Return 2
+                    Return eTypeCriteria.DateCriteria
                 Case Else
-                    Return 0
+                    Return eTypeCriteria.StringCriteria
             End Select
         End Get
     End Property

@@ -948,7 +948,7 @@ Public Class clsEmployeeTable
 
     Public Overrides ReadOnly Property TypeCriteria() As Integer
         Get
-            Return 0
+            Return eTypeCriteria.StringCriteria
         End Get
     End Property
 #End Region

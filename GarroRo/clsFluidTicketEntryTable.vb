@@ -915,9 +915,9 @@ Public Class clsFluidTicketEntryTable
         Get
             Select Case SortOrder
                 Case sortTicketID
-                    Return 1
+                    Return eTypeCriteria.NumericCriteria
                 Case Else
-                    Return 0
+                    Return eTypeCriteria.StringCriteria
             End Select
         End Get
     End Property

@@ -220,7 +220,7 @@ Public Class clsHoseCodeTable
     Public Overrides ReadOnly Property TypeCriteria() As Integer
         Get
 
-            TypeCriteria = 0
+            TypeCriteria = eTypeCriteria.StringCriteria
         End Get
     End Property
 End Class

@@ -716,10 +716,10 @@ Public Class clsInventoryMasterTable
 				' Only the inventory ID sort returns 1. Its search reads the criteria with Val,
 				' while every other sort compares it as text.
 				Case clsInventoryMasterTable.sortInventoryID
-					Return 1
+					Return eTypeCriteria.NumericCriteria
 
 				Case Else     ' sort by PartCode
-					Return 0
+					Return eTypeCriteria.StringCriteria
 
 			End Select
 

@@ -289,7 +289,7 @@ Public Class clsInvoiceDetailTable
 
     Public Overrides ReadOnly Property TypeCriteria() As Integer
         Get
-            TypeCriteria = 1
+            TypeCriteria = eTypeCriteria.NumericCriteria
         End Get
     End Property
 

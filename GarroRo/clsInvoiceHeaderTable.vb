@@ -522,9 +522,9 @@ Public Class clsInvoiceHeaderTable
 			' Returns 1 only for the transaction number sort.
 			Select Case SortOrder
 				Case sortInvoiceHeaderID
-					TypeCriteria = 1
+					TypeCriteria = eTypeCriteria.NumericCriteria
 				Case Else
-					TypeCriteria = 0
+					TypeCriteria = eTypeCriteria.StringCriteria
 			End Select
 		End Get
 	End Property

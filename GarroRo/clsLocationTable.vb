@@ -520,9 +520,9 @@ Public Class clsLocationTable
             ' the code sort, so the result is 0 unless SortOrder is set to ID elsewhere.
             Select Case SortOrder
                 Case sortLocationID
-                    TypeCriteria = 1
+                    TypeCriteria = eTypeCriteria.NumericCriteria
                 Case Else
-                    TypeCriteria = 0
+                    TypeCriteria = eTypeCriteria.StringCriteria
             End Select
         End Get
     End Property

@@ -630,9 +630,9 @@ Public Class clsPMGroupScheduleTable
         Get
             Select Case SortOrder
                 Case sortRepairID
-                    Return 1
+                    Return eTypeCriteria.NumericCriteria
                 Case Else
-                    Return 0
+                    Return eTypeCriteria.StringCriteria
             End Select 'Select Case SortOrder
         End Get
     End Property

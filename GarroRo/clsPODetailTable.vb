@@ -608,9 +608,9 @@ Public Class clsPODetailTable
     Public Overrides ReadOnly Property TypeCriteria() As Integer
         Get
             If SortOrder = "PART CODE" Then
-                Return 0
+                Return eTypeCriteria.StringCriteria
             Else
-                Return 1
+                Return eTypeCriteria.NumericCriteria
             End If
         End Get
     End Property

@@ -618,9 +618,9 @@ Public Class clsPOHeaderTable
             Select Case SortOrder
                 Case sortPOHeaderID
                     ' 1 marks the numeric ID sort; every text sort gives 0.
-                    Return 1
+                    Return eTypeCriteria.NumericCriteria
                 Case Else
-                    Return 0
+                    Return eTypeCriteria.StringCriteria
             End Select
         End Get
     End Property

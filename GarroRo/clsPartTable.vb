@@ -418,9 +418,9 @@ Public Class clsPartTable
         Get
             Select Case SortOrder
                 Case sortID
-                    Return 1
+                    Return eTypeCriteria.NumericCriteria
                 Case Else
-                    Return 0
+                    Return eTypeCriteria.StringCriteria
             End Select
         End Get
     End Property

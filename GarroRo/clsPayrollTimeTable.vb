@@ -318,9 +318,9 @@ Public Class clsPayrollTimeTable
         Get
             Select Case Me.SortOrder
                 Case Is = sortBeginningDate
-                    Return 2
+                    Return eTypeCriteria.DateCriteria
                 Case Else
-                    Return 0
+                    Return eTypeCriteria.StringCriteria
             End Select
         End Get
     End Property

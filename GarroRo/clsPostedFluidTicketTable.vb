@@ -867,9 +867,9 @@ Public Class clsPostedFluidTicketTable
 			' turn anything else into 0. The unit sort returns 0.
 			Select Case SortOrder
 				Case sortTicketID
-					Return 1
+					Return eTypeCriteria.NumericCriteria
 				Case Else
-					Return 0
+					Return eTypeCriteria.StringCriteria
 			End Select
 		End Get
 	End Property

@@ -345,7 +345,7 @@ Public Class clsPreTripInspectionTable
 
     Public Overrides ReadOnly Property TypeCriteria() As Integer
         Get
-            TypeCriteria = 0
+            TypeCriteria = eTypeCriteria.StringCriteria
         End Get
     End Property
 

@@ -265,9 +265,9 @@ Public Class clsPriceLevelTable
             ' Returns 1 when sorting by PriceID and 0 for every other sort order.
             Select Case SortOrder
                 Case sortPriceID
-                    Return 1
+                    Return eTypeCriteria.NumericCriteria
                 Case Else
-                    Return 0
+                    Return eTypeCriteria.StringCriteria
             End Select
         End Get
     End Property

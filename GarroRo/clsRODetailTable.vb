@@ -422,7 +422,7 @@ Public Class clsRODetailTable
     End Sub
     Public Overrides ReadOnly Property TypeCriteria() As Integer
         Get
-            Return 1
+            Return eTypeCriteria.NumericCriteria
         End Get
     End Property
 

@@ -1175,9 +1175,9 @@ Public Class clsROHeaderTable
         Get
             Select Case Me.SortOrder
                 Case sortRONumber
-                    Return 1
+                    Return eTypeCriteria.NumericCriteria
                 Case Else
-                    Return 0
+                    Return eTypeCriteria.StringCriteria
             End Select
         End Get
     End Property

@@ -328,7 +328,7 @@ Public Class clsROLaborTable
 
     Public Overrides ReadOnly Property TypeCriteria() As Integer
         Get
-            Return 1
+            Return eTypeCriteria.NumericCriteria
         End Get
     End Property
 

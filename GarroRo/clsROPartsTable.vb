@@ -832,7 +832,7 @@ Public Class clsROPartsTable
     End Sub
     Public Overrides ReadOnly Property TypeCriteria() As Integer
         Get
-            Return 1 ' Returns the type of the criteria.
+            Return eTypeCriteria.NumericCriteria ' Returns the type of the criteria.
         End Get
     End Property
 

@@ -365,7 +365,7 @@ Public Class clsROVendorTable
 
     Public Overrides ReadOnly Property TypeCriteria() As Integer
         Get
-            Return 1
+            Return eTypeCriteria.NumericCriteria
         End Get
     End Property
 End Class

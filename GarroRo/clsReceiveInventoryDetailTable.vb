@@ -445,7 +445,7 @@ Public Class clsReceiveInventoryDetailTable
     End Sub
     Public Overrides ReadOnly Property TypeCriteria() As Integer
         Get
-            Return 1
+            Return eTypeCriteria.NumericCriteria
         End Get
     End Property
 

@@ -647,9 +647,9 @@ False, CType(0, Byte), CType(0, Byte), "PONumber", DataRowVersion.Original, Noth
                 Case sortReceiveInventoryHeaderID
                     ' 1 when the sort is by transaction number, whose criteria are read as numbers
                     ' with Val; 0 for the text sorts.
-                    Return 1
+                    Return eTypeCriteria.NumericCriteria
                 Case Else
-                    Return 0
+                    Return eTypeCriteria.StringCriteria
             End Select
         End Get
     End Property

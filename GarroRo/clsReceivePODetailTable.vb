@@ -512,7 +512,7 @@ Public Class clsReceivePODetailTable
 
     Public Overrides ReadOnly Property TypeCriteria() As Integer
         Get
-            Return 1
+            Return eTypeCriteria.NumericCriteria
         End Get
     End Property
 End Class

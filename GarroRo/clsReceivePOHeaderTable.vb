@@ -706,9 +706,9 @@ Public Class clsReceivePOHeaderTable
             ' 2 will be for the Date criteria
             Select Case Me.SortOrder
                 Case clsReceivePOHeaderTable.sortReceivePOHeaderID
-                    Return 1
+                    Return eTypeCriteria.NumericCriteria
                 Case Else
-                    Return 0
+                    Return eTypeCriteria.StringCriteria
             End Select
         End Get
     End Property

@@ -359,9 +359,9 @@ Public Class clsRepairCodeTable
         Get
             Select Case Me.SortOrder
                 Case clsRepairCodeTable.sortRepairID
-                    Return 1
+                    Return eTypeCriteria.NumericCriteria
                 Case Else
-                    Return 0
+                    Return eTypeCriteria.StringCriteria
             End Select
         End Get
     End Property

@@ -375,7 +375,7 @@ Public Class clsReturnDetailTable
 
     Public Overrides ReadOnly Property TypeCriteria() As Integer
         Get
-            Return 1
+            Return eTypeCriteria.NumericCriteria
         End Get
     End Property
 End Class

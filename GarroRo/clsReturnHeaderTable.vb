@@ -575,9 +575,9 @@ Public Class clsReturnHeaderTable
         Get
             Select Case SortOrder
                 Case sortReturnHeaderID
-                    Return 1
+                    Return eTypeCriteria.NumericCriteria
                 Case Else
-                    Return 0
+                    Return eTypeCriteria.StringCriteria
             End Select
         End Get
     End Property

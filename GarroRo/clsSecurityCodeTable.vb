@@ -324,7 +324,7 @@ Public Class clsSecurityCodeTable
 
     Public Overrides ReadOnly Property TypeCriteria() As Integer
         Get
-            Return 0
+            Return eTypeCriteria.StringCriteria
         End Get
 
     End Property

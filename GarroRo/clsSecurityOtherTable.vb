@@ -277,7 +277,7 @@ Public Class clsSecurityOtherTable
     '*******************************************************************************
     Public Overrides ReadOnly Property TypeCriteria() As Integer
         Get
-            TypeCriteria = 1
+            TypeCriteria = eTypeCriteria.NumericCriteria
         End Get
     End Property
 

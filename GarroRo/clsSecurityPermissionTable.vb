@@ -300,7 +300,7 @@ Public Class clsSecurityPermissionTable
     '*******************************************************************************
     Public Overrides ReadOnly Property TypeCriteria() As Integer
         Get
-            TypeCriteria = 1
+            TypeCriteria = eTypeCriteria.NumericCriteria
         End Get
     End Property
 

@@ -235,7 +235,7 @@ Public Class clsSecurityUtilitiesTable
     Public Overrides ReadOnly Property TypeCriteria() As Integer
         Get
             'Integer Value
-            Return 1
+            Return eTypeCriteria.NumericCriteria
         End Get
     End Property
 

@@ -301,7 +301,7 @@ Public Class clsSuppliesDetailTable
     Public Overrides ReadOnly Property TypeCriteria() As Integer
         Get
             'Integer Value
-            Return 1
+            Return eTypeCriteria.NumericCriteria
         End Get
     End Property
 

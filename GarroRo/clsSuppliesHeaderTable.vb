@@ -424,11 +424,11 @@ Public Class clsSuppliesHeaderTable
         Get
             Select Case SortOrder
                 Case sortSuppliesDate
-                    Return 2
+                    Return eTypeCriteria.DateCriteria
                 Case sortSuppliesID
-                    Return 1
+                    Return eTypeCriteria.NumericCriteria
                 Case Else
-                    Return 0
+                    Return eTypeCriteria.StringCriteria
             End Select
         End Get
     End Property

@@ -116,14 +116,14 @@ Public MustInherit Class clsTableStandard
             ' The getter writes the fallback back into strCriteria. After reading, a bad date
             ' becomes today's date and a bad number becomes "0".
             Select Case TypeCriteria
-                Case 2
+                Case eTypeCriteria.DateCriteria
                     'Purpose: Returns the current criteria being used by the search routines.
                     'If the date was entered in improper format set the criteria to todays date
                     'then return the property.
                     If Not IsDate(strCriteria) Then
                         strCriteria = Today.ToShortDateString
                     End If
-                Case 1
+                Case eTypeCriteria.NumericCriteria
                     'Ensure the value return is a numeric value.
                     If Not IsNumeric(strCriteria) Then
                         strCriteria = "0"
@@ -137,7 +137,7 @@ Public MustInherit Class clsTableStandard
             'Validate the incoming criteria data and then update the internal variable.
             Dim strAdjCriteria As String = Value.Trim
             Select Case TypeCriteria
-                Case 2  'Date Validation
+                Case eTypeCriteria.DateCriteria  'Date Validation
                     'set local date to null to prevent issues
                     Dim cvtDate As Date = CType(Nothing, Date)
                     If Not IsDate(strAdjCriteria) Then
@@ -153,7 +153,7 @@ Public MustInherit Class clsTableStandard
                             strAdjCriteria = "06/01/2079"
                         End If
                     End If
-                Case 1  'Numeric Validation
+                Case eTypeCriteria.NumericCriteria  'Numeric Validation
                     'ensure the data is numeric.
                     If Not IsNumeric(strAdjCriteria) Then
                         strAdjCriteria = "0"
@@ -912,15 +912,15 @@ Public MustInherit Class clsTableStandard
             ' Every assignment resets Criteria to the default for the current criteria type, even
             ' if the sort order has not changed. 01/01/1980 passes the date clamp unchanged.
             Select Case TypeCriteria
-                Case 2  'Default value is 01/01/1980
+                Case eTypeCriteria.DateCriteria  'Default value is 01/01/1980
                     Criteria = "01/01/1980"
-                    RaiseEvent TypeCriteriaChanged(2)
-                Case 1  'Default value is 0 (zero)
+                    RaiseEvent TypeCriteriaChanged(eTypeCriteria.DateCriteria)
+                Case eTypeCriteria.NumericCriteria  'Default value is 0 (zero)
                     Criteria = "0"
-                    RaiseEvent TypeCriteriaChanged(1)
+                    RaiseEvent TypeCriteriaChanged(eTypeCriteria.NumericCriteria)
                 Case Else  'Default value is Blanks (spaces)
                     Criteria = Space(0)
-                    RaiseEvent TypeCriteriaChanged(0)
+                    RaiseEvent TypeCriteriaChanged(eTypeCriteria.StringCriteria)
             End Select
         End Set
     End Property

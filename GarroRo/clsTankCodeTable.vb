@@ -387,11 +387,11 @@ Public Class clsTankCodeTable
             ' to 0.
             Select Case Me.SortOrder
                 Case sortTankCode
-                    Return 0
+                    Return eTypeCriteria.StringCriteria
                 Case sortTankID
-                    Return 1
+                    Return eTypeCriteria.NumericCriteria
                 Case Else
-                    Return 0
+                    Return eTypeCriteria.StringCriteria
             End Select
         End Get
     End Property

@@ -403,9 +403,9 @@ Public Class clsTaxCodeTable
             ' Any sort order other than sortTaxID, including the default sortTaxCode, gives 0.
             Select Case SortOrder
                 Case sortTaxID
-                    Return 1
+                    Return eTypeCriteria.NumericCriteria
                 Case Else
-                    Return 0
+                    Return eTypeCriteria.StringCriteria
             End Select
         End Get
     End Property

@@ -361,7 +361,7 @@ Public Class clsTermsCodeTable
     Public Overrides ReadOnly Property TypeCriteria() As Integer
         Get
             ' This is always 0, the first found search, because terms have only one sort order.
-            Return 0
+            Return eTypeCriteria.StringCriteria
         End Get
     End Property
 End Class

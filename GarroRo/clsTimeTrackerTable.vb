@@ -435,9 +435,9 @@ Public Class clsTimeTrackerTable
         Get
 			Select Case SortOrder
 				Case sortTrackDate
-					Return 2
+					Return eTypeCriteria.DateCriteria
 				Case Else
-					Return 0
+					Return eTypeCriteria.StringCriteria
 			End Select
         End Get
     End Property

@@ -566,7 +566,7 @@ Public Class clsTireFlatTable
     ''' </summary>
     Public Overrides ReadOnly Property TypeCriteria() As Integer
         Get
-            TypeCriteria = 0
+            TypeCriteria = eTypeCriteria.StringCriteria
         End Get
     End Property 'TypeCriteria
 

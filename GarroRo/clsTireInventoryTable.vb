@@ -713,9 +713,9 @@ Public Class clsTireInventoryTable
         Get
             Select Case SortOrder
                 Case sortTireID, sortUnitID
-                    Return 1
+                    Return eTypeCriteria.NumericCriteria
                 Case Else
-                    Return 0
+                    Return eTypeCriteria.StringCriteria
             End Select
         End Get
     End Property

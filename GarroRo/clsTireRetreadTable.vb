@@ -296,7 +296,7 @@ Public Class clsTireRetreadTable
         'Purpose:  To return the type of field for table/field.
         '          This is for criteria as we can have AM and PM on Time fields
         Get
-            Return 0
+            Return eTypeCriteria.StringCriteria
         End Get
     End Property
     ''' <summary>

@@ -761,7 +761,7 @@ Public Class clsTrackerHistoryTable
             '3 = boolean
             '4 = date
             '5 = single
-            Return 0
+            Return eTypeCriteria.StringCriteria
         End Get
     End Property
 

@@ -713,7 +713,7 @@ Public Class clsTrackerMasterTable
     Public Overrides ReadOnly Property TypeCriteria() As Integer
 
         Get
-            TypeCriteria = 0
+            TypeCriteria = eTypeCriteria.StringCriteria
         End Get
     End Property
 

@@ -279,7 +279,7 @@ Public Class clsTransferDetailTable
 
     Public Overrides ReadOnly Property TypeCriteria() As Integer
         Get
-            Return 1
+            Return eTypeCriteria.NumericCriteria
         End Get
     End Property
 End Class

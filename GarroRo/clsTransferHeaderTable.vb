@@ -515,11 +515,11 @@ Public Class clsTransferHeaderTable
             ' Return 0 for anything not provided for
             Select Case SortOrder
                 Case sortTransferDate
-                    Return 2
+                    Return eTypeCriteria.DateCriteria
                 Case sortTransferID
-                    Return 1
+                    Return eTypeCriteria.NumericCriteria
                 Case Else
-                    Return 0
+                    Return eTypeCriteria.StringCriteria
             End Select
         End Get
     End Property

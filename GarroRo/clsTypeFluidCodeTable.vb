@@ -445,9 +445,9 @@ Public Class clsTypeFluidCodeTable
 			' Returns 1 only when SortOrder is sortTypeFluidID. Every other sort returns 0.
 			Select Case SortOrder
 				Case sortTypeFluidID
-					TypeCriteria = 1
+					TypeCriteria = eTypeCriteria.NumericCriteria
 				Case Else
-					TypeCriteria = 0
+					TypeCriteria = eTypeCriteria.StringCriteria
 			End Select 
 		End Get
 	End Property

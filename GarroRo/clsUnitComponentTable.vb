@@ -473,9 +473,9 @@ Public Class clsUnitComponentTable : Inherits clsTableStandard
 	        '1 Is Optional (Number Type Fields)
 	        Select Case SortOrder
 	            Case sortUnitID
-	                Return 1
+	                Return eTypeCriteria.NumericCriteria
 	            Case Else
-	                Return 0
+	                Return eTypeCriteria.StringCriteria
 	        End Select
 		End Get
     End Property

@@ -1529,7 +1529,7 @@ Public Class clsUnitMasterTable
 
     Public Overrides ReadOnly Property TypeCriteria() As Integer
         Get
-            Return 0
+            Return eTypeCriteria.StringCriteria
         End Get
     End Property
 

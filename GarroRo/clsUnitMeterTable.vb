@@ -401,7 +401,7 @@ Public Class clsUnitMeterTable
 
     Public Overrides ReadOnly Property TypeCriteria() As Integer
         Get
-            Return 0
+            Return eTypeCriteria.StringCriteria
         End Get
 
     End Property

@@ -420,7 +420,7 @@ Public Class clsUnitPartsTable
 	
 	Public Overrides ReadOnly Property TypeCriteria() As Integer
 		Get
-			TypeCriteria = 0
+			TypeCriteria = eTypeCriteria.StringCriteria
 		End Get
 	End Property
 	

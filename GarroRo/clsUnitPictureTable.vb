@@ -250,9 +250,9 @@ Public Class clsUnitPictureTable
         Get
             Select Case SortOrder
                 Case sortUnitID
-                    Return 1
+                    Return eTypeCriteria.NumericCriteria
                 Case Else
-                    Return 0
+                    Return eTypeCriteria.StringCriteria
             End Select
         End Get
     End Property

@@ -539,9 +539,9 @@ Public Class clsUnitRecurringChargeTable
             ' code sorts.
             Select Case SortOrder
                 Case sortUnitID
-                    TypeCriteria = 1
+                    TypeCriteria = eTypeCriteria.NumericCriteria
                 Case Else
-                    TypeCriteria = 0
+                    TypeCriteria = eTypeCriteria.StringCriteria
             End Select
         End Get
 

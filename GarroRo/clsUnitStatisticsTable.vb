@@ -959,7 +959,7 @@ Public Class clsUnitStatisticsTable
 
     Public Overrides ReadOnly Property TypeCriteria() As Integer
         Get
-            Return 0
+            Return eTypeCriteria.StringCriteria
         End Get
     End Property
 

@@ -440,13 +440,13 @@ Public Class clsUnitStatusCodeTable
 
                     '*** The Criteria type will be a number.  We do not need delimiter
                     '*** single quotes
-                    TypeCriteria = 1
+                    TypeCriteria = eTypeCriteria.NumericCriteria
 
                 Case Else
 
                     '*** The Criteria type will be a string.  We need delimiter
                     '*** single quotes
-                    TypeCriteria = 0
+                    TypeCriteria = eTypeCriteria.StringCriteria
 
             End Select
         End Get

@@ -762,9 +762,9 @@ Public Class clsVendorCodeTable
             ' as a string code.
             Select Case SortOrder
                 Case sortVendorID
-                    Return 1
+                    Return eTypeCriteria.NumericCriteria
                 Case Else
-                    Return 0
+                    Return eTypeCriteria.StringCriteria
             End Select
         End Get
     End Property
