@@ -729,7 +729,7 @@ Public Class clsFluidTicketEntryTable
         tblSystemControl.SQLConnection = SQLConnection
         tblSystemControl.SystemID = SystemID
         tblSystemControl.InitializeClass()
-        tblSystemControl.LoadRecordSet(3)
+        tblSystemControl.LoadRecordSet(eLookType.eBrowse)
 
         fldIntMaxMilesOnTicket = tblSystemControl.fldIntMaxMiles
         fldIntMaxHoursOnTicket = tblSystemControl.fldIntMaxHours

@@ -396,16 +396,16 @@ Public MustInherit Class clsTableStandard
         ' Type 1 looks forward, 0 looks backward, 2 looks by code and 4 by ID. Any other value,
         ' including 3, runs the full select and clears PerformingLookup.
         Select Case intTypeRecordSet
-            Case 1
+            Case eLookType.eForward
                 PerformingLookup = True
                 CreateLookForward()
-            Case 0
+            Case eLookType.eBackWard
                 PerformingLookup = True
                 CreateLookBackward()
-            Case 2
+            Case eLookType.eCode
                 PerformingLookup = True
                 CreateLookCode()
-            Case 4
+            Case eLookType.eValidID
                 PerformingLookup = True
                 CreateLookID()
             Case Else

@@ -926,7 +926,7 @@ Public Class clsTrackerMasterTable
             Filter = "NO FILTER"
             SortOrder = sortUnitID
             'load current transfer records to the amounts will be in the history table from the current date and time of being transferred
-            LoadRecordSet(3)
+            LoadRecordSet(eLookType.eBrowse)
 
             Call MoveFirstRec()
 
