@@ -1328,11 +1328,11 @@ Public Class clsMaintenanceHistoryView
             ' any out-of-range value, filters on RepairID. This lines up with the TypeCodes enum:
             ' RepairCode 0, AssemblyCode 1, CostCode 2.
             Select Case TypeCode
-                Case 1
+                Case TypeCodes.AssemblyCode
                     strCommand += " WHERE " & _
                                 "(ROHeaderTable.ROHeaderID IN " & _
                                 "(SELECT RODetailTable.ROHeaderID FROM RODetailTable Where AssemblyID = " & SelectedCode & ")) "
-                Case 2
+                Case TypeCodes.CostCode
                     strCommand += " WHERE " & _
                                 "(ROHeaderTable.ROHeaderID IN " & _
                                 "(SELECT RODetailTable.ROHeaderID FROM RODetailTable Where CostID = " & SelectedCode & ")) "
