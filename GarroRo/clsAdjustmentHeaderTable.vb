@@ -452,7 +452,7 @@ Public Class clsAdjustmentHeaderTable
         Dim cmdSQLDeleteDetail As New SqlCommand
         With cmdSQLDeleteDetail
             .Connection = cnLocal
-            .CommandTimeout = 60
+            .CommandTimeout = constIntTimeOut
             ' Runs on the same connection and transaction as the caller, so the detail lines
             ' are committed or rolled back together with the header delete.
             .Transaction = Transaction

@@ -173,7 +173,7 @@ Public Class clsAutomatedPurchaseOrder
         ' Reading SQLConnection opens the connection when it is closed.
         cmdSQLSelect.Connection = SQLConnection
         cmdSQLSelect.Transaction = Transaction
-        cmdSQLSelect.CommandTimeout = 60
+        cmdSQLSelect.CommandTimeout = constIntTimeOut
 
         ' startRecord 0 and maxRecords 0 fill every row.
         daMaster.Fill(dsMaster1, 0, 0, constTableName)
@@ -673,7 +673,7 @@ Public Class clsAutomatedPurchaseOrder
                                                     "InventoryID, Quantity, PartCost, SalesTax, Taxable) " & _
                             "VALUES (@POHeaderID, @ItemStatus, @InventoryID, @Quantity, @PartCost, @SalesTax, @Taxable); "
         cmd.Connection = cnLocal
-        cmd.CommandTimeout = 60
+        cmd.CommandTimeout = constIntTimeOut
         Return cmd
 
     End Function
@@ -695,7 +695,7 @@ Public Class clsAutomatedPurchaseOrder
                             "VALUES (@SystemID, @UserName, @PODate, @VendorID, @LocationID ); " & _
                             "SELECT @@IDENTITY AS 'Identity'"
         cmd.Connection = cnLocal
-        cmd.CommandTimeout = 60
+        cmd.CommandTimeout = constIntTimeOut
         Return cmd
 
     End Function

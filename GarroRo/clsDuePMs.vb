@@ -80,7 +80,7 @@ Public Class clsDuePMs
 
         'get buffer values
         cmd.Connection = cnLocal
-        cmd.CommandTimeout = 60
+        cmd.CommandTimeout = constIntTimeOut
         cmd.Transaction = Me.Transaction
         cmd.CommandText = "Select * From SystemControlTable " & _
                     "Where SystemID = " & SystemID & ";"
@@ -265,7 +265,7 @@ Public Class clsDuePMs
             ' The value of @UnitID is set for each unit in AddPMForUnit before every fill.
             .Parameters.Add(New SqlParameter("@UnitID", SqlDbType.Int, 4, "UnitID"))
             .CommandType = CommandType.Text
-            .CommandTimeout = 60
+            .CommandTimeout = constIntTimeOut
             .CommandText = strSql
             .Connection = SQLConnection
         End With
@@ -322,7 +322,7 @@ Public Class clsDuePMs
         'set command object properties
         With cmd
             .Connection = Me.SQLConnection
-            .CommandTimeout = 60
+            .CommandTimeout = constIntTimeOut
             .Transaction = Me.Transaction
             .CommandText = strSql
             objResult = .ExecuteScalar()
@@ -477,7 +477,7 @@ Public Class clsDuePMs
 
         cmdSQLSelect.Connection = SQLConnection
         cmdSQLSelect.Transaction = Transaction
-        cmdSQLSelect.CommandTimeout = 60
+        cmdSQLSelect.CommandTimeout = constIntTimeOut
 
         ' maxRecords 0 loads every row.
         daMaster.Fill(dsMaster1, 0, 0, constTableName)
@@ -1073,7 +1073,7 @@ Public Class clsDuePMs
 
         'set the other sql properties
         cmdD.Connection = cnLocal
-        cmdD.CommandTimeout = 60
+        cmdD.CommandTimeout = constIntTimeOut
 
     End Sub
 
@@ -1112,7 +1112,7 @@ Public Class clsDuePMs
 
         'set the other sql properties
         cmdH.Connection = cnLocal
-        cmdH.CommandTimeout = 60
+        cmdH.CommandTimeout = constIntTimeOut
 
     End Sub
 

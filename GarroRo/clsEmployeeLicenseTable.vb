@@ -266,7 +266,7 @@ Public Class clsEmployeeLicenseTable
             .CommandType = CommandType.Text
             .CommandText = strSQL
             ' Seconds the update batch may run before it times out.
-            .CommandTimeout = 60
+            .CommandTimeout = constIntTimeOut
             .Connection = SQLConnection
             .Transaction = Transaction
         End With

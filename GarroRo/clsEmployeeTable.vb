@@ -691,7 +691,7 @@ Public Class clsEmployeeTable
                                         "Where EmployeeID = " & intID & ";"
 
         ' This allows 60 seconds, twice the SqlCommand default of 30.
-        cmdLocal.CommandTimeout = 60
+        cmdLocal.CommandTimeout = constIntTimeOut
 
         ' The command uses the class's connection and Transaction. SqlClient refuses to run a
         ' command on a connection with a pending local transaction unless the command is enlisted

@@ -217,7 +217,7 @@ Public Class clsFuelPumpInterface
              "[Miles] [decimal](18, 1) NOT NULL DEFAULT 0, " & _
              "[Fuel] [decimal](18, 1) NOT NULL DEFAULT 0 )"
 
-            SaveCommand.CommandTimeout = 60
+            SaveCommand.CommandTimeout = constIntTimeOut
             SaveCommand.ExecuteNonQuery()
 
             SaveCommand.CommandText = "Insert Into #WorkingData " & _
@@ -307,7 +307,7 @@ Public Class clsFuelPumpInterface
             'now retrieve the data in correct order
             SaveCommand = New SqlCommand
             SaveCommand.Connection = SQLConnection
-            SaveCommand.CommandTimeout = 60
+            SaveCommand.CommandTimeout = constIntTimeOut
 
             ' Tickets are saved in date, unit and miles order rather than file order. The two rows
             ' from each line land wherever that order puts them.

@@ -688,7 +688,7 @@ Public Class clsGetLastMeter
     Private Sub CreateGetContractID()
         With Me.cmdContract
             .Connection = Me.cnLocal
-            .CommandTimeout = 60
+            .CommandTimeout = constIntTimeOut
 
             ' Contract codes are matched within the current system only.
             .CommandText = "SELECT ContractID From ContractCodeTable " & _
@@ -706,7 +706,7 @@ Public Class clsGetLastMeter
     Private Sub CreateGetVendorID()
         With Me.cmdVendor
             .Connection = Me.cnLocal
-            .CommandTimeout = 60
+            .CommandTimeout = constIntTimeOut
 
             ' VendorCode is matched without a system condition, unlike contracts.
             .CommandText = "SELECT VendorID From VendorCodeTable " & _
@@ -723,7 +723,7 @@ Public Class clsGetLastMeter
         With Me.cmdUnit
 
             .Connection = Me.cnLocal
-            .CommandTimeout = 60
+            .CommandTimeout = constIntTimeOut
 
             ' Every join is INNER. A unit whose department, employee, tax, fluid type or contract
             ' row is missing returns no row and is handled as not found.
@@ -771,7 +771,7 @@ Public Class clsGetLastMeter
         With Me.cmdUnitCode
 
             .Connection = Me.cnLocal
-            .CommandTimeout = 60
+            .CommandTimeout = constIntTimeOut
 
             .CommandText = "SELECT UnitMasterTable.UnitID, " & _
             "UnitMasterTable.UnitCode, " & _
@@ -818,7 +818,7 @@ Public Class clsGetLastMeter
         With Me.cmdFuelCard
 
             .Connection = Me.cnLocal
-            .CommandTimeout = 60
+            .CommandTimeout = constIntTimeOut
 
             .CommandText = "SELECT UnitMasterTable.UnitID, " & _
             "UnitMasterTable.UnitCode, " & _
@@ -866,7 +866,7 @@ Public Class clsGetLastMeter
         With cmdNewOpenReading
 
             .Connection = Me.cnLocal
-            .CommandTimeout = 60
+            .CommandTimeout = constIntTimeOut
 
             ' TicketID <> @TicketID leaves the ticket being edited out, so its own stored reading
             ' is never taken as the prior reading.
@@ -898,7 +898,7 @@ Public Class clsGetLastMeter
         With cmdNewPostedReading
 
             .Connection = Me.cnLocal
-            .CommandTimeout = 60
+            .CommandTimeout = constIntTimeOut
 
             ' Posted tickets are not filtered by ticket ID; only open tickets exclude the current
             ' entry.
@@ -927,7 +927,7 @@ Public Class clsGetLastMeter
         With Me.cmdTank
 
             .Connection = Me.cnLocal
-            .CommandTimeout = 60
+            .CommandTimeout = constIntTimeOut
 
 
             .CommandText = "SELECT TankCodeTable.TankID, " & _
@@ -967,7 +967,7 @@ Public Class clsGetLastMeter
         With Me.cmdTankCode
 
             .Connection = Me.cnLocal
-            .CommandTimeout = 60
+            .CommandTimeout = constIntTimeOut
 
 
             .CommandText = "SELECT TankCodeTable.TankID, " & _
@@ -1009,7 +1009,7 @@ Public Class clsGetLastMeter
         With Me.cmdTypeFluid
 
             .Connection = Me.cnLocal
-            .CommandTimeout = 60
+            .CommandTimeout = constIntTimeOut
 
             ' This query has no SystemID condition, so fluid types are shared across systems.
             .CommandText = "SELECT * From TypeFluidCodeTable " & _
@@ -1027,7 +1027,7 @@ Public Class clsGetLastMeter
         With Me.cmdTypeFluidCode
 
             .Connection = Me.cnLocal
-            .CommandTimeout = 60
+            .CommandTimeout = constIntTimeOut
 
             .CommandText = "SELECT * From TypeFluidCodeTable " & _
             "Where TypeFluidCode = @TypeFluidCode;"
@@ -1044,7 +1044,7 @@ Public Class clsGetLastMeter
         With Me.cmdTracker
 
             .Connection = Me.cnLocal
-            .CommandTimeout = 60
+            .CommandTimeout = constIntTimeOut
 
             ' All five joins are INNER. The tracker row must reference an existing customer, job,
             ' location, vendor and other code even when only one of them is used, or the unit is

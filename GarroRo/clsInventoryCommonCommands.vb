@@ -161,7 +161,7 @@ Public Class clsInventoryCommonCommands
                 "Where (InventoryID = @InventoryID) " & _
                 "AND (ROHeaderTable.Status = 'OPEN' OR ROHeaderTable.Status = 'SUSPENDED') " & _
                 "Group By InventoryID;"
-            .CommandTimeout = 60
+            .CommandTimeout = constIntTimeOut
             .Connection = SQLConnection
         End With
 
@@ -182,7 +182,7 @@ Public Class clsInventoryCommonCommands
                 "Where (InventoryID = @InventoryID) " & _
                 "AND (ItemStatus <> 'RECEIVED') AND (ItemStatus <> 'VOID') " & _
                 "Group By InventoryID;"
-            .CommandTimeout = 60
+            .CommandTimeout = constIntTimeOut
             .Connection = SQLConnection
         End With
 
@@ -213,7 +213,7 @@ Public Class clsInventoryCommonCommands
             .CommandText = "INSERT INTO InventoryTransactionTable" & _
             "(InventoryID, SystemID, VendorID, EmployeeID, TranDate, Source, UserName, PONumber, OldQtyOnHand, OldPartCost, NewQtyOnHand, NewPartCost, TranQty, TranCost, TranFreight, TranTax) " & _
             "VALUES (@InventoryID, @SystemID, @VendorID, @EmployeeID, @TranDate, @Source, @UserName, @PONumber, @OldQtyOnHand, @OldPartCost, @NewQtyOnHand, @NewPartCost, @TranQty, @TranCost, @TranFreight, @TranTax); "
-            .CommandTimeout = 60
+            .CommandTimeout = constIntTimeOut
             .Connection = SQLConnection
         End With
     End Sub
@@ -236,7 +236,7 @@ Public Class clsInventoryCommonCommands
             "VALUES (@SystemID, @PartID, @LocationID, @BinShelfID, @LowLevel, @HighLevel, @LastUpdate); " & _
             "SELECT @@IDENTITY AS 'Identity'"
 
-            .CommandTimeout = 60
+            .CommandTimeout = constIntTimeOut
             .Connection = SQLConnection
         End With
     End Sub
@@ -274,7 +274,7 @@ Public Class clsInventoryCommonCommands
         "InventoryMasterTable.BinShelfID = BinShelfCodeTable.BinShelfID " & _
         "Where InventoryMasterTable.PartID = @PartID AND " & _
         "InventoryMasterTable.LocationID = @LocationID;"
-            .CommandTimeout = 60
+            .CommandTimeout = constIntTimeOut
             .Connection = SQLConnection
         End With
     End Sub
@@ -303,7 +303,7 @@ Public Class clsInventoryCommonCommands
                 "QtyOnHand = @QtyOnHand, " & _
                 "PartCost = @PartCost " & _
                 "WHERE (InventoryID = @InventoryID);"
-            .CommandTimeout = 60
+            .CommandTimeout = constIntTimeOut
             .Connection = SQLConnection
         End With
     End Sub
@@ -338,7 +338,7 @@ Public Class clsInventoryCommonCommands
         "INNER JOIN BinShelfCodeTable ON " & _
         "InventoryMasterTable.BinShelfID = BinShelfCodeTable.BinShelfID " & _
         "Where InventoryMasterTable.InventoryID = @InventoryID ;"
-            .CommandTimeout = 60
+            .CommandTimeout = constIntTimeOut
             .Connection = SQLConnection
         End With
     End Sub
@@ -353,7 +353,7 @@ Public Class clsInventoryCommonCommands
             .CommandText = "SELECT PartID, PartCode, CategoryID, Description, Active, WarrantyDays, WarrantyMiles, WarrantyHours " & _
                 "FROM PartCodeTable " & _
                 "Where PartCodeTable.PartID = @PartID ;"
-            .CommandTimeout = 60
+            .CommandTimeout = constIntTimeOut
             .Connection = SQLConnection
         End With
 
@@ -370,7 +370,7 @@ Public Class clsInventoryCommonCommands
             .CommandText = "UPDATE PartCodeTable SET" & _
             " PartCodeTable.Description = @Description" & _
             " WHERE (PartCodeTable.PartID = @PartID);"
-            .CommandTimeout = 60
+            .CommandTimeout = constIntTimeOut
             .Connection = SQLConnection
         End With
 
@@ -384,7 +384,7 @@ Public Class clsInventoryCommonCommands
             .Add(New SqlParameter("@POHeaderID", SqlDbType.Int, 4, "POHeaderID"))
         End With
         cmdIssuePO.Connection = SQLConnection
-        cmdIssuePO.CommandTimeout = 60
+        cmdIssuePO.CommandTimeout = constIntTimeOut
     End Sub
 
     Private Sub CreateVoidPO()
@@ -395,7 +395,7 @@ Public Class clsInventoryCommonCommands
             .Add(New SqlParameter("@POHeaderID", SqlDbType.Int, 4, "POHeaderID"))
         End With
         cmdVoidPO.Connection = SQLConnection
-        cmdVoidPO.CommandTimeout = 60
+        cmdVoidPO.CommandTimeout = constIntTimeOut
     End Sub
 
     Private Sub CreateReceivePO()
@@ -408,12 +408,12 @@ Public Class clsInventoryCommonCommands
             .Add(New SqlParameter("@PODetailID", SqlDbType.Int, 4, "PODetailID"))
         End With
         cmdReceivePO.Connection = SQLConnection
-        cmdReceivePO.CommandTimeout = 60
+        cmdReceivePO.CommandTimeout = constIntTimeOut
     End Sub
 
     Private Sub CreateUpdatePOHeader()
         cmdUpdatePOHeader = New SqlCommand
-        cmdUpdatePOHeader.CommandTimeout = 60
+        cmdUpdatePOHeader.CommandTimeout = constIntTimeOut
 
         With cmdUpdatePOHeader.Parameters
             .Add(New SqlParameter("@Status", SqlDbType.NVarChar, 15, "Status"))
@@ -436,7 +436,7 @@ Public Class clsInventoryCommonCommands
                 "Where (PODetailTable.POHeaderID = @POHeaderID) " & _
                 "AND (PODetailTable.ItemStatus = 'ISSUED');"
             .Connection = SQLConnection
-            .CommandTimeout = 60
+            .CommandTimeout = constIntTimeOut
         End With
 
     End Sub
@@ -941,7 +941,7 @@ Public Class clsInventoryCommonCommands
 
         cmdPartLookup.Connection = SQLConnection
         cmdPartLookup.Transaction = Transaction
-        cmdPartLookup.CommandTimeout = 60
+        cmdPartLookup.CommandTimeout = constIntTimeOut
         cmdPartLookup.Parameters("@PartID").Value = intPartID
         cmdSelect.SelectCommand = cmdPartLookup
         cmdSelect.Fill(tblPartCode)
@@ -976,7 +976,7 @@ Public Class clsInventoryCommonCommands
 
         cmdPartDescUpdate.Connection = SQLConnection
         cmdPartDescUpdate.Transaction = Transaction
-        cmdPartDescUpdate.CommandTimeout = 60
+        cmdPartDescUpdate.CommandTimeout = constIntTimeOut
         cmdPartDescUpdate.Parameters("@PartID").Value = intCurrentPartID
         cmdPartDescUpdate.Parameters("@Description").Value = strPartDescription
         cmdPartDescUpdate.ExecuteNonQuery()

@@ -509,7 +509,7 @@ Public Class clsInvoiceHeaderTable
 	Public Overrides Sub DeleteRelatedRecords(ByVal intID As Integer)
 		Dim cmdSQL As New SqlCommand
 		With cmdSQL
-			.CommandTimeout = 60
+			.CommandTimeout = constIntTimeOut
 			.Connection = cnLocal
 			.Transaction = Transaction
 			.CommandText = "Delete From InvoiceDetailTable Where InvoiceHeaderID = " & fldIntInvoiceHeaderID & ";"

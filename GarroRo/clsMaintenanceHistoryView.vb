@@ -60,7 +60,7 @@ Public Class clsMaintenanceHistoryView
         ' parameter is added whether or not the built text references @UnitCode.
         cmdSQL.Parameters.AddWithValue("@UnitCode", If(UnitID, String.Empty))
         ' Each Bind method sets the timeout again because all of them reuse this command.
-        cmdSQL.CommandTimeout = 60
+        cmdSQL.CommandTimeout = constIntTimeOut
         daSQL.SelectCommand = cmdSQL
         '*** Clear the the header table and fill the header table
         dtHeader.Clear()
@@ -85,7 +85,7 @@ Public Class clsMaintenanceHistoryView
         Dim rowHead As DataRow
         Dim bInside As Boolean = True
         cmdSQL.Connection = SQLConnection
-        cmdSQL.CommandTimeout = 60
+        cmdSQL.CommandTimeout = constIntTimeOut
         daSQL.SelectCommand = cmdSQL
         ' The detail, labor and parts tables are cleared before the row check, so an empty header
         ' list leaves them all empty.
@@ -121,7 +121,7 @@ Public Class clsMaintenanceHistoryView
     Public Sub BindLabor(ByVal intRow As Integer)
         Dim rowDetail As DataRow
         cmdSQL.Connection = SQLConnection
-        cmdSQL.CommandTimeout = 60
+        cmdSQL.CommandTimeout = constIntTimeOut
         daSQL.SelectCommand = cmdSQL
         dtLabor.Clear()
         ' With no detail rows the labor table is left empty, because it was cleared just above.
@@ -148,7 +148,7 @@ Public Class clsMaintenanceHistoryView
     Public Sub BindParts(ByVal intRow As Integer)
         Dim rowDetail As DataRow
         cmdSQL.Connection = SQLConnection
-        cmdSQL.CommandTimeout = 60
+        cmdSQL.CommandTimeout = constIntTimeOut
         daSQL.SelectCommand = cmdSQL
         dtParts.Clear()
         If dtDetail.Rows.Count > 0 Then

@@ -597,7 +597,7 @@ Public Class clsPOHeaderTable
         ' Create a new SqlCommand object using the Connection object
         Dim myCommand As New SqlClient.SqlCommand
         With myCommand
-            .CommandTimeout = 60
+            .CommandTimeout = constIntTimeOut
             .Connection = cnLocal
             ' The detail delete runs on the header's connection and transaction, so it commits or
             ' rolls back together with the header. An ID with no detail lines deletes nothing and

@@ -98,7 +98,7 @@ Public Class clsPostFluidTicketProcess
     Private Sub InitializeUnitTable()
         With unitUpdate
             .Connection = cnLocal
-            .CommandTimeout = 60
+            .CommandTimeout = constIntTimeOut
             ' The hour, odometer and other meters are overwritten with absolute values, while
             ' LastFuelMeter accumulates.
             .CommandText = "UPDATE UnitMasterTable SET LastOdometer = @LastOdometer, LastHourMeter = @LastHourMeter, LastFuelMeter = LastFuelMeter +  @LastFuelMeter, LastOtherMeter  = @LastOtherMeter WHERE (UnitMasterTable.SystemID = @SystemID) AND (UnitMasterTable.UnitID = @UnitID);"
@@ -162,12 +162,12 @@ Public Class clsPostFluidTicketProcess
         openDelete.CommandText = "DELETE FROM FluidTicketEntryTable WHERE (TicketID = @Original_TicketID) AND (SystemID = @Original_SystemID) AND (CostPerUnit = @Original_CostPerUnit) AND (CostPerUnitEntered = @Original_CostPerUnitEntered) AND (DepartmentID = @Original_DepartmentID) AND (EmployeeID = @Original_EmployeeID) AND (FluidCategory = @Original_FluidCategory) AND (ContractID = @Original_ContractID) AND (FluidUnitOfMeasure = @Original_FluidUnitOfMeasure) AND (FuelTaxReport = @Original_FuelTaxReport) AND (LastReading = @Original_LastReading) AND (MeterReading = @Original_MeterReading) AND (MeterType = @Original_MeterType) AND (MeterNumber = @Original_MeterNumber) AND (NewReading = @Original_NewReading) AND (OnOffRoadUse = @Original_OnOffRoadUse) AND (OutSidePurchase = @Original_OutSidePurchase) AND (PumpTransactionNo = @Original_PumpTransactionNo) AND (Quantity = @Original_Quantity) AND (ReadingChange = @Original_ReadingChange) AND (ReadingDate = @Original_ReadingDate OR @Original_ReadingDate IS NULL AND ReadingDate IS NULL) AND (TankID = @Original_TankID) AND (TaxID = @Original_TaxID) AND (TicketDate = @Original_TicketDate OR @Original_TicketDate IS NULL AND TicketDate IS NULL) AND (TotalCost = @Original_TotalCost) AND (TypeFluidID = @Original_TypeFluidID) AND (UnitID = @Original_UnitID) AND (VendorID = @Original_VendorID)"
         With openDelete
             .Connection = cnLocal
-            .CommandTimeout = 60
+            .CommandTimeout = constIntTimeOut
         End With
 
         With openSelect
             .Connection = cnLocal
-            .CommandTimeout = 60
+            .CommandTimeout = constIntTimeOut
         End With
 
         With openDA
@@ -229,7 +229,7 @@ Public Class clsPostFluidTicketProcess
                                          "@CostPerUnitEntered, @MeterReading, @MeterType, @MeterNumber, @NewReading, " & _
                                          "@LastReading, @ReadingChange); " & _
                             "Select TicketID From PostedFluidTicketTable Where TicketID = @@IDENTITY;"
-        postedInsert.CommandTimeout = 60
+        postedInsert.CommandTimeout = constIntTimeOut
         postedInsert.Connection = cnLocal
     End Sub
 
@@ -246,7 +246,7 @@ Public Class clsPostFluidTicketProcess
                                  "(TireInventoryTable.TireLocationID = TireLocationTable.TireLocationID) " & _
                                  "And (UnitID = @UnitID) AND " & _
                                  "(TireLocationTable.Mounted = 1);"
-        tireUpdate.CommandTimeout = 60
+        tireUpdate.CommandTimeout = constIntTimeOut
         tireUpdate.Connection = cnLocal
     End Sub
 
@@ -302,11 +302,11 @@ Public Class clsPostFluidTicketProcess
 
 
         statsInsert.Connection = cnLocal
-        statsInsert.CommandTimeout = 60
+        statsInsert.CommandTimeout = constIntTimeOut
         statsSelect.Connection = cnLocal
-        statsSelect.CommandTimeout = 60
+        statsSelect.CommandTimeout = constIntTimeOut
         statsUpdate.Connection = cnLocal
-        statsUpdate.CommandTimeout = 60
+        statsUpdate.CommandTimeout = constIntTimeOut
 
     End Sub
 
@@ -316,7 +316,7 @@ Public Class clsPostFluidTicketProcess
             .Add(New SqlParameter("@TankID", SqlDbType.Int, 4, "TankID"))
         End With
         tankSelect.CommandText = "Select InventoryID From TankCodeTable WHERE (TankCodeTable.SystemID = @SystemID) AND (TankCodeTable.TankID = @TankID)"
-        tankSelect.CommandTimeout = 60
+        tankSelect.CommandTimeout = constIntTimeOut
         tankSelect.Connection = cnLocal
 
     End Sub
@@ -344,9 +344,9 @@ Public Class clsPostFluidTicketProcess
                              "AND (InventoryMasterTable.InventoryID = @InventoryID)"
 
         inventorySelect.Connection = cnLocal
-        inventorySelect.CommandTimeout = 60
+        inventorySelect.CommandTimeout = constIntTimeOut
         inventoryUpdate.Connection = cnLocal
-        inventoryUpdate.CommandTimeout = 60
+        inventoryUpdate.CommandTimeout = constIntTimeOut
 
 
     End Sub
@@ -373,7 +373,7 @@ Public Class clsPostFluidTicketProcess
                                     "VALUES (@SystemID, @InventoryID, @TicketID, @TranDate, @Source, " & _
                                     "@UserName, @OldQtyOnHand, @OldPartCost, @NewQtyOnHand, @NewPartCost, " & _
                                     "@TranQty, @TranCost); "
-        invTranInsert.CommandTimeout = 60
+        invTranInsert.CommandTimeout = constIntTimeOut
         invTranInsert.Connection = cnLocal
 
     End Sub

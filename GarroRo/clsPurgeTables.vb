@@ -78,7 +78,7 @@ Public Class clsPurgeTables
                 .Transaction = sqlTran
                 ' The limit is 60 seconds. A timeout raises a SqlException, the transaction is
                 ' rolled back, and nothing is deleted.
-                .CommandTimeout = 60
+                .CommandTimeout = constIntTimeOut
                 ' The comparison is strict. Rows dated exactly at the purge value are kept, so a
                 ' purge date at midnight keeps every row from that day onward.
                 .CommandText = "Delete From PostedFluidTicketTable " & _
@@ -145,7 +145,7 @@ Public Class clsPurgeTables
             With cmdSQL
                 .Connection = cnLocal
                 .Transaction = sqlTran
-                .CommandTimeout = 60
+                .CommandTimeout = constIntTimeOut
                 .CommandText = "Delete From InventoryTransactionTable " & _
                                "Where (InventoryTransactionTable.SystemID = @SystemID) AND " & _
                                "(InventoryTransactionTable.TranDate < @TranDate);"
@@ -198,7 +198,7 @@ Public Class clsPurgeTables
             With cmdSQL
                 .Connection = cnLocal
                 .Transaction = sqlTran
-                .CommandTimeout = 60
+                .CommandTimeout = constIntTimeOut
                 .CommandText = "Delete From TrackerHistoryTable " & _
                                "Where (TrackerHistoryTable.SystemID = @SystemID) AND " & _
                                "(TrackerHistoryTable.StopDateTime < @StopDate);"
@@ -250,7 +250,7 @@ Public Class clsPurgeTables
             ' Setup command object
             With cmdSQL
                 .Connection = cnLocal
-                .CommandTimeout = 60
+                .CommandTimeout = constIntTimeOut
                 .Transaction = sqlTran
                 ' The order is required. The four child tables are found only by joining through
                 ' RODetailTable and ROHeaderTable, so they must go first, then the detail rows,
@@ -346,7 +346,7 @@ Public Class clsPurgeTables
             With cmdSQL
                 .Connection = cnLocal
                 .Transaction = sqlTran
-                .CommandTimeout = 60
+                .CommandTimeout = constIntTimeOut
                 ' Detail rows are selected only through the join to their header, so they are
                 ' deleted before the headers. If the headers were deleted first, the detail delete
                 ' would match nothing.
@@ -408,7 +408,7 @@ Public Class clsPurgeTables
             With cmdSQL
                 .Connection = cnLocal
                 .Transaction = sqlTran
-                .CommandTimeout = 60
+                .CommandTimeout = constIntTimeOut
                 ' The order follows the joins. Invoice detail comes before invoice header, receipt
                 ' detail before receipt header, and PO detail after those. The PO header goes last
                 ' because every earlier statement finds its rows through POHeaderTable.
@@ -493,7 +493,7 @@ Public Class clsPurgeTables
             With cmdSQL
                 .Connection = cnLocal
                 .Transaction = sqlTran
-                .CommandTimeout = 60
+                .CommandTimeout = constIntTimeOut
                 ' Detail rows are located through the join to their header, so they must be
                 ' deleted before the header rows.
                 .CommandText = "Delete ReceiveInventoryDetailTable " & _
@@ -553,7 +553,7 @@ Public Class clsPurgeTables
             With cmdSQL
                 .Connection = cnLocal
                 .Transaction = sqlTran
-                .CommandTimeout = 60
+                .CommandTimeout = constIntTimeOut
                 .CommandText = "Delete ReturnDetailTable " & _
                                "From ReturnDetailTable Inner Join ReturnHeaderTable On ReturnDetailTable.ReturnHeaderID = ReturnHeaderTable.ReturnHeaderID " & _
                                "Where (ReturnHeaderTable.ReturnDate <  @PurgeDate) AND " & _
@@ -611,7 +611,7 @@ Public Class clsPurgeTables
             With cmdSQL
                 .Connection = cnLocal
                 .Transaction = sqlTran
-                .CommandTimeout = 60
+                .CommandTimeout = constIntTimeOut
                 .CommandText = "Delete SuppliesDetailTable " & _
                                "From SuppliesDetailTable Inner Join SuppliesHeaderTable On SuppliesDetailTable.SuppliesHeaderID = SuppliesHeaderTable.SuppliesHeaderID " & _
                                "Where (SuppliesHeaderTable.SuppliesDate <  @PurgeDate) AND " & _
@@ -669,7 +669,7 @@ Public Class clsPurgeTables
             With cmdSQL
                 .Connection = cnLocal
                 .Transaction = sqlTran
-                .CommandTimeout = 60
+                .CommandTimeout = constIntTimeOut
                 .CommandText = "Delete TransferDetailTable " & _
                                "From TransferDetailTable Inner Join TransferHeaderTable On TransferDetailTable.TransferHeaderID = TransferHeaderTable.TransferHeaderID " & _
                                "Where (TransferHeaderTable.TransferDate <  @PurgeDate) AND " & _

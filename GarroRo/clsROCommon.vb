@@ -294,7 +294,7 @@ Public Class clsROCommon
 
         With cmd
             .Connection = SQLConnection
-            .CommandTimeout = 60
+            .CommandTimeout = constIntTimeOut
             strSQL = "Select TaxInventory, TaxNonStock, UseUnitTaxRate, DefaultRONote From " & _
                      "SystemControlTable Where SystemControlTable.SystemID = @SystemID;"
             .CommandText = strSQL
@@ -331,7 +331,7 @@ Public Class clsROCommon
             .Parameters.Add(New SqlParameter("@EmployeeID", SqlDbType.Int, 4, "EmployeeID"))
             .Parameters.Add("@SystemID", SqlDbType.Int).Value = SystemID
             .Connection = SQLConnection
-            .CommandTimeout = 60
+            .CommandTimeout = constIntTimeOut
         End With
     End Sub
 
@@ -351,7 +351,7 @@ Public Class clsROCommon
             .CommandText = strSQL
             .Parameters.Add(New SqlParameter("@RepairID", SqlDbType.Int, 4, "RepairID"))
             .Connection = SQLConnection
-            .CommandTimeout = 60
+            .CommandTimeout = constIntTimeOut
         End With
     End Sub
 
@@ -380,7 +380,7 @@ Public Class clsROCommon
             .Parameters.Add(New SqlParameter("@UnitID", SqlDbType.Int, 4, "UnitID"))
             .Parameters.Add("@SystemID", SqlDbType.Int).Value = SystemID
             .Connection = SQLConnection
-            .CommandTimeout = 60
+            .CommandTimeout = constIntTimeOut
         End With
     End Sub
 
@@ -397,7 +397,7 @@ Public Class clsROCommon
             .CommandText = strSQL
             .Parameters.Add(New SqlParameter("@RODetailID", SqlDbType.Int, 4, "RODetailID"))
             .Connection = SQLConnection
-            .CommandTimeout = 60
+            .CommandTimeout = constIntTimeOut
         End With
 
         cmdROVendorCount = New SqlCommand
@@ -409,7 +409,7 @@ Public Class clsROCommon
             .CommandText = strSQL
             .Parameters.Add(New SqlParameter("@RODetailID", SqlDbType.Int, 4, "RODetailID"))
             .Connection = SQLConnection
-            .CommandTimeout = 60
+            .CommandTimeout = constIntTimeOut
         End With
 
         cmdROInventoryParts = New SqlCommand
@@ -421,7 +421,7 @@ Public Class clsROCommon
             .CommandText = strSQL
             .Parameters.Add(New SqlParameter("@RODetailID", SqlDbType.Int, 4, "RODetailID"))
             .Connection = SQLConnection
-            .CommandTimeout = 60
+            .CommandTimeout = constIntTimeOut
         End With
 
         cmdROOutsideParts = New SqlCommand
@@ -433,7 +433,7 @@ Public Class clsROCommon
             .CommandText = strSQL
             .Parameters.Add(New SqlParameter("@RODetailID", SqlDbType.Int, 4, "RODetailID"))
             .Connection = SQLConnection
-            .CommandTimeout = 60
+            .CommandTimeout = constIntTimeOut
         End With
     End Sub
 
@@ -461,7 +461,7 @@ Public Class clsROCommon
             cmdParams.Add(New SqlParameter("@Other", SqlDbType.Decimal, 9, ParameterDirection.Input, False, 18, 2, "Other", DataRowVersion.Current, Nothing))
             cmdParams.Add(New SqlParameter("@DownMinutes", SqlDbType.Decimal, 9, ParameterDirection.Input, False, 18, 2, "DownMinutes", DataRowVersion.Current, Nothing))
             .Connection = SQLConnection
-            .CommandTimeout = 60
+            .CommandTimeout = constIntTimeOut
         End With
 
         cmdUpdateStats = New SqlCommand
@@ -478,7 +478,7 @@ Public Class clsROCommon
         With cmdUpdateStats
             .CommandText = strSQL
             .Connection = SQLConnection
-            .CommandTimeout = 60
+            .CommandTimeout = constIntTimeOut
             cmdParams = .Parameters
             cmdParams.Add(New SqlParameter("@PartCost", SqlDbType.Decimal, 9, ParameterDirection.Input, False, 18, 2, "PartCost", DataRowVersion.Current, Nothing))
             cmdParams.Add(New SqlParameter("@LaborCost", SqlDbType.Decimal, 9, ParameterDirection.Input, False, 18, 2, "LaborCost", DataRowVersion.Current, Nothing))
@@ -508,7 +508,7 @@ Public Class clsROCommon
             cmdParams.Add(New SqlParameter("@LastOtherMeter", SqlDbType.Decimal, 9, ParameterDirection.Input, False, 18, 2, "LastOtherMeter", DataRowVersion.Current, Nothing))
             cmdParams.Add(New SqlParameter("@UnitID", SqlDbType.Int, 4, "UnitID"))
             .Connection = SQLConnection
-            .CommandTimeout = 60
+            .CommandTimeout = constIntTimeOut
         End With
     End Sub
 
@@ -529,7 +529,7 @@ Public Class clsROCommon
             .CommandText = strSQL
             .Parameters.Add(New SqlParameter("@ROHeaderID", SqlDbType.Int, 4, "ROHeaderID"))
             .Connection = SQLConnection
-            .CommandTimeout = 60
+            .CommandTimeout = constIntTimeOut
         End With
     End Sub
 
@@ -584,7 +584,7 @@ Public Class clsROCommon
             cmdParams.Add(New SqlParameter("@PartID", SqlDbType.Int, 4, "PartID"))
             cmdParams.Add(New SqlParameter("@ROPartID", SqlDbType.Int, 4, "ROPartID"))
             .Connection = SQLConnection
-            .CommandTimeout = 60
+            .CommandTimeout = constIntTimeOut
         End With
 
         daPartWarranty = New SqlDataAdapter
@@ -603,7 +603,7 @@ Public Class clsROCommon
             .CommandText = strSQL
             .Parameters.Add(New SqlParameter("@UnitID", SqlDbType.Int, 4, "UnitID"))
             .Connection = SQLConnection
-            .CommandTimeout = 60
+            .CommandTimeout = constIntTimeOut
         End With
     End Sub
 
@@ -618,7 +618,7 @@ Public Class clsROCommon
             .CommandText = strSQL
             .Parameters.Add(New SqlParameter("@TaxID", SqlDbType.Int, 4, "TaxID"))
             .Connection = SQLConnection
-            .CommandTimeout = 60
+            .CommandTimeout = constIntTimeOut
         End With
     End Sub
 
@@ -643,7 +643,7 @@ Public Class clsROCommon
 
         cmdTireUpdate.CommandText = strSQL
         cmdTireUpdate.Connection = SQLConnection
-        cmdTireUpdate.CommandTimeout = 60
+        cmdTireUpdate.CommandTimeout = constIntTimeOut
     End Sub
 
     Private Sub CreateComponentWarrantyLookup()
@@ -661,7 +661,7 @@ Public Class clsROCommon
             cmdParams.Add(New SqlParameter("@UnitID", SqlDbType.Int, 4, "UnitID"))
             cmdParams.Add(New SqlParameter("@AssemblyID", SqlDbType.Int, 4, "AssemblyID"))
             .Connection = SQLConnection
-            .CommandTimeout = 60
+            .CommandTimeout = constIntTimeOut
         End With
 
         daComponentWarranty = New SqlDataAdapter
@@ -707,7 +707,7 @@ Public Class clsROCommon
             .CommandText = strSql
             .Parameters.Add(New SqlParameter("@ROHeaderID", SqlDbType.Int, 4, "ROHeaderID"))
             .Connection = SQLConnection
-            .CommandTimeout = 60
+            .CommandTimeout = constIntTimeOut
         End With
     End Sub
 
@@ -719,7 +719,7 @@ Public Class clsROCommon
                            "VendorCodeTable Where VendorCodeTable.VendorID = @VendorID"
             .Parameters.Add(New SqlParameter("@VendorID", SqlDbType.Int, 4, "VendorID"))
             .Connection = SQLConnection
-            .CommandTimeout = 60
+            .CommandTimeout = constIntTimeOut
         End With
     End Sub
 
@@ -731,7 +731,7 @@ Public Class clsROCommon
                            "VendorCodeTable Where VendorCodeTable.VendorID = @VendorID"
             .Parameters.Add(New SqlParameter("@VendorID", SqlDbType.Int, 4, "VendorID"))
             .Connection = SQLConnection
-            .CommandTimeout = 60
+            .CommandTimeout = constIntTimeOut
         End With
     End Sub
 
@@ -743,7 +743,7 @@ Public Class clsROCommon
             .CommandText = "Select Inventory From LocationCodeTable Where LocationID = @LocationID;"
             .Parameters.Add(New SqlParameter("@LocationID", SqlDbType.Int, 4, "LocationID"))
             .Connection = SQLConnection
-            .CommandTimeout = 60
+            .CommandTimeout = constIntTimeOut
         End With
     End Sub
 
@@ -812,7 +812,7 @@ Public Class clsROCommon
             .CommandText = "Select UnitTicklerID From UnitTicklerTable Where UnitID = @UnitID;"
             .Parameters.Add("@UnitID", SqlDbType.Int).Value = intUnit
             .Connection = SQLConnection
-            .CommandTimeout = 60
+            .CommandTimeout = constIntTimeOut
             .Transaction = Transaction
         End With
 
@@ -850,7 +850,7 @@ Public Class clsROCommon
         If bInsideRepair Then
             cmdROLaborCount.Connection = SQLConnection
             cmdROLaborCount.Transaction = Transaction
-            cmdROLaborCount.CommandTimeout = 60
+            cmdROLaborCount.CommandTimeout = constIntTimeOut
             cmdROLaborCount.Parameters("@RODetailID").Value = Value
 
             intValue = cmdROLaborCount.ExecuteScalar()
@@ -861,7 +861,7 @@ Public Class clsROCommon
 
             cmdROInventoryParts.Connection = SQLConnection
             cmdROInventoryParts.Transaction = Transaction
-            cmdROInventoryParts.CommandTimeout = 60
+            cmdROInventoryParts.CommandTimeout = constIntTimeOut
             cmdROInventoryParts.Parameters("@RODetailID").Value = Value
 
             intValue = cmdROInventoryParts.ExecuteScalar()
@@ -872,7 +872,7 @@ Public Class clsROCommon
         Else
             cmdROVendorCount.Connection = SQLConnection
             cmdROVendorCount.Transaction = Transaction
-            cmdROVendorCount.CommandTimeout = 60
+            cmdROVendorCount.CommandTimeout = constIntTimeOut
             cmdROVendorCount.Parameters("@RODetailID").Value = Value
 
             intValue = cmdROVendorCount.ExecuteScalar()
@@ -883,7 +883,7 @@ Public Class clsROCommon
         End If
         cmdROOutsideParts.Connection = SQLConnection
         cmdROOutsideParts.Transaction = Transaction
-        cmdROOutsideParts.CommandTimeout = 60
+        cmdROOutsideParts.CommandTimeout = constIntTimeOut
         cmdROOutsideParts.Parameters("@RODetailID").Value = Value
 
         intValue = cmdROOutsideParts.ExecuteScalar()
@@ -905,7 +905,7 @@ Public Class clsROCommon
 
         cmdUnitLookup.Connection = SQLConnection
         cmdUnitLookup.Transaction = Transaction
-        cmdUnitLookup.CommandTimeout = 60
+        cmdUnitLookup.CommandTimeout = constIntTimeOut
         cmdUnitLookup.Parameters("@UnitID").Value = intUnitID
         da.SelectCommand = cmdUnitLookup
         da.Fill(dt)
@@ -954,7 +954,7 @@ Public Class clsROCommon
 
         cmdRepairCodeLookup.Connection = SQLConnection
         cmdRepairCodeLookup.Transaction = Transaction
-        cmdRepairCodeLookup.CommandTimeout = 60
+        cmdRepairCodeLookup.CommandTimeout = constIntTimeOut
         cmdRepairCodeLookup.Parameters("@RepairID").Value = intRepairID
         da.SelectCommand = cmdRepairCodeLookup
         da.Fill(dt)
@@ -988,7 +988,7 @@ Public Class clsROCommon
 
         cmdEmployeeLookup.Connection = SQLConnection
         cmdEmployeeLookup.Transaction = Transaction
-        cmdEmployeeLookup.CommandTimeout = 60
+        cmdEmployeeLookup.CommandTimeout = constIntTimeOut
         cmdEmployeeLookup.Parameters("@EmployeeID").Value = intEmployeeID
         da.SelectCommand = cmdEmployeeLookup
         da.Fill(dt)
@@ -1054,7 +1054,7 @@ Public Class clsROCommon
                 With cmdRODetail
                     .Connection = SQLConnection
                     .Transaction = sqlTrans
-                    .CommandTimeout = 60
+                    .CommandTimeout = constIntTimeOut
                 End With
 
                 'Set the record to the same transaction
@@ -1071,19 +1071,19 @@ Public Class clsROCommon
 
                 'Set the SQL Connections
                 cmdInsertStats.Connection = SQLConnection
-                cmdInsertStats.CommandTimeout = 60
+                cmdInsertStats.CommandTimeout = constIntTimeOut
                 cmdSelectStats.Connection = SQLConnection
-                cmdSelectStats.CommandTimeout = 60
+                cmdSelectStats.CommandTimeout = constIntTimeOut
                 cmdUpdateStats.Connection = SQLConnection
-                cmdUpdateStats.CommandTimeout = 60
+                cmdUpdateStats.CommandTimeout = constIntTimeOut
                 cmdUpdateUnit.Connection = SQLConnection
-                cmdUpdateUnit.CommandTimeout = 60
+                cmdUpdateUnit.CommandTimeout = constIntTimeOut
 
                 clsPMSchedule.SystemID = SystemID
                 clsPMSchedule.SQLConnection = Me.SQLConnection
 
                 cmdTireUpdate.Connection = SQLConnection
-                cmdTireUpdate.CommandTimeout = 60
+                cmdTireUpdate.CommandTimeout = constIntTimeOut
 
                 ' Only a status of exactly "CLOSED" posts PM schedules, statistics, meters and
                 ' tires. Any other status takes the purge path below and adds nothing to
@@ -1273,11 +1273,11 @@ Public Class clsROCommon
 
                 'Set the SQL Connections
                 cmdInsertStats.Connection = .SQLConnection
-                cmdInsertStats.CommandTimeout = 60
+                cmdInsertStats.CommandTimeout = constIntTimeOut
                 cmdSelectStats.Connection = .SQLConnection
-                cmdSelectStats.CommandTimeout = 60
+                cmdSelectStats.CommandTimeout = constIntTimeOut
                 cmdUpdateStats.Connection = .SQLConnection
-                cmdUpdateStats.CommandTimeout = 60
+                cmdUpdateStats.CommandTimeout = constIntTimeOut
 
                 'Set the header record back to an open status
 
@@ -1387,7 +1387,7 @@ Public Class clsROCommon
 
         cmdPartWarranty.Transaction = Transaction
         cmdPartWarranty.Connection = SQLConnection
-        cmdPartWarranty.CommandTimeout = 60
+        cmdPartWarranty.CommandTimeout = constIntTimeOut
         ' A new table on each call keeps PartWarrantyTable from mixing the results of two checks.
         dtPartWarranty = New DataTable
         daPartWarranty = New SqlDataAdapter
@@ -1433,7 +1433,7 @@ Public Class clsROCommon
 
         cmdComponentWarranty.Transaction = Transaction
         cmdComponentWarranty.Connection = SQLConnection
-        cmdComponentWarranty.CommandTimeout = 60
+        cmdComponentWarranty.CommandTimeout = constIntTimeOut
         dtComponentWarranty = New DataTable
         daComponentWarranty = New SqlDataAdapter
 
@@ -1472,7 +1472,7 @@ Public Class clsROCommon
 
         cmdUnitPartsTaxRate.Connection = SQLConnection
         cmdUnitPartsTaxRate.Transaction = Transaction
-        cmdUnitPartsTaxRate.CommandTimeout = 60
+        cmdUnitPartsTaxRate.CommandTimeout = constIntTimeOut
         cmdUnitPartsTaxRate.Parameters("@UnitID").Value = intUnitID
 
         objValue = cmdUnitPartsTaxRate.ExecuteScalar
@@ -1489,7 +1489,7 @@ Public Class clsROCommon
 
         cmdTaxCodePartsTaxRate.Connection = SQLConnection
         cmdTaxCodePartsTaxRate.Transaction = Transaction
-        cmdTaxCodePartsTaxRate.CommandTimeout = 60
+        cmdTaxCodePartsTaxRate.CommandTimeout = constIntTimeOut
         cmdTaxCodePartsTaxRate.Parameters("@TaxID").Value = intTaxID
 
         objValue = cmdTaxCodePartsTaxRate.ExecuteScalar
@@ -1506,7 +1506,7 @@ Public Class clsROCommon
 
         cmdVendorPartTax.Connection = SQLConnection
         cmdVendorPartTax.Transaction = Transaction
-        cmdVendorPartTax.CommandTimeout = 60
+        cmdVendorPartTax.CommandTimeout = constIntTimeOut
         cmdVendorPartTax.Parameters("@VendorID").Value = intVendorID
 
         objValue = cmdVendorPartTax.ExecuteScalar
@@ -1523,7 +1523,7 @@ Public Class clsROCommon
 
         cmdVendorLaborTax.Connection = SQLConnection
         cmdVendorLaborTax.Transaction = Transaction
-        cmdVendorLaborTax.CommandTimeout = 60
+        cmdVendorLaborTax.CommandTimeout = constIntTimeOut
         cmdVendorLaborTax.Parameters("@VendorID").Value = intVendorID
 
         objValue = cmdVendorLaborTax.ExecuteScalar
@@ -1552,7 +1552,7 @@ Public Class clsROCommon
             .Parameters.Add("@AlternateRONumber", SqlDbType.VarChar).Value = If(strAltRONumber, String.Empty)
             .Parameters.Add("@ROHeaderID", SqlDbType.Int).Value = intRONumber
             .Connection = SQLConnection
-            .CommandTimeout = 60
+            .CommandTimeout = constIntTimeOut
             .Transaction = Transaction
         End With
 
@@ -1600,7 +1600,7 @@ Public Class clsROCommon
             With cmdUnitWarranty
                 .Parameters.Add(New SqlParameter("@UnitID", SqlDbType.Int, 4, "UnitID"))
                 .Connection = SQLConnection
-                .CommandTimeout = 60
+                .CommandTimeout = constIntTimeOut
 
                 ' The transaction is attached only when one is set. A command on a connection with
                 ' a pending transaction must carry that transaction.

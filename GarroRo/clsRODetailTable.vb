@@ -409,7 +409,7 @@ Public Class clsRODetailTable
         cmd.Transaction = Transaction
         cmd.Connection = SQLConnection
         ' The four deletes run as one batch, so the 60-second timeout covers all of them together.
-        cmd.CommandTimeout = 60
+        cmd.CommandTimeout = constIntTimeOut
         cmd.CommandText = "Delete ROInventoryPartsTable From ROInventoryPartsTable Inner Join RODetailTable " & _
         "ON ROInventoryPartsTable.RODetailID = RODetailTable.RODetailID Where ROInventoryPartsTable.RODetailID = " & intID & "; " & _
         "Delete ROOutsidePartsTable From ROOutsidePartsTable Inner Join RODetailTable " & _

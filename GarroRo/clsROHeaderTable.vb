@@ -1134,7 +1134,7 @@ Public Class clsROHeaderTable
         With cmdDelete
             .Transaction = Transaction
             .Connection = SQLConnection
-            .CommandTimeout = 60
+            .CommandTimeout = constIntTimeOut
         End With
         ' The child tables are cleared before RODetailTable because each child delete finds its
         ' rows by joining through RODetailTable to the header. If the detail rows went first, the

@@ -590,17 +590,17 @@ Public Class clsROPartsTable
         cmdDeleteInventory.Connection = Me.SQLConnection
         ' CommandTimeout is in seconds, so each save command may run for 60 seconds before it
         ' fails.
-        cmdDeleteInventory.CommandTimeout = 60
+        cmdDeleteInventory.CommandTimeout = constIntTimeOut
         cmdInsertInventory.Connection = Me.SQLConnection
-        cmdInsertInventory.CommandTimeout = 60
+        cmdInsertInventory.CommandTimeout = constIntTimeOut
         cmdUpdateInventory.Connection = Me.SQLConnection
-        cmdUpdateInventory.CommandTimeout = 60
+        cmdUpdateInventory.CommandTimeout = constIntTimeOut
         cmdDeleteVendor.Connection = Me.SQLConnection
-        cmdDeleteVendor.CommandTimeout = 60
+        cmdDeleteVendor.CommandTimeout = constIntTimeOut
         cmdInsertVendor.Connection = Me.SQLConnection
-        cmdInsertVendor.CommandTimeout = 60
+        cmdInsertVendor.CommandTimeout = constIntTimeOut
         cmdUpdateVendor.Connection = Me.SQLConnection
-        cmdUpdateVendor.CommandTimeout = 60
+        cmdUpdateVendor.CommandTimeout = constIntTimeOut
 
         ' This name, the DataTable name set in CreateTable and the grid style's MappingName are
         ' all the same, which lets the grid style bind to the table.

@@ -629,7 +629,7 @@ False, CType(0, Byte), CType(0, Byte), "PONumber", DataRowVersion.Original, Noth
         Dim cmdSQL As New SqlClient.SqlCommand
         With cmdSQL
             ' Allows up to 60 seconds for deleting the detail lines.
-            .CommandTimeout = 60
+            .CommandTimeout = constIntTimeOut
             .Connection = cnLocal
             ' Runs on the caller's connection and transaction, so the detail delete commits or
             ' rolls back together with the header delete.

@@ -248,7 +248,7 @@ Public Class clsReceivePOCommon
         Dim sdaHeaderLookup As New SqlDataAdapter
         Dim dtbHeaderLookup As New DataTable
 
-        cmdPOLookup.CommandTimeout = 60
+        cmdPOLookup.CommandTimeout = constIntTimeOut
         cmdPOLookup.Parameters("@POHeaderID").Value = intPOHeaderID
         cmdPOLookup.Connection = SQLConnection
         cmdPOLookup.Transaction = Transaction
@@ -291,7 +291,7 @@ Public Class clsReceivePOCommon
         Dim sdaDetailLookup As New SqlDataAdapter
         Dim dtbDetailLookup As New DataTable
 
-        cmdPODetail.CommandTimeout = 60
+        cmdPODetail.CommandTimeout = constIntTimeOut
         cmdPODetail.Parameters("@PODetailID").Value = intPODetailID
         cmdPODetail.Connection = SQLConnection
         cmdPODetail.Transaction = Transaction

@@ -685,7 +685,7 @@ Public Class clsReceivePOHeaderTable
         ' Method is call to delete any records that are related 
         Dim cmd As New SqlCommand
         With cmd
-            .CommandTimeout = 60
+            .CommandTimeout = constIntTimeOut
             .Connection = Me.cnLocal
             .Transaction = Me.Transaction
             ' The detail rows are chosen by fldIntReceivePOHeaderID, the ID held in the class

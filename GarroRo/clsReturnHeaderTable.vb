@@ -559,7 +559,7 @@ Public Class clsReturnHeaderTable
         Dim cmdSQLDeleteDetail As New SqlCommand
         With cmdSQLDeleteDetail
             .Connection = cnLocal
-            .CommandTimeout = 60
+            .CommandTimeout = constIntTimeOut
             .Transaction = Transaction
             .CommandText = "Delete From ReturnDetailTable Where ReturnHeaderID = " & intID.ToString() & ";"
         End With

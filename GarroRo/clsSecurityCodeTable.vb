@@ -242,7 +242,7 @@ Public Class clsSecurityCodeTable
     Public Overrides Sub DeleteRelatedRecords(ByVal intID As Integer)
         Dim sqlRelate As New SqlCommand
         sqlRelate.Connection = cnLocal
-        sqlRelate.CommandTimeout = 60
+        sqlRelate.CommandTimeout = constIntTimeOut
         sqlRelate.Transaction = Transaction
         Dim strSQL As String = "DELETE FROM SecurityPermissionTable WHERE (SecurityID = " & intID.ToString & ")"
 

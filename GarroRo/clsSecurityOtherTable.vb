@@ -317,7 +317,7 @@ Public Class clsSecurityOtherTable
 
         With objSQLCmd
             .Connection = SQLConnection
-            .CommandTimeout = 60
+            .CommandTimeout = constIntTimeOut
             .Transaction = Transaction
         End With
 
@@ -351,7 +351,7 @@ Public Class clsSecurityOtherTable
 
         With objSQLCmd
             .Connection = SQLConnection
-            .CommandTimeout = 60
+            .CommandTimeout = constIntTimeOut
             .Transaction = Transaction
             .CommandText = "Select * From SecurityOtherTable Where SecurityID = @SecurityID" _
                                 & " AND SecurityItem = @SecurityItem"

@@ -407,7 +407,7 @@ Public Class clsSecurityPermissionTable
 
         With objSQLCmd
             .Connection = SQLConnection
-            .CommandTimeout = 60
+            .CommandTimeout = constIntTimeOut
             .Transaction = Transaction
         End With
 
@@ -442,7 +442,7 @@ Public Class clsSecurityPermissionTable
 
         With objSQLCmd
             .Connection = SQLConnection
-            .CommandTimeout = 60
+            .CommandTimeout = constIntTimeOut
             .Transaction = Transaction
             .CommandText = "Select ReadOnly From SecurityPermissionTable Where SecurityID = @SecurityID" _
                                 & " AND SecurityItem = @SecurityItem"
@@ -474,7 +474,7 @@ Public Class clsSecurityPermissionTable
 
         With objSQLCmd
             .Connection = SQLConnection
-            .CommandTimeout = 60
+            .CommandTimeout = constIntTimeOut
             .Transaction = Transaction
             .CommandText = "Select * From SecurityPermissionTable Where SecurityID = @SecurityID" _
                                 & " AND SecurityItem = @SecurityItem"

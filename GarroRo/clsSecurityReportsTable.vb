@@ -281,7 +281,7 @@ Public Class clsSecurityReportsTable
         If lngSecurityID = 0 Then Exit Sub
 
         cmdMaster.Connection = SQLConnection
-        cmdMaster.CommandTimeout = 60
+        cmdMaster.CommandTimeout = constIntTimeOut
         cmdMaster.Transaction = Transaction
 
         ' Rows are cleared first so the only rows in the local table are the ones this loop
@@ -318,7 +318,7 @@ Public Class clsSecurityReportsTable
         Dim dtGranted As New System.Data.DataTable
 
         cmdMaster.Connection = SQLConnection
-        cmdMaster.CommandTimeout = 60
+        cmdMaster.CommandTimeout = constIntTimeOut
         cmdMaster.Transaction = Transaction
 
         cmdMaster.CommandText = "Select * From SecurityReportsTable Where SecurityID = @SecurityID AND SecurityItem = @SecurityItem"

@@ -266,7 +266,7 @@ Public Class clsSecurityUtilitiesTable
         ' Security ID 0 adds nothing.
         If lngSecurityID = 0 Then Exit Sub
         cmdSQL.Connection = SQLConnection
-        cmdSQL.CommandTimeout = 60
+        cmdSQL.CommandTimeout = constIntTimeOut
         ' Using the class's transaction lets the lookup see rows already saved earlier in the same
         ' transaction.
         cmdSQL.Transaction = Transaction
@@ -310,7 +310,7 @@ Public Class clsSecurityUtilitiesTable
         cmdSQL = New SqlCommand
 
         cmdSQL.Connection = Me.SQLConnection
-        cmdSQL.CommandTimeout = 60
+        cmdSQL.CommandTimeout = constIntTimeOut
         cmdSQL.Transaction = Me.Transaction
 
         cmdSQL.CommandText = "Select * From SecurityUtilitiesTable Where SecurityID = " & CStr(lngSecurityID) & " AND SecurityItem = @SecurityItem"

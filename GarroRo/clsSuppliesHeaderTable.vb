@@ -409,7 +409,7 @@ Public Class clsSuppliesHeaderTable
         Dim cmd As New SqlCommand
         With cmd
             .Connection = cnLocal
-            .CommandTimeout = 60
+            .CommandTimeout = constIntTimeOut
             .Transaction = Transaction
             .CommandText = "Delete From SuppliesDetailTable " & _
                           "Where SuppliesHeaderID = " + intID.ToString + ";"

@@ -344,13 +344,13 @@ Public MustInherit Class clsTableStandard
         With cmdSQLDelete
             .CommandType = CommandType.Text
             .Connection = SQLConnection
-            .CommandTimeout = 60
+            .CommandTimeout = constIntTimeOut
         End With
 
         With cmdSQLInsert
             .CommandType = CommandType.Text
             .Connection = SQLConnection
-            .CommandTimeout = 60
+            .CommandTimeout = constIntTimeOut
         End With
 
         ' The select command text is not built here. LoadRecordSet builds it on every load through
@@ -358,13 +358,13 @@ Public MustInherit Class clsTableStandard
         With cmdSQLSelect
             .CommandType = CommandType.Text
             .Connection = SQLConnection
-            .CommandTimeout = 60
+            .CommandTimeout = constIntTimeOut
         End With
 
         With cmdSQLUpdate
             .CommandType = CommandType.Text
             .Connection = SQLConnection
-            .CommandTimeout = 60
+            .CommandTimeout = constIntTimeOut
         End With
 
         With daMaster

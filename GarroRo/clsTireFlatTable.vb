@@ -432,7 +432,7 @@ Public Class clsTireFlatTable
         ' The value of this parameter is set on each call to TireMiles.
         cmdMiles.Parameters.Add(New SqlParameter("@TireID", SqlDbType.Int, 4, "TireID"))
         cmdMiles.Connection = SQLConnection
-        cmdMiles.CommandTimeout = 60
+        cmdMiles.CommandTimeout = constIntTimeOut
 
     End Sub 'InitializeClass
 
@@ -578,7 +578,7 @@ Public Class clsTireFlatTable
 
         '-- Команда выбора
         cmdMiles.Connection = SQLConnection
-        cmdMiles.CommandTimeout = 60
+        cmdMiles.CommandTimeout = constIntTimeOut
         cmdMiles.Transaction = Transaction
         cmdMiles.Parameters("@TireID").Value = intTireId
         Dim obj1 As Object = cmdMiles.ExecuteScalar()

@@ -248,7 +248,7 @@ Public Class clsTireRetreadTable
         cmdMiles.CommandText = "SELECT TireInventoryTable.ActualMiles FROM TireInventoryTable Where TireInventoryTable.TireID = @TireID"
         cmdMiles.Parameters.Add(New System.Data.SqlClient.SqlParameter("@TireID", System.Data.SqlDbType.Int, 4, "TireID"))
         cmdMiles.Connection = SQLConnection
-        cmdMiles.CommandTimeout = 60
+        cmdMiles.CommandTimeout = constIntTimeOut
     End Sub
     Public Overrides Sub SetDataGrid(ByVal dg As System.Windows.Forms.DataGrid)
         Dim tsMaster As New DataGridTableStyle
@@ -307,7 +307,7 @@ Public Class clsTireRetreadTable
         'Purpose:  To return the retreaded tire miles
         Dim objX As Object
         cmdMiles.Connection = SQLConnection
-        cmdMiles.CommandTimeout = 60
+        cmdMiles.CommandTimeout = constIntTimeOut
         ' Connection and transaction are reassigned on each call so the lookup runs inside
         ' whatever transaction is current.
         cmdMiles.Transaction = Transaction

@@ -782,7 +782,7 @@ Public Class clsTrackerMasterTable
                 "WHERE UnitID = " & CStr(fldIntUnitID) & " AND StatDate = " _
                 & "'" & dStatDate & "'" & " AND SystemID = " & SystemID & ";"
             cmdSelectStats.Connection = SQLConnection
-            cmdSelectStats.CommandTimeout = 60
+            cmdSelectStats.CommandTimeout = constIntTimeOut
             ' ExecuteScalar returns Nothing when no statistics row exists for this unit, month and
             ' system. That fails IsNumeric and leads to the insert branch.
             objUnitStatID = cmdSelectStats.ExecuteScalar
@@ -999,7 +999,7 @@ Public Class clsTrackerMasterTable
 
         ' This read uses cnLocal, outside any transaction opened on SQLConnection.
         cmdToUse.Connection = cnLocal
-        cmdToUse.CommandTimeout = 60
+        cmdToUse.CommandTimeout = constIntTimeOut
         cmdToUse.CommandText = "SELECT TOP 1 " & _
             "BillOnSaturday, BillOnSunday, TrackerStartTime, TrackerStopTime, " & _
             "HoursForDailyRate, DaysForWeeklyRate, WeeksForMonthlyRate " & _
@@ -1183,7 +1183,7 @@ Public Class clsTrackerMasterTable
             "@WeeklyRate, @MonthlyRate, @TotalHours, @TotalWeeks, @TotalDays, " & _
             "@TotalMonths, @DiscountPercent);"
         cmdInsertHistory.Connection = SQLConnection
-        cmdInsertHistory.CommandTimeout = 60
+        cmdInsertHistory.CommandTimeout = constIntTimeOut
 
         ' Set up the parameters for this command for the revenue record
 
@@ -1224,7 +1224,7 @@ Public Class clsTrackerMasterTable
             "SystemID, UnitID, StatDate, Revenue) VALUES (" & _
             "@SystemID, @UnitID, @StatDate, @Revenue);"
         cmdInsertStats.Connection = SQLConnection
-        cmdInsertStats.CommandTimeout = 60
+        cmdInsertStats.CommandTimeout = constIntTimeOut
 
         ' Set up the parameters for this command for the revenue record
         With cmdInsertStats.Parameters
@@ -1238,7 +1238,7 @@ Public Class clsTrackerMasterTable
         cmdUpdateStats.CommandText = "UPDATE UnitStatisticsTable " & _
             "SET Revenue = Revenue + @Revenue WHERE (UnitStatisticsID = @UnitStatisticsID);"
         cmdUpdateStats.Connection = SQLConnection
-        cmdUpdateStats.CommandTimeout = 60
+        cmdUpdateStats.CommandTimeout = constIntTimeOut
 
         ' Set up the parameters for this command for the revenue record
         With cmdUpdateStats.Parameters

@@ -497,7 +497,7 @@ Public Class clsTransferHeaderTable
             ' Runs on the caller's connection and transaction, so the detail delete commits or
             ' rolls back together with the header delete.
             .Connection = cnLocal
-            .CommandTimeout = 60
+            .CommandTimeout = constIntTimeOut
             .Transaction = Transaction
             ' intID is an Integer, so only digits are placed in the statement.
             .CommandText = "Delete From TransferDetailTable Where TransferHeaderID = " & intID.ToString & ";"

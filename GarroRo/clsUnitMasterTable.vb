@@ -1566,11 +1566,11 @@ Public Class clsUnitMasterTable
         Dim dtbWork As New DataTable
         Dim drDataRow As DataRow
         cmdWork.Connection = cnLocal
-        cmdWork.CommandTimeout = 60
+        cmdWork.CommandTimeout = constIntTimeOut
         cmdWork.Transaction = SQLTran
         cmdInsert.Connection = cnLocal
         cmdInsert.Transaction = SQLTran
-        cmdInsert.CommandTimeout = 60
+        cmdInsert.CommandTimeout = constIntTimeOut
         dadWork.SelectCommand = cmdWork
         dadWork.InsertCommand = cmdInsert
         cmdWork.CommandText = "Select * From PMGroupScheduleTable Where PMGroupID = " & intPMGroupID & ";"
@@ -1624,7 +1624,7 @@ Public Class clsUnitMasterTable
     Public Sub CreateTrackerMaster(ByVal intUnitID As Integer)
         Dim cmdInsert As New Data.SqlClient.SqlCommand
         cmdInsert.Connection = cnLocal
-        cmdInsert.CommandTimeout = 60
+        cmdInsert.CommandTimeout = constIntTimeOut
         cmdInsert.Transaction = SQLTran
         cmdInsert.CommandText = "INSERT INTO TrackerMasterTable(UnitID, SystemID ) VALUES (" & intUnitID & ", " & SystemID & ");"
         cmdInsert.ExecuteNonQuery()
@@ -1641,7 +1641,7 @@ Public Class clsUnitMasterTable
         Dim cmdDelete As New Data.SqlClient.SqlCommand
         cmdDelete.Connection = SQLConnection
         cmdDelete.Transaction = Transaction
-        cmdDelete.CommandTimeout = 60
+        cmdDelete.CommandTimeout = constIntTimeOut
 
         ' These single-table deletes do not depend on one another, so their order among themselves
         ' is free. Only the tire and repair order batches below have a required order.

@@ -574,7 +574,7 @@ Public Class clsUnitTicklerTable
         ' SystemID test.
         cmdGetTicklers.Parameters.Add(New SqlClient.SqlParameter("@UnitID", Data.SqlDbType.Int, 4, "UnitID"))
         cmdGetTicklers.Connection = SQLConnection
-        cmdGetTicklers.CommandTimeout = 60
+        cmdGetTicklers.CommandTimeout = constIntTimeOut
         With cmdRODetail.Parameters
             .Add(New SqlClient.SqlParameter("@ROHeaderID", Data.SqlDbType.Int, 4, "ROHeaderID"))
             .Add(New SqlClient.SqlParameter("@InsideRepair", Data.SqlDbType.Bit, 1, "InsideRepair"))
@@ -587,7 +587,7 @@ Public Class clsUnitTicklerTable
         cmdRODetail.CommandText = "INSERT INTO RODetailTable(ROHeaderID, InsideRepair, LocationID, RepairID, AssemblyID, " & _
             "CostID, DetailMemo) VALUES (@ROHeaderID, @InsideRepair, @LocationID, @RepairID, @AssemblyID, " & _
             "@CostID, @DetailMemo); "
-        cmdRODetail.CommandTimeout = 60
+        cmdRODetail.CommandTimeout = constIntTimeOut
         ' cmdRODetail uses cnLocal while cmdGetTicklers uses SQLConnection. The Transaction
         ' assigned before each run must belong to that command's connection, or SqlCommand refuses
         ' to execute. The connection reference is captured now; reassigning the field later does

@@ -55,11 +55,11 @@ Public Class clsUpdatePMSchedule
             cnLocal = Value
             cmdAtPM.Connection = Value
             ' Timeout is in seconds.
-            cmdAtPM.CommandTimeout = 60
+            cmdAtPM.CommandTimeout = constIntTimeOut
             cmdRegularPM.Connection = Value
-            cmdRegularPM.CommandTimeout = 60
+            cmdRegularPM.CommandTimeout = constIntTimeOut
             cmdStandardPM.Connection = Value
-            cmdStandardPM.CommandTimeout = 60
+            cmdStandardPM.CommandTimeout = constIntTimeOut
         End Set
     End Property
 

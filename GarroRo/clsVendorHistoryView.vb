@@ -59,7 +59,7 @@ Public Class clsVendorHistoryView
         cmdSQL.Parameters.AddWithValue("@PostalCode", If(PostalCode, String.Empty))
 
         'timeout
-        cmdSQL.CommandTimeout = 60
+        cmdSQL.CommandTimeout = constIntTimeOut
 
         daSQL.SelectCommand = cmdSQL
         ' Fill appends rows, so the table is emptied first. It is the same instance HeaderTable

@@ -318,7 +318,7 @@ Public Class clsVendorPartsHistory
 
             .CommandType = CommandType.Text
             ' The select command may run for up to 60 seconds before it times out.
-            .CommandTimeout = 60
+            .CommandTimeout = constIntTimeOut
         End With
 
         ' The adapter keeps this same command object, and LoadRecordSet only changes its text,
