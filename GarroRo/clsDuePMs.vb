@@ -784,8 +784,8 @@ Public Class clsDuePMs
                     .Item("@EstimatedCompletion").Value = Today
                     .Item("@UnitID").Value = intLastUnit
                     .Item("@Status").Value = "OPEN"
-                    .Item("@Reason").Value = CStr(constReasonCode)
-                    .Item("@Requestor").Value = CStr(constRequestorCode)
+                    .Item("@Reason").Value = constReasonCode
+                    .Item("@Requestor").Value = constRequestorCode
                     .Item("@DepartmentID").Value = CInt(drCurrent.Item("DepartmentID"))
                     .Item("@LocationID").Value = CInt(drCurrent.Item("LocationID"))
                     .Item("@EmployeeID").Value = CInt(drCurrent.Item("EmployeeID"))
@@ -850,8 +850,8 @@ Public Class clsDuePMs
             .Item("@EstimatedCompletion").Value = Today
             .Item("@UnitID").Value = intLastUnit
             .Item("@Status").Value = "OPEN"
-            .Item("@Reason").Value = CStr(constReasonCode)
-            .Item("@Requestor").Value = CStr(constRequestorCode)
+            .Item("@Reason").Value = constReasonCode
+            .Item("@Requestor").Value = constRequestorCode
             .Item("@DepartmentID").Value = CInt(drCurrent.Item("DepartmentID"))
             .Item("@LocationID").Value = CInt(drCurrent.Item("LocationID"))
             .Item("@EmployeeID").Value = CInt(drCurrent.Item("EmployeeID"))

@@ -962,7 +962,7 @@ Public Class clsEmployeeTable
     Public Overrides Sub SetDataGrid(ByVal dg As DataGrid)
 
         Dim dgTableStyle As New DataGridTableStyle()
-        Dim strColName As String = CType(FieldName, String)
+        Dim strColName As String = FieldName
 
         dgTableStyle = dg.TableStyles(0)
 

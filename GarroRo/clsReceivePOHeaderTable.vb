@@ -485,9 +485,9 @@ Public Class clsReceivePOHeaderTable
         drCurrentRow("POHeaderID") = Me.fldIntPOHeaderID
         drCurrentRow("UserName") = Me.fldStrUserName
         drCurrentRow("Status") = Me.fldStrStatus
-        drCurrentRow("ReceiptDate") = CDate(Me.fldDReceiptDate)
+        drCurrentRow("ReceiptDate") = Me.fldDReceiptDate
         drCurrentRow("ShippingNumber") = Me.fldStrShippingNumber
-        drCurrentRow("QC_ID") = CInt(Me.fldIntQC_ID)
+        drCurrentRow("QC_ID") = Me.fldIntQC_ID
         drCurrentRow("AssistantID") = Me.fldIntAssistantID
         drCurrentRow("ManagerID") = Me.fldIntManagerID
         drCurrentRow("Note") = Me.fldStrNote

@@ -247,7 +247,7 @@ Public Class clsTireFlatTable
         ' starts with Where.
         strWhere &= " AND (TireFlatTable.SystemID = " & SystemID & ") "
 
-        Dim strCriteria As String = CStr(Criteria)
+        Dim strCriteria As String = Criteria
         ' An empty criteria behaves as follows: EXACT matches only empty codes, while CONTAINS and
         ' FIND FIRST match every row.
         If strCriteria Is Nothing Then strCriteria = Space(0)
