@@ -68,11 +68,10 @@ Public Class clsEmployeeLicenseTable
     End Sub
 
     Protected Overrides Function GetBasicSelectCommand() As String
-        Dim strSQL As String
         ' The INNER JOINs leave out any licence whose employee, licence type, tax code,
         ' location or department has no matching row. TOP caps the result at intMaxRecords
         ' rows.
-        strSQL = "SELECT " _
+        Return "SELECT " _
         & "TOP " & intMaxRecords.ToString _
         & " EmployeeLicenseTable.EmployeeLicenseID" _
         & ", EmployeeLicenseTable.SystemID" _
@@ -96,8 +95,6 @@ Public Class clsEmployeeLicenseTable
         & " INNER JOIN TaxCodeTable On EmployeeLicenseTable.TaxID = TaxCodeTable.TaxID" _
         & " INNER JOIN LocationCodeTable ON EmployeeMasterTable.LocationID = LocationCodeTable.LocationID" _
         & " INNER JOIN DepartmentCodeTable ON  EmployeeMasterTable.DepartmentID = DepartmentCodeTable.DepartmentID "
-
-        Return strSQL
     End Function
 
     Protected Overrides Sub CreateDeleteCommand()

@@ -132,13 +132,11 @@ Public Class clsEmployeeTable
 
     Protected Overrides Function GetBasicSelectCommand() As String
 
-        Dim strQuery As String
-
         ' TOP caps a list query at intMaxRecords rows. The INNER JOINs drop any employee whose
         ' DepartmentID or LocationID has no row in its code table, so such an employee is never
         ' listed or refreshed after a save. The string ends with a space and has no WHERE, so
         ' callers append their own clause directly.
-        strQuery = "SELECT TOP " & intMaxRecords.ToString & " " & _
+        Return "SELECT TOP " & intMaxRecords.ToString & " " & _
                         "EmployeeMasterTable.SystemID, " & _
                         "EmployeeMasterTable.EmployeeID, " & _
                         "EmployeeMasterTable.EmployeeCode, " & _
@@ -175,8 +173,6 @@ Public Class clsEmployeeTable
                     "FROM EmployeeMasterTable " & _
                     "INNER JOIN DepartmentCodeTable ON EmployeeMasterTable.DepartmentID = DepartmentCodeTable.DepartmentID " & _
                     "INNER JOIN LocationCodeTable ON EmployeeMasterTable.LocationID = LocationCodeTable.LocationID "
-
-        Return strQuery
 
     End Function
 

@@ -57,12 +57,11 @@ Public Class clsInvoiceDetailTable
 	End Sub
 	
 	Protected Overrides Function GetBasicSelectCommand() As String
-        Dim strReturn As String
 
         ' The total is quantity times cost plus sales tax, without freight. For example, 3 × 2.50
         ' + 0.60 gives 8.10. The inner joins leave out any invoice line without a matching
         ' receipt, PO detail, inventory or part code row.
-        strReturn = "SELECT InvoiceDetailTable.InvoiceDetailID, InvoiceDetailTable.InvoiceHeaderID, " & _
+        Return "SELECT InvoiceDetailTable.InvoiceDetailID, InvoiceDetailTable.InvoiceHeaderID, " & _
             "InvoiceDetailTable.ReceivePODetailID, InvoiceDetailTable.InvoiceQuantity, " & _
             "InvoiceDetailTable.InvoicePartCost, InvoiceDetailTable.InvoiceSalesTax, " & _
             "InvoiceDetailTable.InvoiceFreight, (InvoiceDetailTable.InvoiceQuantity * " & _
@@ -76,7 +75,6 @@ Public Class clsInvoiceDetailTable
             "PartCodeTable ON InventoryMasterTable.PartID = PartCodeTable.PartID "
 
         ' ** Fields list |table.
-        Return strReturn
     End Function
 	
 	Protected Overrides Sub CreateDeleteCommand()

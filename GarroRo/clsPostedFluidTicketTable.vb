@@ -153,12 +153,11 @@ Public Class clsPostedFluidTicketTable
 	
 	''Return the basic Select command needed
 	Protected Overrides Function GetBasicSelectCommand() As String
-		Dim strSQLCmd As String
 		
 		' Every lookup table is joined with INNER JOIN. A ticket whose unit, unit status, vendor,
 		' tank, fluid type, tax, department, contract or employee has no matching row is left out
 		' of every result. The string ends in a space so a WHERE clause can be appended directly.
-		strSQLCmd = "SELECT TOP " & intMaxRecords.ToString & " PostedFluidTicketTable.SystemID, " & _
+		Return "SELECT TOP " & intMaxRecords.ToString & " PostedFluidTicketTable.SystemID, " & _
                     "PostedFluidTicketTable.TicketID, " & _
                     "PostedFluidTicketTable.TransactionNO, " & _
                     "PostedFluidTicketTable.PumpTransactionNo, " & _
@@ -206,10 +205,6 @@ Public Class clsPostedFluidTicketTable
                     "INNER JOIN DepartmentCodeTable ON PostedFluidTicketTable.DepartmentID = DepartmentCodeTable.DepartmentID " & _
                     "INNER JOIN ContractCodeTable ON PostedFluidTicketTable.ContractID = ContractCodeTable.ContractID " & _
                     "INNER JOIN EmployeeMasterTable ON PostedFluidTicketTable.EmployeeID = EmployeeMasterTable.EmployeeID "
-
-        
-		
-		Return strSQLCmd
 	End Function
 	
 	'''Create the sql command for DELETEing records in the data table

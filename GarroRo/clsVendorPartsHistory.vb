@@ -71,12 +71,11 @@ Public Class clsVendorPartsHistory
         '********************************************************************************
         'Summary:  Returns a SELECT command to insert search params with
         '********************************************************************************
-        Dim strSQL As String
         ' TOP 100 is taken after the ORDER BY, so these are the 100 newest rows, with same-date
         ' rows ordered by vendor code. TranTotal is TranQty times TranCost, plus tax and freight,
         ' which are not multiplied by quantity. For example, 10 × 2.5 + 1.25 + 3 = 29.25. The part
         ' code is passed as a parameter rather than joined into the text.
-        strSQL = "SELECT Top 100 InventoryTransactionTable.Source, InventoryTransactionTable.TranDate, " & _
+        Return "SELECT Top 100 InventoryTransactionTable.Source, InventoryTransactionTable.TranDate, " & _
                 "VendorCodeTable.VendorCode, PartCodeTable.PartCode, InventoryTransactionTable.TranQty, " & _
                 "InventoryTransactionTable.TranCost, InventoryTransactionTable.TranTax, InventoryTransactionTable.TranFreight, " & _
                 "(InventoryTransactionTable.TranQty * InventoryTransactionTable.TranCost) + InventoryTransactionTable.TranTax + " & _
@@ -88,8 +87,6 @@ Public Class clsVendorPartsHistory
                 "WHERE ((InventoryTransactionTable.Source = 'PURCHASE ORDER') OR " & _
                 "(InventoryTransactionTable.Source = 'QUICK RECEIPT')) AND (PartCodeTable.PartCode = " & _
                 "@PartCode) Order By InventoryTransactionTable.TranDate Desc, VendorCodeTable.VendorCode;"
-
-        Return strSQL
     End Function
 
     Public Sub SetDataGrid(ByVal dg As DataGrid)
