@@ -223,16 +223,16 @@ Public Class clsInvoiceHeaderTable
 	End Sub
 	
 	Protected Overrides Sub GetCurrentRow()
-		Dim iNull As Boolean = False
+		Dim blnNoRow As Boolean = False
 		If IsNothing(drCurrentRow) Then
-			iNull = True
+			blnNoRow = True
 		ElseIf drCurrentRow.RowState = DataRowState.Detached Then 
-			iNull = True
+			blnNoRow = True
 		ElseIf IsDBNull(drCurrentRow(1)) Then 
-			iNull = True
+			blnNoRow = True
 		End If
 		
-		If Not iNull Then
+		If Not blnNoRow Then
 			fldIntInvoiceHeaderID = CInt(drCurrentRow("InvoiceHeaderID"))
 			fldStrPONumber = CStr(drCurrentRow("PONumber"))
 			fldIntPOHeaderID = CInt(drCurrentRow("POHeaderID"))

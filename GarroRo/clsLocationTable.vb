@@ -139,8 +139,8 @@ Public Class clsLocationTable
     '************************************************************************************************
     Protected Overrides Sub CreateSelectCommand()
         'Select SQL Command
-        Dim declaration, orderField As String
-        declaration = Space(0)
+        Dim strWhere, orderField As String
+        strWhere = Space(0)
         orderField = Space(0)
 
         ' LocationCode is the only sort column, matching the single sort order registered in
@@ -152,28 +152,28 @@ Public Class clsLocationTable
             ' FIND FIRST uses >= rather than equality. The result is the criteria itself, if
             ' present, plus every later code in LocationCode order. For example, "B" returns "B1",
             ' "C" and so on. Quotes are doubled so the criteria stays inside one string literal.
-            declaration = "Where LocationCode  >= '" & Replace(Criteria, "'", "''") & "' "
+            strWhere = "Where LocationCode  >= '" & Replace(Criteria, "'", "''") & "' "
         Else
             ' Any search type other than FIND FIRST matches the criteria anywhere in the code. An
             ' empty criteria becomes '%%' and matches every code.
-            declaration = "Where LocationCode Like '%" & Replace(Criteria, "'", "''") & "%' "
+            strWhere = "Where LocationCode Like '%" & Replace(Criteria, "'", "''") & "%' "
         End If
 
         ' "NO FILTER" and any unlisted value fall through and add no condition. Only the system
         ' clause below then limits the rows.
         Select Case strFilter
             Case filterInventory
-                declaration = declaration & " AND (Inventory = 1) "
+                strWhere = strWhere & " AND (Inventory = 1) "
             Case "ACTIVE"
-                declaration = declaration & " AND Active = 1 "
+                strWhere = strWhere & " AND Active = 1 "
         End Select
         ' This clause is always appended, so every search is confined to the current SystemID
         ' whatever the filter.
-        declaration = declaration & " AND LocationCodeTable.SystemID = " & SystemID & " "
+        strWhere = strWhere & " AND LocationCodeTable.SystemID = " & SystemID & " "
 
         ' The order is always LocationCode whatever SortOrder holds. The row count is capped by
         ' TOP in the basic select.
-        cmdSQLSelect.CommandText = GetBasicSelectCommand() & declaration & " Order By " & orderField & ";"
+        cmdSQLSelect.CommandText = GetBasicSelectCommand() & strWhere & " Order By " & orderField & ";"
     End Sub
 
     '************************************************************************************************

@@ -120,18 +120,18 @@ Public Class clsPriceLevelTable
                 " Order By PriceLevelTable.PriceID;"
     End Sub
     Protected Overrides Sub GetCurrentRow()
-        Dim blnNEGlect As Boolean = False
+        Dim blnNoRow As Boolean = False
 
         'If something is wrong with the reocrd, then we need to clear the current data
         If IsNothing(drCurrentRow) Then
-            blnNEGlect = True
+            blnNoRow = True
         ElseIf drCurrentRow.RowState = DataRowState.Deleted Then
-            blnNEGlect = True
+            blnNoRow = True
         ElseIf IsDBNull(drCurrentRow.Item(1)) Then
-            blnNEGlect = True
+            blnNoRow = True
         End If
 
-        If Not blnNEGlect Then
+        If Not blnNoRow Then
             fldIntPriceID = drCurrentRow.Item("PriceID")
             fldStrPriceCode = drCurrentRow.Item("PriceCode")
             ' A lookup needs only the ID and code. The other fields keep their previous values.

@@ -153,19 +153,19 @@ Public Class clsRODetailTable
     ''' case the fields are reset to new-line defaults.
     ''' </summary>
     Protected Overrides Sub GetCurrentRow()
-        Dim bInactive As Boolean = False
+        Dim bNoRow As Boolean = False
         If IsNothing(drCurrentRow) Then
-            bInactive = True
+            bNoRow = True
         Else
             If drCurrentRow.RowState = DataRowState.Detached Then
-                bInactive = True
+                bNoRow = True
             Else
                 If IsDBNull(drCurrentRow.Item(0)) Then
-                    bInactive = True
+                    bNoRow = True
                 End If
             End If
         End If
-        If Not bInactive Then
+        If Not bNoRow Then
             ' Assumes none of these columns is null. A DBNull in any of them fails the conversion
             ' to the field type.
             fldIntRODetailID = drCurrentRow.Item("RODetailID")

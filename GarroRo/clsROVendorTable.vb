@@ -170,23 +170,23 @@ Public Class clsROVendorTable
     ''' </summary>
     Protected Overrides Sub GetCurrentRow()
 
-        Dim bStored As Boolean
-        bStored = False
+        Dim bNoRow As Boolean
+        bNoRow = False
         If IsNothing(drCurrentRow) Then
-            bStored = True
+            bNoRow = True
         Else
             If drCurrentRow.RowState = DataRowState.Detached Then
-                bStored = True
+                bNoRow = True
             Else
                 ' Item(0) is ROVendorID because it is the first column added in CreateTable.
                 ' Reordering those columns changes what this test reads.
                 If IsDBNull(drCurrentRow.Item(0)) Then
-                    bStored = True
+                    bNoRow = True
                 End If
             End If
         End If
 
-        If Not bStored Then
+        If Not bNoRow Then
             fldIntROVendorID = drCurrentRow("ROVendorID")
             fldIntRODetailID = drCurrentRow("RODetailID")
             fldD_VendorDate = CDate(drCurrentRow("VendorDate"))

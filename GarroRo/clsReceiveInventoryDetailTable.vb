@@ -245,18 +245,18 @@ Public Class clsReceiveInventoryDetailTable
     ''' Copies the current row into the public fields, or clears them when there is no usable row.
     ''' </summary>
     Protected Overrides Sub GetCurrentRow()
-        Dim bSuppress As Boolean = False
+        Dim bNoRow As Boolean = False
         If IsNothing(drCurrentRow) Then
             ' Column 1 is ReceiveInventoryHeaderID, so a row with no header is treated like a
             ' missing or deleted row, and every field is cleared.
-            bSuppress = True
+            bNoRow = True
         ElseIf drCurrentRow.RowState = DataRowState.Deleted Then
-            bSuppress = True
+            bNoRow = True
         ElseIf IsDBNull(drCurrentRow(1)) Then
-            bSuppress = True
+            bNoRow = True
         End If
 
-        If Not bSuppress Then
+        If Not bNoRow Then
             ' LocationID, LocationCode, PartID, PartCode and Description are not declared in
             ' CreateTable. They exist only on rows loaded through GetBasicSelectCommand.
             fldIntReceiveInventoryDetailID = CType(drCurrentRow("ReceiveInventoryDetailID"), Integer)
@@ -353,9 +353,9 @@ Public Class clsReceiveInventoryDetailTable
     ''' Adds five read-only display columns to the grid: Part Code, Qty, Cost, Total and Comment.
     ''' </summary>
     Public Overrides Sub SetDataGrid(ByVal dg As DataGrid)
-        Dim strWhere As String
+        Dim strFieldName As String
         Dim dgTableStyle As New Windows.Forms.DataGridTableStyle
-        strWhere = Me.FieldName
+        strFieldName = Me.FieldName
         ' NOTE: if your property method returns an object reference then insure that
         ' you set it to something first, otherwise your will get a NullReference error
         dgTableStyle = dg.TableStyles.Item(0)
@@ -363,8 +363,8 @@ Public Class clsReceiveInventoryDetailTable
         ' Add custom table handlers
         With dgTableStyle
             ' Object
-            Dim txtFamilyMemberIDCol As New DataGridTextBoxColumn
-            With txtFamilyMemberIDCol
+            Dim txtPartCodeCol As New DataGridTextBoxColumn
+            With txtPartCodeCol
                 .Format = ""
                 .MappingName = "PartCode"
                 .HeaderText = "Part Code"
@@ -374,10 +374,10 @@ Public Class clsReceiveInventoryDetailTable
                 .ReadOnly = True
                 .Width = 250
             End With
-            .GridColumnStyles.Add(txtFamilyMemberIDCol)
+            .GridColumnStyles.Add(txtPartCodeCol)
 
-            Dim txtRelationshipIDCol As New DataGridTextBoxColumn
-            With txtRelationshipIDCol
+            Dim txtQuantityCol As New DataGridTextBoxColumn
+            With txtQuantityCol
                 ' Quantity is shown with one decimal place and cost with four, so fractional
                 ' quantities and unit costs stay visible.
                 .Format = "N1"
@@ -388,7 +388,7 @@ Public Class clsReceiveInventoryDetailTable
                 .ReadOnly = True
                 .Width = 60
             End With
-            .GridColumnStyles.Add(txtRelationshipIDCol)
+            .GridColumnStyles.Add(txtQuantityCol)
 
             Dim txtPartCostCol As New DataGridTextBoxColumn
             With txtPartCostCol

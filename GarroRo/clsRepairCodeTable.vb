@@ -273,7 +273,7 @@ Public Class clsRepairCodeTable
         Dim aColumnStyle As New DataGridTableStyle
         ' The grid must already have at least one table style, because its first one is reused
         ' here.
-        Dim tscAccountant As DataGridTableStyle = dg.TableStyles.Item(0)
+        Dim tsRepairCode As DataGridTableStyle = dg.TableStyles.Item(0)
         'Repair Code
         Dim dgt As New DataGridTextBoxColumn
         With dgt
@@ -285,7 +285,7 @@ Public Class clsRepairCodeTable
             .ReadOnly = True
             .Width = 208
         End With
-        tscAccountant.GridColumnStyles.Add(dgt)
+        tsRepairCode.GridColumnStyles.Add(dgt)
         Dim dgc As New DataGridBoolColumn
         With dgc
             .Alignment = HorizontalAlignment.Center
@@ -294,7 +294,7 @@ Public Class clsRepairCodeTable
             .ReadOnly = True
             .Width = 80
         End With
-        tscAccountant.GridColumnStyles.Add(dgc)
+        tsRepairCode.GridColumnStyles.Add(dgc)
         dgt = New DataGridTextBoxColumn
         With dgt
             .Format = ""
@@ -305,7 +305,7 @@ Public Class clsRepairCodeTable
             .ReadOnly = True
             .Width = 208
         End With
-        tscAccountant.GridColumnStyles.Add(dgt)
+        tsRepairCode.GridColumnStyles.Add(dgt)
         dgt = New DataGridTextBoxColumn
         With dgt
             .Format = ""
@@ -316,7 +316,7 @@ Public Class clsRepairCodeTable
             .ReadOnly = True
             .Width = 208
         End With
-        tscAccountant.GridColumnStyles.Add(dgt)
+        tsRepairCode.GridColumnStyles.Add(dgt)
         dgc = New DataGridBoolColumn
         With dgc
             .Alignment = HorizontalAlignment.Center
@@ -325,7 +325,7 @@ Public Class clsRepairCodeTable
             .ReadOnly = True
             .Width = 80
         End With
-        tscAccountant.GridColumnStyles.Add(dgc)
+        tsRepairCode.GridColumnStyles.Add(dgc)
         dgt = New DataGridTextBoxColumn
         With dgt
             ' Two decimals are shown, so 1.5 displays as 1.50.
@@ -338,7 +338,7 @@ Public Class clsRepairCodeTable
             .ReadOnly = True
             .Width = 95
         End With
-        tscAccountant.GridColumnStyles.Add(dgt)
+        tsRepairCode.GridColumnStyles.Add(dgt)
         dgt = New DataGridTextBoxColumn
         With dgt
             .Format = ""
@@ -349,10 +349,10 @@ Public Class clsRepairCodeTable
             .ReadOnly = True
             .Width = 5000
         End With
-        tscAccountant.GridColumnStyles.Add(dgt)
+        tsRepairCode.GridColumnStyles.Add(dgt)
 
-        tscAccountant.MappingName = "RepairCodeTable"
-        dg.TableStyles.Add(tscAccountant)
+        tsRepairCode.MappingName = "RepairCodeTable"
+        dg.TableStyles.Add(tsRepairCode)
     End Sub
 
     Public Overrides ReadOnly Property TypeCriteria() As Integer

@@ -299,13 +299,13 @@ Public Class clsSecurityUtilitiesTable
     Public Function CheckPermission(ByVal lngSecurityID As Integer, ByVal strText As String) As Boolean
 
         Dim drData As DataRow
-        Dim adCapCode As SqlDataAdapter
+        Dim daPermission As SqlDataAdapter
         Dim dtTable As System.Data.DataTable
         Dim cmdSQL As SqlCommand
 
         'Set defaults
         drData = Nothing
-        adCapCode = New SqlDataAdapter
+        daPermission = New SqlDataAdapter
         dtTable = New System.Data.DataTable
         cmdSQL = New SqlCommand
 
@@ -318,8 +318,8 @@ Public Class clsSecurityUtilitiesTable
         ' and update parameters.
         cmdSQL.Parameters.Add(New SqlParameter("@SecurityItem", SqlDbType.NVarChar, 40)).Value = If(strText, String.Empty)
 
-        adCapCode.SelectCommand = cmdSQL
-        adCapCode.Fill(dtTable)
+        daPermission.SelectCommand = cmdSQL
+        daPermission.Fill(dtTable)
 
         If dtTable.Rows.Count > 0 Then
             'Determine value

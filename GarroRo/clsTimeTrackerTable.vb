@@ -226,18 +226,18 @@ Public Class clsTimeTrackerTable
 
 
     Protected Overrides Sub GetCurrentRow()
-        Dim flagResult As Boolean = False
+        Dim blnNoRow As Boolean = False
 
         'Check to see if the row is usable or not
         If IsNothing(drCurrentRow) = True Then
-            flagResult = True
+            blnNoRow = True
         ElseIf drCurrentRow.RowState = DataRowState.Detached Then
-            flagResult = True
+            blnNoRow = True
         ElseIf IsDBNull(drCurrentRow.Item(1)) = True Then
-            flagResult = True
+            blnNoRow = True
         End If
 
-        If flagResult = False Then
+        If blnNoRow = False Then
             'Store and Account for NULL values in the database
             fldIntTimeID = CType(drCurrentRow.Item("TimeID"), Integer)
             fldIntEmployeeID = CType(drCurrentRow.Item("EmployeeID"), Integer)
