@@ -484,8 +484,8 @@ Public Class clsPMGroupScheduleTable
         tsPMGroupSchedule = dg.TableStyles(0)
         With tsPMGroupSchedule
 
-            Dim tbInspectionCode As New DataGridTextBoxColumn
-            With tbInspectionCode
+            Dim tbTextColumn As New DataGridTextBoxColumn
+            With tbTextColumn
                 .Format = ""
                 .FormatInfo = Nothing
                 .MappingName = "PMGroupCode"
@@ -495,11 +495,11 @@ Public Class clsPMGroupScheduleTable
                 .TextBox.Enabled = False
                 .ReadOnly = True
                 .Width = 200
-            End With  'With tbInspectionCode
-            .GridColumnStyles.Add(tbInspectionCode)
+            End With  'With tbTextColumn
+            .GridColumnStyles.Add(tbTextColumn)
 
-            tbInspectionCode = New DataGridTextBoxColumn
-            With tbInspectionCode
+            tbTextColumn = New DataGridTextBoxColumn
+            With tbTextColumn
                 .Format = ""
                 .FormatInfo = Nothing
                 .MappingName = "RepairCode"
@@ -507,11 +507,11 @@ Public Class clsPMGroupScheduleTable
                 .TextBox.Enabled = False
                 .ReadOnly = True
                 .Width = 200
-            End With  'With tbInspectionCode
-            .GridColumnStyles.Add(tbInspectionCode)
+            End With  'With tbTextColumn
+            .GridColumnStyles.Add(tbTextColumn)
 
-            tbInspectionCode = New DataGridTextBoxColumn
-            With tbInspectionCode
+            tbTextColumn = New DataGridTextBoxColumn
+            With tbTextColumn
                 .Format = ""
                 .FormatInfo = Nothing
                 .MappingName = "Frequency"
@@ -519,12 +519,12 @@ Public Class clsPMGroupScheduleTable
                 .TextBox.Enabled = False
                 .ReadOnly = True
                 .Width = 75
-            End With  'With tbInspectionCode
-            .GridColumnStyles.Add(tbInspectionCode)
+            End With  'With tbTextColumn
+            .GridColumnStyles.Add(tbTextColumn)
 
 
-            tbInspectionCode = New DataGridTextBoxColumn
-            With tbInspectionCode
+            tbTextColumn = New DataGridTextBoxColumn
+            With tbTextColumn
                 .Format = ""
                 .FormatInfo = Nothing
                 .MappingName = "TypeSchedule"
@@ -532,11 +532,11 @@ Public Class clsPMGroupScheduleTable
                 .TextBox.Enabled = False
                 .ReadOnly = True
                 .Width = 75
-            End With  'With tbInspectionCode
-            .GridColumnStyles.Add(tbInspectionCode)
+            End With  'With tbTextColumn
+            .GridColumnStyles.Add(tbTextColumn)
 
-            tbInspectionCode = New DataGridTextBoxColumn
-            With tbInspectionCode
+            tbTextColumn = New DataGridTextBoxColumn
+            With tbTextColumn
                 .Format = ""
                 .FormatInfo = Nothing
                 .MappingName = "ServiceLevel"
@@ -544,11 +544,11 @@ Public Class clsPMGroupScheduleTable
                 .TextBox.Enabled = False
                 .ReadOnly = True
                 .Width = 200
-            End With  'With tbInspectionCode
-            .GridColumnStyles.Add(tbInspectionCode)
+            End With  'With tbTextColumn
+            .GridColumnStyles.Add(tbTextColumn)
 
-            tbInspectionCode = New DataGridTextBoxColumn
-            With tbInspectionCode
+            tbTextColumn = New DataGridTextBoxColumn
+            With tbTextColumn
                 ' "n0" shows whole numbers with group separators, so 12345 appears as 12,345 under
                 ' the current culture.
                 .Format = "n0"
@@ -559,11 +559,11 @@ Public Class clsPMGroupScheduleTable
                 .TextBox.Enabled = False
                 .ReadOnly = True
                 .Width = 75
-            End With  'With tbInspectionCode
-            .GridColumnStyles.Add(tbInspectionCode)
+            End With  'With tbTextColumn
+            .GridColumnStyles.Add(tbTextColumn)
 
-            tbInspectionCode = New DataGridTextBoxColumn
-            With tbInspectionCode
+            tbTextColumn = New DataGridTextBoxColumn
+            With tbTextColumn
                 .Format = "n0"
                 .Alignment = HorizontalAlignment.Right
                 .FormatInfo = Nothing
@@ -572,11 +572,11 @@ Public Class clsPMGroupScheduleTable
                 .HeaderText = "Miles"
                 .ReadOnly = True
                 .Width = 75
-            End With  'With tbInspectionCode
-            .GridColumnStyles.Add(tbInspectionCode)
+            End With  'With tbTextColumn
+            .GridColumnStyles.Add(tbTextColumn)
 
-            tbInspectionCode = New DataGridTextBoxColumn
-            With tbInspectionCode
+            tbTextColumn = New DataGridTextBoxColumn
+            With tbTextColumn
                 .Format = "n0"
                 .Alignment = HorizontalAlignment.Right
                 .FormatInfo = Nothing
@@ -585,11 +585,11 @@ Public Class clsPMGroupScheduleTable
                 .TextBox.Enabled = False
                 .ReadOnly = True
                 .Width = 75
-            End With  'With tbInspectionCode
-            .GridColumnStyles.Add(tbInspectionCode)
+            End With  'With tbTextColumn
+            .GridColumnStyles.Add(tbTextColumn)
 
-            tbInspectionCode = New DataGridTextBoxColumn
-            With tbInspectionCode
+            tbTextColumn = New DataGridTextBoxColumn
+            With tbTextColumn
                 .Format = "n0"
                 .Alignment = HorizontalAlignment.Right
                 .FormatInfo = Nothing
@@ -599,11 +599,11 @@ Public Class clsPMGroupScheduleTable
                 .TextBox.Enabled = False
                 .ReadOnly = True
                 .Width = 75
-            End With  'With tbInspectionCode
-            .GridColumnStyles.Add(tbInspectionCode)
+            End With  'With tbTextColumn
+            .GridColumnStyles.Add(tbTextColumn)
 
-            tbInspectionCode = New DataGridTextBoxColumn
-            With tbInspectionCode
+            tbTextColumn = New DataGridTextBoxColumn
+            With tbTextColumn
                 .Format = "n0"
                 .Alignment = HorizontalAlignment.Right
                 .FormatInfo = Nothing
@@ -612,8 +612,8 @@ Public Class clsPMGroupScheduleTable
                 .TextBox.Enabled = False
                 .ReadOnly = True
                 .Width = 75
-            End With  'With tbInspectionCode
-            .GridColumnStyles.Add(tbInspectionCode)
+            End With  'With tbTextColumn
+            .GridColumnStyles.Add(tbTextColumn)
 
             .MappingName = "PMGroupScheduleTable"
         End With 'With tsPMGroupSchedule

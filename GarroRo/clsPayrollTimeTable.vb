@@ -247,8 +247,8 @@ Public Class clsPayrollTimeTable
         ' This reuses the grid's first table style, so the grid must already have at least one.
         tsTable = dg.TableStyles.Item(0)
         With tsTable
-            Dim colYN As DataGridTextBoxColumn = New DataGridTextBoxColumn
-            With colYN
+            Dim colText As DataGridTextBoxColumn = New DataGridTextBoxColumn
+            With colText
                 .Format = ""
                 .FormatInfo = Nothing
                 .MappingName = "EmployeeCode"
@@ -257,9 +257,9 @@ Public Class clsPayrollTimeTable
                 .ReadOnly = True
                 .Width = 200
             End With
-            tsTable.GridColumnStyles.Add(colYN)
-            colYN = New DataGridTextBoxColumn
-            With colYN
+            tsTable.GridColumnStyles.Add(colText)
+            colText = New DataGridTextBoxColumn
+            With colText
                 .Format = "d"
                 .FormatInfo = Nothing
                 .MappingName = "BeginningDate"
@@ -268,9 +268,9 @@ Public Class clsPayrollTimeTable
                 .ReadOnly = True
                 .Width = 100
             End With
-            tsTable.GridColumnStyles.Add(colYN)
-            colYN = New DataGridTextBoxColumn
-            With colYN
+            tsTable.GridColumnStyles.Add(colText)
+            colText = New DataGridTextBoxColumn
+            With colText
                 .Format = "d"
                 .FormatInfo = Nothing
                 .MappingName = "EndingDate"
@@ -279,9 +279,9 @@ Public Class clsPayrollTimeTable
                 .ReadOnly = True
                 .Width = 100
             End With
-            tsTable.GridColumnStyles.Add(colYN)
-            colYN = New DataGridTextBoxColumn
-            With colYN
+            tsTable.GridColumnStyles.Add(colText)
+            colText = New DataGridTextBoxColumn
+            With colText
                 .Format = "n2"
                 .FormatInfo = Nothing
                 .Alignment = HorizontalAlignment.Right
@@ -291,9 +291,9 @@ Public Class clsPayrollTimeTable
                 .ReadOnly = True
                 .Width = 100
             End With
-            tsTable.GridColumnStyles.Add(colYN)
-            colYN = New DataGridTextBoxColumn
-            With colYN
+            tsTable.GridColumnStyles.Add(colText)
+            colText = New DataGridTextBoxColumn
+            With colText
                 .Format = ""
                 .FormatInfo = Nothing
                 .MappingName = "Comments"
@@ -302,7 +302,7 @@ Public Class clsPayrollTimeTable
                 .ReadOnly = True
                 .Width = 1000
             End With
-            tsTable.GridColumnStyles.Add(colYN)
+            tsTable.GridColumnStyles.Add(colText)
             ' The style only applies to a table with this name, so it must equal
             ' dtMaster.TableName.
             .MappingName = "PayRollTimeTable"

@@ -269,10 +269,10 @@ Public Class clsRODetailTable
         tsMaster.GridColumnStyles.Add(ts)
 
 
-        Dim tsSpacer As DataGridTextBoxColumn
+        Dim tbcColumn As DataGridTextBoxColumn
         'Location
-        tsSpacer = New DataGridTextBoxColumn
-        With tsSpacer
+        tbcColumn = New DataGridTextBoxColumn
+        With tbcColumn
             .FormatInfo = Nothing
             .MappingName = "LocationCode"
             .HeaderText = "Location"
@@ -280,11 +280,11 @@ Public Class clsRODetailTable
             .ReadOnly = True
             .Width = 140
         End With
-        tsMaster.GridColumnStyles.Add(tsSpacer)
+        tsMaster.GridColumnStyles.Add(tbcColumn)
 
         'Code
-        tsSpacer = New DataGridTextBoxColumn
-        With tsSpacer
+        tbcColumn = New DataGridTextBoxColumn
+        With tbcColumn
             .FormatInfo = Nothing
             .MappingName = "RepairCode"
             .HeaderText = "Repair Code"
@@ -292,10 +292,10 @@ Public Class clsRODetailTable
             .ReadOnly = True
             .Width = 140
         End With
-        tsMaster.GridColumnStyles.Add(tsSpacer)
+        tsMaster.GridColumnStyles.Add(tbcColumn)
         'Assembly
-        tsSpacer = New DataGridTextBoxColumn
-        With tsSpacer
+        tbcColumn = New DataGridTextBoxColumn
+        With tbcColumn
             .FormatInfo = Nothing
             .MappingName = "AssemblyCode"
             .HeaderText = "Assembly Code"
@@ -303,11 +303,11 @@ Public Class clsRODetailTable
             .ReadOnly = True
             .Width = 140
         End With
-        tsMaster.GridColumnStyles.Add(tsSpacer)
+        tsMaster.GridColumnStyles.Add(tbcColumn)
 
         'Cost Code
-        tsSpacer = New DataGridTextBoxColumn
-        With tsSpacer
+        tbcColumn = New DataGridTextBoxColumn
+        With tbcColumn
             .FormatInfo = Nothing
             .MappingName = "CostCode"
             .HeaderText = "Cost Code"
@@ -315,10 +315,10 @@ Public Class clsRODetailTable
             .ReadOnly = True
             .Width = 140
         End With
-        tsMaster.GridColumnStyles.Add(tsSpacer)
+        tsMaster.GridColumnStyles.Add(tbcColumn)
         'Comment
-        tsSpacer = New DataGridTextBoxColumn
-        With tsSpacer
+        tbcColumn = New DataGridTextBoxColumn
+        With tbcColumn
             .FormatInfo = Nothing
             .MappingName = "Comment"
             .HeaderText = "Comment"
@@ -326,7 +326,7 @@ Public Class clsRODetailTable
             .ReadOnly = True
             .Width = 250
         End With
-        tsMaster.GridColumnStyles.Add(tsSpacer)
+        tsMaster.GridColumnStyles.Add(tbcColumn)
 
         Dim ts2 As New DataGridTextBoxColumn
         With ts2

@@ -587,10 +587,10 @@ Public Class clsTrackerMasterTable
 
         dgTableStyle = dg.TableStyles.Item(0)
 
-        Dim UnitIDColumn As New DataGridTextBoxColumn
+        Dim TextColumn As New DataGridTextBoxColumn
         Dim OnRentColumn As DataGridBoolColumn
 
-        With UnitIDColumn
+        With TextColumn
             .Format = ""
             .FormatInfo = Nothing
             .MappingName = "UnitCode"
@@ -599,11 +599,11 @@ Public Class clsTrackerMasterTable
             .ReadOnly = True
             .Width = 90
         End With
-        dgTableStyle.GridColumnStyles.Add(UnitIDColumn)
-        UnitIDColumn = New DataGridTextBoxColumn
+        dgTableStyle.GridColumnStyles.Add(TextColumn)
+        TextColumn = New DataGridTextBoxColumn
 
 
-        With UnitIDColumn
+        With TextColumn
             .Format = ""
             .FormatInfo = Nothing
             .MappingName = "LocationType"
@@ -612,10 +612,10 @@ Public Class clsTrackerMasterTable
             .ReadOnly = True
             .Width = 100
         End With
-        dgTableStyle.GridColumnStyles.Add(UnitIDColumn)
-        UnitIDColumn = New DataGridTextBoxColumn
+        dgTableStyle.GridColumnStyles.Add(TextColumn)
+        TextColumn = New DataGridTextBoxColumn
 
-        With UnitIDColumn
+        With TextColumn
             .Format = ""
             .FormatInfo = Nothing
             .MappingName = "LocationCode"
@@ -624,10 +624,10 @@ Public Class clsTrackerMasterTable
             .ReadOnly = True
             .Width = 150
         End With
-        dgTableStyle.GridColumnStyles.Add(UnitIDColumn)
-        UnitIDColumn = New DataGridTextBoxColumn
+        dgTableStyle.GridColumnStyles.Add(TextColumn)
+        TextColumn = New DataGridTextBoxColumn
 
-        With UnitIDColumn
+        With TextColumn
             .Format = ""
             .FormatInfo = Nothing
             .MappingName = "CustomerCode"
@@ -636,10 +636,10 @@ Public Class clsTrackerMasterTable
             .ReadOnly = True
             .Width = 150
         End With
-        dgTableStyle.GridColumnStyles.Add(UnitIDColumn)
-        UnitIDColumn = New DataGridTextBoxColumn
+        dgTableStyle.GridColumnStyles.Add(TextColumn)
+        TextColumn = New DataGridTextBoxColumn
 
-        With UnitIDColumn
+        With TextColumn
             .Format = ""
             .FormatInfo = Nothing
             .MappingName = "JobCode"
@@ -648,10 +648,10 @@ Public Class clsTrackerMasterTable
             .ReadOnly = True
             .Width = 150
         End With
-        dgTableStyle.GridColumnStyles.Add(UnitIDColumn)
-        UnitIDColumn = New DataGridTextBoxColumn
+        dgTableStyle.GridColumnStyles.Add(TextColumn)
+        TextColumn = New DataGridTextBoxColumn
 
-        With UnitIDColumn
+        With TextColumn
             .Format = ""
             .FormatInfo = Nothing
             .MappingName = "VendorCode"
@@ -660,10 +660,10 @@ Public Class clsTrackerMasterTable
             .ReadOnly = True
             .Width = 150
         End With
-        dgTableStyle.GridColumnStyles.Add(UnitIDColumn)
-        UnitIDColumn = New DataGridTextBoxColumn
+        dgTableStyle.GridColumnStyles.Add(TextColumn)
+        TextColumn = New DataGridTextBoxColumn
 
-        With UnitIDColumn
+        With TextColumn
             .Format = ""
             .FormatInfo = Nothing
             .MappingName = "TrackerOtherCode"
@@ -672,7 +672,7 @@ Public Class clsTrackerMasterTable
             .ReadOnly = True
             .Width = 150
         End With
-        dgTableStyle.GridColumnStyles.Add(UnitIDColumn)
+        dgTableStyle.GridColumnStyles.Add(TextColumn)
 
         OnRentColumn = New DataGridBoolColumn
         With OnRentColumn
@@ -683,8 +683,8 @@ Public Class clsTrackerMasterTable
         End With
         dgTableStyle.GridColumnStyles.Add(OnRentColumn)
 
-        UnitIDColumn = New DataGridTextBoxColumn
-        With UnitIDColumn
+        TextColumn = New DataGridTextBoxColumn
+        With TextColumn
             .Format = "G"
             .FormatInfo = Nothing
             .MappingName = "StartDateTime"
@@ -693,10 +693,10 @@ Public Class clsTrackerMasterTable
             .ReadOnly = True
             .Width = 100
         End With
-        dgTableStyle.GridColumnStyles.Add(UnitIDColumn)
+        dgTableStyle.GridColumnStyles.Add(TextColumn)
 
-        UnitIDColumn = New DataGridTextBoxColumn
-        With UnitIDColumn
+        TextColumn = New DataGridTextBoxColumn
+        With TextColumn
             .Format = ""
             .FormatInfo = Nothing
             .MappingName = "Comments"
@@ -705,7 +705,7 @@ Public Class clsTrackerMasterTable
             .ReadOnly = True
             .Width = 150
         End With
-        dgTableStyle.GridColumnStyles.Add(UnitIDColumn)
+        dgTableStyle.GridColumnStyles.Add(TextColumn)
         dgTableStyle.MappingName = "TrackerMasterTable"
         dg.TableStyles.Add(dgTableStyle)
 

@@ -99,8 +99,8 @@ Public Class clsVendorPartsHistory
 
 
         'Add the Date Column
-        Dim objStatusTextColumn As New DataGridTextBoxColumn
-        With objStatusTextColumn
+        Dim objTextColumn As New DataGridTextBoxColumn
+        With objTextColumn
             .Format = Space(0)
             ' With no FormatInfo set, values are formatted using the current culture.
             .FormatInfo = Nothing
@@ -112,10 +112,10 @@ Public Class clsVendorPartsHistory
             ' edited when it is clicked.
             .TextBox.Enabled = False
         End With
-        myDGTableStyle.GridColumnStyles.Add(objStatusTextColumn)
+        myDGTableStyle.GridColumnStyles.Add(objTextColumn)
 
-        objStatusTextColumn = New DataGridTextBoxColumn
-        With objStatusTextColumn
+        objTextColumn = New DataGridTextBoxColumn
+        With objTextColumn
             .Format = Space(0)
             .FormatInfo = Nothing
             .MappingName = "VendorCode"
@@ -124,10 +124,10 @@ Public Class clsVendorPartsHistory
             .Width = 125
             .TextBox.Enabled = False
         End With
-        myDGTableStyle.GridColumnStyles.Add(objStatusTextColumn)
+        myDGTableStyle.GridColumnStyles.Add(objTextColumn)
 
-        objStatusTextColumn = New DataGridTextBoxColumn
-        With objStatusTextColumn
+        objTextColumn = New DataGridTextBoxColumn
+        With objTextColumn
             .Format = "N1"
             .Alignment = HorizontalAlignment.Right
             .FormatInfo = Nothing
@@ -137,10 +137,10 @@ Public Class clsVendorPartsHistory
             .Width = 65
             .TextBox.Enabled = False
         End With
-        myDGTableStyle.GridColumnStyles.Add(objStatusTextColumn)
+        myDGTableStyle.GridColumnStyles.Add(objTextColumn)
 
-        objStatusTextColumn = New DataGridTextBoxColumn
-        With objStatusTextColumn
+        objTextColumn = New DataGridTextBoxColumn
+        With objTextColumn
             .Format = "N4"
             .FormatInfo = Nothing
             .Alignment = HorizontalAlignment.Right
@@ -151,10 +151,10 @@ Public Class clsVendorPartsHistory
             .TextBox.Enabled = False
 
         End With
-        myDGTableStyle.GridColumnStyles.Add(objStatusTextColumn)
+        myDGTableStyle.GridColumnStyles.Add(objTextColumn)
 
-        objStatusTextColumn = New DataGridTextBoxColumn
-        With objStatusTextColumn
+        objTextColumn = New DataGridTextBoxColumn
+        With objTextColumn
             .Format = "N2"
             .Alignment = HorizontalAlignment.Right
             .FormatInfo = Nothing
@@ -164,10 +164,10 @@ Public Class clsVendorPartsHistory
             .Width = 65
             .TextBox.Enabled = False
         End With
-        myDGTableStyle.GridColumnStyles.Add(objStatusTextColumn)
+        myDGTableStyle.GridColumnStyles.Add(objTextColumn)
 
-        objStatusTextColumn = New DataGridTextBoxColumn
-        With objStatusTextColumn
+        objTextColumn = New DataGridTextBoxColumn
+        With objTextColumn
             .Format = "N2"
             .FormatInfo = Nothing
             .Alignment = HorizontalAlignment.Right
@@ -177,10 +177,10 @@ Public Class clsVendorPartsHistory
             .Width = 65
             .TextBox.Enabled = False
         End With
-        myDGTableStyle.GridColumnStyles.Add(objStatusTextColumn)
+        myDGTableStyle.GridColumnStyles.Add(objTextColumn)
 
-        objStatusTextColumn = New DataGridTextBoxColumn
-        With objStatusTextColumn
+        objTextColumn = New DataGridTextBoxColumn
+        With objTextColumn
             ' The "c2" format shows the total in the current culture's currency with two decimals.
             .Format = "c2"
             .FormatInfo = Nothing
@@ -191,7 +191,7 @@ Public Class clsVendorPartsHistory
             .Width = 92
             .TextBox.Enabled = False
         End With
-        myDGTableStyle.GridColumnStyles.Add(objStatusTextColumn)
+        myDGTableStyle.GridColumnStyles.Add(objTextColumn)
 
         With myDGTableStyle
             .ReadOnly = True
