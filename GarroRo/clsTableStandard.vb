@@ -386,7 +386,7 @@ Public MustInherit Class clsTableStandard
         'Returns:  Nothing (All changes are made to variables created in the main sub class
         'and to the SQL server database.
 
-        Dim sngTime As DateTime = Date.Now
+        Dim dtmStart As DateTime = Date.Now
 
         ' While this flag is set, PositionChanged does not raise BindRow, so each load raises
         ' BindRow only once, below, after the count and position are final.
@@ -446,7 +446,7 @@ Public MustInherit Class clsTableStandard
 
         ' The load time is kept in whole seconds, so a load shorter than a second is reported as
         ' 0.
-        sngSQLTime = DateDiff(DateInterval.Second, sngTime, System.DateTime.Now)
+        sngSQLTime = DateDiff(DateInterval.Second, dtmStart, System.DateTime.Now)
         Finally
             bLoadingRecordset = False
         End Try

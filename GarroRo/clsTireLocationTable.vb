@@ -54,25 +54,25 @@ Public Class clsTireLocationTable
     End Sub
 
     Protected Overrides Sub CreateSelectCommand()
-        Dim strT As String = Space(0)
+        Dim strWhere As String = Space(0)
 
         Select Case strTypeSearch
             Case "CONTAINS"
                 ' Quotes are doubled so the criteria cannot close the literal. Any % or _ in the
                 ' criteria still act as LIKE wildcards.
-                strT = " Where TireLocationTable.TireLocationCode Like '%" & Replace(Criteria, "'", "''") & "%' "
+                strWhere = " Where TireLocationTable.TireLocationCode Like '%" & Replace(Criteria, "'", "''") & "%' "
             Case Else
                 ' FIND FIRST lists codes from the criteria onward in code order. For example, "RF"
                 ' returns "RF", "RR", "SPARE".
-                strT = " Where TireLocationTable.TireLocationCode  >= '" & Replace(Criteria, "'", "''") & "' "
+                strWhere = " Where TireLocationTable.TireLocationCode  >= '" & Replace(Criteria, "'", "''") & "' "
         End Select
 
         ' Only ACTIVE narrows the rows. "NO FILTER", or any other value, returns inactive codes
         ' too.
         If Filter = "ACTIVE" Then
-            strT = strT & " AND TireLocationTable.Active = 1 "
+            strWhere = strWhere & " AND TireLocationTable.Active = 1 "
         End If
-        cmdSQLSelect.CommandText = GetBasicSelectCommand() & strT & " Order By TireLocationTable.TireLocationCode;"
+        cmdSQLSelect.CommandText = GetBasicSelectCommand() & strWhere & " Order By TireLocationTable.TireLocationCode;"
     End Sub
 
     Protected Overrides Sub CreateUpdateCommand()
