@@ -184,7 +184,7 @@ Public Class clsSecurityCodeTable
     Public Overrides ReadOnly Property TypeCriteria() As Integer
         Get
             'code type
-            Return 0
+            Return eTypeCriteria.StringCriteria
         End Get
     End Property
 
@@ -347,7 +347,7 @@ Public Class clsSecurityReportsTable
     Public Overrides ReadOnly Property TypeCriteria() As Integer
         Get
             'code type
-            Return 1
+            Return eTypeCriteria.NumericCriteria
         End Get
     End Property
     Private Sub CreateSecurityCollection()

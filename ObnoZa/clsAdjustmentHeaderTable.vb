@@ -201,7 +201,7 @@ Public Class clsAdjustmentHeaderTable
     End Sub
     Public Overrides ReadOnly Property TypeCriteria() As Integer
         Get
-            Return 1
+            Return eTypeCriteria.NumericCriteria
         End Get
     End Property
     ''' <summary>

@@ -288,7 +288,7 @@ Public Class clsBasicMasterTables
     ''' </summary>
     Public Overrides ReadOnly Property TypeCriteria() As Integer
         Get
-            Return 0
+            Return eTypeCriteria.StringCriteria
         End Get
     End Property
 

@@ -356,7 +356,7 @@ Public Class clsCustomerCodeTable
             'TYPE_REAL = 2
             'TYPE_DATE = 3
             'TYPE_BOOLEAN = 4
-            Return 0
+            Return eTypeCriteria.StringCriteria
         End Get
     End Property
 End Class

@@ -434,7 +434,7 @@ Public Class clsFluidTicketEntryTable
         Get
             'PURPOSE: To define type of search to perform in optimized stored procedure.
             'Strings and Decimals are Type 1 and Integers are type 2.
-            Return 1
+            Return eTypeCriteria.NumericCriteria
         End Get
     End Property
 

@@ -393,9 +393,9 @@ Public Class clsInventoryMasterTable
             ' other sorts return 0.
             Select Case SortOrder
                 Case sortInventoryID
-                    Return 1
+                    Return eTypeCriteria.NumericCriteria
                 Case Else
-                    Return 0
+                    Return eTypeCriteria.StringCriteria
             End Select
         End Get
     End Property

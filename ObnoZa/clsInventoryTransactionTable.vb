@@ -586,9 +586,9 @@ Public Class clsInventoryTransactionTable
         Get
             Select Case SortOrder
                 Case sortTranNo, sortTicketID
-                    Return 1
+                    Return eTypeCriteria.NumericCriteria
                 Case Else
-                    Return 0
+                    Return eTypeCriteria.StringCriteria
             End Select
         End Get
     End Property

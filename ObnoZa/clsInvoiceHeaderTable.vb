@@ -527,7 +527,7 @@ Public Class clsInvoiceHeaderTable
     Public Overrides ReadOnly Property TypeCriteria() As Integer
         Get
             ' 0 = Alpha Criteria, 1 = Number Criteria
-            TypeCriteria = 1
+            TypeCriteria = eTypeCriteria.NumericCriteria
         End Get
     End Property
 

@@ -245,7 +245,7 @@ Public Class clsJobCodeTable
     Public Overrides ReadOnly Property TypeCriteria() As Integer
         Get
             ' 0 = Alpha Criteria, 1 = Number Criteria
-            TypeCriteria = 0
+            TypeCriteria = eTypeCriteria.StringCriteria
         End Get
     End Property
 

@@ -358,7 +358,7 @@ Public Class clsLocationTable
     Public Overrides ReadOnly Property TypeCriteria() As Integer
         Get
             ' Always 0. This class registers only the location code sort.
-            Return 0
+            Return eTypeCriteria.StringCriteria
         End Get
 
     End Property

@@ -425,9 +425,9 @@ Public Class clsPOHeaderTable
                 Case sortPOHeaderID
                     ' 1 marks a numeric criterion, which is passed through SqlNumber. Every
                     ' text sort returns 0.
-                    Return 1
+                    Return eTypeCriteria.NumericCriteria
                 Case Else
-                    Return 0
+                    Return eTypeCriteria.StringCriteria
             End Select
         End Get
     End Property

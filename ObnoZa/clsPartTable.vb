@@ -418,9 +418,9 @@ Public Class clsPartTable
             ' Returns 1 only when SortOrder is sortID, and 0 otherwise.
             Select Case SortOrder
                 Case sortID
-                    Return 1
+                    Return eTypeCriteria.NumericCriteria
                 Case Else
-                    Return 0
+                    Return eTypeCriteria.StringCriteria
             End Select
         End Get
 

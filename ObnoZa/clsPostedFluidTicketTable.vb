@@ -303,7 +303,7 @@ Public Class clsPostedFluidTicketTable
 	' Returns Type of Criteria Used By Table.
 	Public Overrides ReadOnly Property TypeCriteria() As Integer
 		Get
-			Return 1
+			Return eTypeCriteria.NumericCriteria
 		End Get
 	End Property
 	Public Overrides ReadOnly Property LookupID() As Integer

@@ -278,7 +278,7 @@ Public Class clsPreTripInspectionTable
     ' Returns Type of Criteria Used By Table.
     Public Overrides ReadOnly Property TypeCriteria() As Integer
         Get
-            Return 0
+            Return eTypeCriteria.StringCriteria
         End Get
     End Property
 End Class

@@ -251,9 +251,9 @@ Public Class clsPriceLevelTable
                 Case sortPriceID
                     ' 1 is returned only when the sort order is PRICE ID. Every other sort
                     ' returns 0.
-                    TypeCriteria = 1
+                    TypeCriteria = eTypeCriteria.NumericCriteria
                 Case Else
-                    TypeCriteria = 0
+                    TypeCriteria = eTypeCriteria.StringCriteria
             End Select
         End Get
     End Property

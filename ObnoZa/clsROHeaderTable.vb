@@ -615,9 +615,9 @@ Public Class clsROHeaderTable
         Get
             Select Case SortOrder
                 Case sortRONumber
-                    Return 1
+                    Return eTypeCriteria.NumericCriteria
                 Case Else
-                    Return 0
+                    Return eTypeCriteria.StringCriteria
             End Select
         End Get
     End Property

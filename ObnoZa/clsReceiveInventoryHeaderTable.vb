@@ -295,7 +295,7 @@ Public Class clsReceiveInventoryHeaderTable
     '---------------------------------------------------------------------------
     Public Overrides ReadOnly Property TypeCriteria() As Integer
         Get
-            Return 1
+            Return eTypeCriteria.NumericCriteria
         End Get
     End Property
 

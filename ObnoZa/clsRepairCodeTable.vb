@@ -327,9 +327,9 @@ Public Class clsRepairCodeTable
             ' registered below, give 0.
             Select Case SortOrder
                 Case sortRepairID
-                    Return 1
+                    Return eTypeCriteria.NumericCriteria
                 Case Else
-                    Return 0
+                    Return eTypeCriteria.StringCriteria
             End Select
 
         End Get

@@ -370,9 +370,9 @@ Public Class clsReturnHeaderTable
             ' takes text.
             Select Case SortOrder
                 Case sortReturnHeaderID
-                    TypeCriteria = 1
+                    TypeCriteria = eTypeCriteria.NumericCriteria
                 Case Else
-                    TypeCriteria = 0
+                    TypeCriteria = eTypeCriteria.StringCriteria
             End Select
         End Get
     End Property

@@ -264,12 +264,12 @@ Public Class clsSuppliesHeaderTable
             'depends on the sort order - date sort orders must show a date selection form
             Select Case Me.SortOrder
                 Case sortSuppliesDate
-                    Return 2
+                    Return eTypeCriteria.DateCriteria
                 Case sortSuppliesID
-                    Return 1
+                    Return eTypeCriteria.NumericCriteria
                 Case Else
                     'all other sort orders are string selections
-                    Return 0
+                    Return eTypeCriteria.StringCriteria
             End Select
         End Get
     End Property

@@ -119,7 +119,7 @@ Public MustInherit Class clsTableStandard
 			Select Case Me.TypeCriteria
 				' Type 2 is treated as a date. An unparsable value becomes today, and dates
 				' outside 01/01/1900 to 06/01/2079 are clamped to the nearest bound.
-				Case 2
+				Case eTypeCriteria.DateCriteria
 					Dim dtT As Date
 					If Not IsDate(strT) Then
 						strT = Today.ToShortDateString
@@ -133,7 +133,7 @@ Public MustInherit Class clsTableStandard
 							' leave it
 						End If
 					End If
-				Case 1
+				Case eTypeCriteria.NumericCriteria
 					If Not IsNumeric(strT) Then
 						strT = "0"
 					End If

@@ -311,7 +311,7 @@ Public Class clsTankCodeTable
     Public Overrides ReadOnly Property TypeCriteria() As Integer
         Get
             ' Always 0, since code is the only sort order offered.
-            Return 0
+            Return eTypeCriteria.StringCriteria
         End Get
     End Property
 End Class

@@ -278,8 +278,8 @@ Public Class clsTaxCodeTable
         Get
             ' Returns 1 for the TAX ID sort and 0 for every other sort order.
             Select Case SortOrder
-                Case sortTaxID : Return 1
-                Case Else : Return 0
+                Case sortTaxID : Return eTypeCriteria.NumericCriteria
+                Case Else : Return eTypeCriteria.StringCriteria
             End Select
         End Get
     End Property

@@ -331,8 +331,8 @@ Public Class clsTimeTrackerTable
         Get
             Select Case SortOrder
                 ' Returns 2 for the TRACK DATE sort and 0 for the employee code sort.
-                Case sortTrackDate : Return 2
-                Case Else : Return 0
+                Case sortTrackDate : Return eTypeCriteria.DateCriteria
+                Case Else : Return eTypeCriteria.StringCriteria
             End Select
         End Get
     End Property

@@ -467,7 +467,7 @@ Public Class clsTireFlatTable
         Get
 
             ' Always 0 for this table.
-            Return 0
+            Return eTypeCriteria.StringCriteria
 
         End Get
     End Property

@@ -488,9 +488,9 @@ Public Class clsTireInventoryTable
 		Get
 			Select Case SortOrder
 				Case sortTireID, sortUnitID
-					TypeCriteria = 1
+					TypeCriteria = eTypeCriteria.NumericCriteria
 				Case Else
-					TypeCriteria = 0
+					TypeCriteria = eTypeCriteria.StringCriteria
 			End Select
 		End Get
 	End Property

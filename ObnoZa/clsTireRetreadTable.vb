@@ -254,7 +254,7 @@ Public Class clsTireRetreadTable
 
     Public Overrides ReadOnly Property TypeCriteria() As Integer
         Get
-            Return 0
+            Return eTypeCriteria.StringCriteria
         End Get
     End Property
 End Class

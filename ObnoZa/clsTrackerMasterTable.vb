@@ -561,7 +561,7 @@ Public Class clsTrackerMasterTable
     End Sub
     Public Overrides ReadOnly Property TypeCriteria() As Integer
         Get
-            Return 0
+            Return eTypeCriteria.StringCriteria
 
         End Get
     End Property

@@ -308,9 +308,9 @@ Public Class clsTransferHeaderTable
     Public Overrides ReadOnly Property TypeCriteria() As Integer
         Get
             Select Case SortOrder
-                Case sortTransferDate : Return 2
-                Case sortTransferID : Return 1
-                Case Else : Return 0
+                Case sortTransferDate : Return eTypeCriteria.DateCriteria
+                Case sortTransferID : Return eTypeCriteria.NumericCriteria
+                Case Else : Return eTypeCriteria.StringCriteria
             End Select
         End Get
     End Property

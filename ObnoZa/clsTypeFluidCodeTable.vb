@@ -301,8 +301,8 @@ Public Class clsTypeFluidCodeTable
     Public Overrides ReadOnly Property TypeCriteria() As Integer
         Get
             Select Case SortOrder
-                Case sortTypeFluidID : Return 1
-                Case Else : Return 0
+                Case sortTypeFluidID : Return eTypeCriteria.NumericCriteria
+                Case Else : Return eTypeCriteria.StringCriteria
             End Select
         End Get
     End Property

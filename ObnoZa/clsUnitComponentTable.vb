@@ -438,9 +438,9 @@ Public Class clsUnitComponentTable
 
             Select Case SortOrder
                 Case sortUnitID
-                    intTypeCriteria = 1
+                    intTypeCriteria = eTypeCriteria.NumericCriteria
                 Case Else
-                    intTypeCriteria = 0
+                    intTypeCriteria = eTypeCriteria.StringCriteria
             End Select
 
             Return intTypeCriteria

@@ -329,9 +329,9 @@ Public Class clsUnitLicenseTable
 		Get
 			Select Case SortOrder
 				Case sortUnitID
-					Return 1
+					Return eTypeCriteria.NumericCriteria
 				Case Else
-					Return 0
+					Return eTypeCriteria.StringCriteria
 			End Select
 		End Get
 	End Property

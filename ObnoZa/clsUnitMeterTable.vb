@@ -329,7 +329,7 @@ Public Class clsUnitMeterTable
 
     Public Overrides ReadOnly Property TypeCriteria() As Integer
         Get
-            TypeCriteria = 0
+            TypeCriteria = eTypeCriteria.StringCriteria
         End Get
     End Property
 

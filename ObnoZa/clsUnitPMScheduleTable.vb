@@ -691,9 +691,9 @@ Public Class clsUnitPMScheduleTable
         Get
             Select Case SortOrder
                 Case sortUnitID, sortScheduleID
-                    Return 1
+                    Return eTypeCriteria.NumericCriteria
                 Case Else
-                    Return 0
+                    Return eTypeCriteria.StringCriteria
             End Select
 
         End Get

@@ -378,7 +378,7 @@ Public Class clsUnitPartsTable
 
     Public Overrides ReadOnly Property TypeCriteria() As Integer
         Get
-            TypeCriteria = 0
+            TypeCriteria = eTypeCriteria.StringCriteria
         End Get
     End Property
 End Class

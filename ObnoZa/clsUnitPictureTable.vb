@@ -352,10 +352,10 @@ Public Class clsUnitPictureTable
             ' CreateSelectCommand; 0 means text criteria.
             Select Case SortOrder
 				Case sortUnitID
-                TypeCriteria = 1
+                TypeCriteria = eTypeCriteria.NumericCriteria
 
 				Case Else
-                TypeCriteria = 0
+                TypeCriteria = eTypeCriteria.StringCriteria
             End Select
         End Get
     End Property

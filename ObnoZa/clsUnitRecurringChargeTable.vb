@@ -337,9 +337,9 @@ Public Class clsUnitRecurringChargeTable
                 ' Only the UnitID sort reports numeric criteria, matching the Val parsing in
                 ' CreateSelectCommand.
                 Case sortUnitID
-                    Return 1
+                    Return eTypeCriteria.NumericCriteria
                 Case Else
-                    Return 0
+                    Return eTypeCriteria.StringCriteria
             End Select
         End Get
     End Property

@@ -429,7 +429,7 @@ Public Class clsUnitStatisticsTable
     ''' </summary>
     Public Overrides ReadOnly Property TypeCriteria() As Integer
         Get
-            Return 0
+            Return eTypeCriteria.StringCriteria
         End Get
     End Property
 

@@ -246,9 +246,9 @@ Public Class clsUnitStatusCodeTable
             ' Sorting by ID makes the criteria type 1, and every other sort order gives 0.
             Select Case SortOrder
                 Case sortUnitStatusID
-                    Return 1
+                    Return eTypeCriteria.NumericCriteria
                 Case Else
-                    Return 0
+                    Return eTypeCriteria.StringCriteria
             End Select
         End Get
     End Property

@@ -391,9 +391,9 @@ Public Class clsVendorCodeTable
             ' sort.
             Select Case strSort
                 Case sortVendorID
-                    TypeCriteria = 1
+                    TypeCriteria = eTypeCriteria.NumericCriteria
                 Case Else
-                    TypeCriteria = 0
+                    TypeCriteria = eTypeCriteria.StringCriteria
             End Select
         End Get
     End Property
