@@ -94,7 +94,7 @@ Public Class FWNumber
                 dblResult = CDbl(strResult)
 
                 If dblResult >= Me.Min And dblResult <= Me.Max Then
-                    If TypeNumber = 3 Then
+                    If TypeNumber = eTypeNumber.ePercent Then
                         ' For percent, a number above 1 or showing "%" is read as a whole percent and
                         ' any other of 1 or less as a fraction: 25 becomes 0.25, 0.5 stays 0.5. The
                         ' range check runs on the number as typed.
@@ -219,7 +219,7 @@ Public Class FWNumber
             ' Type 5 is a year and forces Decimals, Max and Min, so set those after TypeNumber to
             ' override them. Setting the type does not reformat the text.
             Select Case Value
-                Case 5
+                Case eTypeNumber.eYear
                     Me.Decimals = 0
                     Me.Max = 2080
                     Me.Min = 1980
@@ -264,15 +264,15 @@ Public Class FWNumber
             ' grouping, e.g. 2024, and any other value a grouped whole number, e.g. 1234.6 shows
             ' as 1,235.
             Select Case TypeNumber
-                Case 0
+                Case eTypeNumber.eCurrency
                     Me.Text = FormatCurrency(Value, Me.Decimals, TriState.True, TriState.UseDefault, TriState.True)
-                Case 2
+                Case eTypeNumber.eDouble
                     Me.Text = FormatNumber(Value, Me.Decimals, TriState.True, TriState.False, TriState.True)
-                Case 3
+                Case eTypeNumber.ePercent
                     Me.Text = FormatPercent(Value, Me.Decimals, TriState.True, TriState.False, TriState.False)
-                Case 4
+                Case eTypeNumber.eGeneral
                     Me.Text = FormatNumber(Value, Me.Decimals, TriState.True, TriState.False, TriState.False)
-                Case 5
+                Case eTypeNumber.eYear
                     Me.Text = FormatNumber(Value, 0, TriState.False, TriState.False, TriState.False)
                 Case Else
                     Me.Text = FormatNumber(Value, 0, TriState.True, TriState.False, TriState.True)
