@@ -22,9 +22,9 @@ Public Class frmRptStandard
     Private Sub MainToolBar_ButtonClick(ByVal intCommand As Integer) Handles MainToolBar.ButtonClick
         ' Toolbar buttons go through the menu items, so both paths share one error display.
         Select Case intCommand
-            Case 6
+            Case FWRptShared.eCommands.cmdPrint
                 mnuPrint.PerformClick()
-            Case 7
+            Case FWRptShared.eCommands.cmdPreview
                 mnuPreview.PerformClick()
         End Select
     End Sub

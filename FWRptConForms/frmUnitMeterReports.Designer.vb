@@ -131,7 +131,7 @@ Partial Class frmUnitMeterReports
         Me.numYear.Size = New System.Drawing.Size(48, 20)
         Me.numYear.TabIndex = 15
         Me.numYear.Text = "$0"
-        Me.numYear.TypeNumber = 0
+        Me.numYear.TypeNumber = FWRptShared.eTypeNumber.eCurrency
         Me.numYear.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'cmbMonth

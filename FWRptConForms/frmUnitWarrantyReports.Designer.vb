@@ -134,7 +134,7 @@ Partial Class frmUnitWarrantyReports
 		Me.numMiles.Size = New System.Drawing.Size(68, 20)
 		Me.numMiles.TabIndex = 15
 		Me.numMiles.Text = "$0"
-		Me.numMiles.TypeNumber = 0
+		Me.numMiles.TypeNumber = FWRptShared.eTypeNumber.eCurrency
 		Me.numMiles.Value = New System.Decimal(New Integer() {0, 0, 0, 0})
 		'
 		'numHours
@@ -148,7 +148,7 @@ Partial Class frmUnitWarrantyReports
 		Me.numHours.Size = New System.Drawing.Size(68, 20)
 		Me.numHours.TabIndex = 17
 		Me.numHours.Text = "$0"
-		Me.numHours.TypeNumber = 0
+		Me.numHours.TypeNumber = FWRptShared.eTypeNumber.eCurrency
 		Me.numHours.Value = New System.Decimal(New Integer() {0, 0, 0, 0})
 		'
 		'Label5
@@ -171,7 +171,7 @@ Partial Class frmUnitWarrantyReports
 		Me.numDays.Size = New System.Drawing.Size(68, 20)
 		Me.numDays.TabIndex = 13
 		Me.numDays.Text = "$0"
-		Me.numDays.TypeNumber = 0
+		Me.numDays.TypeNumber = FWRptShared.eTypeNumber.eCurrency
 		Me.numDays.Value = New System.Decimal(New Integer() {0, 0, 0, 0})
 		'
 		'lblLastCompany

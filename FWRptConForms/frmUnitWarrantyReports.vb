@@ -54,13 +54,13 @@ Public Class frmUnitWarrantyReports
 		lookLastCompany.InitializeLookup(SQLConnection, "SystemControlTable", Me, "NONE")
 		lookLastCompany.GetLastCode()
 
-        numDays.TypeNumber = 1
+        numDays.TypeNumber = FWRptShared.eTypeNumber.eInteger
         numDays.Text = "0"
 
-        numMiles.TypeNumber = 1
+        numMiles.TypeNumber = FWRptShared.eTypeNumber.eInteger
         numMiles.Text = "0"
 
-        numHours.TypeNumber = 1
+        numHours.TypeNumber = FWRptShared.eTypeNumber.eInteger
         numHours.Text = "0"
 
         With cmbSelectReport
