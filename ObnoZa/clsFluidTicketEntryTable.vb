@@ -260,7 +260,7 @@ Public Class clsFluidTicketEntryTable
         department.InitializeClass()
 
         '*** MUST BE DONE BEFORE OBJECT IS EVER REFERENCED!
-        department.LoadRecordSet(3)
+        department.LoadRecordSet(eLookType.eBrowse)
 
     End Sub
 
