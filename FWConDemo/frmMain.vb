@@ -62,7 +62,7 @@ Public Class frmMain
         clssysControl.SQLConnection = SQLConnection
         clssysControl.InitializeClass()
 
-        clssysControl.LoadRecordSet(3)
+        clssysControl.LoadRecordSet(eLookType.eBrowse)
         ' The company name is stored once at load. Every report window gets it through Company
         ' when it is created.
         strCompany = clssysControl.fldStrCompanyName

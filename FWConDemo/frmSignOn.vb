@@ -231,7 +231,7 @@ Public Class frmSignOn
             clsSecurity.SortOrder = "USER NAME"
             clsSecurity.Criteria = txtUserName.Text
             clsSecurity.TypeSearch = "EXACT"
-            clsSecurity.LoadRecordSet(3)
+            clsSecurity.LoadRecordSet(FWRptShared.eLookType.eBrowse)
 
             If clsSecurity.RecordCount > 0 Then
                 If clsSecurity.fldStrUserName = txtUserName.Text Then
