@@ -31,8 +31,7 @@ Public Class clsAdjustmentHeaderTable
     ''' </summary>
     Protected Overrides Function GetBasicSelectCommand() As String
         'Custom SQL
-        Dim SQL As String = "SELECT TOP " & intMaxRecords.ToString & " AdjustmentHeaderTable.AdjustmentHeaderID, AdjustmentHeaderTable.SystemID, AdjustmentHeaderTable.UserName, AdjustmentHeaderTable.AdjustmentDate, AdjustmentHeaderTable.LocationID, LocationCodeTable.LocationCode FROM AdjustmentHeaderTable INNER JOIN LocationCodeTable ON AdjustmentHeaderTable.LocationID = LocationCodeTable.LocationID "
-        Return SQL
+        Return "SELECT TOP " & intMaxRecords.ToString & " AdjustmentHeaderTable.AdjustmentHeaderID, AdjustmentHeaderTable.SystemID, AdjustmentHeaderTable.UserName, AdjustmentHeaderTable.AdjustmentDate, AdjustmentHeaderTable.LocationID, LocationCodeTable.LocationCode FROM AdjustmentHeaderTable INNER JOIN LocationCodeTable ON AdjustmentHeaderTable.LocationID = LocationCodeTable.LocationID "
     End Function
 
     Protected Overrides Sub CreateSelectCommand()

@@ -385,11 +385,9 @@ Public Class clsVendorCodeTable
             'We only support search by text criteria so all we have to
             'do is check to see if the sort order being used is a Number
             'otherwise it will be text by default.
-            Dim strSort As String = SortOrder
-
             ' 1 marks numeric criteria (vendor ID), and 0 marks text criteria for every other
             ' sort.
-            Select Case strSort
+            Select Case SortOrder
                 Case sortVendorID
                     TypeCriteria = eTypeCriteria.NumericCriteria
                 Case Else
