@@ -35,8 +35,7 @@ Public Class clsPurchaseOrderRpts
                 Select Case sSortOrder
                     Case sortReceivePOHeaderID
                         ReportName = "FWC00318.rpt"
-                        Dim sFilter As String = Filter
-                        Select Case sFilter
+                        Select Case Filter
                             Case "OPEN"
                                 ReportTitle = "OPEN INVENTORY RECEIPT REPORT BY RECEIPT #"
                             Case "POSTED"
