@@ -30,8 +30,7 @@ Inherits frmRptStandard
     ''' </summary>
     Private Sub cmbSortOrder_SelectedValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbSortOrder.SelectedValueChanged
 
-        Dim strSortOrder As String = cmbSortOrder.Text
-        Select Case strSortOrder
+        Select Case cmbSortOrder.Text
             Case "TICKET ID"
                 ' Only the entry list reads unposted tickets. Any other report sorted by ticket ID
                 ' uses the posted table.

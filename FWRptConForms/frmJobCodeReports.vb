@@ -14,9 +14,7 @@ Public Class frmJobCodeReports
 #Region "Control Events"
 	Private Sub cmbSortOrder_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cmbSortOrder.SelectedIndexChanged
 
-        Dim strSortOrder As String = cmbSortOrder.Text
-
-		Select Case strSortOrder
+		Select Case cmbSortOrder.Text
 			Case "BY JOB CODE"
                 lookFirstCode.InitializeLookup(SQLConnection, "JobCodeTable", Me, "NONE")
                 lookLastCode.InitializeLookup(SQLConnection, "JobCodeTable", Me, "NONE")

@@ -91,17 +91,15 @@ Public Class frmLocationReports
 
             clsRpt.GenerateReport(cmdOutPut)
         Catch ex As SqlClient.SqlException
-            Dim error1 As SqlClient.SqlException = ex
             Dim DispErr1 As frmDisplayError = New frmDisplayError
-            DispErr1.SQLError = error1
+            DispErr1.SQLError = ex
             DispErr1.ShowDialog()
             DispErr1.Dispose()
             'Shows the SQL error and the Error Number
             Exit Sub
         Catch ex As System.Exception
-            Dim error2 As Exception = ex
             Dim DispErr2 As frmDisplayError = New frmDisplayError
-            DispErr2.SystemError = error2
+            DispErr2.SystemError = ex
             DispErr2.ShowDialog()
             DispErr2.Dispose()
             'Shows the system error and the Error Number

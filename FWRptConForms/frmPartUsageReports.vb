@@ -103,17 +103,15 @@ Public Class frmPartUsageReports
             clsRpt.ReportLevel = cmbReportLevel.Text
             clsRpt.GenerateReport(cmdOutPut)
         Catch exSQL As SqlClient.SqlException
-            Dim SQLError As SqlClient.SqlException = exSQL
             Dim oErrorForm As New FWRptShared.frmDisplayError()
-            oErrorForm.SQLError = SQLError
+            oErrorForm.SQLError = exSQL
             oErrorForm.ShowDialog()
             oErrorForm.Dispose()
             ' Exit Sub still runs Finally, so the cursor is restored.
             Exit Sub
         Catch ex As Exception
-            Dim SystemError As Exception = ex
             Dim oErrorForm As New FWRptShared.frmDisplayError()
-            oErrorForm.SystemError = SystemError
+            oErrorForm.SystemError = ex
             oErrorForm.ShowDialog()
             oErrorForm.Dispose()
             Exit Sub

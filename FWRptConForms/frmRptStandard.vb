@@ -179,8 +179,7 @@ Public Class frmRptStandard
         End Set
     End Property
     Private Sub tbMain_ButtonClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs)
-        Dim strToolTipText As Object = e.Button.Tag
-        Select Case strToolTipText
+        Select Case e.Button.Tag
             Case "cmdPreview"
                 mnuPreview.PerformClick()
             Case "cmdPrint"
