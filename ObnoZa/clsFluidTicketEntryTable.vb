@@ -218,7 +218,7 @@ Public Class clsFluidTicketEntryTable
         'PURPOSE: This function will initialize the datamembers in the class.
         '   If you add columns to the database table, then you will need to modify
         '     this function so that the datamembers get populated correctly.
-        Dim department As New clsSystemControlTable
+        Dim clsSystemControl As New clsSystemControlTable
         Dim colCurrentFilter As ArrayList
         Dim colCurrentSortOrder As ArrayList
         Dim colCurrentSearch As ArrayList
@@ -256,11 +256,11 @@ Public Class clsFluidTicketEntryTable
         InitializeDataTable()
         ' The system control table shares this table's connection and must be initialized before
         ' loading.
-        department.SQLConnection = Me.SQLConnection
-        department.InitializeClass()
+        clsSystemControl.SQLConnection = Me.SQLConnection
+        clsSystemControl.InitializeClass()
 
         '*** MUST BE DONE BEFORE OBJECT IS EVER REFERENCED!
-        department.LoadRecordSet(eLookType.eBrowse)
+        clsSystemControl.LoadRecordSet(eLookType.eBrowse)
 
     End Sub
 

@@ -283,8 +283,8 @@ Public Class clsVendorCodeTable
         ' style created above is replaced by this one.
         ts = dg.TableStyles.Item(0)
 
-        Dim tbtHVC As New DataGridTextBoxColumn
-        With tbtHVC
+        Dim tbcStyle As New DataGridTextBoxColumn
+        With tbcStyle
             .Format = ""
             .FormatInfo = Nothing
             ' Each MappingName must equal a column name in the result set, or the column will not
@@ -294,7 +294,7 @@ Public Class clsVendorCodeTable
             .ReadOnly = True
             .Width = 150
         End With
-        ts.GridColumnStyles.Add(tbtHVC)
+        ts.GridColumnStyles.Add(tbcStyle)
 
 
         Dim tbcB As New DataGridBoolColumn
@@ -306,8 +306,8 @@ Public Class clsVendorCodeTable
         End With
         ts.GridColumnStyles.Add(tbcB)
 
-        tbtHVC = New DataGridTextBoxColumn
-        With tbtHVC
+        tbcStyle = New DataGridTextBoxColumn
+        With tbcStyle
             .Format = ""
             .FormatInfo = Nothing
             .MappingName = "VendorPO"
@@ -315,10 +315,10 @@ Public Class clsVendorCodeTable
             .ReadOnly = True
             .Width = 150
         End With
-        ts.GridColumnStyles.Add(tbtHVC)
+        ts.GridColumnStyles.Add(tbcStyle)
 
-        tbtHVC = New DataGridTextBoxColumn
-        With tbtHVC
+        tbcStyle = New DataGridTextBoxColumn
+        With tbcStyle
             .Format = ""
             .FormatInfo = Nothing
             .MappingName = "VendorNumber"
@@ -326,10 +326,10 @@ Public Class clsVendorCodeTable
             .ReadOnly = True
             .Width = 150
         End With
-        ts.GridColumnStyles.Add(tbtHVC)
+        ts.GridColumnStyles.Add(tbcStyle)
 
-        tbtHVC = New DataGridTextBoxColumn
-        With tbtHVC
+        tbcStyle = New DataGridTextBoxColumn
+        With tbcStyle
             .Format = ""
             .FormatInfo = Nothing
             .MappingName = "VendorName"
@@ -337,10 +337,10 @@ Public Class clsVendorCodeTable
             .ReadOnly = True
             .Width = 150
         End With
-        ts.GridColumnStyles.Add(tbtHVC)
+        ts.GridColumnStyles.Add(tbcStyle)
 
-        tbtHVC = New DataGridTextBoxColumn
-        With tbtHVC
+        tbcStyle = New DataGridTextBoxColumn
+        With tbcStyle
             .Format = ""
             .FormatInfo = Nothing
             .MappingName = "Phone"
@@ -348,10 +348,10 @@ Public Class clsVendorCodeTable
             .ReadOnly = True
             .Width = 90
         End With
-        ts.GridColumnStyles.Add(tbtHVC)
+        ts.GridColumnStyles.Add(tbcStyle)
 
-        tbtHVC = New DataGridTextBoxColumn
-        With tbtHVC
+        tbcStyle = New DataGridTextBoxColumn
+        With tbcStyle
             .Format = ""
             .FormatInfo = Nothing
             .MappingName = "Fax"
@@ -359,10 +359,10 @@ Public Class clsVendorCodeTable
             .ReadOnly = True
             .Width = 90
         End With
-        ts.GridColumnStyles.Add(tbtHVC)
+        ts.GridColumnStyles.Add(tbcStyle)
 
-        tbtHVC = New DataGridTextBoxColumn
-        With tbtHVC
+        tbcStyle = New DataGridTextBoxColumn
+        With tbcStyle
             .Format = ""
             .FormatInfo = Nothing
             ' TermsCode comes from the joined TermsCodeTable, not from VendorCodeTable.
@@ -371,7 +371,7 @@ Public Class clsVendorCodeTable
             .ReadOnly = True
             .Width = 150
         End With
-        ts.GridColumnStyles.Add(tbtHVC)
+        ts.GridColumnStyles.Add(tbcStyle)
 
 
         'Use a table style name that matches the Table name
