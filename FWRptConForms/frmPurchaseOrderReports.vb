@@ -176,15 +176,15 @@ Public Class frmPurchaseOrderReports
             clsRpt.SortOrder = cmbSortOrder.Text
             clsRpt.GenerateReport(cmdOutPut)
         Catch se As SqlClient.SqlException
-            Dim copy As New FWRptShared.frmDisplayError
-            copy.SQLError = se
-            copy.ShowDialog()
-            copy.Dispose()
+            Dim frmError As New FWRptShared.frmDisplayError
+            frmError.SQLError = se
+            frmError.ShowDialog()
+            frmError.Dispose()
         Catch ex As Exception
-            Dim copy As New FWRptShared.frmDisplayError
-            copy.SystemError = ex
-            copy.ShowDialog()
-            copy.Dispose()
+            Dim frmError As New FWRptShared.frmDisplayError
+            frmError.SystemError = ex
+            frmError.ShowDialog()
+            frmError.Dispose()
         Finally
             Me.Cursor = Cursors.Default
         End Try

@@ -9,9 +9,9 @@ Public Class frmQuickReceiveInventoryReports
 	''' one of the two named codes, including empty, falls to the receipt-number table.
 	''' </summary>
 	Private Sub cmbSortOrder_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbSortOrder.SelectedIndexChanged
-		Dim X As String
-		X = cmbSortOrder.Text
-		Select Case X
+		Dim strSortOrder As String
+		strSortOrder = cmbSortOrder.Text
+		Select Case strSortOrder
 			Case "LOCATION CODE"
 				lookFirst.InitializeLookup(SQLConnection, "LocationCodeTable", Me, "NONE")
 				lookLast.InitializeLookup(SQLConnection, "LocationCodeTable", Me, "NONE")
@@ -34,12 +34,12 @@ Public Class frmQuickReceiveInventoryReports
 	End Sub
 	
 	Private Sub cmbSelectRpt_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbSelectRpt.SelectedIndexChanged
-		Dim X As String
+		Dim strReport As String
 		' Clear first so switching reports doesn't pile up duplicate sort entries.
 		cmbSortOrder.Items.Clear()
-		X = cmbSelectRpt.Text
+		strReport = cmbSelectRpt.Text
 		With cmbSortOrder
-			Select Case X
+			Select Case strReport
 				Case "QUICK RECEIPT"
 					.Items.Add("RECEIPT #")
 					.Text = "RECEIPT #"

@@ -4,7 +4,7 @@ Public Class frmUnitWarrantyReports
 	Private clsRpt As New AlneTia.clsUnitWarrantyRpts
 
     Private Sub cmbSortOrder_SelectedValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbSortOrder.SelectedValueChanged
-        Dim strTchk As String = Space(0)
+        Dim strTableName As String = Space(0)
 
 		Me.SuspendLayout()
 
@@ -13,10 +13,10 @@ Public Class frmUnitWarrantyReports
 		Select Case cmbSortOrder.Text
 
 			Case "BY UNIT ID"
-				strTchk = "UnitMasterTable"
+				strTableName = "UnitMasterTable"
 
 			Case "BY CLASS CODE"
-				strTchk = "ClassCodeTable"
+				strTableName = "ClassCodeTable"
 
 			Case Else
 				' Resume before leaving early so every SuspendLayout stays paired.
@@ -27,8 +27,8 @@ Public Class frmUnitWarrantyReports
 
 		' Both lookups are rebound to the same table before GetFirstCode and GetLastCode fill in
 		' the default range.
-		lookFirstCode.InitializeLookup(SQLConnection, strTchk, Me, "NONE")
-		lookLastCode.InitializeLookup(SQLConnection, strTchk, Me, "NONE")
+		lookFirstCode.InitializeLookup(SQLConnection, strTableName, Me, "NONE")
+		lookLastCode.InitializeLookup(SQLConnection, strTableName, Me, "NONE")
 
 		lookFirstCode.GetFirstCode()
 		lookFirstCode.Enabled = True
@@ -40,7 +40,7 @@ Public Class frmUnitWarrantyReports
 
 	End Sub
 	Private Sub frmUnitWarrantyReports_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim strTchk As String = Space(0)
+        Dim strSortOrder As String = Space(0)
 
 		Me.SuspendLayout()
 
@@ -77,9 +77,9 @@ Public Class frmUnitWarrantyReports
 
         With cmbSortOrder
             .Sorted = False
-            For Each strTchk In clsRpt.SortOrders
-                .Items.Add(strTchk)
-            Next strTchk
+            For Each strSortOrder In clsRpt.SortOrders
+                .Items.Add(strSortOrder)
+            Next strSortOrder
             .SelectedIndex = 0
             .Enabled = True
             .Text = clsRpt.SortOrder
