@@ -150,7 +150,7 @@ Public Class clsReceiveInventoryHeaderTable
         strName = FieldName
 
         '' Always set the first column style
-        tsCurrent = CType(dg.TableStyles(0), DataGridTableStyle)
+        tsCurrent = dg.TableStyles(0)
 
         '' Set up the default style for ReceiveInventoryHeaderID
         csCurrent = New DataGridTextBoxColumn
