@@ -28,7 +28,7 @@ Public Class frmCustomerCodeReports
 
         Text = "Customer Code List"
 
-        DirectCast(Me.chkActiveOnly, CheckBox).Checked = True
+        Me.chkActiveOnly.Checked = True
 
         With Me.cmbReportLevel
             ' Turn off the designer's sorting so the levels keep the order clsRpt.ReportLevels
