@@ -176,7 +176,7 @@ Public MustInherit Class clsStandardReport
 			localCMD.CommandText = SQLCommand
 			localCMD.Connection = SQLConnection
             ' Value is in seconds.
-            localCMD.CommandTimeout = 60
+            localCMD.CommandTimeout = FWRptShared.constIntTimeOut
 			'Setting the select conmand of the connection
 			localDA.SelectCommand = localCMD
 			localDA.Fill(MyDataTable)

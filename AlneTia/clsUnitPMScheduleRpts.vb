@@ -415,7 +415,7 @@ Public Class clsUnitPMScheduleRpts
 
 		Dim db_command As New SqlClient.SqlCommand()
 		db_command.Connection = SQLConnection
-		db_command.CommandTimeout = 60
+		db_command.CommandTimeout = FWRptShared.constIntTimeOut
 
 		db_command.CommandText = "Select Top 1 * From SystemControlTable;"
 

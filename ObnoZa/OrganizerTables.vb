@@ -425,7 +425,7 @@ Public Class clsSecurityReportsTable
         If lngSecurityID = 0 Then Exit Sub
 
         cmdCheck.Connection = Me.SQLConnection
-        cmdCheck.CommandTimeout = 60
+        cmdCheck.CommandTimeout = constIntTimeOut
         cmdCheck.Transaction = Me.Transaction
         With Me.DataTable
             'first clear the datatable
@@ -447,7 +447,7 @@ Public Class clsSecurityReportsTable
         Dim dtCheck As New DataTable
 
         cmdCheck.Connection = Me.SQLConnection
-        cmdCheck.CommandTimeout = 60
+        cmdCheck.CommandTimeout = constIntTimeOut
         cmdCheck.Transaction = Me.Transaction
         cmdCheck.CommandText = "Select * From SecurityReportsTable Where SecurityID = " & lngSecurityID & " AND SecurityItem = @SecurityItem"
         cmdCheck.Parameters.AddWithValue("@SecurityItem", If(strText, Space(0)))

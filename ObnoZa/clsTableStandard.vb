@@ -254,7 +254,7 @@ Public MustInherit Class clsTableStandard
 			.CommandType = CommandType.Text
 			' Reading SQLConnection opens the connection if a connection string is set.
 			.Connection = SQLConnection
-			.CommandTimeout = 60
+			.CommandTimeout = constIntTimeOut
 		End With
 		daMaster.SelectCommand = cmdSQLSelect
 	End Sub

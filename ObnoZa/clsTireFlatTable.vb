@@ -317,7 +317,7 @@ Public Class clsTireFlatTable
         cmdMiles.Parameters.Add(New SqlParameter("@TireID", SqlDbType.Int, 4, "TireID"))
         cmdMiles.Connection = SQLConnection
         ' The timeout is in seconds.
-        cmdMiles.CommandTimeout = 60
+        cmdMiles.CommandTimeout = constIntTimeOut
 
     End Sub
 

@@ -208,7 +208,7 @@ Public Class clsTireRetreadTable
         ' The command uses whatever SQLConnection holds when InitializeClass runs, and the timeout
         ' is 60 seconds.
         cmdMiles.Connection = SQLConnection
-        cmdMiles.CommandTimeout = 60
+        cmdMiles.CommandTimeout = constIntTimeOut
 
     End Sub
 
