@@ -177,7 +177,7 @@ Public Class frmEmployeeLicenseTable
         End Try
     End Sub
     Private Sub frmEmployeeLicenseTable_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        FormMode = 0
+        FormMode = eFormMode.BrowseMode
     End Sub
     Private Sub frmEmployeeLicenseTable_SaveRecord() Handles Me.SaveRecord
         Try
@@ -200,7 +200,7 @@ Public Class frmEmployeeLicenseTable
             clsTable.fldStrComments = txtComments.Text
             clsTable.SaveRecord()
             ' Runs only after a successful save, so on an error the form keeps its current mode.
-            FormMode = 0
+            FormMode = eFormMode.BrowseMode
         Catch SQLErr As SqlClient.SqlException
             Dim DisplayError As New frmDisplayError()
             DisplayError.SQLError = SQLErr

@@ -63,7 +63,7 @@ Partial Public Class frmInventoryMasterTable
             MessageBox.Show("You can not delete the system constant UNKNOWN code.", _
             "DrabeDexVB.Net", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, _
              MessageBoxDefaultButton.Button1, MessageBoxOptions.DefaultDesktopOnly)
-            Me.FormMode = 0
+            Me.FormMode = eFormMode.BrowseMode
         Else
             Try
                 clsTable.DeleteRecord()
@@ -184,7 +184,7 @@ Partial Public Class frmInventoryMasterTable
 #Region "Form Load and Save"
 
     Private Sub frmInventoryMasterTable_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Me.FormMode = 0
+        Me.FormMode = eFormMode.BrowseMode
     End Sub
 
     Private Sub lookPartCode_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles lookPartCode.Validated
@@ -236,7 +236,7 @@ Partial Public Class frmInventoryMasterTable
             clsTable.SaveRecord()
             ' Mode is reset only after a successful save. On an error the form stays in its mode,
             ' so the entered values are kept for another try.
-            Me.FormMode = 0
+            Me.FormMode = eFormMode.BrowseMode
         Catch SQLError As SqlClient.SqlException
             Dim frmDisplayError As New FWShared.frmDisplayError
             frmDisplayError.SQLError = SQLError

@@ -133,6 +133,6 @@ Public Class frmInventoryTransactionTable
     Private Sub frmInventoryTransactionTable_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' The class offers no save of its own rows, and frmStandard keeps this name read-only.
         ReadOnlyForm = True
-        FormMode = 0
+        FormMode = eFormMode.BrowseMode
     End Sub
 End Class

@@ -26,7 +26,7 @@ Partial Public Class frmLocationTable
         ' to FormMode 0 instead.
         If clsTable.fldIntLocationID = 1 Then
             MessageBox.Show("You can not delete the system constant UNKNOWN code.", "DrabeDexVB.Net", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1, Windows.Forms.MessageBoxOptions.DefaultDesktopOnly)
-            Me.FormMode = 0
+            Me.FormMode = eFormMode.BrowseMode
         Else
             Try
                 clsTable.DeleteRecord()
@@ -45,7 +45,7 @@ Partial Public Class frmLocationTable
     Private Sub frmLocationTable_EnableFields(ByVal bEnabled As Boolean) Handles Me.EnableFields
         ' When FormMode is 1 on the UNKNOWN record, the code box stays disabled so the code cannot
         ' change, but its other fields can still be edited.
-        If FormMode = 1 And clsTable.fldIntLocationID = 1 Then
+        If FormMode = eFormMode.EditMode And clsTable.fldIntLocationID = 1 Then
             txtLocationCode.Enabled = False
         Else
             txtLocationCode.Enabled = bEnabled
@@ -99,7 +99,7 @@ Partial Public Class frmLocationTable
     End Sub
 
     Private Sub frmLocationTable_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
-        FormMode = 0
+        FormMode = eFormMode.BrowseMode
     End Sub
 
     Private Sub frmLocationTable_GenerateReport(ByVal cmdOutput As String) Handles Me.GenerateReport
@@ -132,7 +132,7 @@ Partial Public Class frmLocationTable
             clsTable.SaveRecord()
             ' FormMode is reset only after a successful save; on an error the form keeps its mode
             ' and entries so the user can correct them and retry.
-            Me.FormMode = 0
+            Me.FormMode = eFormMode.BrowseMode
         Catch ex As SqlException
             Dim frm As New FWShared.frmDisplayError()
             frm.SQLError = ex

@@ -30,7 +30,7 @@ Partial Public Class frmPartTable
             MessageBox.Show("You can not delete the system constant UNKNOWN code.", _
             "DrabeDexVB.Net", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, _
              MessageBoxDefaultButton.Button1, MessageBoxOptions.DefaultDesktopOnly)
-            Me.FormMode = 0
+            Me.FormMode = eFormMode.BrowseMode
         Else
             Try
                 ' SQL and other errors are shown in a dialog, and the record is left as it was.
@@ -50,7 +50,7 @@ Partial Public Class frmPartTable
     Private Sub frmPartTable_EnableFields(ByVal bEnabled As Boolean) Handles Me.EnableFields
         ' In mode 1 the UNKNOWN code keeps its part code locked, but its other fields stay
         ' editable.
-        If Me.FormMode = 1 And clsTable.fldIntPartID = 1 Then
+        If Me.FormMode = eFormMode.EditMode And clsTable.fldIntPartID = 1 Then
             Me.txtPartCode.Enabled = False
         Else
             Me.txtPartCode.Enabled = bEnabled
@@ -125,7 +125,7 @@ Partial Public Class frmPartTable
 #Region "Form Load and Save"
 
     Private Sub frmPartTable_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Me.FormMode = 0
+        Me.FormMode = eFormMode.BrowseMode
     End Sub
 
     Private Sub frmPartTable_SaveRecord() Handles Me.SaveRecord
@@ -144,7 +144,7 @@ Partial Public Class frmPartTable
             clsTable.SaveRecord()
             ' Mode is reset only after a successful save. On an error the form stays in its mode,
             ' so the entered values are kept for another try.
-            Me.FormMode = 0
+            Me.FormMode = eFormMode.BrowseMode
         Catch SQLError As SqlClient.SqlException
             Dim frmDisplayError As New FWShared.frmDisplayError
             frmDisplayError.SQLError = SQLError

@@ -375,7 +375,7 @@ Public Class frmPostedFluidTicketForm : Inherits frmStandard
     Private Sub frmPostedFluidTicketForm_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         'Start in browse mode
-        Me.FormMode = 0
+        Me.FormMode = eFormMode.BrowseMode
 
     End Sub
 
@@ -427,7 +427,7 @@ Public Class frmPostedFluidTicketForm : Inherits frmStandard
             clsTable.SaveRecord()
 
             'Sets the Mode to BROWSE
-            Me.FormMode = 0
+            Me.FormMode = eFormMode.BrowseMode
 
             'Catches and displays SQL Exceptions if any Database errors occur.
         Catch ex As SqlException
@@ -460,7 +460,7 @@ Public Class frmPostedFluidTicketForm : Inherits frmStandard
     ''' </summary>
     Private Sub CalculateCost()
 
-        If Me.FormMode <> 0 Then
+        If Me.FormMode <> eFormMode.BrowseMode Then
 
             Dim bCostPerUnit As Boolean
             ' The math is done in Single, so values beyond about seven significant digits are

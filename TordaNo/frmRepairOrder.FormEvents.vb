@@ -207,7 +207,7 @@ Partial Public Class frmRepairOrder
            btnLaborVendor.TabStop = False
            btnPartInfo.TabStop = False
 
-           FormMode = 0
+           FormMode = eFormMode.BrowseMode
        End Sub
 
 
@@ -238,7 +238,7 @@ Partial Public Class frmRepairOrder
 		' Runs after either path, whether or not the user confirmed, returning the form to
 		' header level in mode 0.
 		DetailLevel = False
-		FormMode = 0
+		FormMode = eFormMode.BrowseMode
 	End Sub
 #End Region
 

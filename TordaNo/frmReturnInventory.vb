@@ -28,7 +28,7 @@ Public Class frmReturnInventory
 #Region " Control Events "
     Private Sub btnVendorInfo_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnVendorInfo.Click
         ' FormMode 1 and 2 mean unsaved edits. These are saved before the panel changes.
-        If FormMode = 2 Or FormMode = 1 Then Call mnuSave.PerformClick()
+        If FormMode = eFormMode.AddMode Or FormMode = eFormMode.EditMode Then Call mnuSave.PerformClick()
 		clsHeader.SaveRecord()
 		With panelPartBrowse
 			.SendToBack()
@@ -71,11 +71,11 @@ Public Class frmReturnInventory
 		RecordCount = clsHeader.RecordCount
 		MainToolBar.RecordCount = clsHeader.RecordCount
 
-		FormMode = 0
+		FormMode = eFormMode.BrowseMode
 	End Sub
 
     Private Sub btnPartInfo_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnPartInfo.Click
-        If FormMode = 2 Or FormMode = 1 Then Call mnuSave.PerformClick()
+        If FormMode = eFormMode.AddMode Or FormMode = eFormMode.EditMode Then Call mnuSave.PerformClick()
 		With panelPartInformation
 			.BringToFront()
 			.Visible = False
@@ -110,7 +110,7 @@ Public Class frmReturnInventory
 
 		RecordCount = clsDetail.RecordCount
 		MainToolBar.RecordCount = clsDetail.RecordCount
-		FormMode = 0
+		FormMode = eFormMode.BrowseMode
 		FocusGrid(dgParts)
 	End Sub
 
@@ -250,7 +250,7 @@ Public Class frmReturnInventory
                 lookVendorCode.Enabled = bEnabled
                 ' Detail saves look up inventory by this location, and it can be edited only in
                 ' FormMode 2.
-                If FormMode = 2 Then
+                If FormMode = eFormMode.AddMode Then
                     lookLocationCode.Enabled = bEnabled
                 Else
                     lookLocationCode.Enabled = False
@@ -489,7 +489,7 @@ Public Class frmReturnInventory
 		clsDetail.SetDataGrid(dgParts)
 
 		ActivePanel = panelVendorInformation.Name
-		FormMode = 0
+		FormMode = eFormMode.BrowseMode
 	End Sub
 
 	Private Sub frmReturnInventory_SaveRecord() Handles Me.SaveRecord
@@ -510,7 +510,7 @@ Public Class frmReturnInventory
 				clsHeader.Transaction = trnReturn
 				clsHeader.SaveRecord()
 				trnReturn.Commit()
-				FormMode = 0
+				FormMode = eFormMode.BrowseMode
 			Else
 				'Save members of the detail record.
 				clsDetail.Transaction = trnReturn
@@ -541,7 +541,7 @@ Public Class frmReturnInventory
                 clsDetail.fldBTaxable = chkTaxable.Checked
 				clsDetail.SaveRecord()
 				trnReturn.Commit()
-				FormMode = 0
+				FormMode = eFormMode.BrowseMode
 
 				' Runs after the commit so the factor and item totals use the header cost after
 				' this save.
@@ -757,7 +757,7 @@ Public Class frmReturnInventory
 			trnReturn.Dispose()
 			MessageBox.Show("The Return Transaction was posted successfully!", "DrabeDexVB.NET", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, MessageBoxOptions.DefaultDesktopOnly)
 
-			FormMode = 0
+			FormMode = eFormMode.BrowseMode
 
 		Catch SQLError As SqlException
 			trnReturn.Rollback()

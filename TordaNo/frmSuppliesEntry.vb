@@ -141,7 +141,7 @@ Public Class frmSuppliesEntry
         'Set Toolbar buttons 
         MainToolBar.SpecialButtonToolTip = "Post the entire Supplies Transaction." 'Set toolbar special button text 
 
-        FormMode = 0 'Set form mode
+        FormMode = eFormMode.BrowseMode 'Set form mode
 
     End Sub
 
@@ -172,7 +172,7 @@ Public Class frmSuppliesEntry
                 clsHeader.SaveRecord() 'Record Update Method is called 
                 trnFleet.Commit() 'Commit SQL Transaction 
 
-                FormMode = 0 'Set form mode 
+                FormMode = eFormMode.BrowseMode 'Set form mode 
             Else 'Write current panel information 
 
                 clsDetail.Transaction = trnFleet 'Set transaction 
@@ -212,7 +212,7 @@ Public Class frmSuppliesEntry
                 clsDetail.SaveRecord() 'Record Update Method is called 
                 trnFleet.Commit() 'Commit SQL Transaction 
 
-                FormMode = 0 'Set form mode 
+                FormMode = eFormMode.BrowseMode 'Set form mode 
                 FocusGrid(dgParts) 'Set focus on datagrid control 
             End If
         Catch ex As SqlClient.SqlException
@@ -309,7 +309,7 @@ Public Class frmSuppliesEntry
             lookEmployeeCode.Enabled = bEnabled 'Set information fields 
             ' The location lookup is enabled only in FormMode 2, regardless of bEnabled and
             ' ReadOnlyForm.
-            If FormMode = 2 Then 'Enable/Disable specific information fields for a non new record 
+            If FormMode = eFormMode.AddMode Then 'Enable/Disable specific information fields for a non new record 
                 lookLocationCode.Enabled = True
             Else
                 lookLocationCode.Enabled = False
@@ -569,8 +569,8 @@ Public Class frmSuppliesEntry
 
         ' Switching levels while editing (FormMode 1 or 2) triggers a save through the framework's
         ' Save menu before the panels change.
-        If FormMode = 2 Or _
-          FormMode = 1 Then
+        If FormMode = eFormMode.AddMode Or _
+          FormMode = eFormMode.EditMode Then
             mnuSave.PerformClick() 'Save information 
         End If
         With panelLocationInformation
@@ -600,15 +600,15 @@ Public Class frmSuppliesEntry
         MainToolBar.SpecialButtonToolTip = "Post the entire Supplies transaction." 'Set toolbar special button text 
         ActivePanel = panelLocationInformation.Name 'Set current panel 
         DetailLevel = False 'Indicate active level 
-        FormMode = 0 'Set form mode 
+        FormMode = eFormMode.BrowseMode 'Set form mode 
 
         MainToolBar.FocusCriteria() 'Set focus 
     End Sub
 
     Private Sub btnPartInfo_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnPartInfo.Click
 
-        If FormMode = 2 Or _
-          FormMode = 1 Then
+        If FormMode = eFormMode.AddMode Or _
+          FormMode = eFormMode.EditMode Then
             mnuSave.PerformClick() 'Save information 
         End If
         With panelPartInformation
@@ -641,7 +641,7 @@ Public Class frmSuppliesEntry
         DetailLevel = True 'Indicate active level 
         RecordCount = clsDetail.RecordCount
         MainToolBar.RecordCount = clsDetail.RecordCount 'Set record count 
-        FormMode = 0 'Set form mode 
+        FormMode = eFormMode.BrowseMode 'Set form mode 
         FocusGrid(dgParts) 'Set focus on datagrid control 
     End Sub
 
@@ -717,7 +717,7 @@ Public Class frmSuppliesEntry
             MessageBox.Show("The Suppliess were posted successfully!", "DrabeDexVB.NET", MessageBoxButtons.OK, _
             MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, _
             MessageBoxOptions.ServiceNotification)
-            FormMode = 0 'Set form mode
+            FormMode = eFormMode.BrowseMode 'Set form mode
         Catch ex As SqlClient.SqlException
             If Not trnExpense Is Nothing Then trnExpense.Rollback()
             Dim frmError As New frmDisplayError

@@ -106,7 +106,7 @@ Public Class frmTimeTrackerTable
     End Sub
 
     Private Sub frmTimeTrackerTable_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        FormMode = 0
+        FormMode = eFormMode.BrowseMode
     End Sub
 
     Private Sub frmTimeTrackerTable_SaveRecord() Handles Me.SaveRecord
@@ -123,7 +123,7 @@ Public Class frmTimeTrackerTable
 
             ' Reached only when SaveRecord does not throw; after an error the form keeps its
             ' current mode, and the error is shown in a dialog rather than raised.
-            FormMode = 0
+            FormMode = eFormMode.BrowseMode
 
         Catch SQLError As SqlClient.SqlException
             Dim ErrorMessage As New FWShared.frmDisplayError

@@ -252,7 +252,7 @@ Public Class frmTireInventoryTable
         '*****************************************************************************************
         'SET THE FORM MODE
         '*****************************************************************************************
-        FormMode = 0
+        FormMode = eFormMode.BrowseMode
     End Sub
 
     Private Sub frmTireInventoryTable_SaveRecord() Handles MyBase.SaveRecord
@@ -281,7 +281,7 @@ Public Class frmTireInventoryTable
             clsTable.SaveRecord()
             ' This runs only if the save succeeded. On an error the form stays in its current mode
             ' so the entry can be corrected.
-            FormMode = 0
+            FormMode = eFormMode.BrowseMode
 
         Catch SQLError As SqlClient.SqlException
             Dim Dialog As New FWShared.frmDisplayError

@@ -53,7 +53,7 @@ Public Class frmUnitComponentTable : Inherits TordaNo.frmStandard
   Private Sub frmUnitComponentTable_EnableFields(ByVal bEnabled As Boolean) Handles Me.EnableFields
     ' Only form mode 2 lets the unit key be changed; in every other mode it stays locked even when
     ' the other fields are editable.
-    If FormMode = 2 Then  'ok to Edit keys
+    If FormMode = eFormMode.AddMode Then  'ok to Edit keys
       Me.lookUnitID.Enabled = True
     Else
       Me.lookUnitID.Enabled = False
@@ -140,7 +140,7 @@ Public Class frmUnitComponentTable : Inherits TordaNo.frmStandard
   End Sub
 
   Private Sub frmUnitComponentTable_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-    Me.FormMode = 0
+    Me.FormMode = eFormMode.BrowseMode
   End Sub
 
   Private Sub frmUnitComponentTable_SaveRecord() Handles Me.SaveRecord
@@ -160,7 +160,7 @@ Public Class frmUnitComponentTable : Inherits TordaNo.frmStandard
 
       ' Only reached when the save does not throw, so on an error the form stays in its current
       ' mode and the entered values are kept.
-      Me.FormMode = 0
+      Me.FormMode = eFormMode.BrowseMode
 
     Catch ex As SqlClient.SqlException
       Dim frmErr As New frmDisplayError

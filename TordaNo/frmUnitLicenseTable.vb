@@ -37,7 +37,7 @@ Public Class frmUnitLicenseTable
     Private Sub frmUnitLicenseTable_EnableFields(ByVal bEnabled As Boolean) Handles MyBase.EnableFields
         ' The unit can be changed only in FormMode 2; in any other mode it stays locked even when
         ' the other fields are enabled.
-        If FormMode = 2 Then
+        If FormMode = eFormMode.AddMode Then
             lookUnitID.Enabled = bEnabled
         Else
             lookUnitID.Enabled = False
@@ -52,7 +52,7 @@ Public Class frmUnitLicenseTable
         numAmount.Enabled = bEnabled
         txtNotes.Enabled = bEnabled
         If bEnabled Then
-            If FormMode = 2 Then
+            If FormMode = eFormMode.AddMode Then
                 lookUnitID.Focus()
             Else
                 lookTaxCode.Focus()
@@ -108,7 +108,7 @@ Public Class frmUnitLicenseTable
         End Try
     End Sub
     Private Sub frmUnitLicenseTable_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        FormMode = 0
+        FormMode = eFormMode.BrowseMode
     End Sub
     Private Sub frmUnitLicenseTable_SaveRecord() Handles MyBase.SaveRecord
         Try
@@ -126,7 +126,7 @@ Public Class frmUnitLicenseTable
             objTable.SaveRecord()
             ' The mode is reset only after a successful save; on an error it stays as it was, so
             ' the entry can be corrected and saved again.
-            FormMode = 0
+            FormMode = eFormMode.BrowseMode
         Catch SQLexception As SqlClient.SqlException
             Dim err As New FWShared.frmDisplayError
             err.SQLError = SQLexception

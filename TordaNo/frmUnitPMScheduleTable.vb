@@ -181,7 +181,7 @@ Partial Public Class frmUnitPMScheduleTable
 
         ' Only in FormMode 2 can the unit be changed; in every other mode the unit stays fixed and
         ' only the schedule fields follow bEnabled.
-        If FormMode = 2 Then
+        If FormMode = eFormMode.AddMode Then
             lookUnitID.Enabled = True
         Else : lookUnitID.Enabled = False
         End If
@@ -213,7 +213,7 @@ Partial Public Class frmUnitPMScheduleTable
         ' Focus goes to the first editable field, which is the unit in FormMode 2 and the repair
         ' code otherwise.
         If bEnabled Then
-            If FormMode = 2 Then
+            If FormMode = eFormMode.AddMode Then
                 lookUnitID.Focus()
             Else : lookRepairCode.Focus()
             End If
@@ -345,7 +345,7 @@ Partial Public Class frmUnitPMScheduleTable
     Private Sub frmUnitPMScheduleTable_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         ' Set form mode to view.
-        FormMode = 0
+        FormMode = eFormMode.BrowseMode
 
     End Sub
 
@@ -389,7 +389,7 @@ Partial Public Class frmUnitPMScheduleTable
             objTable.SaveRecord()
             ' Reached only if the save did not throw. On an error the form stays in its current
             ' mode with the user's entries intact.
-            FormMode = 0
+            FormMode = eFormMode.BrowseMode
 
         Catch eSQL As SqlException
 

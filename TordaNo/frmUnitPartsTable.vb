@@ -87,7 +87,7 @@ Public Class frmUnitPartsTable
 
     Private Sub frmUnitPartsTable_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ReadOnlyForm = True
-        FormMode = 0
+        FormMode = eFormMode.BrowseMode
     End Sub
 
     Private Sub frmUnitPartsTable_SaveRecord() Handles Me.SaveRecord

@@ -145,7 +145,7 @@ Partial Public Class frmUnitTicklerTable
     End Sub
 
     Private Sub frmUnitTicklerTable_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Me.FormMode = 0
+        Me.FormMode = eFormMode.BrowseMode
     End Sub
 
     Private Sub frmUnitTicklerTable_SaveRecord() Handles Me.SaveRecord
