@@ -1552,7 +1552,7 @@ Partial Class frmMain
         Me.MainToolBar.Filter = ""
         Me.MainToolBar.FilterEnabled = True
         Me.MainToolBar.FirstButtonEnabled = False
-        Me.MainToolBar.FormMode = 0
+        Me.MainToolBar.FormMode = FWShared.eFormMode.BrowseMode
         Me.MainToolBar.FormName = ""
         Me.MainToolBar.HasDeleteButton = True
         Me.MainToolBar.HasMultiCompany = False

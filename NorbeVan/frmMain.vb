@@ -31,7 +31,7 @@ Partial Public Class frmMain
             strCompany = .fldStrCompanyName
             Me.Text = "DrabeDex VB.Net - " & strCompany
             MainToolBar.RecordCount = 0
-            MainToolBar.FormMode = 4
+            MainToolBar.FormMode = FWShared.eFormMode.DisabledMode
         End With
         'Get some smaller classes created
         With clsReports
