@@ -591,7 +591,7 @@ Partial Class frmEmployeeTable
         Me.numROBillingRate.Size = New System.Drawing.Size(64, 20)
         Me.numROBillingRate.TabIndex = 25
         Me.numROBillingRate.Text = "$0"
-        Me.numROBillingRate.TypeNumber = 0
+        Me.numROBillingRate.TypeNumber = eTypeNumber.eCurrency
         Me.numROBillingRate.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'chkMechanic

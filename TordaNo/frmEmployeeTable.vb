@@ -230,7 +230,7 @@ Public Class frmEmployeeTable
             txtSocialSecurityNumber.CharacterCasing = CharacterCasing.Upper
 
             numROBillingRate.Decimals = 2
-            numROBillingRate.TypeNumber = 0
+            numROBillingRate.TypeNumber = eTypeNumber.eCurrency
 
             lookDepartmentCode.InitializeLookup(SQLConnection, "DepartmentCodeTable", Me, SecurityID, SystemID, "NONE")
             lookLocation.InitializeLookup(SQLConnection, "LocationCodeTable", Me, SecurityID, SystemID, "NONE")

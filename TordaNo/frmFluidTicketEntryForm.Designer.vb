@@ -177,7 +177,7 @@ Partial Class frmFluidTicketEntryForm
         Me.numTicketID.TabIndex = 2
         Me.numTicketID.TabStop = False
         Me.numTicketID.Text = "$0"
-        Me.numTicketID.TypeNumber = 0
+        Me.numTicketID.TypeNumber = eTypeNumber.eCurrency
         Me.numTicketID.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label2
@@ -236,7 +236,7 @@ Partial Class frmFluidTicketEntryForm
         Me.numTotalCost.Size = New System.Drawing.Size(72, 20)
         Me.numTotalCost.TabIndex = 20
         Me.numTotalCost.Text = "$0"
-        Me.numTotalCost.TypeNumber = 0
+        Me.numTotalCost.TypeNumber = eTypeNumber.eCurrency
         Me.numTotalCost.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label5
@@ -259,7 +259,7 @@ Partial Class frmFluidTicketEntryForm
         Me.numUnitCost.Size = New System.Drawing.Size(72, 20)
         Me.numUnitCost.TabIndex = 18
         Me.numUnitCost.Text = "$0"
-        Me.numUnitCost.TypeNumber = 0
+        Me.numUnitCost.TypeNumber = eTypeNumber.eCurrency
         Me.numUnitCost.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label7
@@ -282,7 +282,7 @@ Partial Class frmFluidTicketEntryForm
         Me.numQuantity.Size = New System.Drawing.Size(72, 20)
         Me.numQuantity.TabIndex = 16
         Me.numQuantity.Text = "$0"
-        Me.numQuantity.TypeNumber = 0
+        Me.numQuantity.TypeNumber = eTypeNumber.eCurrency
         Me.numQuantity.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label21
@@ -356,7 +356,7 @@ Partial Class frmFluidTicketEntryForm
         Me.numMilesPerGallon.Size = New System.Drawing.Size(72, 20)
         Me.numMilesPerGallon.TabIndex = 32
         Me.numMilesPerGallon.Text = "$0"
-        Me.numMilesPerGallon.TypeNumber = 0
+        Me.numMilesPerGallon.TypeNumber = eTypeNumber.eCurrency
         Me.numMilesPerGallon.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'lblMilesPerGallon
@@ -379,7 +379,7 @@ Partial Class frmFluidTicketEntryForm
         Me.numReadingChange.Size = New System.Drawing.Size(72, 20)
         Me.numReadingChange.TabIndex = 30
         Me.numReadingChange.Text = "$0"
-        Me.numReadingChange.TypeNumber = 0
+        Me.numReadingChange.TypeNumber = eTypeNumber.eCurrency
         Me.numReadingChange.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label17
@@ -402,7 +402,7 @@ Partial Class frmFluidTicketEntryForm
         Me.numLastReading.Size = New System.Drawing.Size(72, 20)
         Me.numLastReading.TabIndex = 28
         Me.numLastReading.Text = "$0"
-        Me.numLastReading.TypeNumber = 0
+        Me.numLastReading.TypeNumber = eTypeNumber.eCurrency
         Me.numLastReading.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label16
@@ -443,7 +443,7 @@ Partial Class frmFluidTicketEntryForm
         Me.numNewReading.Size = New System.Drawing.Size(72, 20)
         Me.numNewReading.TabIndex = 26
         Me.numNewReading.Text = "$0"
-        Me.numNewReading.TypeNumber = 0
+        Me.numNewReading.TypeNumber = eTypeNumber.eCurrency
         Me.numNewReading.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label6

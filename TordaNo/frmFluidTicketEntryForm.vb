@@ -530,7 +530,7 @@ Public Class frmFluidTicketEntryForm
             End If
 
             numTicketID.Decimals = 0
-            numTicketID.TypeNumber = 1
+            numTicketID.TypeNumber = eTypeNumber.eInteger
 
             txtTranNo.CharacterCasing = CharacterCasing.Upper
             txtTranNo.TrimLength = 15
@@ -547,19 +547,19 @@ Public Class frmFluidTicketEntryForm
 
             ' Costs keep four decimals, quantity two, and readings one.
             numUnitCost.Decimals = 4
-            numUnitCost.TypeNumber = 0
+            numUnitCost.TypeNumber = eTypeNumber.eCurrency
             numTotalCost.Decimals = 4
-            numTotalCost.TypeNumber = 0
+            numTotalCost.TypeNumber = eTypeNumber.eCurrency
             numQuantity.Decimals = 2
-            numQuantity.TypeNumber = 2
+            numQuantity.TypeNumber = eTypeNumber.eDouble
             numNewReading.Decimals = 1
-            numNewReading.TypeNumber = 2
+            numNewReading.TypeNumber = eTypeNumber.eDouble
             numLastReading.Decimals = 1
-            numLastReading.TypeNumber = 2
+            numLastReading.TypeNumber = eTypeNumber.eDouble
             numReadingChange.Decimals = 1
-            numReadingChange.TypeNumber = 2
+            numReadingChange.TypeNumber = eTypeNumber.eDouble
             numMilesPerGallon.Decimals = 4
-            numMilesPerGallon.TypeNumber = 2
+            numMilesPerGallon.TypeNumber = eTypeNumber.eDouble
 
             CreateSQLLists(clsTable)
 

@@ -70,7 +70,7 @@
         Me.numHoseNo.Size = New System.Drawing.Size(60, 20)
         Me.numHoseNo.TabIndex = 3
         Me.numHoseNo.Text = "0"
-        Me.numHoseNo.TypeNumber = 1
+        Me.numHoseNo.TypeNumber = eTypeNumber.eInteger
         Me.numHoseNo.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'frmHoseCodeTable

@@ -112,7 +112,7 @@ Partial Public Class frmInventoryMasterTable
         Me.numInventoryID.Size = New System.Drawing.Size(84, 20)
         Me.numInventoryID.TabIndex = 1
         Me.numInventoryID.Text = "0"
-        Me.numInventoryID.TypeNumber = 1
+        Me.numInventoryID.TypeNumber = eTypeNumber.eInteger
         Me.numInventoryID.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label2
@@ -233,7 +233,7 @@ Partial Public Class frmInventoryMasterTable
         Me.numQtyOnHand.Size = New System.Drawing.Size(84, 20)
         Me.numQtyOnHand.TabIndex = 13
         Me.numQtyOnHand.Text = "0"
-        Me.numQtyOnHand.TypeNumber = 2
+        Me.numQtyOnHand.TypeNumber = eTypeNumber.eDouble
         Me.numQtyOnHand.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label8
@@ -256,7 +256,7 @@ Partial Public Class frmInventoryMasterTable
         Me.numPartCost.Size = New System.Drawing.Size(84, 20)
         Me.numPartCost.TabIndex = 15
         Me.numPartCost.Text = "$0"
-        Me.numPartCost.TypeNumber = 0
+        Me.numPartCost.TypeNumber = eTypeNumber.eCurrency
         Me.numPartCost.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label9
@@ -280,7 +280,7 @@ Partial Public Class frmInventoryMasterTable
         Me.numTotalCost.Size = New System.Drawing.Size(84, 20)
         Me.numTotalCost.TabIndex = 17
         Me.numTotalCost.Text = "$0"
-        Me.numTotalCost.TypeNumber = 0
+        Me.numTotalCost.TypeNumber = eTypeNumber.eCurrency
         Me.numTotalCost.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label10
@@ -303,7 +303,7 @@ Partial Public Class frmInventoryMasterTable
         Me.numLowLevel.Size = New System.Drawing.Size(60, 20)
         Me.numLowLevel.TabIndex = 19
         Me.numLowLevel.Text = "0"
-        Me.numLowLevel.TypeNumber = 1
+        Me.numLowLevel.TypeNumber = eTypeNumber.eInteger
         Me.numLowLevel.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label11
@@ -326,7 +326,7 @@ Partial Public Class frmInventoryMasterTable
         Me.numHighLevel.Size = New System.Drawing.Size(60, 20)
         Me.numHighLevel.TabIndex = 27
         Me.numHighLevel.Text = "0"
-        Me.numHighLevel.TypeNumber = 1
+        Me.numHighLevel.TypeNumber = eTypeNumber.eInteger
         Me.numHighLevel.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label12
@@ -350,7 +350,7 @@ Partial Public Class frmInventoryMasterTable
         Me.numQtyOnOrder.Size = New System.Drawing.Size(84, 20)
         Me.numQtyOnOrder.TabIndex = 21
         Me.numQtyOnOrder.Text = "0"
-        Me.numQtyOnOrder.TypeNumber = 2
+        Me.numQtyOnOrder.TypeNumber = eTypeNumber.eDouble
         Me.numQtyOnOrder.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label13
@@ -374,7 +374,7 @@ Partial Public Class frmInventoryMasterTable
         Me.numQtyOnRO.Size = New System.Drawing.Size(84, 20)
         Me.numQtyOnRO.TabIndex = 23
         Me.numQtyOnRO.Text = "0"
-        Me.numQtyOnRO.TypeNumber = 2
+        Me.numQtyOnRO.TypeNumber = eTypeNumber.eDouble
         Me.numQtyOnRO.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label14

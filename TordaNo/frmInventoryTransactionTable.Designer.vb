@@ -126,7 +126,7 @@ Partial Class frmInventoryTransactionTable
         Me.numTransactionID.Size = New System.Drawing.Size(84, 20)
         Me.numTransactionID.TabIndex = 1
         Me.numTransactionID.Text = "0"
-        Me.numTransactionID.TypeNumber = 1
+        Me.numTransactionID.TypeNumber = eTypeNumber.eInteger
         Me.numTransactionID.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label2
@@ -292,7 +292,7 @@ Partial Class frmInventoryTransactionTable
         Me.numTicketID.Size = New System.Drawing.Size(84, 20)
         Me.numTicketID.TabIndex = 19
         Me.numTicketID.Text = "0"
-        Me.numTicketID.TypeNumber = 1
+        Me.numTicketID.TypeNumber = eTypeNumber.eInteger
         Me.numTicketID.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label11
@@ -342,7 +342,7 @@ Partial Class frmInventoryTransactionTable
         Me.numOldQtyOnHand.Size = New System.Drawing.Size(84, 20)
         Me.numOldQtyOnHand.TabIndex = 24
         Me.numOldQtyOnHand.Text = "0"
-        Me.numOldQtyOnHand.TypeNumber = 2
+        Me.numOldQtyOnHand.TypeNumber = eTypeNumber.eDouble
         Me.numOldQtyOnHand.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'numOldPartCost
@@ -356,7 +356,7 @@ Partial Class frmInventoryTransactionTable
         Me.numOldPartCost.Size = New System.Drawing.Size(84, 20)
         Me.numOldPartCost.TabIndex = 25
         Me.numOldPartCost.Text = "$0"
-        Me.numOldPartCost.TypeNumber = 0
+        Me.numOldPartCost.TypeNumber = eTypeNumber.eCurrency
         Me.numOldPartCost.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'numOldTotal
@@ -370,7 +370,7 @@ Partial Class frmInventoryTransactionTable
         Me.numOldTotal.Size = New System.Drawing.Size(84, 20)
         Me.numOldTotal.TabIndex = 26
         Me.numOldTotal.Text = "$0"
-        Me.numOldTotal.TypeNumber = 0
+        Me.numOldTotal.TypeNumber = eTypeNumber.eCurrency
         Me.numOldTotal.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label15
@@ -393,7 +393,7 @@ Partial Class frmInventoryTransactionTable
         Me.numNewQtyOnHand.Size = New System.Drawing.Size(84, 20)
         Me.numNewQtyOnHand.TabIndex = 28
         Me.numNewQtyOnHand.Text = "0"
-        Me.numNewQtyOnHand.TypeNumber = 2
+        Me.numNewQtyOnHand.TypeNumber = eTypeNumber.eDouble
         Me.numNewQtyOnHand.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'numNewPartCost
@@ -407,7 +407,7 @@ Partial Class frmInventoryTransactionTable
         Me.numNewPartCost.Size = New System.Drawing.Size(84, 20)
         Me.numNewPartCost.TabIndex = 29
         Me.numNewPartCost.Text = "$0"
-        Me.numNewPartCost.TypeNumber = 0
+        Me.numNewPartCost.TypeNumber = eTypeNumber.eCurrency
         Me.numNewPartCost.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'numNewTotal
@@ -421,7 +421,7 @@ Partial Class frmInventoryTransactionTable
         Me.numNewTotal.Size = New System.Drawing.Size(84, 20)
         Me.numNewTotal.TabIndex = 30
         Me.numNewTotal.Text = "$0"
-        Me.numNewTotal.TypeNumber = 0
+        Me.numNewTotal.TypeNumber = eTypeNumber.eCurrency
         Me.numNewTotal.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label16
@@ -444,7 +444,7 @@ Partial Class frmInventoryTransactionTable
         Me.numCurrentQtyOnHand.Size = New System.Drawing.Size(84, 20)
         Me.numCurrentQtyOnHand.TabIndex = 32
         Me.numCurrentQtyOnHand.Text = "0"
-        Me.numCurrentQtyOnHand.TypeNumber = 2
+        Me.numCurrentQtyOnHand.TypeNumber = eTypeNumber.eDouble
         Me.numCurrentQtyOnHand.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'numCurrentPartCost
@@ -458,7 +458,7 @@ Partial Class frmInventoryTransactionTable
         Me.numCurrentPartCost.Size = New System.Drawing.Size(84, 20)
         Me.numCurrentPartCost.TabIndex = 33
         Me.numCurrentPartCost.Text = "$0"
-        Me.numCurrentPartCost.TypeNumber = 0
+        Me.numCurrentPartCost.TypeNumber = eTypeNumber.eCurrency
         Me.numCurrentPartCost.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'numCurrentTotal
@@ -472,7 +472,7 @@ Partial Class frmInventoryTransactionTable
         Me.numCurrentTotal.Size = New System.Drawing.Size(84, 20)
         Me.numCurrentTotal.TabIndex = 34
         Me.numCurrentTotal.Text = "$0"
-        Me.numCurrentTotal.TypeNumber = 0
+        Me.numCurrentTotal.TypeNumber = eTypeNumber.eCurrency
         Me.numCurrentTotal.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label17
@@ -495,7 +495,7 @@ Partial Class frmInventoryTransactionTable
         Me.numTranQuantity.Size = New System.Drawing.Size(84, 20)
         Me.numTranQuantity.TabIndex = 36
         Me.numTranQuantity.Text = "0"
-        Me.numTranQuantity.TypeNumber = 2
+        Me.numTranQuantity.TypeNumber = eTypeNumber.eDouble
         Me.numTranQuantity.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'numTranCost
@@ -509,7 +509,7 @@ Partial Class frmInventoryTransactionTable
         Me.numTranCost.Size = New System.Drawing.Size(84, 20)
         Me.numTranCost.TabIndex = 37
         Me.numTranCost.Text = "$0"
-        Me.numTranCost.TypeNumber = 0
+        Me.numTranCost.TypeNumber = eTypeNumber.eCurrency
         Me.numTranCost.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'numTranTotal
@@ -523,7 +523,7 @@ Partial Class frmInventoryTransactionTable
         Me.numTranTotal.Size = New System.Drawing.Size(84, 20)
         Me.numTranTotal.TabIndex = 38
         Me.numTranTotal.Text = "$0"
-        Me.numTranTotal.TypeNumber = 0
+        Me.numTranTotal.TypeNumber = eTypeNumber.eCurrency
         Me.numTranTotal.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label18
@@ -546,7 +546,7 @@ Partial Class frmInventoryTransactionTable
         Me.numTranTax.Size = New System.Drawing.Size(84, 20)
         Me.numTranTax.TabIndex = 40
         Me.numTranTax.Text = "$0"
-        Me.numTranTax.TypeNumber = 0
+        Me.numTranTax.TypeNumber = eTypeNumber.eCurrency
         Me.numTranTax.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label19
@@ -569,7 +569,7 @@ Partial Class frmInventoryTransactionTable
         Me.numTranFreight.Size = New System.Drawing.Size(84, 20)
         Me.numTranFreight.TabIndex = 42
         Me.numTranFreight.Text = "$0"
-        Me.numTranFreight.TypeNumber = 0
+        Me.numTranFreight.TypeNumber = eTypeNumber.eCurrency
         Me.numTranFreight.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'frmInventoryTransactionTable

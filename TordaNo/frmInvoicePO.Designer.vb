@@ -216,7 +216,7 @@ Partial Class frmInvoicePO
         Me.numTranNo.Size = New System.Drawing.Size(84, 20)
         Me.numTranNo.TabIndex = 1
         Me.numTranNo.Text = "0"
-        Me.numTranNo.TypeNumber = 1
+        Me.numTranNo.TypeNumber = eTypeNumber.eInteger
         Me.numTranNo.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label3
@@ -275,7 +275,7 @@ Partial Class frmInvoicePO
         Me.numReceiptNo.Size = New System.Drawing.Size(84, 20)
         Me.numReceiptNo.TabIndex = 7
         Me.numReceiptNo.Text = "0"
-        Me.numReceiptNo.TypeNumber = 1
+        Me.numReceiptNo.TypeNumber = eTypeNumber.eInteger
         Me.numReceiptNo.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label2
@@ -404,7 +404,7 @@ Partial Class frmInvoicePO
         Me.numInvoicePartCost.Size = New System.Drawing.Size(84, 20)
         Me.numInvoicePartCost.TabIndex = 21
         Me.numInvoicePartCost.Text = "$0"
-        Me.numInvoicePartCost.TypeNumber = 0
+        Me.numInvoicePartCost.TypeNumber = eTypeNumber.eCurrency
         Me.numInvoicePartCost.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label7
@@ -427,7 +427,7 @@ Partial Class frmInvoicePO
         Me.numInvoiceSalesTax.Size = New System.Drawing.Size(84, 20)
         Me.numInvoiceSalesTax.TabIndex = 23
         Me.numInvoiceSalesTax.Text = "$0"
-        Me.numInvoiceSalesTax.TypeNumber = 0
+        Me.numInvoiceSalesTax.TypeNumber = eTypeNumber.eCurrency
         Me.numInvoiceSalesTax.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label4
@@ -450,7 +450,7 @@ Partial Class frmInvoicePO
         Me.numInvoiceFreight.Size = New System.Drawing.Size(84, 20)
         Me.numInvoiceFreight.TabIndex = 25
         Me.numInvoiceFreight.Text = "$0"
-        Me.numInvoiceFreight.TypeNumber = 0
+        Me.numInvoiceFreight.TypeNumber = eTypeNumber.eCurrency
         Me.numInvoiceFreight.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label9
@@ -473,7 +473,7 @@ Partial Class frmInvoicePO
         Me.numInvoiceTotal.Size = New System.Drawing.Size(84, 20)
         Me.numInvoiceTotal.TabIndex = 27
         Me.numInvoiceTotal.Text = "$0"
-        Me.numInvoiceTotal.TypeNumber = 0
+        Me.numInvoiceTotal.TypeNumber = eTypeNumber.eCurrency
         Me.numInvoiceTotal.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'panelPartBrowse
@@ -576,7 +576,7 @@ Partial Class frmInvoicePO
         Me.numQuantity.Size = New System.Drawing.Size(84, 20)
         Me.numQuantity.TabIndex = 5
         Me.numQuantity.Text = "0"
-        Me.numQuantity.TypeNumber = 2
+        Me.numQuantity.TypeNumber = eTypeNumber.eDouble
         Me.numQuantity.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label12
@@ -599,7 +599,7 @@ Partial Class frmInvoicePO
         Me.numPartCost.Size = New System.Drawing.Size(84, 20)
         Me.numPartCost.TabIndex = 7
         Me.numPartCost.Text = "$0"
-        Me.numPartCost.TypeNumber = 0
+        Me.numPartCost.TypeNumber = eTypeNumber.eCurrency
         Me.numPartCost.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label18
@@ -639,7 +639,7 @@ Partial Class frmInvoicePO
         Me.numSalesTax.Size = New System.Drawing.Size(84, 20)
         Me.numSalesTax.TabIndex = 11
         Me.numSalesTax.Text = "$0"
-        Me.numSalesTax.TypeNumber = 0
+        Me.numSalesTax.TypeNumber = eTypeNumber.eCurrency
         Me.numSalesTax.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label11
@@ -662,7 +662,7 @@ Partial Class frmInvoicePO
         Me.numFreight.Size = New System.Drawing.Size(84, 20)
         Me.numFreight.TabIndex = 13
         Me.numFreight.Text = "$0"
-        Me.numFreight.TypeNumber = 0
+        Me.numFreight.TypeNumber = eTypeNumber.eCurrency
         Me.numFreight.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label17
@@ -685,7 +685,7 @@ Partial Class frmInvoicePO
         Me.numItemTotal.Size = New System.Drawing.Size(84, 20)
         Me.numItemTotal.TabIndex = 15
         Me.numItemTotal.Text = "$0"
-        Me.numItemTotal.TypeNumber = 0
+        Me.numItemTotal.TypeNumber = eTypeNumber.eCurrency
         Me.numItemTotal.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'frmInvoicePO

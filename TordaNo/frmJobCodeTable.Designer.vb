@@ -409,7 +409,7 @@ Partial Class frmJobCodeTable
         Me.numDiscount.Size = New System.Drawing.Size(60, 20)
         Me.numDiscount.TabIndex = 11
         Me.numDiscount.Text = "$0"
-        Me.numDiscount.TypeNumber = 0
+        Me.numDiscount.TypeNumber = eTypeNumber.eCurrency
         Me.numDiscount.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'frmJobCodeTable

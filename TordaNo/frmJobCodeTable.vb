@@ -176,7 +176,7 @@ Public Class frmJobCodeTable
             ' Two decimals let the discount hold cents, matching the "$0" text set in the
             ' designer.
             numDiscount.Decimals = 2
-            numDiscount.TypeNumber = 3
+            numDiscount.TypeNumber = eTypeNumber.ePercent
 
             txtNotes.CharacterCasing = CharacterCasing.Upper
 

@@ -127,7 +127,7 @@ Partial Class frmMaintenanceHistory
         Me.numMaxUnits.Size = New System.Drawing.Size(56, 20)
         Me.numMaxUnits.TabIndex = 6
         Me.numMaxUnits.Text = "$0"
-        Me.numMaxUnits.TypeNumber = 0
+        Me.numMaxUnits.TypeNumber = eTypeNumber.eCurrency
         Me.numMaxUnits.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label5

@@ -369,7 +369,7 @@ Public Class frmMaintenanceHistory
             ' Decimals and TypeNumber are set before Text, so the stored cap is shown under these
             ' settings rather than the designer's.
             numMaxUnits.Decimals = 0
-            numMaxUnits.TypeNumber = 1
+            numMaxUnits.TypeNumber = eTypeNumber.eInteger
             numMaxUnits.Text = MaxRecords(strFormName).ToString()
 
             lookUnitID.Focus()

@@ -85,7 +85,7 @@ Partial Public Class frmPartTable
         Me.numWarrantyHours.Size = New System.Drawing.Size(72, 20)
         Me.numWarrantyHours.TabIndex = 13
         Me.numWarrantyHours.Text = "0"
-        Me.numWarrantyHours.TypeNumber = 0
+        Me.numWarrantyHours.TypeNumber = eTypeNumber.eCurrency
         Me.numWarrantyHours.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label5
@@ -108,7 +108,7 @@ Partial Public Class frmPartTable
         Me.numWarrantyMiles.Size = New System.Drawing.Size(72, 20)
         Me.numWarrantyMiles.TabIndex = 11
         Me.numWarrantyMiles.Text = "0"
-        Me.numWarrantyMiles.TypeNumber = 0
+        Me.numWarrantyMiles.TypeNumber = eTypeNumber.eCurrency
         Me.numWarrantyMiles.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label3
@@ -131,7 +131,7 @@ Partial Public Class frmPartTable
         Me.numWarrantyDays.Size = New System.Drawing.Size(72, 20)
         Me.numWarrantyDays.TabIndex = 9
         Me.numWarrantyDays.Text = "0"
-        Me.numWarrantyDays.TypeNumber = 0
+        Me.numWarrantyDays.TypeNumber = eTypeNumber.eCurrency
         Me.numWarrantyDays.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'lookCategoryCode

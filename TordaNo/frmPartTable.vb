@@ -103,9 +103,9 @@ Partial Public Class frmPartTable
             Me.txtDescription.TrimLength = 120
             Me.txtDescription.CharacterCasing = CharacterCasing.Upper
             ' TypeNumber 1 replaces the designer value of 0 for all three warranty fields.
-            Me.numWarrantyDays.TypeNumber = 1
-            Me.numWarrantyHours.TypeNumber = 1
-            Me.numWarrantyMiles.TypeNumber = 1
+            Me.numWarrantyDays.TypeNumber = eTypeNumber.eInteger
+            Me.numWarrantyHours.TypeNumber = eTypeNumber.eInteger
+            Me.numWarrantyMiles.TypeNumber = eTypeNumber.eInteger
             'initialize look-ups
             Me.lookCategoryCode.InitializeLookup(Me.SQLConnection, "CategoryCodeTable", Me, Me.SecurityID, Me.SystemID, "NONE")
             'initialize list combos

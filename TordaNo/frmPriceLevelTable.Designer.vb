@@ -95,7 +95,7 @@
         Me.numPricePartsMarkup.Size = New System.Drawing.Size(84, 20)
         Me.numPricePartsMarkup.TabIndex = 5
         Me.numPricePartsMarkup.Text = "0"
-        Me.numPricePartsMarkup.TypeNumber = 0
+        Me.numPricePartsMarkup.TypeNumber = eTypeNumber.eCurrency
         Me.numPricePartsMarkup.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label4
@@ -118,7 +118,7 @@
         Me.numPriceLaborRate.Size = New System.Drawing.Size(84, 20)
         Me.numPriceLaborRate.TabIndex = 7
         Me.numPriceLaborRate.Text = "0"
-        Me.numPriceLaborRate.TypeNumber = 0
+        Me.numPriceLaborRate.TypeNumber = eTypeNumber.eCurrency
         Me.numPriceLaborRate.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'frmPriceLevelTable

@@ -233,7 +233,7 @@ Partial Class frmPurchaseOrder
         Me.numTranNo.Size = New System.Drawing.Size(84, 20)
         Me.numTranNo.TabIndex = 1
         Me.numTranNo.Text = "0"
-        Me.numTranNo.TypeNumber = 1
+        Me.numTranNo.TypeNumber = eTypeNumber.eInteger
         Me.numTranNo.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label3
@@ -411,7 +411,7 @@ Partial Class frmPurchaseOrder
         Me.numPOPartCost.Size = New System.Drawing.Size(84, 20)
         Me.numPOPartCost.TabIndex = 19
         Me.numPOPartCost.Text = "$0"
-        Me.numPOPartCost.TypeNumber = 0
+        Me.numPOPartCost.TypeNumber = eTypeNumber.eCurrency
         Me.numPOPartCost.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label7
@@ -434,7 +434,7 @@ Partial Class frmPurchaseOrder
         Me.numPOSalesTax.Size = New System.Drawing.Size(84, 20)
         Me.numPOSalesTax.TabIndex = 21
         Me.numPOSalesTax.Text = "$0"
-        Me.numPOSalesTax.TypeNumber = 0
+        Me.numPOSalesTax.TypeNumber = eTypeNumber.eCurrency
         Me.numPOSalesTax.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label4
@@ -457,7 +457,7 @@ Partial Class frmPurchaseOrder
         Me.numPOFreight.Size = New System.Drawing.Size(84, 20)
         Me.numPOFreight.TabIndex = 23
         Me.numPOFreight.Text = "$0"
-        Me.numPOFreight.TypeNumber = 0
+        Me.numPOFreight.TypeNumber = eTypeNumber.eCurrency
         Me.numPOFreight.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label9
@@ -480,7 +480,7 @@ Partial Class frmPurchaseOrder
         Me.numPOTotal.Size = New System.Drawing.Size(84, 20)
         Me.numPOTotal.TabIndex = 25
         Me.numPOTotal.Text = "$0"
-        Me.numPOTotal.TypeNumber = 0
+        Me.numPOTotal.TypeNumber = eTypeNumber.eCurrency
         Me.numPOTotal.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'panelPartBrowse
@@ -632,7 +632,7 @@ Partial Class frmPurchaseOrder
         Me.numQuantity.Size = New System.Drawing.Size(84, 20)
         Me.numQuantity.TabIndex = 9
         Me.numQuantity.Text = "0"
-        Me.numQuantity.TypeNumber = 2
+        Me.numQuantity.TypeNumber = eTypeNumber.eDouble
         Me.numQuantity.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label12
@@ -655,7 +655,7 @@ Partial Class frmPurchaseOrder
         Me.numPartCost.Size = New System.Drawing.Size(84, 20)
         Me.numPartCost.TabIndex = 11
         Me.numPartCost.Text = "$0"
-        Me.numPartCost.TypeNumber = 0
+        Me.numPartCost.TypeNumber = eTypeNumber.eCurrency
         Me.numPartCost.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label18
@@ -695,7 +695,7 @@ Partial Class frmPurchaseOrder
         Me.numSalesTax.Size = New System.Drawing.Size(84, 20)
         Me.numSalesTax.TabIndex = 15
         Me.numSalesTax.Text = "$0"
-        Me.numSalesTax.TypeNumber = 0
+        Me.numSalesTax.TypeNumber = eTypeNumber.eCurrency
         Me.numSalesTax.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label11
@@ -718,7 +718,7 @@ Partial Class frmPurchaseOrder
         Me.numFreight.Size = New System.Drawing.Size(84, 20)
         Me.numFreight.TabIndex = 17
         Me.numFreight.Text = "$0"
-        Me.numFreight.TypeNumber = 0
+        Me.numFreight.TypeNumber = eTypeNumber.eCurrency
         Me.numFreight.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label17
@@ -741,7 +741,7 @@ Partial Class frmPurchaseOrder
         Me.numItemTotal.Size = New System.Drawing.Size(84, 20)
         Me.numItemTotal.TabIndex = 19
         Me.numItemTotal.Text = "$0"
-        Me.numItemTotal.TypeNumber = 0
+        Me.numItemTotal.TypeNumber = eTypeNumber.eCurrency
         Me.numItemTotal.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label1
@@ -764,7 +764,7 @@ Partial Class frmPurchaseOrder
         Me.numQtyReceived.Size = New System.Drawing.Size(84, 20)
         Me.numQtyReceived.TabIndex = 21
         Me.numQtyReceived.Text = "0"
-        Me.numQtyReceived.TypeNumber = 2
+        Me.numQtyReceived.TypeNumber = eTypeNumber.eDouble
         Me.numQtyReceived.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'GroupBox4
@@ -800,7 +800,7 @@ Partial Class frmPurchaseOrder
         Me.numQtyOnHand.Size = New System.Drawing.Size(84, 20)
         Me.numQtyOnHand.TabIndex = 1
         Me.numQtyOnHand.Text = "0"
-        Me.numQtyOnHand.TypeNumber = 2
+        Me.numQtyOnHand.TypeNumber = eTypeNumber.eDouble
         Me.numQtyOnHand.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label25
@@ -823,7 +823,7 @@ Partial Class frmPurchaseOrder
         Me.numAvgCost.Size = New System.Drawing.Size(84, 20)
         Me.numAvgCost.TabIndex = 3
         Me.numAvgCost.Text = "$0"
-        Me.numAvgCost.TypeNumber = 0
+        Me.numAvgCost.TypeNumber = eTypeNumber.eCurrency
         Me.numAvgCost.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'frmPurchaseOrder

@@ -229,7 +229,7 @@ Partial Class frmReceiveInventory
         Me.numTranNo.Size = New System.Drawing.Size(84, 20)
         Me.numTranNo.TabIndex = 1
         Me.numTranNo.Text = "0"
-        Me.numTranNo.TypeNumber = 1
+        Me.numTranNo.TypeNumber = eTypeNumber.eInteger
         Me.numTranNo.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label3
@@ -407,7 +407,7 @@ Partial Class frmReceiveInventory
         Me.numTotalPartCost.Size = New System.Drawing.Size(84, 20)
         Me.numTotalPartCost.TabIndex = 19
         Me.numTotalPartCost.Text = "$0"
-        Me.numTotalPartCost.TypeNumber = 0
+        Me.numTotalPartCost.TypeNumber = eTypeNumber.eCurrency
         Me.numTotalPartCost.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label7
@@ -430,7 +430,7 @@ Partial Class frmReceiveInventory
         Me.numTotalSalesTax.Size = New System.Drawing.Size(84, 20)
         Me.numTotalSalesTax.TabIndex = 21
         Me.numTotalSalesTax.Text = "$0"
-        Me.numTotalSalesTax.TypeNumber = 0
+        Me.numTotalSalesTax.TypeNumber = eTypeNumber.eCurrency
         Me.numTotalSalesTax.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label4
@@ -453,7 +453,7 @@ Partial Class frmReceiveInventory
         Me.numTotalFreight.Size = New System.Drawing.Size(84, 20)
         Me.numTotalFreight.TabIndex = 23
         Me.numTotalFreight.Text = "$0"
-        Me.numTotalFreight.TypeNumber = 0
+        Me.numTotalFreight.TypeNumber = eTypeNumber.eCurrency
         Me.numTotalFreight.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label9
@@ -476,7 +476,7 @@ Partial Class frmReceiveInventory
         Me.numTotalReceipt.Size = New System.Drawing.Size(84, 20)
         Me.numTotalReceipt.TabIndex = 25
         Me.numTotalReceipt.Text = "$0"
-        Me.numTotalReceipt.TypeNumber = 0
+        Me.numTotalReceipt.TypeNumber = eTypeNumber.eCurrency
         Me.numTotalReceipt.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'panelPartBrowse
@@ -608,7 +608,7 @@ Partial Class frmReceiveInventory
         Me.numQuantity.Size = New System.Drawing.Size(84, 20)
         Me.numQuantity.TabIndex = 7
         Me.numQuantity.Text = "0"
-        Me.numQuantity.TypeNumber = 2
+        Me.numQuantity.TypeNumber = eTypeNumber.eDouble
         Me.numQuantity.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label12
@@ -631,7 +631,7 @@ Partial Class frmReceiveInventory
         Me.numPartCost.Size = New System.Drawing.Size(84, 20)
         Me.numPartCost.TabIndex = 9
         Me.numPartCost.Text = "$0"
-        Me.numPartCost.TypeNumber = 0
+        Me.numPartCost.TypeNumber = eTypeNumber.eCurrency
         Me.numPartCost.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label10
@@ -654,7 +654,7 @@ Partial Class frmReceiveInventory
         Me.numPartTotal.Size = New System.Drawing.Size(84, 20)
         Me.numPartTotal.TabIndex = 11
         Me.numPartTotal.Text = "$0"
-        Me.numPartTotal.TypeNumber = 0
+        Me.numPartTotal.TypeNumber = eTypeNumber.eCurrency
         Me.numPartTotal.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label1
@@ -677,7 +677,7 @@ Partial Class frmReceiveInventory
         Me.numSalesTax.Size = New System.Drawing.Size(84, 20)
         Me.numSalesTax.TabIndex = 13
         Me.numSalesTax.Text = "$0"
-        Me.numSalesTax.TypeNumber = 0
+        Me.numSalesTax.TypeNumber = eTypeNumber.eCurrency
         Me.numSalesTax.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label11
@@ -700,7 +700,7 @@ Partial Class frmReceiveInventory
         Me.numFreight.Size = New System.Drawing.Size(84, 20)
         Me.numFreight.TabIndex = 15
         Me.numFreight.Text = "$0"
-        Me.numFreight.TypeNumber = 0
+        Me.numFreight.TypeNumber = eTypeNumber.eCurrency
         Me.numFreight.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label17
@@ -723,7 +723,7 @@ Partial Class frmReceiveInventory
         Me.numItemTotal.Size = New System.Drawing.Size(84, 20)
         Me.numItemTotal.TabIndex = 17
         Me.numItemTotal.Text = "$0"
-        Me.numItemTotal.TypeNumber = 0
+        Me.numItemTotal.TypeNumber = eTypeNumber.eCurrency
         Me.numItemTotal.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label18
@@ -776,7 +776,7 @@ Partial Class frmReceiveInventory
         Me.numQtyOnHand.Size = New System.Drawing.Size(84, 20)
         Me.numQtyOnHand.TabIndex = 1
         Me.numQtyOnHand.Text = "0"
-        Me.numQtyOnHand.TypeNumber = 2
+        Me.numQtyOnHand.TypeNumber = eTypeNumber.eDouble
         Me.numQtyOnHand.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label25
@@ -799,7 +799,7 @@ Partial Class frmReceiveInventory
         Me.numAvgCost.Size = New System.Drawing.Size(84, 20)
         Me.numAvgCost.TabIndex = 3
         Me.numAvgCost.Text = "$0"
-        Me.numAvgCost.TypeNumber = 0
+        Me.numAvgCost.TypeNumber = eTypeNumber.eCurrency
         Me.numAvgCost.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'frmReceiveInventory

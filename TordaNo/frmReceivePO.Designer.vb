@@ -301,7 +301,7 @@ Partial Class frmReceivePO
         Me.numRecTotalPartCost.Size = New System.Drawing.Size(68, 20)
         Me.numRecTotalPartCost.TabIndex = 1
         Me.numRecTotalPartCost.Text = "$0"
-        Me.numRecTotalPartCost.TypeNumber = 0
+        Me.numRecTotalPartCost.TypeNumber = eTypeNumber.eCurrency
         Me.numRecTotalPartCost.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'numRecTotalFreight
@@ -315,7 +315,7 @@ Partial Class frmReceivePO
         Me.numRecTotalFreight.Size = New System.Drawing.Size(68, 20)
         Me.numRecTotalFreight.TabIndex = 5
         Me.numRecTotalFreight.Text = "$0"
-        Me.numRecTotalFreight.TypeNumber = 0
+        Me.numRecTotalFreight.TypeNumber = eTypeNumber.eCurrency
         Me.numRecTotalFreight.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label23
@@ -347,7 +347,7 @@ Partial Class frmReceivePO
         Me.numRecTotalSalesTax.Size = New System.Drawing.Size(68, 20)
         Me.numRecTotalSalesTax.TabIndex = 3
         Me.numRecTotalSalesTax.Text = "$0"
-        Me.numRecTotalSalesTax.TypeNumber = 0
+        Me.numRecTotalSalesTax.TypeNumber = eTypeNumber.eCurrency
         Me.numRecTotalSalesTax.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label18
@@ -379,7 +379,7 @@ Partial Class frmReceivePO
         Me.numRecTotal.Size = New System.Drawing.Size(68, 20)
         Me.numRecTotal.TabIndex = 7
         Me.numRecTotal.Text = "$0"
-        Me.numRecTotal.TypeNumber = 0
+        Me.numRecTotal.TypeNumber = eTypeNumber.eCurrency
         Me.numRecTotal.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label32
@@ -519,7 +519,7 @@ Partial Class frmReceivePO
         Me.numPOTotal.Size = New System.Drawing.Size(68, 20)
         Me.numPOTotal.TabIndex = 16
         Me.numPOTotal.Text = "$0"
-        Me.numPOTotal.TypeNumber = 0
+        Me.numPOTotal.TypeNumber = eTypeNumber.eCurrency
         Me.numPOTotal.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label9
@@ -551,7 +551,7 @@ Partial Class frmReceivePO
         Me.numPOTotalSalesTax.Size = New System.Drawing.Size(68, 20)
         Me.numPOTotalSalesTax.TabIndex = 12
         Me.numPOTotalSalesTax.Text = "$0"
-        Me.numPOTotalSalesTax.TypeNumber = 0
+        Me.numPOTotalSalesTax.TypeNumber = eTypeNumber.eCurrency
         Me.numPOTotalSalesTax.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label4
@@ -583,7 +583,7 @@ Partial Class frmReceivePO
         Me.numPOTotalFreight.Size = New System.Drawing.Size(68, 20)
         Me.numPOTotalFreight.TabIndex = 14
         Me.numPOTotalFreight.Text = "$0"
-        Me.numPOTotalFreight.TypeNumber = 0
+        Me.numPOTotalFreight.TypeNumber = eTypeNumber.eCurrency
         Me.numPOTotalFreight.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'numPOTotalPartCost
@@ -597,7 +597,7 @@ Partial Class frmReceivePO
         Me.numPOTotalPartCost.Size = New System.Drawing.Size(68, 20)
         Me.numPOTotalPartCost.TabIndex = 10
         Me.numPOTotalPartCost.Text = "$0"
-        Me.numPOTotalPartCost.TypeNumber = 0
+        Me.numPOTotalPartCost.TypeNumber = eTypeNumber.eCurrency
         Me.numPOTotalPartCost.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label16
@@ -730,7 +730,7 @@ Partial Class frmReceivePO
         Me.numTranNo.Size = New System.Drawing.Size(68, 20)
         Me.numTranNo.TabIndex = 2
         Me.numTranNo.Text = "$0"
-        Me.numTranNo.TypeNumber = 0
+        Me.numTranNo.TypeNumber = eTypeNumber.eCurrency
         Me.numTranNo.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'dgParts
@@ -796,7 +796,7 @@ Partial Class frmReceivePO
         Me.numRecItemTotal.Size = New System.Drawing.Size(76, 20)
         Me.numRecItemTotal.TabIndex = 11
         Me.numRecItemTotal.Text = "$0"
-        Me.numRecItemTotal.TypeNumber = 0
+        Me.numRecItemTotal.TypeNumber = eTypeNumber.eCurrency
         Me.numRecItemTotal.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'numRecPartCost
@@ -810,7 +810,7 @@ Partial Class frmReceivePO
         Me.numRecPartCost.Size = New System.Drawing.Size(76, 20)
         Me.numRecPartCost.TabIndex = 7
         Me.numRecPartCost.Text = "$0"
-        Me.numRecPartCost.TypeNumber = 0
+        Me.numRecPartCost.TypeNumber = eTypeNumber.eCurrency
         Me.numRecPartCost.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label11
@@ -852,7 +852,7 @@ Partial Class frmReceivePO
         Me.numQtyBackOrdered.Size = New System.Drawing.Size(76, 20)
         Me.numQtyBackOrdered.TabIndex = 3
         Me.numQtyBackOrdered.Text = "$0"
-        Me.numQtyBackOrdered.TypeNumber = 0
+        Me.numQtyBackOrdered.TypeNumber = eTypeNumber.eCurrency
         Me.numQtyBackOrdered.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label12
@@ -903,7 +903,7 @@ Partial Class frmReceivePO
         Me.numRecQuantity.Size = New System.Drawing.Size(76, 20)
         Me.numRecQuantity.TabIndex = 1
         Me.numRecQuantity.Text = "$0"
-        Me.numRecQuantity.TypeNumber = 0
+        Me.numRecQuantity.TypeNumber = eTypeNumber.eCurrency
         Me.numRecQuantity.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'numRecSalesTax
@@ -917,7 +917,7 @@ Partial Class frmReceivePO
         Me.numRecSalesTax.Size = New System.Drawing.Size(76, 20)
         Me.numRecSalesTax.TabIndex = 9
         Me.numRecSalesTax.Text = "$0"
-        Me.numRecSalesTax.TypeNumber = 0
+        Me.numRecSalesTax.TypeNumber = eTypeNumber.eCurrency
         Me.numRecSalesTax.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'GroupBox2
@@ -969,7 +969,7 @@ Partial Class frmReceivePO
         Me.numPOItemSalesTax.Size = New System.Drawing.Size(76, 20)
         Me.numPOItemSalesTax.TabIndex = 7
         Me.numPOItemSalesTax.Text = "$0"
-        Me.numPOItemSalesTax.TypeNumber = 0
+        Me.numPOItemSalesTax.TypeNumber = eTypeNumber.eCurrency
         Me.numPOItemSalesTax.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label36
@@ -993,7 +993,7 @@ Partial Class frmReceivePO
         Me.numPOItemQuantity.Size = New System.Drawing.Size(76, 20)
         Me.numPOItemQuantity.TabIndex = 1
         Me.numPOItemQuantity.Text = "$0"
-        Me.numPOItemQuantity.TypeNumber = 0
+        Me.numPOItemQuantity.TypeNumber = eTypeNumber.eCurrency
         Me.numPOItemQuantity.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'numPOItemTotal
@@ -1007,7 +1007,7 @@ Partial Class frmReceivePO
         Me.numPOItemTotal.Size = New System.Drawing.Size(76, 20)
         Me.numPOItemTotal.TabIndex = 9
         Me.numPOItemTotal.Text = "$0"
-        Me.numPOItemTotal.TypeNumber = 0
+        Me.numPOItemTotal.TypeNumber = eTypeNumber.eCurrency
         Me.numPOItemTotal.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'numPOItemPartCost
@@ -1021,7 +1021,7 @@ Partial Class frmReceivePO
         Me.numPOItemPartCost.Size = New System.Drawing.Size(76, 20)
         Me.numPOItemPartCost.TabIndex = 5
         Me.numPOItemPartCost.Text = "$0"
-        Me.numPOItemPartCost.TypeNumber = 0
+        Me.numPOItemPartCost.TypeNumber = eTypeNumber.eCurrency
         Me.numPOItemPartCost.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label38
@@ -1044,7 +1044,7 @@ Partial Class frmReceivePO
         Me.numQtyReceived.Size = New System.Drawing.Size(76, 20)
         Me.numQtyReceived.TabIndex = 3
         Me.numQtyReceived.Text = "$0"
-        Me.numQtyReceived.TypeNumber = 0
+        Me.numQtyReceived.TypeNumber = eTypeNumber.eCurrency
         Me.numQtyReceived.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label17

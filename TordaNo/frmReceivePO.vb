@@ -519,17 +519,17 @@ Public Class frmReceivePO
 
             'initialize the head and detail controls to their proper number display
             numTranNo.Decimals = 0
-            numTranNo.TypeNumber = 1
+            numTranNo.TypeNumber = eTypeNumber.eInteger
             ' These runtime settings replace the designer's 0 decimals. Money totals show 2
             ' decimals, line cost and tax 4, quantities 1.
             numPOTotalPartCost.Decimals = 2
-            numPOTotalPartCost.TypeNumber = 0 'money
+            numPOTotalPartCost.TypeNumber = eTypeNumber.eCurrency 'money
             numPOTotalSalesTax.Decimals = 2
-            numPOTotalSalesTax.TypeNumber = 0 'money
+            numPOTotalSalesTax.TypeNumber = eTypeNumber.eCurrency 'money
             numPOTotalFreight.Decimals = 2
-            numPOTotalFreight.TypeNumber = 0 'money
+            numPOTotalFreight.TypeNumber = eTypeNumber.eCurrency 'money
             numPOTotal.Decimals = 2
-            numPOTotal.TypeNumber = 0 'money
+            numPOTotal.TypeNumber = eTypeNumber.eCurrency 'money
 
             'Masked and FWlookup setups
             lookQualityControl.InitializeLookup(SQLConnection, "EmployeeMasterTable", Me, SecurityID, SystemID, "NONE")
@@ -542,34 +542,34 @@ Public Class frmReceivePO
             txtNote.TrimLength = 80
 
             numRecTotalPartCost.Decimals = 2
-            numRecTotalPartCost.TypeNumber = 0 'money
+            numRecTotalPartCost.TypeNumber = eTypeNumber.eCurrency 'money
             numRecTotalSalesTax.Decimals = 2
-            numRecTotalSalesTax.TypeNumber = 0 'money
+            numRecTotalSalesTax.TypeNumber = eTypeNumber.eCurrency 'money
             numRecTotalFreight.Decimals = 2
-            numRecTotalFreight.TypeNumber = 0 'money
+            numRecTotalFreight.TypeNumber = eTypeNumber.eCurrency 'money
             numRecTotal.Decimals = 2
-            numRecTotal.TypeNumber = 0 'money
+            numRecTotal.TypeNumber = eTypeNumber.eCurrency 'money
 
             txtPartCode.CharacterCasing = CharacterCasing.Upper
             txtPartCode.TrimLength = 60
             numPOItemQuantity.Decimals = 1
-            numPOItemQuantity.TypeNumber = 2 'amount
+            numPOItemQuantity.TypeNumber = eTypeNumber.eDouble 'amount
             numPOItemPartCost.Decimals = 4
-            numPOItemPartCost.TypeNumber = 0 'money
+            numPOItemPartCost.TypeNumber = eTypeNumber.eCurrency 'money
             numPOItemSalesTax.Decimals = 4
-            numPOItemSalesTax.TypeNumber = 0 'money
+            numPOItemSalesTax.TypeNumber = eTypeNumber.eCurrency 'money
             numPOItemTotal.Decimals = 2
-            numPOItemTotal.TypeNumber = 0 'money
+            numPOItemTotal.TypeNumber = eTypeNumber.eCurrency 'money
             numRecQuantity.Decimals = 1
-            numRecQuantity.TypeNumber = 2 'amount
+            numRecQuantity.TypeNumber = eTypeNumber.eDouble 'amount
             numRecPartCost.Decimals = 4
-            numRecPartCost.TypeNumber = 0 'money
+            numRecPartCost.TypeNumber = eTypeNumber.eCurrency 'money
             numRecSalesTax.Decimals = 4
-            numRecSalesTax.TypeNumber = 0 'money
+            numRecSalesTax.TypeNumber = eTypeNumber.eCurrency 'money
             numRecItemTotal.Decimals = 2
-            numRecItemTotal.TypeNumber = 0 'money
+            numRecItemTotal.TypeNumber = eTypeNumber.eCurrency 'money
             numQtyBackOrdered.Decimals = 1
-            numQtyBackOrdered.TypeNumber = 2 'amount
+            numQtyBackOrdered.TypeNumber = eTypeNumber.eDouble 'amount
 
             numTranNo.Enabled = False
             txtUserName.Enabled = False

@@ -101,7 +101,7 @@ Partial Class frmRepairCodeTable
 		Me.numStandardTime.Size = New System.Drawing.Size(56, 20)
 		Me.numStandardTime.TabIndex = 9
 		Me.numStandardTime.Text = "0"
-		Me.numStandardTime.TypeNumber = 0
+		Me.numStandardTime.TypeNumber = eTypeNumber.eCurrency
 		Me.numStandardTime.Value = New Decimal(New Integer() {0, 0, 0, 0})
 		'
 		'lookCostCode

@@ -244,7 +244,7 @@ Partial Public Class frmRepairOrder
 
 #Region "General Info Routines"
 	Private Sub InitializeHeader()
-           numRONumber.TypeNumber = 1
+           numRONumber.TypeNumber = eTypeNumber.eInteger
            numRONumber.Decimals = 0
 
            lookUnitCode.InitializeLookup(SQLConnection, "UnitMasterTable", Me, SecurityID, SystemID, "NONE")
@@ -276,31 +276,31 @@ Partial Public Class frmRepairOrder
 
            ' Meter readings keep one decimal; money and time fields below keep two.
            numHourMeter.Decimals = 1
-           numHourMeter.TypeNumber = 2
+           numHourMeter.TypeNumber = eTypeNumber.eDouble
 
            numOdometer.Decimals = 1
-           numOdometer.TypeNumber = 2
+           numOdometer.TypeNumber = eTypeNumber.eDouble
 
            numOtherMeter.Decimals = 1
-           numOtherMeter.TypeNumber = 2
+           numOtherMeter.TypeNumber = eTypeNumber.eDouble
 
            txtDownTime.CharacterCasing = CharacterCasing.Upper
 
            ' Order totals are read-only on this screen; users cannot type into them.
            numROLabor.Decimals = 2
-           numROLabor.TypeNumber = 2
+           numROLabor.TypeNumber = eTypeNumber.eDouble
            numROLabor.Enabled = False
 
            numROParts.Decimals = 2
-           numROParts.TypeNumber = 2
+           numROParts.TypeNumber = eTypeNumber.eDouble
            numROParts.Enabled = False
 
            numROOther.Decimals = 2
-           numROOther.TypeNumber = 2
+           numROOther.TypeNumber = eTypeNumber.eDouble
            numROOther.Enabled = False
 
            numROTotal.Decimals = 2
-           numROTotal.TypeNumber = 0
+           numROTotal.TypeNumber = eTypeNumber.eCurrency
            numROTotal.Enabled = False
 
            lblWarrantyMessage.Visible = False
@@ -314,7 +314,7 @@ Partial Public Class frmRepairOrder
            ' The repair code panel repeats the order number, unit and status read-only, and its
            ' entry fields start disabled.
            RC_RONumber.Decimals = 0
-           RC_RONumber.TypeNumber = 1
+           RC_RONumber.TypeNumber = eTypeNumber.eInteger
            RC_RONumber.Enabled = False
 
            lblCheckTireModule.Visible = False
@@ -343,27 +343,27 @@ Partial Public Class frmRepairOrder
            txtDetailMemo.Enabled = False
 
            numStandardTime.Decimals = 2
-           numStandardTime.TypeNumber = 2
+           numStandardTime.TypeNumber = eTypeNumber.eDouble
            numStandardTime.Enabled = False
 
            numQuantity.Decimals = 0
-           numQuantity.TypeNumber = 1
+           numQuantity.TypeNumber = eTypeNumber.eInteger
            numQuantity.Enabled = False
 
            numDetailLabor.Decimals = 2
-           numDetailLabor.TypeNumber = 2
+           numDetailLabor.TypeNumber = eTypeNumber.eDouble
            numDetailLabor.Enabled = False
 
            numDetailParts.Decimals = 2
-           numDetailParts.TypeNumber = 2
+           numDetailParts.TypeNumber = eTypeNumber.eDouble
            numDetailParts.Enabled = False
 
            numDetailOther.Decimals = 2
-           numDetailOther.TypeNumber = 2
+           numDetailOther.TypeNumber = eTypeNumber.eDouble
            numDetailOther.Enabled = False
 
            numDetailTotal.Decimals = 2
-           numDetailTotal.TypeNumber = 0
+           numDetailTotal.TypeNumber = eTypeNumber.eCurrency
            numDetailTotal.Enabled = False
 
            clsDetail.DataGridBasics(dgRepairCodes, "RODetailTable")
@@ -378,7 +378,7 @@ Partial Public Class frmRepairOrder
 
 	Private Sub InitializeLaborVendor()
            Labor_RONumber.Decimals = 0
-           Labor_RONumber.TypeNumber = 1
+           Labor_RONumber.TypeNumber = eTypeNumber.eInteger
            Labor_RONumber.Enabled = False
 
            Labor_UnitID.Enabled = False
@@ -392,13 +392,13 @@ Partial Public Class frmRepairOrder
            Labor_RepairCode.Enabled = False
 
            numLaborRate.Decimals = 2
-           numLaborRate.TypeNumber = 0
+           numLaborRate.TypeNumber = eTypeNumber.eCurrency
 
            numLaborTime.Decimals = 2
-           numLaborTime.TypeNumber = 2
+           numLaborTime.TypeNumber = eTypeNumber.eDouble
 
            numLaborTotal.Decimals = 2
-           numLaborTotal.TypeNumber = 0
+           numLaborTotal.TypeNumber = eTypeNumber.eCurrency
 
            txtLaborComment.CharacterCasing = CharacterCasing.Upper
            txtLaborComment.TrimLength = 60

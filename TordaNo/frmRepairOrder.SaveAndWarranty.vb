@@ -19,7 +19,7 @@ Partial Public Class frmRepairOrder
 		' enabled here.
 		With Parts_RONumber
 			.Decimals = 0
-			.TypeNumber = 1
+			.TypeNumber = eTypeNumber.eInteger
 			.Enabled = False
 		End With
 		With Parts_UnitID
@@ -69,33 +69,33 @@ Partial Public Class frmRepairOrder
 			.Enabled = False
 		End With
 		With numMarkUp
-			.TypeNumber = 3
+			.TypeNumber = eTypeNumber.ePercent
 			.Decimals = 2
 			.Enabled = False
 		End With
 		With numPartQty
-			.TypeNumber = 2
+			.TypeNumber = eTypeNumber.eDouble
 			.Decimals = 1
 			.Enabled = False
 		End With
 		' Cost keeps four decimals, while tax, freight and total keep two.
 		With numPartCost
-			.TypeNumber = 2
+			.TypeNumber = eTypeNumber.eDouble
 			.Decimals = 4
 			.Enabled = False
 		End With
 		With numPartTax
-			.TypeNumber = 2
+			.TypeNumber = eTypeNumber.eDouble
 			.Decimals = 2
 			.Enabled = False
 		End With
 		With numPartFreight
-			.TypeNumber = 2
+			.TypeNumber = eTypeNumber.eDouble
 			.Decimals = 2
 			.Enabled = False
 		End With
 		With numPartTotal
-			.TypeNumber = 2
+			.TypeNumber = eTypeNumber.eDouble
 			.Decimals = 2
 			.Enabled = False
 		End With
@@ -103,18 +103,18 @@ Partial Public Class frmRepairOrder
 			.Enabled = False
 		End With
 		With numWarrantyHours
-			.TypeNumber = 1
+			.TypeNumber = eTypeNumber.eInteger
 			.Decimals = 0
 			.Enabled = False
 		End With
 		With numWarrantyMiles
-			.TypeNumber = 1
+			.TypeNumber = eTypeNumber.eInteger
 			.Decimals = 0
 			.Enabled = False
 		End With
 		With numQtyOnHand
 			.Decimals = 1
-			.TypeNumber = 2
+			.TypeNumber = eTypeNumber.eDouble
 			.Enabled = False
 		End With
 	End Sub

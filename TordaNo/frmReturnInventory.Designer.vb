@@ -269,7 +269,7 @@ Partial Class frmReturnInventory
 		Me.numTranNo.Size = New System.Drawing.Size(84, 20)
 		Me.numTranNo.TabIndex = 1
 		Me.numTranNo.Text = "$0"
-		Me.numTranNo.TypeNumber = 0
+		Me.numTranNo.TypeNumber = eTypeNumber.eCurrency
 		Me.numTranNo.Value = New Decimal(New Integer() {0, 0, 0, 0})
 		'
 		'numReturnPartTotal
@@ -283,7 +283,7 @@ Partial Class frmReturnInventory
 		Me.numReturnPartTotal.Size = New System.Drawing.Size(68, 20)
 		Me.numReturnPartTotal.TabIndex = 17
 		Me.numReturnPartTotal.Text = "$0"
-		Me.numReturnPartTotal.TypeNumber = 0
+		Me.numReturnPartTotal.TypeNumber = eTypeNumber.eCurrency
 		Me.numReturnPartTotal.Value = New Decimal(New Integer() {0, 0, 0, 0})
 		'
 		'Label6
@@ -315,7 +315,7 @@ Partial Class frmReturnInventory
 		Me.numReturnSalesTax.Size = New System.Drawing.Size(68, 20)
 		Me.numReturnSalesTax.TabIndex = 19
 		Me.numReturnSalesTax.Text = "$0"
-		Me.numReturnSalesTax.TypeNumber = 0
+		Me.numReturnSalesTax.TypeNumber = eTypeNumber.eCurrency
 		Me.numReturnSalesTax.Value = New Decimal(New Integer() {0, 0, 0, 0})
 		'
 		'Label4
@@ -338,7 +338,7 @@ Partial Class frmReturnInventory
 		Me.numReturnFreight.Size = New System.Drawing.Size(68, 20)
 		Me.numReturnFreight.TabIndex = 21
 		Me.numReturnFreight.Text = "$0"
-		Me.numReturnFreight.TypeNumber = 0
+		Me.numReturnFreight.TypeNumber = eTypeNumber.eCurrency
 		Me.numReturnFreight.Value = New Decimal(New Integer() {0, 0, 0, 0})
 		'
 		'numReturnTotal
@@ -352,7 +352,7 @@ Partial Class frmReturnInventory
 		Me.numReturnTotal.Size = New System.Drawing.Size(68, 20)
 		Me.numReturnTotal.TabIndex = 23
 		Me.numReturnTotal.Text = "$0"
-		Me.numReturnTotal.TypeNumber = 0
+		Me.numReturnTotal.TypeNumber = eTypeNumber.eCurrency
 		Me.numReturnTotal.Value = New Decimal(New Integer() {0, 0, 0, 0})
 		'
 		'Label9
@@ -436,7 +436,7 @@ Partial Class frmReturnInventory
 		Me.numAvgCost.Size = New System.Drawing.Size(84, 20)
 		Me.numAvgCost.TabIndex = 3
 		Me.numAvgCost.Text = "$0"
-		Me.numAvgCost.TypeNumber = 0
+		Me.numAvgCost.TypeNumber = eTypeNumber.eCurrency
 		Me.numAvgCost.Value = New Decimal(New Integer() {0, 0, 0, 0})
 		'
 		'Label26
@@ -460,7 +460,7 @@ Partial Class frmReturnInventory
 		Me.numQtyOnHand.Size = New System.Drawing.Size(84, 20)
 		Me.numQtyOnHand.TabIndex = 1
 		Me.numQtyOnHand.Text = "$0"
-		Me.numQtyOnHand.TypeNumber = 0
+		Me.numQtyOnHand.TypeNumber = eTypeNumber.eCurrency
 		Me.numQtyOnHand.Value = New Decimal(New Integer() {0, 0, 0, 0})
 		'
 		'Label19
@@ -574,7 +574,7 @@ Partial Class frmReturnInventory
 		Me.numPartTotal.Size = New System.Drawing.Size(76, 20)
 		Me.numPartTotal.TabIndex = 13
 		Me.numPartTotal.Text = "$0"
-		Me.numPartTotal.TypeNumber = 0
+		Me.numPartTotal.TypeNumber = eTypeNumber.eCurrency
 		Me.numPartTotal.Value = New Decimal(New Integer() {0, 0, 0, 0})
 		'
 		'numSalesTax
@@ -588,7 +588,7 @@ Partial Class frmReturnInventory
 		Me.numSalesTax.Size = New System.Drawing.Size(76, 20)
 		Me.numSalesTax.TabIndex = 15
 		Me.numSalesTax.Text = "$0"
-		Me.numSalesTax.TypeNumber = 0
+		Me.numSalesTax.TypeNumber = eTypeNumber.eCurrency
 		Me.numSalesTax.Value = New Decimal(New Integer() {0, 0, 0, 0})
 		'
 		'numFreight
@@ -602,7 +602,7 @@ Partial Class frmReturnInventory
 		Me.numFreight.Size = New System.Drawing.Size(76, 20)
 		Me.numFreight.TabIndex = 17
 		Me.numFreight.Text = "$0"
-		Me.numFreight.TypeNumber = 0
+		Me.numFreight.TypeNumber = eTypeNumber.eCurrency
 		Me.numFreight.Value = New Decimal(New Integer() {0, 0, 0, 0})
 		'
 		'Label1
@@ -625,7 +625,7 @@ Partial Class frmReturnInventory
 		Me.numQuantity.Size = New System.Drawing.Size(76, 20)
 		Me.numQuantity.TabIndex = 7
 		Me.numQuantity.Text = "$0"
-		Me.numQuantity.TypeNumber = 0
+		Me.numQuantity.TypeNumber = eTypeNumber.eCurrency
 		Me.numQuantity.Value = New Decimal(New Integer() {0, 0, 0, 0})
 		'
 		'numPartCost
@@ -639,7 +639,7 @@ Partial Class frmReturnInventory
 		Me.numPartCost.Size = New System.Drawing.Size(76, 20)
 		Me.numPartCost.TabIndex = 11
 		Me.numPartCost.Text = "$0"
-		Me.numPartCost.TypeNumber = 0
+		Me.numPartCost.TypeNumber = eTypeNumber.eCurrency
 		Me.numPartCost.Value = New Decimal(New Integer() {0, 0, 0, 0})
 		'
 		'Label11
@@ -662,7 +662,7 @@ Partial Class frmReturnInventory
 		Me.numItemTotal.Size = New System.Drawing.Size(76, 20)
 		Me.numItemTotal.TabIndex = 19
 		Me.numItemTotal.Text = "$0"
-		Me.numItemTotal.TypeNumber = 0
+		Me.numItemTotal.TypeNumber = eTypeNumber.eCurrency
 		Me.numItemTotal.Value = New Decimal(New Integer() {0, 0, 0, 0})
 		'
 		'Label18

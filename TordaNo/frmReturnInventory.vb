@@ -395,15 +395,15 @@ Public Class frmReturnInventory
             lookVendorCode.InitializeLookup(SQLConnection, "VendorCodeTable", Me, SecurityID, SystemID, "NONE")
             lookLocationCode.InitializeLookup(SQLConnection, "LocationCodeTable", Me, SecurityID, SystemID, "NONE")
             numTranNo.Decimals = 0
-            numTranNo.TypeNumber = 1
+            numTranNo.TypeNumber = eTypeNumber.eInteger
             numReturnPartTotal.Decimals = 2
-            numReturnPartTotal.TypeNumber = 0
+            numReturnPartTotal.TypeNumber = eTypeNumber.eCurrency
             numReturnSalesTax.Decimals = 2
-            numReturnSalesTax.TypeNumber = 0
+            numReturnSalesTax.TypeNumber = eTypeNumber.eCurrency
             numReturnFreight.Decimals = 2
-            numReturnFreight.TypeNumber = 0
+            numReturnFreight.TypeNumber = eTypeNumber.eCurrency
             numReturnTotal.Decimals = 2
-            numReturnTotal.TypeNumber = 0
+            numReturnTotal.TypeNumber = eTypeNumber.eCurrency
 
             'Initialize detail controls.
             txtContact.CharacterCasing = CharacterCasing.Upper
@@ -414,23 +414,23 @@ Public Class frmReturnInventory
             txtComment.CharacterCasing = CharacterCasing.Upper
             txtComment.TrimLength = 60
             numQuantity.Decimals = 1
-            numQuantity.TypeNumber = 2
+            numQuantity.TypeNumber = eTypeNumber.eDouble
             ' Part cost keeps 4 decimals and quantity 1, so line totals may carry fractions of a
             ' cent before the 2-decimal totals.
             numPartCost.Decimals = 4
-            numPartCost.TypeNumber = 0
+            numPartCost.TypeNumber = eTypeNumber.eCurrency
             numSalesTax.Decimals = 4
-            numSalesTax.TypeNumber = 0
+            numSalesTax.TypeNumber = eTypeNumber.eCurrency
             numFreight.Decimals = 2
-            numFreight.TypeNumber = 0
+            numFreight.TypeNumber = eTypeNumber.eCurrency
             numPartTotal.Decimals = 2
-            numPartTotal.TypeNumber = 0
+            numPartTotal.TypeNumber = eTypeNumber.eCurrency
             numItemTotal.Decimals = 2
-            numItemTotal.TypeNumber = 0
+            numItemTotal.TypeNumber = eTypeNumber.eCurrency
             numQtyOnHand.Decimals = 1
-            numQtyOnHand.TypeNumber = 2
+            numQtyOnHand.TypeNumber = eTypeNumber.eDouble
             numAvgCost.Decimals = 4
-            numAvgCost.TypeNumber = 0
+            numAvgCost.TypeNumber = eTypeNumber.eCurrency
 
             numTranNo.Enabled = False
             txtUserName.Enabled = False

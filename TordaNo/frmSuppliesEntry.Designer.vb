@@ -217,7 +217,7 @@ Partial Class frmSuppliesEntry
         Me.numTranNo.Size = New System.Drawing.Size(84, 20)
         Me.numTranNo.TabIndex = 1
         Me.numTranNo.Text = "$0"
-        Me.numTranNo.TypeNumber = 0
+        Me.numTranNo.TypeNumber = eTypeNumber.eCurrency
         Me.numTranNo.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'dgParts
@@ -299,7 +299,7 @@ Partial Class frmSuppliesEntry
         Me.numCurrentPartCost.Size = New System.Drawing.Size(84, 20)
         Me.numCurrentPartCost.TabIndex = 3
         Me.numCurrentPartCost.Text = "$0"
-        Me.numCurrentPartCost.TypeNumber = 0
+        Me.numCurrentPartCost.TypeNumber = eTypeNumber.eCurrency
         Me.numCurrentPartCost.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label9
@@ -323,7 +323,7 @@ Partial Class frmSuppliesEntry
         Me.numCurrentQty.Size = New System.Drawing.Size(84, 20)
         Me.numCurrentQty.TabIndex = 1
         Me.numCurrentQty.Text = "$0"
-        Me.numCurrentQty.TypeNumber = 0
+        Me.numCurrentQty.TypeNumber = eTypeNumber.eCurrency
         Me.numCurrentQty.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'GroupBox2
@@ -360,7 +360,7 @@ Partial Class frmSuppliesEntry
         Me.numPartCost.Size = New System.Drawing.Size(84, 20)
         Me.numPartCost.TabIndex = 3
         Me.numPartCost.Text = "$0"
-        Me.numPartCost.TypeNumber = 0
+        Me.numPartCost.TypeNumber = eTypeNumber.eCurrency
         Me.numPartCost.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label13
@@ -384,7 +384,7 @@ Partial Class frmSuppliesEntry
         Me.numQuantity.Size = New System.Drawing.Size(84, 20)
         Me.numQuantity.TabIndex = 1
         Me.numQuantity.Text = "$0"
-        Me.numQuantity.TypeNumber = 0
+        Me.numQuantity.TypeNumber = eTypeNumber.eCurrency
         Me.numQuantity.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label19

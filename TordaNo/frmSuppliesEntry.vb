@@ -64,7 +64,7 @@ Public Class frmSuppliesEntry
             txtStatus.Enabled = False 'Disabled fields 
 
             numTranNo.Decimals = 0 'Set numeric control's decimals 
-            numTranNo.TypeNumber = 1 'Set Number type 
+            numTranNo.TypeNumber = eTypeNumber.eInteger 'Set Number type 
 
             lookPartCode.InitializeLookup(SQLConnection, "PartCodeTable", Me, SecurityID, SystemID, "NONE") 'Initialize combo (SuppliesDetail) 
             txtPartDescription.TrimLength = 120 'Set trim length (SuppliesDetail) 
@@ -72,21 +72,21 @@ Public Class frmSuppliesEntry
             txtComment.TrimLength = 60 'Set Trim length (SuppliesDetail) 
             txtComment.CharacterCasing = CharacterCasing.Upper 'Set control's character casing. 
             numQuantity.Decimals = 1 'Set numeric controls decimals (SuppliesDetail) 
-            numQuantity.TypeNumber = 2 'Set Number type (SuppliesDetail) 
+            numQuantity.TypeNumber = eTypeNumber.eDouble 'Set Number type (SuppliesDetail) 
             numPartCost.Decimals = 4 'Set numeric controls decimals (SuppliesDetail) 
-            numPartCost.TypeNumber = 0 'Set Number type (SuppliesDetail) 
+            numPartCost.TypeNumber = eTypeNumber.eCurrency 'Set Number type (SuppliesDetail) 
             ' The on-hand controls use the same decimals and number types as the quantity and cost
             ' fields, so both groups display alike.
             numCurrentQty.Decimals = 1 'Set numeric controls decimals (Inventory) 
-            numCurrentQty.TypeNumber = 2 'Set Number type (Inventory) 
+            numCurrentQty.TypeNumber = eTypeNumber.eDouble 'Set Number type (Inventory) 
             numCurrentPartCost.Decimals = 4 'Set numeric controls decimals (Inventory) 
-            numCurrentPartCost.TypeNumber = 0 'Set Number type (Inventory)
+            numCurrentPartCost.TypeNumber = eTypeNumber.eCurrency 'Set Number type (Inventory)
 
             lookLocationCode.InitializeLookup(SQLConnection, "LocationCodeTable", Me, SecurityID, SystemID, "NONE") 'Initialize combo 
             lookEmployeeCode.InitializeLookup(SQLConnection, "EmployeeMasterTable", Me, SecurityID, SystemID, "NONE") 'Initialize combo 
 
             numTranNo.Decimals = 0 'Set numeric control's decimals 
-            numTranNo.TypeNumber = 1 'Set Number type 
+            numTranNo.TypeNumber = eTypeNumber.eInteger 'Set Number type 
 
             'Disabled fields 
             lookLocationCode.Enabled = False

@@ -469,7 +469,7 @@ Partial Class frmSystemControlTable
         Me.numBackupDays.Size = New System.Drawing.Size(50, 20)
         Me.numBackupDays.TabIndex = 5
         Me.numBackupDays.Text = "0"
-        Me.numBackupDays.TypeNumber = 1
+        Me.numBackupDays.TypeNumber = eTypeNumber.eInteger
         Me.numBackupDays.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label12
@@ -509,7 +509,7 @@ Partial Class frmSystemControlTable
         Me.numCompactDays.Size = New System.Drawing.Size(50, 20)
         Me.numCompactDays.TabIndex = 9
         Me.numCompactDays.Text = "0"
-        Me.numCompactDays.TypeNumber = 1
+        Me.numCompactDays.TypeNumber = eTypeNumber.eInteger
         Me.numCompactDays.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label14
@@ -559,7 +559,7 @@ Partial Class frmSystemControlTable
         Me.numBufferDays.Size = New System.Drawing.Size(70, 20)
         Me.numBufferDays.TabIndex = 1
         Me.numBufferDays.Text = "0"
-        Me.numBufferDays.TypeNumber = 1
+        Me.numBufferDays.TypeNumber = eTypeNumber.eInteger
         Me.numBufferDays.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label16
@@ -582,7 +582,7 @@ Partial Class frmSystemControlTable
         Me.numBufferMiles.Size = New System.Drawing.Size(70, 20)
         Me.numBufferMiles.TabIndex = 3
         Me.numBufferMiles.Text = "0"
-        Me.numBufferMiles.TypeNumber = 1
+        Me.numBufferMiles.TypeNumber = eTypeNumber.eInteger
         Me.numBufferMiles.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label17
@@ -605,7 +605,7 @@ Partial Class frmSystemControlTable
         Me.numBufferHours.Size = New System.Drawing.Size(70, 20)
         Me.numBufferHours.TabIndex = 5
         Me.numBufferHours.Text = "0"
-        Me.numBufferHours.TypeNumber = 1
+        Me.numBufferHours.TypeNumber = eTypeNumber.eInteger
         Me.numBufferHours.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label18
@@ -628,7 +628,7 @@ Partial Class frmSystemControlTable
         Me.numBufferGallons.Size = New System.Drawing.Size(70, 20)
         Me.numBufferGallons.TabIndex = 7
         Me.numBufferGallons.Text = "0"
-        Me.numBufferGallons.TypeNumber = 1
+        Me.numBufferGallons.TypeNumber = eTypeNumber.eInteger
         Me.numBufferGallons.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label19
@@ -651,7 +651,7 @@ Partial Class frmSystemControlTable
         Me.numBufferOther.Size = New System.Drawing.Size(70, 20)
         Me.numBufferOther.TabIndex = 9
         Me.numBufferOther.Text = "0"
-        Me.numBufferOther.TypeNumber = 1
+        Me.numBufferOther.TypeNumber = eTypeNumber.eInteger
         Me.numBufferOther.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'grpBuffers
@@ -745,7 +745,7 @@ Partial Class frmSystemControlTable
         Me.numFuelMaxMiles.Size = New System.Drawing.Size(70, 20)
         Me.numFuelMaxMiles.TabIndex = 3
         Me.numFuelMaxMiles.Text = "0"
-        Me.numFuelMaxMiles.TypeNumber = 1
+        Me.numFuelMaxMiles.TypeNumber = eTypeNumber.eInteger
         Me.numFuelMaxMiles.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label21
@@ -768,7 +768,7 @@ Partial Class frmSystemControlTable
         Me.numFuelMaxHours.Size = New System.Drawing.Size(70, 20)
         Me.numFuelMaxHours.TabIndex = 5
         Me.numFuelMaxHours.Text = "0"
-        Me.numFuelMaxHours.TypeNumber = 1
+        Me.numFuelMaxHours.TypeNumber = eTypeNumber.eInteger
         Me.numFuelMaxHours.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label22
@@ -791,7 +791,7 @@ Partial Class frmSystemControlTable
         Me.numFuelMaxOther.Size = New System.Drawing.Size(70, 20)
         Me.numFuelMaxOther.TabIndex = 7
         Me.numFuelMaxOther.Text = "0"
-        Me.numFuelMaxOther.TypeNumber = 1
+        Me.numFuelMaxOther.TypeNumber = eTypeNumber.eInteger
         Me.numFuelMaxOther.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'grpFuel
@@ -885,7 +885,7 @@ Partial Class frmSystemControlTable
         Me.numHoursDailyRate.Size = New System.Drawing.Size(50, 20)
         Me.numHoursDailyRate.TabIndex = 7
         Me.numHoursDailyRate.Text = "0"
-        Me.numHoursDailyRate.TypeNumber = 1
+        Me.numHoursDailyRate.TypeNumber = eTypeNumber.eInteger
         Me.numHoursDailyRate.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label26
@@ -908,7 +908,7 @@ Partial Class frmSystemControlTable
         Me.numDaysWeeklyRate.Size = New System.Drawing.Size(50, 20)
         Me.numDaysWeeklyRate.TabIndex = 9
         Me.numDaysWeeklyRate.Text = "0"
-        Me.numDaysWeeklyRate.TypeNumber = 1
+        Me.numDaysWeeklyRate.TypeNumber = eTypeNumber.eInteger
         Me.numDaysWeeklyRate.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label27
@@ -931,7 +931,7 @@ Partial Class frmSystemControlTable
         Me.numWeeksMonthlyRate.Size = New System.Drawing.Size(50, 20)
         Me.numWeeksMonthlyRate.TabIndex = 11
         Me.numWeeksMonthlyRate.Text = "0"
-        Me.numWeeksMonthlyRate.TypeNumber = 1
+        Me.numWeeksMonthlyRate.TypeNumber = eTypeNumber.eInteger
         Me.numWeeksMonthlyRate.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'tabTracker

@@ -191,7 +191,7 @@
         Me.numQtyOnHand.Size = New System.Drawing.Size(84, 20)
         Me.numQtyOnHand.TabIndex = 13
         Me.numQtyOnHand.Text = "0"
-        Me.numQtyOnHand.TypeNumber = 0
+        Me.numQtyOnHand.TypeNumber = eTypeNumber.eCurrency
         Me.numQtyOnHand.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label8
@@ -215,7 +215,7 @@
         Me.numPartCost.Size = New System.Drawing.Size(84, 20)
         Me.numPartCost.TabIndex = 15
         Me.numPartCost.Text = "0"
-        Me.numPartCost.TypeNumber = 0
+        Me.numPartCost.TypeNumber = eTypeNumber.eCurrency
         Me.numPartCost.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'frmTankCodeTable

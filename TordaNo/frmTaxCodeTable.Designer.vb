@@ -40,7 +40,7 @@ Partial Class frmTaxCodeTable
 		Me.numTaxLaborRate.Size = New System.Drawing.Size(60, 20)
 		Me.numTaxLaborRate.TabIndex = 5
 		Me.numTaxLaborRate.Text = "0"
-		Me.numTaxLaborRate.TypeNumber = 0
+		Me.numTaxLaborRate.TypeNumber = eTypeNumber.eCurrency
 		Me.numTaxLaborRate.Value = New Decimal(New Integer() {0, 0, 0, 0})
 		'
 		'Label3
@@ -63,7 +63,7 @@ Partial Class frmTaxCodeTable
 		Me.numTaxPartsRate.Size = New System.Drawing.Size(60, 20)
 		Me.numTaxPartsRate.TabIndex = 7
 		Me.numTaxPartsRate.Text = "0"
-		Me.numTaxPartsRate.TypeNumber = 0
+		Me.numTaxPartsRate.TypeNumber = eTypeNumber.eCurrency
 		Me.numTaxPartsRate.Value = New Decimal(New Integer() {0, 0, 0, 0})
 		'
 		'Label2

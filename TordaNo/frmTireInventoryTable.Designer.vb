@@ -86,7 +86,7 @@ Partial Class frmTireInventoryTable
         Me.numTreadDepth.Size = New System.Drawing.Size(56, 20)
         Me.numTreadDepth.TabIndex = 1
         Me.numTreadDepth.Text = "$0"
-        Me.numTreadDepth.TypeNumber = 0
+        Me.numTreadDepth.TypeNumber = eTypeNumber.eCurrency
         Me.numTreadDepth.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label20
@@ -109,7 +109,7 @@ Partial Class frmTireInventoryTable
         Me.numActualCPM.Size = New System.Drawing.Size(84, 20)
         Me.numActualCPM.TabIndex = 7
         Me.numActualCPM.Text = "$0"
-        Me.numActualCPM.TypeNumber = 0
+        Me.numActualCPM.TypeNumber = eTypeNumber.eCurrency
         Me.numActualCPM.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label19
@@ -132,7 +132,7 @@ Partial Class frmTireInventoryTable
         Me.numActualMiles.Size = New System.Drawing.Size(84, 20)
         Me.numActualMiles.TabIndex = 5
         Me.numActualMiles.Text = "$0"
-        Me.numActualMiles.TypeNumber = 0
+        Me.numActualMiles.TypeNumber = eTypeNumber.eCurrency
         Me.numActualMiles.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label18
@@ -155,7 +155,7 @@ Partial Class frmTireInventoryTable
         Me.numAnticipatedCPM.Size = New System.Drawing.Size(84, 20)
         Me.numAnticipatedCPM.TabIndex = 3
         Me.numAnticipatedCPM.Text = "$0"
-        Me.numAnticipatedCPM.TypeNumber = 0
+        Me.numAnticipatedCPM.TypeNumber = eTypeNumber.eCurrency
         Me.numAnticipatedCPM.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label17
@@ -178,7 +178,7 @@ Partial Class frmTireInventoryTable
         Me.numAnticipatedMiles.Size = New System.Drawing.Size(84, 20)
         Me.numAnticipatedMiles.TabIndex = 1
         Me.numAnticipatedMiles.Text = "$0"
-        Me.numAnticipatedMiles.TypeNumber = 0
+        Me.numAnticipatedMiles.TypeNumber = eTypeNumber.eCurrency
         Me.numAnticipatedMiles.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label14
@@ -201,7 +201,7 @@ Partial Class frmTireInventoryTable
         Me.numRetreadCost.Size = New System.Drawing.Size(84, 20)
         Me.numRetreadCost.TabIndex = 7
         Me.numRetreadCost.Text = "$0"
-        Me.numRetreadCost.TypeNumber = 0
+        Me.numRetreadCost.TypeNumber = eTypeNumber.eCurrency
         Me.numRetreadCost.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label13
@@ -224,7 +224,7 @@ Partial Class frmTireInventoryTable
         Me.numNumberOfRetreads.Size = New System.Drawing.Size(84, 20)
         Me.numNumberOfRetreads.TabIndex = 5
         Me.numNumberOfRetreads.Text = "$0"
-        Me.numNumberOfRetreads.TypeNumber = 0
+        Me.numNumberOfRetreads.TypeNumber = eTypeNumber.eCurrency
         Me.numNumberOfRetreads.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label12
@@ -247,7 +247,7 @@ Partial Class frmTireInventoryTable
         Me.numFlatCost.Size = New System.Drawing.Size(52, 20)
         Me.numFlatCost.TabIndex = 3
         Me.numFlatCost.Text = "$0"
-        Me.numFlatCost.TypeNumber = 0
+        Me.numFlatCost.TypeNumber = eTypeNumber.eCurrency
         Me.numFlatCost.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label11
@@ -270,7 +270,7 @@ Partial Class frmTireInventoryTable
         Me.numNumberOfFlats.Size = New System.Drawing.Size(52, 20)
         Me.numNumberOfFlats.TabIndex = 1
         Me.numNumberOfFlats.Text = "$0"
-        Me.numNumberOfFlats.TypeNumber = 0
+        Me.numNumberOfFlats.TypeNumber = eTypeNumber.eCurrency
         Me.numNumberOfFlats.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label10
@@ -302,7 +302,7 @@ Partial Class frmTireInventoryTable
         Me.numStartDepth.Size = New System.Drawing.Size(56, 20)
         Me.numStartDepth.TabIndex = 3
         Me.numStartDepth.Text = "$0"
-        Me.numStartDepth.TypeNumber = 0
+        Me.numStartDepth.TypeNumber = eTypeNumber.eCurrency
         Me.numStartDepth.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label25
@@ -325,7 +325,7 @@ Partial Class frmTireInventoryTable
         Me.numEndDepth.Size = New System.Drawing.Size(56, 20)
         Me.numEndDepth.TabIndex = 5
         Me.numEndDepth.Text = "$0"
-        Me.numEndDepth.TypeNumber = 0
+        Me.numEndDepth.TypeNumber = eTypeNumber.eCurrency
         Me.numEndDepth.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'tabTireInventory
@@ -368,7 +368,7 @@ Partial Class frmTireInventoryTable
         Me.numWarrantyMiles.Size = New System.Drawing.Size(84, 20)
         Me.numWarrantyMiles.TabIndex = 23
         Me.numWarrantyMiles.Text = "$0"
-        Me.numWarrantyMiles.TypeNumber = 0
+        Me.numWarrantyMiles.TypeNumber = eTypeNumber.eCurrency
         Me.numWarrantyMiles.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'dWarrantyDate
@@ -399,7 +399,7 @@ Partial Class frmTireInventoryTable
         Me.numPurchasePrice.Size = New System.Drawing.Size(84, 20)
         Me.numPurchasePrice.TabIndex = 19
         Me.numPurchasePrice.Text = "$0"
-        Me.numPurchasePrice.TypeNumber = 0
+        Me.numPurchasePrice.TypeNumber = eTypeNumber.eCurrency
         Me.numPurchasePrice.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label8

@@ -185,44 +185,44 @@ Public Class frmTireInventoryTable
             'INITIALIZE NUMBER TEXTBOXES
             '*****************************************************************************************
             numTreadDepth.Decimals = 0
-            numTreadDepth.TypeNumber = 1
+            numTreadDepth.TypeNumber = eTypeNumber.eInteger
 
             numStartDepth.Decimals = 0
-            numStartDepth.TypeNumber = 1
+            numStartDepth.TypeNumber = eTypeNumber.eInteger
 
             numEndDepth.Decimals = 0
-            numEndDepth.TypeNumber = 1
+            numEndDepth.TypeNumber = eTypeNumber.eInteger
 
             numPurchasePrice.Decimals = 2
-            numPurchasePrice.TypeNumber = 0
+            numPurchasePrice.TypeNumber = eTypeNumber.eCurrency
 
             numNumberOfFlats.Decimals = 0
-            numNumberOfFlats.TypeNumber = 1
+            numNumberOfFlats.TypeNumber = eTypeNumber.eInteger
 
             numFlatCost.Decimals = 2
-            numFlatCost.TypeNumber = 0
+            numFlatCost.TypeNumber = eTypeNumber.eCurrency
 
             numNumberOfRetreads.Decimals = 2
-            numNumberOfRetreads.TypeNumber = 1
+            numNumberOfRetreads.TypeNumber = eTypeNumber.eInteger
 
             numRetreadCost.Decimals = 2
-            numRetreadCost.TypeNumber = 0
+            numRetreadCost.TypeNumber = eTypeNumber.eCurrency
 
             numAnticipatedMiles.Decimals = 0
-            numAnticipatedMiles.TypeNumber = 1
+            numAnticipatedMiles.TypeNumber = eTypeNumber.eInteger
 
             ' Four decimals keep small per-mile costs such as 0.0100 visible.
             numAnticipatedCPM.Decimals = 4
-            numAnticipatedCPM.TypeNumber = 0
+            numAnticipatedCPM.TypeNumber = eTypeNumber.eCurrency
 
             numActualMiles.Decimals = 0
-            numActualMiles.TypeNumber = 1
+            numActualMiles.TypeNumber = eTypeNumber.eInteger
 
             numActualCPM.Decimals = 4
-            numActualCPM.TypeNumber = 0
+            numActualCPM.TypeNumber = eTypeNumber.eCurrency
 
             numWarrantyMiles.Decimals = 0
-            numWarrantyMiles.TypeNumber = 1
+            numWarrantyMiles.TypeNumber = eTypeNumber.eInteger
             '*****************************************************************************************
             'IF THERE ARE ANY SQL LISTS / COMBOS IN THE TABLE
             '*****************************************************************************************

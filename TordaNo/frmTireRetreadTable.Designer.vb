@@ -126,7 +126,7 @@
         Me.numRetreadCost.Size = New System.Drawing.Size(84, 20)
         Me.numRetreadCost.TabIndex = 7
         Me.numRetreadCost.Text = "0"
-        Me.numRetreadCost.TypeNumber = 0
+        Me.numRetreadCost.TypeNumber = eTypeNumber.eCurrency
         Me.numRetreadCost.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label5
@@ -149,7 +149,7 @@
         Me.numRetreadMiles.Size = New System.Drawing.Size(84, 20)
         Me.numRetreadMiles.TabIndex = 9
         Me.numRetreadMiles.Text = "0"
-        Me.numRetreadMiles.TypeNumber = 0
+        Me.numRetreadMiles.TypeNumber = eTypeNumber.eCurrency
         Me.numRetreadMiles.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label6

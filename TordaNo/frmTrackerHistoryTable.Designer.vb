@@ -399,7 +399,7 @@ Partial Class frmTrackerHistoryTable
         Me.numStartOdometer.Size = New System.Drawing.Size(70, 20)
         Me.numStartOdometer.TabIndex = 9
         Me.numStartOdometer.Text = "0"
-        Me.numStartOdometer.TypeNumber = 4
+        Me.numStartOdometer.TypeNumber = eTypeNumber.eGeneral
         Me.numStartOdometer.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'numStopOdometer
@@ -413,7 +413,7 @@ Partial Class frmTrackerHistoryTable
         Me.numStopOdometer.Size = New System.Drawing.Size(70, 20)
         Me.numStopOdometer.TabIndex = 10
         Me.numStopOdometer.Text = "0"
-        Me.numStopOdometer.TypeNumber = 4
+        Me.numStopOdometer.TypeNumber = eTypeNumber.eGeneral
         Me.numStopOdometer.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label14
@@ -436,7 +436,7 @@ Partial Class frmTrackerHistoryTable
         Me.numStartHourMeter.Size = New System.Drawing.Size(70, 20)
         Me.numStartHourMeter.TabIndex = 12
         Me.numStartHourMeter.Text = "0"
-        Me.numStartHourMeter.TypeNumber = 4
+        Me.numStartHourMeter.TypeNumber = eTypeNumber.eGeneral
         Me.numStartHourMeter.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'numStopHourMeter
@@ -450,7 +450,7 @@ Partial Class frmTrackerHistoryTable
         Me.numStopHourMeter.Size = New System.Drawing.Size(70, 20)
         Me.numStopHourMeter.TabIndex = 13
         Me.numStopHourMeter.Text = "0"
-        Me.numStopHourMeter.TypeNumber = 4
+        Me.numStopHourMeter.TypeNumber = eTypeNumber.eGeneral
         Me.numStopHourMeter.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label15
@@ -473,7 +473,7 @@ Partial Class frmTrackerHistoryTable
         Me.numStartOtherMeter.Size = New System.Drawing.Size(70, 20)
         Me.numStartOtherMeter.TabIndex = 15
         Me.numStartOtherMeter.Text = "0"
-        Me.numStartOtherMeter.TypeNumber = 4
+        Me.numStartOtherMeter.TypeNumber = eTypeNumber.eGeneral
         Me.numStartOtherMeter.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'numStopOtherMeter
@@ -487,7 +487,7 @@ Partial Class frmTrackerHistoryTable
         Me.numStopOtherMeter.Size = New System.Drawing.Size(70, 20)
         Me.numStopOtherMeter.TabIndex = 16
         Me.numStopOtherMeter.Text = "0"
-        Me.numStopOtherMeter.TypeNumber = 4
+        Me.numStopOtherMeter.TypeNumber = eTypeNumber.eGeneral
         Me.numStopOtherMeter.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'grpPeriod
@@ -557,7 +557,7 @@ Partial Class frmTrackerHistoryTable
         Me.numHourlyRate.Size = New System.Drawing.Size(80, 20)
         Me.numHourlyRate.TabIndex = 4
         Me.numHourlyRate.Text = "0"
-        Me.numHourlyRate.TypeNumber = 0
+        Me.numHourlyRate.TypeNumber = eTypeNumber.eCurrency
         Me.numHourlyRate.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'numTotalHours
@@ -585,7 +585,7 @@ Partial Class frmTrackerHistoryTable
         Me.numHourlyCost.Size = New System.Drawing.Size(90, 20)
         Me.numHourlyCost.TabIndex = 6
         Me.numHourlyCost.Text = "0"
-        Me.numHourlyCost.TypeNumber = 0
+        Me.numHourlyCost.TypeNumber = eTypeNumber.eCurrency
         Me.numHourlyCost.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label20
@@ -608,7 +608,7 @@ Partial Class frmTrackerHistoryTable
         Me.numDailyRate.Size = New System.Drawing.Size(80, 20)
         Me.numDailyRate.TabIndex = 8
         Me.numDailyRate.Text = "0"
-        Me.numDailyRate.TypeNumber = 0
+        Me.numDailyRate.TypeNumber = eTypeNumber.eCurrency
         Me.numDailyRate.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'numTotalDays
@@ -636,7 +636,7 @@ Partial Class frmTrackerHistoryTable
         Me.numDailyCost.Size = New System.Drawing.Size(90, 20)
         Me.numDailyCost.TabIndex = 10
         Me.numDailyCost.Text = "0"
-        Me.numDailyCost.TypeNumber = 0
+        Me.numDailyCost.TypeNumber = eTypeNumber.eCurrency
         Me.numDailyCost.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label21
@@ -659,7 +659,7 @@ Partial Class frmTrackerHistoryTable
         Me.numWeeklyRate.Size = New System.Drawing.Size(80, 20)
         Me.numWeeklyRate.TabIndex = 12
         Me.numWeeklyRate.Text = "0"
-        Me.numWeeklyRate.TypeNumber = 0
+        Me.numWeeklyRate.TypeNumber = eTypeNumber.eCurrency
         Me.numWeeklyRate.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'numTotalWeeks
@@ -687,7 +687,7 @@ Partial Class frmTrackerHistoryTable
         Me.numWeeklyCost.Size = New System.Drawing.Size(90, 20)
         Me.numWeeklyCost.TabIndex = 14
         Me.numWeeklyCost.Text = "0"
-        Me.numWeeklyCost.TypeNumber = 0
+        Me.numWeeklyCost.TypeNumber = eTypeNumber.eCurrency
         Me.numWeeklyCost.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label22
@@ -710,7 +710,7 @@ Partial Class frmTrackerHistoryTable
         Me.numMonthlyRate.Size = New System.Drawing.Size(80, 20)
         Me.numMonthlyRate.TabIndex = 16
         Me.numMonthlyRate.Text = "0"
-        Me.numMonthlyRate.TypeNumber = 0
+        Me.numMonthlyRate.TypeNumber = eTypeNumber.eCurrency
         Me.numMonthlyRate.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'numTotalMonths
@@ -738,7 +738,7 @@ Partial Class frmTrackerHistoryTable
         Me.numMonthlyCost.Size = New System.Drawing.Size(90, 20)
         Me.numMonthlyCost.TabIndex = 18
         Me.numMonthlyCost.Text = "0"
-        Me.numMonthlyCost.TypeNumber = 0
+        Me.numMonthlyCost.TypeNumber = eTypeNumber.eCurrency
         Me.numMonthlyCost.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label23
@@ -761,7 +761,7 @@ Partial Class frmTrackerHistoryTable
         Me.numTotalCost.Size = New System.Drawing.Size(90, 20)
         Me.numTotalCost.TabIndex = 20
         Me.numTotalCost.Text = "0"
-        Me.numTotalCost.TypeNumber = 0
+        Me.numTotalCost.TypeNumber = eTypeNumber.eCurrency
         Me.numTotalCost.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label24
@@ -784,7 +784,7 @@ Partial Class frmTrackerHistoryTable
         Me.numDiscountPercent.Size = New System.Drawing.Size(80, 20)
         Me.numDiscountPercent.TabIndex = 22
         Me.numDiscountPercent.Text = "0"
-        Me.numDiscountPercent.TypeNumber = 3
+        Me.numDiscountPercent.TypeNumber = eTypeNumber.ePercent
         Me.numDiscountPercent.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'numDiscountCost
@@ -798,7 +798,7 @@ Partial Class frmTrackerHistoryTable
         Me.numDiscountCost.Size = New System.Drawing.Size(90, 20)
         Me.numDiscountCost.TabIndex = 23
         Me.numDiscountCost.Text = "0"
-        Me.numDiscountCost.TypeNumber = 0
+        Me.numDiscountCost.TypeNumber = eTypeNumber.eCurrency
         Me.numDiscountCost.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label25
@@ -821,7 +821,7 @@ Partial Class frmTrackerHistoryTable
         Me.numNetCost.Size = New System.Drawing.Size(90, 20)
         Me.numNetCost.TabIndex = 25
         Me.numNetCost.Text = "0"
-        Me.numNetCost.TypeNumber = 0
+        Me.numNetCost.TypeNumber = eTypeNumber.eCurrency
         Me.numNetCost.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'TabPage2

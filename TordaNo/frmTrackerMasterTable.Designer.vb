@@ -400,7 +400,7 @@ Partial Class frmTrackerMasterTable
         Me.numStartOdometer.Size = New System.Drawing.Size(70, 20)
         Me.numStartOdometer.TabIndex = 6
         Me.numStartOdometer.Text = "0"
-        Me.numStartOdometer.TypeNumber = 4
+        Me.numStartOdometer.TypeNumber = eTypeNumber.eGeneral
         Me.numStartOdometer.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'numLastOdometer
@@ -414,7 +414,7 @@ Partial Class frmTrackerMasterTable
         Me.numLastOdometer.Size = New System.Drawing.Size(70, 20)
         Me.numLastOdometer.TabIndex = 7
         Me.numLastOdometer.Text = "0"
-        Me.numLastOdometer.TypeNumber = 4
+        Me.numLastOdometer.TypeNumber = eTypeNumber.eGeneral
         Me.numLastOdometer.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label13
@@ -437,7 +437,7 @@ Partial Class frmTrackerMasterTable
         Me.numStartHourMeter.Size = New System.Drawing.Size(70, 20)
         Me.numStartHourMeter.TabIndex = 9
         Me.numStartHourMeter.Text = "0"
-        Me.numStartHourMeter.TypeNumber = 4
+        Me.numStartHourMeter.TypeNumber = eTypeNumber.eGeneral
         Me.numStartHourMeter.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'numLastHourMeter
@@ -451,7 +451,7 @@ Partial Class frmTrackerMasterTable
         Me.numLastHourMeter.Size = New System.Drawing.Size(70, 20)
         Me.numLastHourMeter.TabIndex = 10
         Me.numLastHourMeter.Text = "0"
-        Me.numLastHourMeter.TypeNumber = 4
+        Me.numLastHourMeter.TypeNumber = eTypeNumber.eGeneral
         Me.numLastHourMeter.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label14
@@ -474,7 +474,7 @@ Partial Class frmTrackerMasterTable
         Me.numStartOtherMeter.Size = New System.Drawing.Size(70, 20)
         Me.numStartOtherMeter.TabIndex = 12
         Me.numStartOtherMeter.Text = "0"
-        Me.numStartOtherMeter.TypeNumber = 4
+        Me.numStartOtherMeter.TypeNumber = eTypeNumber.eGeneral
         Me.numStartOtherMeter.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'numLastOtherMeter
@@ -488,7 +488,7 @@ Partial Class frmTrackerMasterTable
         Me.numLastOtherMeter.Size = New System.Drawing.Size(70, 20)
         Me.numLastOtherMeter.TabIndex = 13
         Me.numLastOtherMeter.Text = "0"
-        Me.numLastOtherMeter.TypeNumber = 4
+        Me.numLastOtherMeter.TypeNumber = eTypeNumber.eGeneral
         Me.numLastOtherMeter.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'grpPeriod
@@ -558,7 +558,7 @@ Partial Class frmTrackerMasterTable
         Me.numHourlyRate.Size = New System.Drawing.Size(80, 20)
         Me.numHourlyRate.TabIndex = 4
         Me.numHourlyRate.Text = "0"
-        Me.numHourlyRate.TypeNumber = 0
+        Me.numHourlyRate.TypeNumber = eTypeNumber.eCurrency
         Me.numHourlyRate.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'numTotalHours
@@ -586,7 +586,7 @@ Partial Class frmTrackerMasterTable
         Me.numHourlyCost.Size = New System.Drawing.Size(90, 20)
         Me.numHourlyCost.TabIndex = 6
         Me.numHourlyCost.Text = "0"
-        Me.numHourlyCost.TypeNumber = 0
+        Me.numHourlyCost.TypeNumber = eTypeNumber.eCurrency
         Me.numHourlyCost.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label19
@@ -609,7 +609,7 @@ Partial Class frmTrackerMasterTable
         Me.numDailyRate.Size = New System.Drawing.Size(80, 20)
         Me.numDailyRate.TabIndex = 8
         Me.numDailyRate.Text = "0"
-        Me.numDailyRate.TypeNumber = 0
+        Me.numDailyRate.TypeNumber = eTypeNumber.eCurrency
         Me.numDailyRate.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'numTotalDays
@@ -637,7 +637,7 @@ Partial Class frmTrackerMasterTable
         Me.numDailyCost.Size = New System.Drawing.Size(90, 20)
         Me.numDailyCost.TabIndex = 10
         Me.numDailyCost.Text = "0"
-        Me.numDailyCost.TypeNumber = 0
+        Me.numDailyCost.TypeNumber = eTypeNumber.eCurrency
         Me.numDailyCost.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label20
@@ -660,7 +660,7 @@ Partial Class frmTrackerMasterTable
         Me.numWeeklyRate.Size = New System.Drawing.Size(80, 20)
         Me.numWeeklyRate.TabIndex = 12
         Me.numWeeklyRate.Text = "0"
-        Me.numWeeklyRate.TypeNumber = 0
+        Me.numWeeklyRate.TypeNumber = eTypeNumber.eCurrency
         Me.numWeeklyRate.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'numTotalWeeks
@@ -688,7 +688,7 @@ Partial Class frmTrackerMasterTable
         Me.numWeeklyCost.Size = New System.Drawing.Size(90, 20)
         Me.numWeeklyCost.TabIndex = 14
         Me.numWeeklyCost.Text = "0"
-        Me.numWeeklyCost.TypeNumber = 0
+        Me.numWeeklyCost.TypeNumber = eTypeNumber.eCurrency
         Me.numWeeklyCost.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label21
@@ -711,7 +711,7 @@ Partial Class frmTrackerMasterTable
         Me.numMonthlyRate.Size = New System.Drawing.Size(80, 20)
         Me.numMonthlyRate.TabIndex = 16
         Me.numMonthlyRate.Text = "0"
-        Me.numMonthlyRate.TypeNumber = 0
+        Me.numMonthlyRate.TypeNumber = eTypeNumber.eCurrency
         Me.numMonthlyRate.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'numTotalMonths
@@ -739,7 +739,7 @@ Partial Class frmTrackerMasterTable
         Me.numMonthlyCost.Size = New System.Drawing.Size(90, 20)
         Me.numMonthlyCost.TabIndex = 18
         Me.numMonthlyCost.Text = "0"
-        Me.numMonthlyCost.TypeNumber = 0
+        Me.numMonthlyCost.TypeNumber = eTypeNumber.eCurrency
         Me.numMonthlyCost.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label22
@@ -762,7 +762,7 @@ Partial Class frmTrackerMasterTable
         Me.numTotalCost.Size = New System.Drawing.Size(90, 20)
         Me.numTotalCost.TabIndex = 20
         Me.numTotalCost.Text = "0"
-        Me.numTotalCost.TypeNumber = 0
+        Me.numTotalCost.TypeNumber = eTypeNumber.eCurrency
         Me.numTotalCost.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label23
@@ -785,7 +785,7 @@ Partial Class frmTrackerMasterTable
         Me.numDiscountPercent.Size = New System.Drawing.Size(80, 20)
         Me.numDiscountPercent.TabIndex = 22
         Me.numDiscountPercent.Text = "0"
-        Me.numDiscountPercent.TypeNumber = 3
+        Me.numDiscountPercent.TypeNumber = eTypeNumber.ePercent
         Me.numDiscountPercent.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'numDiscountCost
@@ -799,7 +799,7 @@ Partial Class frmTrackerMasterTable
         Me.numDiscountCost.Size = New System.Drawing.Size(90, 20)
         Me.numDiscountCost.TabIndex = 23
         Me.numDiscountCost.Text = "0"
-        Me.numDiscountCost.TypeNumber = 0
+        Me.numDiscountCost.TypeNumber = eTypeNumber.eCurrency
         Me.numDiscountCost.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label24
@@ -822,7 +822,7 @@ Partial Class frmTrackerMasterTable
         Me.numNetCost.Size = New System.Drawing.Size(90, 20)
         Me.numNetCost.TabIndex = 25
         Me.numNetCost.Text = "0"
-        Me.numNetCost.TypeNumber = 0
+        Me.numNetCost.TypeNumber = eTypeNumber.eCurrency
         Me.numNetCost.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'TabPage2
@@ -920,7 +920,7 @@ Partial Class frmTrackerMasterTable
         Me.numMoveOdometer.Size = New System.Drawing.Size(70, 20)
         Me.numMoveOdometer.TabIndex = 8
         Me.numMoveOdometer.Text = "0"
-        Me.numMoveOdometer.TypeNumber = 4
+        Me.numMoveOdometer.TypeNumber = eTypeNumber.eGeneral
         Me.numMoveOdometer.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label29
@@ -943,7 +943,7 @@ Partial Class frmTrackerMasterTable
         Me.numMoveHourMeter.Size = New System.Drawing.Size(70, 20)
         Me.numMoveHourMeter.TabIndex = 10
         Me.numMoveHourMeter.Text = "0"
-        Me.numMoveHourMeter.TypeNumber = 4
+        Me.numMoveHourMeter.TypeNumber = eTypeNumber.eGeneral
         Me.numMoveHourMeter.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label30
@@ -966,7 +966,7 @@ Partial Class frmTrackerMasterTable
         Me.numMoveOtherMeter.Size = New System.Drawing.Size(70, 20)
         Me.numMoveOtherMeter.TabIndex = 12
         Me.numMoveOtherMeter.Text = "0"
-        Me.numMoveOtherMeter.TypeNumber = 4
+        Me.numMoveOtherMeter.TypeNumber = eTypeNumber.eGeneral
         Me.numMoveOtherMeter.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'grpChangeLocation

@@ -260,7 +260,7 @@ Partial Class frmTransferEntry
 		Me.numTranNo.Size = New System.Drawing.Size(76, 20)
 		Me.numTranNo.TabIndex = 1
 		Me.numTranNo.Text = "$0"
-		Me.numTranNo.TypeNumber = 0
+		Me.numTranNo.TypeNumber = eTypeNumber.eCurrency
 		Me.numTranNo.Value = New Decimal(New Integer() {0, 0, 0, 0})
 		'
 		'dgParts
@@ -324,7 +324,7 @@ Partial Class frmTransferEntry
 		Me.numCostToLocation.Size = New System.Drawing.Size(76, 20)
 		Me.numCostToLocation.TabIndex = 3
 		Me.numCostToLocation.Text = "$0"
-		Me.numCostToLocation.TypeNumber = 0
+		Me.numCostToLocation.TypeNumber = eTypeNumber.eCurrency
 		Me.numCostToLocation.Value = New Decimal(New Integer() {0, 0, 0, 0})
 		'
 		'Label8
@@ -348,7 +348,7 @@ Partial Class frmTransferEntry
 		Me.numQtyToLocation.Size = New System.Drawing.Size(76, 20)
 		Me.numQtyToLocation.TabIndex = 1
 		Me.numQtyToLocation.Text = "$0"
-		Me.numQtyToLocation.TypeNumber = 0
+		Me.numQtyToLocation.TypeNumber = eTypeNumber.eCurrency
 		Me.numQtyToLocation.Value = New Decimal(New Integer() {0, 0, 0, 0})
 		'
 		'Label1
@@ -405,7 +405,7 @@ Partial Class frmTransferEntry
 		Me.numCostFromLocation.Size = New System.Drawing.Size(76, 20)
 		Me.numCostFromLocation.TabIndex = 3
 		Me.numCostFromLocation.Text = "$0"
-		Me.numCostFromLocation.TypeNumber = 0
+		Me.numCostFromLocation.TypeNumber = eTypeNumber.eCurrency
 		Me.numCostFromLocation.Value = New Decimal(New Integer() {0, 0, 0, 0})
 		'
 		'Label9
@@ -429,7 +429,7 @@ Partial Class frmTransferEntry
 		Me.numQtyFromLocation.Size = New System.Drawing.Size(76, 20)
 		Me.numQtyFromLocation.TabIndex = 1
 		Me.numQtyFromLocation.Text = "$0"
-		Me.numQtyFromLocation.TypeNumber = 0
+		Me.numQtyFromLocation.TypeNumber = eTypeNumber.eCurrency
 		Me.numQtyFromLocation.Value = New Decimal(New Integer() {0, 0, 0, 0})
 		'
 		'GroupBox2
@@ -464,7 +464,7 @@ Partial Class frmTransferEntry
 		Me.numQuantity.Size = New System.Drawing.Size(76, 20)
 		Me.numQuantity.TabIndex = 1
 		Me.numQuantity.Text = "$0"
-		Me.numQuantity.TypeNumber = 0
+		Me.numQuantity.TypeNumber = eTypeNumber.eCurrency
 		Me.numQuantity.Value = New Decimal(New Integer() {0, 0, 0, 0})
 		'
 		'Label19

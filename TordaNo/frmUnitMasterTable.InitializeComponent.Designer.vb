@@ -680,7 +680,7 @@ Partial Class frmUnitMasterTable
         Me.numRearAxleGVW.Size = New System.Drawing.Size(76, 20)
         Me.numRearAxleGVW.TabIndex = 5
         Me.numRearAxleGVW.Text = "$0"
-        Me.numRearAxleGVW.TypeNumber = 0
+        Me.numRearAxleGVW.TypeNumber = eTypeNumber.eCurrency
         Me.numRearAxleGVW.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'numFrontAxleGVW
@@ -694,7 +694,7 @@ Partial Class frmUnitMasterTable
         Me.numFrontAxleGVW.Size = New System.Drawing.Size(76, 20)
         Me.numFrontAxleGVW.TabIndex = 1
         Me.numFrontAxleGVW.Text = "$0"
-        Me.numFrontAxleGVW.TypeNumber = 0
+        Me.numFrontAxleGVW.TypeNumber = eTypeNumber.eCurrency
         Me.numFrontAxleGVW.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label33
@@ -753,7 +753,7 @@ Partial Class frmUnitMasterTable
         Me.numUnitHeight.Size = New System.Drawing.Size(76, 20)
         Me.numUnitHeight.TabIndex = 5
         Me.numUnitHeight.Text = "$0"
-        Me.numUnitHeight.TypeNumber = 0
+        Me.numUnitHeight.TypeNumber = eTypeNumber.eCurrency
         Me.numUnitHeight.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label25
@@ -777,7 +777,7 @@ Partial Class frmUnitMasterTable
         Me.numUnitLength.Size = New System.Drawing.Size(76, 20)
         Me.numUnitLength.TabIndex = 1
         Me.numUnitLength.Text = "$0"
-        Me.numUnitLength.TypeNumber = 0
+        Me.numUnitLength.TypeNumber = eTypeNumber.eCurrency
         Me.numUnitLength.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label26
@@ -801,7 +801,7 @@ Partial Class frmUnitMasterTable
         Me.numUnitWidth.Size = New System.Drawing.Size(76, 20)
         Me.numUnitWidth.TabIndex = 3
         Me.numUnitWidth.Text = "$0"
-        Me.numUnitWidth.TypeNumber = 0
+        Me.numUnitWidth.TypeNumber = eTypeNumber.eCurrency
         Me.numUnitWidth.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'GroupBox4
@@ -838,7 +838,7 @@ Partial Class frmUnitMasterTable
         Me.numNVW.Size = New System.Drawing.Size(76, 20)
         Me.numNVW.TabIndex = 3
         Me.numNVW.Text = "$0"
-        Me.numNVW.TypeNumber = 0
+        Me.numNVW.TypeNumber = eTypeNumber.eCurrency
         Me.numNVW.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label24
@@ -862,7 +862,7 @@ Partial Class frmUnitMasterTable
         Me.numGVW.Size = New System.Drawing.Size(76, 20)
         Me.numGVW.TabIndex = 1
         Me.numGVW.Text = "$0"
-        Me.numGVW.TypeNumber = 0
+        Me.numGVW.TypeNumber = eTypeNumber.eCurrency
         Me.numGVW.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'tabFuelMeters
@@ -1112,7 +1112,7 @@ Partial Class frmUnitMasterTable
         Me.numFuelMeterID.Size = New System.Drawing.Size(44, 20)
         Me.numFuelMeterID.TabIndex = 19
         Me.numFuelMeterID.Text = "$0"
-        Me.numFuelMeterID.TypeNumber = 0
+        Me.numFuelMeterID.TypeNumber = eTypeNumber.eCurrency
         Me.numFuelMeterID.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label59
@@ -1136,7 +1136,7 @@ Partial Class frmUnitMasterTable
         Me.numOtherMeterID.Size = New System.Drawing.Size(44, 20)
         Me.numOtherMeterID.TabIndex = 13
         Me.numOtherMeterID.Text = "$0"
-        Me.numOtherMeterID.TypeNumber = 0
+        Me.numOtherMeterID.TypeNumber = eTypeNumber.eCurrency
         Me.numOtherMeterID.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label58
@@ -1160,7 +1160,7 @@ Partial Class frmUnitMasterTable
         Me.numHourMeterID.Size = New System.Drawing.Size(44, 20)
         Me.numHourMeterID.TabIndex = 7
         Me.numHourMeterID.Text = "$0"
-        Me.numHourMeterID.TypeNumber = 0
+        Me.numHourMeterID.TypeNumber = eTypeNumber.eCurrency
         Me.numHourMeterID.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label57
@@ -1184,7 +1184,7 @@ Partial Class frmUnitMasterTable
         Me.numOdometerID.Size = New System.Drawing.Size(44, 20)
         Me.numOdometerID.TabIndex = 1
         Me.numOdometerID.Text = "$0"
-        Me.numOdometerID.TypeNumber = 0
+        Me.numOdometerID.TypeNumber = eTypeNumber.eCurrency
         Me.numOdometerID.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label56
@@ -1208,7 +1208,7 @@ Partial Class frmUnitMasterTable
         Me.numLastOtherMeter.Size = New System.Drawing.Size(76, 20)
         Me.numLastOtherMeter.TabIndex = 17
         Me.numLastOtherMeter.Text = "$0.00"
-        Me.numLastOtherMeter.TypeNumber = 0
+        Me.numLastOtherMeter.TypeNumber = eTypeNumber.eCurrency
         Me.numLastOtherMeter.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label22
@@ -1232,7 +1232,7 @@ Partial Class frmUnitMasterTable
         Me.numLastHourMeter.Size = New System.Drawing.Size(76, 20)
         Me.numLastHourMeter.TabIndex = 11
         Me.numLastHourMeter.Text = "$0.00"
-        Me.numLastHourMeter.TypeNumber = 0
+        Me.numLastHourMeter.TypeNumber = eTypeNumber.eCurrency
         Me.numLastHourMeter.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label20
@@ -1256,7 +1256,7 @@ Partial Class frmUnitMasterTable
         Me.numLastOdometer.Size = New System.Drawing.Size(76, 20)
         Me.numLastOdometer.TabIndex = 5
         Me.numLastOdometer.Text = "$0.00"
-        Me.numLastOdometer.TypeNumber = 0
+        Me.numLastOdometer.TypeNumber = eTypeNumber.eCurrency
         Me.numLastOdometer.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label19
@@ -1280,7 +1280,7 @@ Partial Class frmUnitMasterTable
         Me.numLastFuelMeter.Size = New System.Drawing.Size(76, 20)
         Me.numLastFuelMeter.TabIndex = 23
         Me.numLastFuelMeter.Text = "$0.00"
-        Me.numLastFuelMeter.TypeNumber = 0
+        Me.numLastFuelMeter.TypeNumber = eTypeNumber.eCurrency
         Me.numLastFuelMeter.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label21
@@ -1328,7 +1328,7 @@ Partial Class frmUnitMasterTable
         Me.numSalePrice.Size = New System.Drawing.Size(76, 20)
         Me.numSalePrice.TabIndex = 3
         Me.numSalePrice.Text = "$0"
-        Me.numSalePrice.TypeNumber = 0
+        Me.numSalePrice.TypeNumber = eTypeNumber.eCurrency
         Me.numSalePrice.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label44
@@ -1417,7 +1417,7 @@ Partial Class frmUnitMasterTable
         Me.numMarketValue.Size = New System.Drawing.Size(76, 20)
         Me.numMarketValue.TabIndex = 17
         Me.numMarketValue.Text = "$0"
-        Me.numMarketValue.TypeNumber = 0
+        Me.numMarketValue.TypeNumber = eTypeNumber.eCurrency
         Me.numMarketValue.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'numOrigionalMeter
@@ -1431,7 +1431,7 @@ Partial Class frmUnitMasterTable
         Me.numOrigionalMeter.Size = New System.Drawing.Size(76, 20)
         Me.numOrigionalMeter.TabIndex = 15
         Me.numOrigionalMeter.Text = "$0"
-        Me.numOrigionalMeter.TypeNumber = 0
+        Me.numOrigionalMeter.TypeNumber = eTypeNumber.eCurrency
         Me.numOrigionalMeter.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label39
@@ -1470,7 +1470,7 @@ Partial Class frmUnitMasterTable
         Me.numPayment.Size = New System.Drawing.Size(76, 20)
         Me.numPayment.TabIndex = 11
         Me.numPayment.Text = "$0"
-        Me.numPayment.TypeNumber = 0
+        Me.numPayment.TypeNumber = eTypeNumber.eCurrency
         Me.numPayment.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label38
@@ -1494,7 +1494,7 @@ Partial Class frmUnitMasterTable
         Me.numResidualValue.Size = New System.Drawing.Size(76, 20)
         Me.numResidualValue.TabIndex = 9
         Me.numResidualValue.Text = "$0"
-        Me.numResidualValue.TypeNumber = 0
+        Me.numResidualValue.TypeNumber = eTypeNumber.eCurrency
         Me.numResidualValue.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label37
@@ -1518,7 +1518,7 @@ Partial Class frmUnitMasterTable
         Me.numPurchasePrice.Size = New System.Drawing.Size(76, 20)
         Me.numPurchasePrice.TabIndex = 7
         Me.numPurchasePrice.Text = "$0"
-        Me.numPurchasePrice.TypeNumber = 0
+        Me.numPurchasePrice.TypeNumber = eTypeNumber.eCurrency
         Me.numPurchasePrice.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label36
@@ -1542,7 +1542,7 @@ Partial Class frmUnitMasterTable
         Me.numTerm.Size = New System.Drawing.Size(76, 20)
         Me.numTerm.TabIndex = 5
         Me.numTerm.Text = "$0"
-        Me.numTerm.TypeNumber = 0
+        Me.numTerm.TypeNumber = eTypeNumber.eCurrency
         Me.numTerm.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label35
@@ -1640,7 +1640,7 @@ Partial Class frmUnitMasterTable
         Me.numExtendedWarrantyHourMeter.Size = New System.Drawing.Size(76, 20)
         Me.numExtendedWarrantyHourMeter.TabIndex = 5
         Me.numExtendedWarrantyHourMeter.Text = "$0"
-        Me.numExtendedWarrantyHourMeter.TypeNumber = 0
+        Me.numExtendedWarrantyHourMeter.TypeNumber = eTypeNumber.eCurrency
         Me.numExtendedWarrantyHourMeter.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'dExtendedWarrantyExpiration
@@ -1684,7 +1684,7 @@ Partial Class frmUnitMasterTable
         Me.numExtendedWarrantyOdometer.Size = New System.Drawing.Size(76, 20)
         Me.numExtendedWarrantyOdometer.TabIndex = 3
         Me.numExtendedWarrantyOdometer.Text = "$0"
-        Me.numExtendedWarrantyOdometer.TypeNumber = 0
+        Me.numExtendedWarrantyOdometer.TypeNumber = eTypeNumber.eCurrency
         Me.numExtendedWarrantyOdometer.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'GroupBox8
@@ -1723,7 +1723,7 @@ Partial Class frmUnitMasterTable
         Me.numStandardWarrantyHourMeter.Size = New System.Drawing.Size(76, 20)
         Me.numStandardWarrantyHourMeter.TabIndex = 5
         Me.numStandardWarrantyHourMeter.Text = "$0"
-        Me.numStandardWarrantyHourMeter.TypeNumber = 0
+        Me.numStandardWarrantyHourMeter.TypeNumber = eTypeNumber.eCurrency
         Me.numStandardWarrantyHourMeter.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'dStandardWarrantyExpiration
@@ -1765,7 +1765,7 @@ Partial Class frmUnitMasterTable
         Me.numStandardWarrantyOdometer.Size = New System.Drawing.Size(76, 20)
         Me.numStandardWarrantyOdometer.TabIndex = 3
         Me.numStandardWarrantyOdometer.Text = "$0"
-        Me.numStandardWarrantyOdometer.TypeNumber = 0
+        Me.numStandardWarrantyOdometer.TypeNumber = eTypeNumber.eCurrency
         Me.numStandardWarrantyOdometer.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'GroupBox7
@@ -1845,7 +1845,7 @@ Partial Class frmUnitMasterTable
         Me.numInsurancePremium.Size = New System.Drawing.Size(76, 20)
         Me.numInsurancePremium.TabIndex = 7
         Me.numInsurancePremium.Text = "$0"
-        Me.numInsurancePremium.TypeNumber = 0
+        Me.numInsurancePremium.TypeNumber = eTypeNumber.eCurrency
         Me.numInsurancePremium.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label47

@@ -83,7 +83,7 @@ Partial Class frmUnitMeterTable
         Me.numMeterNumber.Size = New System.Drawing.Size(40, 20)
         Me.numMeterNumber.TabIndex = 7
         Me.numMeterNumber.Text = "$0"
-        Me.numMeterNumber.TypeNumber = 0
+        Me.numMeterNumber.TypeNumber = eTypeNumber.eCurrency
         Me.numMeterNumber.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label6
@@ -167,7 +167,7 @@ Partial Class frmUnitMeterTable
         Me.numLastReading.Size = New System.Drawing.Size(84, 20)
         Me.numLastReading.TabIndex = 13
         Me.numLastReading.Text = "$0"
-        Me.numLastReading.TypeNumber = 0
+        Me.numLastReading.TypeNumber = eTypeNumber.eCurrency
         Me.numLastReading.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'Label2

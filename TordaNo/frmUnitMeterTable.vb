@@ -112,7 +112,7 @@ Public Class frmUnitMeterTable
             ' These settings replace the designer values (TypeNumber 0, Text "$0"), so edits to
             ' them in the designer have no effect.
             numMeterNumber.Decimals = 0
-            numMeterNumber.TypeNumber = 1
+            numMeterNumber.TypeNumber = eTypeNumber.eInteger
             numMeterNumber.Text = "0"
             dStartDate.Enabled = False
             dStopDate.Enabled = False
@@ -123,7 +123,7 @@ Public Class frmUnitMeterTable
             numLastReading.Enabled = False
             ' One decimal place, because the reading is held as a Single and may be fractional.
             numLastReading.Decimals = 1
-            numLastReading.TypeNumber = 2
+            numLastReading.TypeNumber = eTypeNumber.eDouble
             numLastReading.Text = "0"
 
             ' Create all SQL Lists based on the base class

@@ -270,7 +270,7 @@ Partial Public Class frmVendorHistory
             rbRepairCode.Checked = True
             ' These replace the designer values before the saved limit is loaded into the control.
             numMaxUnits.Decimals = 0
-            numMaxUnits.TypeNumber = 1
+            numMaxUnits.TypeNumber = eTypeNumber.eInteger
             numMaxUnits.Text = modWindowLocation.MaxRecords(strWindowName).ToString
 
             txtPostalCode.Focus()
