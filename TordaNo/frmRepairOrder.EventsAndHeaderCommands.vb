@@ -40,16 +40,16 @@ Partial Public Class frmRepairOrder
                     ' being left is saved before switching. Panel 0 has no case here because the
                     ' header is saved just below.
                     Select Case ActivePanel
-                        Case 1
+                        Case eActivePanel.RepairCodes
                             SaveDetail()
-                        Case 2
+                        Case eActivePanel.Labor
                             Select Case clsDetail.fldB_InsideRepair
                                 Case False
                                     SaveVendor()
                                 Case bFXRepairOrder
                                     SaveLabor()
                             End Select
-                        Case 3
+                        Case eActivePanel.Parts
                             SavePart()
                     End Select
                 End If
@@ -66,7 +66,7 @@ Partial Public Class frmRepairOrder
             'that prepares it for display of this level of data
             DetailLevel = False
             FormMode = eFormMode.BrowseMode
-            ActivePanel = 0
+            ActivePanel = eActivePanel.GeneralInfo
             'gives the combo box focus
             MainToolBar.FocusCriteria()
         Catch SQLError As SqlException
@@ -102,18 +102,18 @@ Partial Public Class frmRepairOrder
                     If Not Validate() Then Exit Sub
 
                     Select Case ActivePanel
-                        Case 0
+                        Case eActivePanel.GeneralInfo
                             ' Leaving the header may change the unit, so the customer markup above
                             ' is looked up before this save.
                             SaveHeader()
-                        Case 2
+                        Case eActivePanel.Labor
                             Select Case clsDetail.fldB_InsideRepair
                                 Case False
                                     SaveVendor()
                                 Case bFXRepairOrder
                                     SaveLabor()
                             End Select
-                        Case 3
+                        Case eActivePanel.Parts
                             SavePart()
                     End Select
                 End If
@@ -122,7 +122,7 @@ Partial Public Class frmRepairOrder
 
             ' Details are reloaded only when arriving from the header. Coming back from labor,
             ' vendor or parts saves the loaded detail set and keeps its position.
-            If iPreviousPanel = 0 Then
+            If iPreviousPanel = eActivePanel.GeneralInfo Then
                 'add pm checkout time
                 If Not Posted And FormMode = eFormMode.BrowseMode Then
                     ' PM checkout time is added only for an unposted order that is in Browse mode
@@ -151,7 +151,7 @@ Partial Public Class frmRepairOrder
 
             'set this form into a mode
             'that prepares it for display of this level of data
-            ActivePanel = 1
+            ActivePanel = eActivePanel.RepairCodes
             DetailLevel = True
             FormMode = eFormMode.BrowseMode
             FocusGrid(dgRepairCodes)
@@ -184,9 +184,9 @@ Partial Public Class frmRepairOrder
                     'store the unsaved data
 
                     Select Case ActivePanel
-                        Case 1
+                        Case eActivePanel.RepairCodes
                             SaveDetail()
-                        Case 3
+                        Case eActivePanel.Parts
                             SavePart()
                     End Select
                 End If
@@ -194,7 +194,7 @@ Partial Public Class frmRepairOrder
 
             ' Moves the detail binding to the grid's selected row so the criteria below use the
             ' repair code the user picked.
-            If iPreviousPanel = 1 Then
+            If iPreviousPanel = eActivePanel.RepairCodes Then
                 'perform a load recordset here also
                 clsDetail.BindMgr.Position = dgRepairCodes.CurrentRowIndex
             End If
@@ -245,7 +245,7 @@ Partial Public Class frmRepairOrder
 
             'set this form into a mode
             'that prepares it for display of this level of data
-            ActivePanel = 2
+            ActivePanel = eActivePanel.Labor
             DetailLevel = True
             FormMode = eFormMode.BrowseMode
             FocusGrid(dgLaborVendor)
@@ -277,9 +277,9 @@ Partial Public Class frmRepairOrder
                     If Not Validate() Then Exit Sub
 
                     Select Case ActivePanel
-                        Case 1
+                        Case eActivePanel.RepairCodes
                             SaveDetail()
-                        Case 2
+                        Case eActivePanel.Labor
                             Select Case clsDetail.fldB_InsideRepair
                                 Case False
                                     SaveVendor()
@@ -293,7 +293,7 @@ Partial Public Class frmRepairOrder
             End If
 
             objTable = clsParts
-            If iprevPanel = 1 Then
+            If iprevPanel = eActivePanel.RepairCodes Then
                 'perform a load recordset here also
                 clsDetail.BindMgr.Position = dgRepairCodes.CurrentRowIndex
             End If
@@ -309,7 +309,7 @@ Partial Public Class frmRepairOrder
 
             'set this form into a mode
             'that prepares it for display of this level of data
-            ActivePanel = 3
+            ActivePanel = eActivePanel.Parts
             DetailLevel = True
             FormMode = eFormMode.BrowseMode
             FocusGrid(dgParts)
@@ -430,7 +430,7 @@ Partial Public Class frmRepairOrder
         ' The repair codes button stays disabled while that panel is already shown, or when there
         ' is no header to drill into.
         If value > 0 Then
-            If ActivePanel <> 1 Then
+            If ActivePanel <> eActivePanel.RepairCodes Then
                 btnRepairCodes.Enabled = True
                 mnuRepairCodes.Enabled = True
             Else

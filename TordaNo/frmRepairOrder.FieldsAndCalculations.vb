@@ -16,7 +16,7 @@ Partial Public Class frmRepairOrder
 
 #Region " Private Fields "
 
-    Private intActivePanel As Integer = 0
+    Private intActivePanel As Integer = eActivePanel.GeneralInfo
     Private mnuGeneralInfo As New MenuItem
     Private mnuRepairCodes As New MenuItem
     Private mnuLaborVendor As New MenuItem

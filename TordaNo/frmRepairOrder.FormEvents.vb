@@ -15,11 +15,11 @@ Partial Public Class frmRepairOrder
            ' Panels are numbered 0 general info, 1 repair codes, 2 labor or vendor, 3 parts; any
            ' other value enables nothing.
            Select Case ActivePanel
-               Case 0
+               Case eActivePanel.GeneralInfo
                    EnableHeader(bEnabled)
-               Case 1
+               Case eActivePanel.RepairCodes
                    EnableDetail(bEnabled)
-               Case 2
+               Case eActivePanel.Labor
                    Select Case clsDetail.fldB_InsideRepair
                        Case False
                            EnableVendor(bEnabled)
@@ -29,7 +29,7 @@ Partial Public Class frmRepairOrder
                        Case bResult
                            EnableLabor(bEnabled)
                    End Select
-               Case 3
+               Case eActivePanel.Parts
                    EnableParts(bEnabled)
            End Select
 
@@ -55,17 +55,17 @@ Partial Public Class frmRepairOrder
            ' The help topic follows the visible panel; panel 2 picks the inside or outside repair
            ' topic from the current detail row, and any other panel gets the general topic.
            Select Case ActivePanel
-               Case 0
+               Case eActivePanel.GeneralInfo
                    Me.HelpProvider1.SetHelpKeyword(Me, "General Information - Repair Order")
-               Case 1
+               Case eActivePanel.RepairCodes
                    Me.HelpProvider1.SetHelpKeyword(Me, "Repair Codes - Repair Order")
-               Case 2
+               Case eActivePanel.Labor
                    If clsDetail.fldB_InsideRepair Then
                        Me.HelpProvider1.SetHelpKeyword(Me, "Labor/Vendor - Inside Repair Order")
                    Else
                        Me.HelpProvider1.SetHelpKeyword(Me, "Labor/Vendor - Outside Repair Order")
                    End If
-               Case 3
+               Case eActivePanel.Parts
                    Me.HelpProvider1.SetHelpKeyword(Me, "Part Information - Repair Order")
                Case Else
                    Me.HelpProvider1.SetHelpKeyword(Me, "Repair Order System")
@@ -161,7 +161,7 @@ Partial Public Class frmRepairOrder
            Me.Width = 790
            Me.Height = 430
 
-           ActivePanel = 0
+           ActivePanel = eActivePanel.GeneralInfo
            DetailLevel = False
            Posted = False
 
@@ -465,7 +465,7 @@ Partial Public Class frmRepairOrder
 		
 		' Repair codes can be reached only when a header record exists and panel 0 is active.
 		If clsHeader.RecordCount > 0 Then
-			If ActivePanel = 0 Then
+			If ActivePanel = eActivePanel.GeneralInfo Then
 				btnRepairCodes.Enabled = True
 				mnuRepairCodes.Enabled = True
 			Else

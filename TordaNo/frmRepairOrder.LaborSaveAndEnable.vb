@@ -724,13 +724,13 @@ Partial Public Class frmRepairOrder
             ' labor/vendor and 3 parts; any other value is stored but shows nothing.
             intActivePanel = Value
             Select Case Value
-                Case 0
+                Case eActivePanel.GeneralInfo
                     ShowHeaderPanel()
-                Case 1
+                Case eActivePanel.RepairCodes
                     ShowRepairCodePanel()
-                Case 2
+                Case eActivePanel.Labor
                     ShowLaborPanel()
-                Case 3
+                Case eActivePanel.Parts
                     ShowPartsPanel()
             End Select
 

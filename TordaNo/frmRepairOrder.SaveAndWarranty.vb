@@ -613,65 +613,65 @@ Partial Public Class frmRepairOrder
 		' Panel indexes 0 to 3 map to header, detail, labor and parts. Any other index does
 		' nothing.
 		Select Case Me.ActivePanel
-			Case 0
+			Case eActivePanel.GeneralInfo
 				HeaderNewCommand()
-			Case 1
+			Case eActivePanel.RepairCodes
 				DetailNewCommand()
-			Case 2
+			Case eActivePanel.Labor
 				LaborNewCommand()
-			Case 3
+			Case eActivePanel.Parts
 				PartNewCommand()
 		End Select
 	End Sub
 
 	Protected Overrides Sub EditCommand()
 		Select Case Me.ActivePanel
-			Case 0
+			Case eActivePanel.GeneralInfo
 				HeaderEditCommand()
-			Case 1
+			Case eActivePanel.RepairCodes
 				DetailEditCommand()
-			Case 2
+			Case eActivePanel.Labor
 				LaborEditCommand()
-			Case 3
+			Case eActivePanel.Parts
 				PartEditCommand()
 		End Select
 	End Sub
 
 	Protected Overrides Sub SaveCommand()
 		Select Case Me.ActivePanel
-			Case 0
+			Case eActivePanel.GeneralInfo
 				HeaderSaveCommand()
-			Case 1
+			Case eActivePanel.RepairCodes
 				DetailSaveCommand()
-			Case 2
+			Case eActivePanel.Labor
 				LaborSaveCommand()
-			Case 3
+			Case eActivePanel.Parts
 				PartSaveCommand()
 		End Select
 	End Sub
 
 	Protected Overrides Sub UndoCommand()
 		Select Case Me.ActivePanel
-			Case 0
+			Case eActivePanel.GeneralInfo
 				HeaderUndoCommand()
-			Case 1
+			Case eActivePanel.RepairCodes
 				DetailUndoCommand()
-			Case 2
+			Case eActivePanel.Labor
 				LaborUndoCommand()
-			Case 3
+			Case eActivePanel.Parts
 				PartUndoCommand()
 		End Select
 	End Sub
 
 	Protected Overrides Sub DeleteCommand()
 		Select Case Me.ActivePanel
-			Case 0
+			Case eActivePanel.GeneralInfo
 				HeaderDeleteCommand()
-			Case 1
+			Case eActivePanel.RepairCodes
 				DetailDeleteCommand()
-			Case 2
+			Case eActivePanel.Labor
 				LaborDeleteCommand()
-			Case 3
+			Case eActivePanel.Parts
 				PartDeleteCommand()
 		End Select
 	End Sub
