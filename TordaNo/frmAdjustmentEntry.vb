@@ -430,7 +430,7 @@ Partial Public Class frmAdjustmentEntry
 
         ' The detail set is loaded before DataGridBasics and SetDataGrid configure dgParts.
         clsDetail.Criteria = "0"
-        clsDetail.LoadRecordSet(3)
+        clsDetail.LoadRecordSet(eLookType.eBrowse)
 
         clsDetail.DataGridBasics(dgParts, "NONE")
         clsDetail.SetDataGrid(dgParts)
@@ -746,7 +746,7 @@ Partial Public Class frmAdjustmentEntry
     Private Sub GetDetail()
         clsDetail.Transaction = clsHeader.Transaction
         clsDetail.Criteria = clsHeader.fldIntAdjustmentHeaderID.ToString
-        clsDetail.LoadRecordSet(3)
+        clsDetail.LoadRecordSet(eLookType.eBrowse)
         dgParts.DataSource = clsDetail.DataTable
     End Sub
 

@@ -62,7 +62,7 @@ Public Class frmCreateRecurringCharges
         clsSYS.SQLConnection = SQLConnection
         clsSYS.SystemID = SystemID
         clsSYS.InitializeClass()
-        clsSYS.LoadRecordSet(3)
+        clsSYS.LoadRecordSet(eLookType.eBrowse)
         ' Shows the first of the month in which charges were last created.
         DateTemp = clsSYS.fldDateLastRecurringCharges.Month.ToString & "/01/" & clsSYS.fldDateLastRecurringCharges.Year.ToString
         Me.lblLastMonthEnd.Text = "LAST MONTH END DATE:  " & DateTemp.ToShortDateString

@@ -215,7 +215,7 @@ Partial Public Class frmInventoryMasterTable
                 clsFind.InitializeClass()
                 clsFind.fldIntPartID = Me.lookPartCode.PrimaryKey
                 clsFind.fldIntLocationID = Me.lookLocationCode.PrimaryKey
-                clsFind.LoadRecordSet(2)
+                clsFind.LoadRecordSet(eLookType.eCode)
                 If clsFind.RecordCount > 0 Then
                     MessageBox.Show("This part is already in inventory at this location.", _
                     "DrabeDexVB.Net", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, _

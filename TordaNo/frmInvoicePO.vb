@@ -257,7 +257,7 @@ Public Class frmInvoicePO
         ' Criteria "0" loads the lines of invoice 0, so the grid can be formatted before any
         ' invoice is chosen.
         clsDetail.Criteria = "0"
-        clsDetail.LoadRecordSet(3)
+        clsDetail.LoadRecordSet(eLookType.eBrowse)
         clsDetail.DataGridBasics(dgParts, "NONE")
         clsDetail.SetDataGrid(dgParts)
 
@@ -332,7 +332,7 @@ Public Class frmInvoicePO
     Private Sub GetDetail()
         'Fill datatable with the lines of the invoice shown.
         clsDetail.Criteria = clsHeader.fldIntInvoiceHeaderID.ToString
-        clsDetail.LoadRecordSet(3)
+        clsDetail.LoadRecordSet(eLookType.eBrowse)
         dgParts.DataSource = clsDetail.DataTable
     End Sub
 

@@ -215,7 +215,7 @@ Public Class frmNewMeter : Inherits System.Windows.Forms.Form
     Private Function LoadUnit() As Boolean
         If lookUnitCode.Text = Space(0) Then Return False
         clsUnit.Criteria = lookUnitCode.Text
-        clsUnit.LoadRecordSet(3)
+        clsUnit.LoadRecordSet(eLookType.eBrowse)
         Return clsUnit.RecordCount > 0
     End Function
 

@@ -422,7 +422,7 @@ Public Class frmPurchaseOrder
         ' Criteria "0" loads the lines of header ID 0, so the grid can be formatted before any
         ' order is chosen.
         clsDetail.Criteria = "0"
-        clsDetail.LoadRecordSet(3)
+        clsDetail.LoadRecordSet(eLookType.eBrowse)
         clsDetail.DataGridBasics(dgParts, "NONE")
         clsDetail.SetDataGrid(dgParts)
 
@@ -679,7 +679,7 @@ Public Class frmPurchaseOrder
         'Fill datatable with the lines of the order shown.
         clsDetail.Transaction = clsHeader.Transaction
         clsDetail.Criteria = clsHeader.fldIntPOHeaderID.ToString
-        clsDetail.LoadRecordSet(3)
+        clsDetail.LoadRecordSet(eLookType.eBrowse)
         dgParts.DataSource = clsDetail.DataTable
     End Sub
 

@@ -420,7 +420,7 @@ Public Class frmReceiveInventory
         ' Criteria "0" loads the lines of header ID 0, so the grid can be formatted before any
         ' receipt is chosen.
         clsDetail.Criteria = "0"
-        clsDetail.LoadRecordSet(3)
+        clsDetail.LoadRecordSet(eLookType.eBrowse)
         clsDetail.DataGridBasics(dgParts, "NONE")
         clsDetail.SetDataGrid(dgParts)
 
@@ -750,7 +750,7 @@ Public Class frmReceiveInventory
         'Fill datatable with the lines of the receipt shown.
         clsDetail.Transaction = clsHeader.Transaction
         clsDetail.Criteria = clsHeader.fldIntReceiveInventoryHeaderID.ToString
-        clsDetail.LoadRecordSet(3)
+        clsDetail.LoadRecordSet(eLookType.eBrowse)
         dgParts.DataSource = clsDetail.DataTable
     End Sub
 

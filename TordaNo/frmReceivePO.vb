@@ -632,7 +632,7 @@ Public Class frmReceivePO
         'load the detail recordset and grid only 
         'only needs to be done once
         clsDetail.Criteria = "0"
-        clsDetail.LoadRecordSet(3)
+        clsDetail.LoadRecordSet(eLookType.eBrowse)
         clsDetail.DataGridBasics(dgParts, "NONE")
         clsDetail.SetDataGrid(dgParts)
 
@@ -1015,7 +1015,7 @@ Public Class frmReceivePO
         'Get the detail recordset
         clsDetail.Transaction = clsHeader.Transaction
         clsDetail.Criteria = clsHeader.fldIntReceivePOHeaderID.ToString
-        clsDetail.LoadRecordSet(3)
+        clsDetail.LoadRecordSet(eLookType.eBrowse)
         dgParts.DataSource = clsDetail.DataTable
     End Sub
 

@@ -88,7 +88,7 @@ Partial Public Class frmRepairOrder
 
             ' Loads the detail lines of this header only.
             clsDetail.Criteria = clsHeader.fldIntROHeaderID.ToString
-            clsDetail.LoadRecordSet(3)
+            clsDetail.LoadRecordSet(eLookType.eBrowse)
 
             ' The counter is not an index. MoveNextRec at the end of each pass advances the
             ' current row, so the fields read in the body belong to that row. With no detail rows
@@ -100,7 +100,7 @@ Partial Public Class frmRepairOrder
                 If clsDetail.fldB_InsideRepair Then
                     ' Loads the parts of the current detail line only.
                     clsParts.Criteria = clsDetail.fldIntRODetailID.ToString
-                    clsParts.LoadRecordSet(3)
+                    clsParts.LoadRecordSet(eLookType.eBrowse)
                     For i = 1 To clsParts.RecordCount
                         ' Non-inventory parts post nothing; the loop still advances past them.
                         If clsParts.fldB_InventoryPart Then
@@ -502,7 +502,7 @@ Partial Public Class frmRepairOrder
 
                 If clsDetail.fldB_InsideRepair Then
                     clsParts.Criteria = clsDetail.fldIntRODetailID.ToString
-                    clsParts.LoadRecordSet(3)
+                    clsParts.LoadRecordSet(eLookType.eBrowse)
                     For lngCount = 1 To clsParts.RecordCount
                         If clsParts.fldB_InventoryPart Then
 

@@ -132,7 +132,7 @@ Partial Public Class frmRepairOrder
 
                 'header ID drill-down
                 clsDetail.Criteria = clsHeader.fldIntROHeaderID.ToString
-                clsDetail.LoadRecordSet(3)
+                clsDetail.LoadRecordSet(eLookType.eBrowse)
 
                 ' Both rates depend only on the header's tax code and unit, so they are refreshed
                 ' only on the header-to-detail switch.
@@ -207,7 +207,7 @@ Partial Public Class frmRepairOrder
             ' source and enabled fields are switched on every entry.
             If clsDetail.fldB_InsideRepair Then
                 clsLabor.Criteria = clsDetail.fldIntRODetailID.ToString
-                clsLabor.LoadRecordSet(3)
+                clsLabor.LoadRecordSet(eLookType.eBrowse)
                 dgLaborVendor.DataSource = clsLabor.DataTable
 
                 'method call to pass employeeTable information to the lookup user control
@@ -224,7 +224,7 @@ Partial Public Class frmRepairOrder
                 chkLaborTaxable.Visible = False
             Else
                 clsVendor.Criteria = clsDetail.fldIntRODetailID.ToString
-                clsVendor.LoadRecordSet(3)
+                clsVendor.LoadRecordSet(eLookType.eBrowse)
                 dgLaborVendor.DataSource = clsVendor.DataTable
 
                 'method call to pass vendorTable information to the lookup user control
@@ -303,7 +303,7 @@ Partial Public Class frmRepairOrder
             IsInventoryLocation = clsROCommon.IsInventoryLocation(clsDetail.fldIntLocationID)
 
             clsParts.Criteria = clsDetail.fldIntRODetailID.ToString
-            clsParts.LoadRecordSet(3)
+            clsParts.LoadRecordSet(eLookType.eBrowse)
             dgParts.DataSource = clsParts.DataTable
 
 

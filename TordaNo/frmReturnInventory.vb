@@ -484,7 +484,7 @@ Public Class frmReturnInventory
 		clsDetail.Criteria = "0"
 		' Criteria "0" loads the details of header ID 0, so the grid can be formatted before any
 		' return is chosen.
-		clsDetail.LoadRecordSet(3)
+		clsDetail.LoadRecordSet(eLookType.eBrowse)
 		clsDetail.DataGridBasics(dgParts, "NONE")
 		clsDetail.SetDataGrid(dgParts)
 
@@ -838,7 +838,7 @@ Public Class frmReturnInventory
         ' The detail criteria is the header ID, so header ID 0 selects the same set that the Load
         ' step uses.
         clsDetail.Criteria = clsHeader.fldIntReturnHeaderID.ToString
-        clsDetail.LoadRecordSet(3)
+        clsDetail.LoadRecordSet(eLookType.eBrowse)
         dgParts.DataSource = clsDetail.DataTable
     End Sub
 

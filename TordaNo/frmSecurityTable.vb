@@ -44,19 +44,19 @@ Public Class frmSecurityTable
         DetachGrids()
 
         clsPermission.Criteria = clsTable.fldIntSecurityID.ToString
-        clsPermission.LoadRecordSet(3)
+        clsPermission.LoadRecordSet(eLookType.eBrowse)
         dgPermissions.DataSource = clsPermission.DataTable
 
         clsReports.Criteria = clsTable.fldIntSecurityID.ToString
-        clsReports.LoadRecordSet(3)
+        clsReports.LoadRecordSet(eLookType.eBrowse)
         dgReports.DataSource = clsReports.DataTable
 
         clsUtilities.Criteria = clsTable.fldIntSecurityID.ToString
-        clsUtilities.LoadRecordSet(3)
+        clsUtilities.LoadRecordSet(eLookType.eBrowse)
         dgUtilities.DataSource = clsUtilities.DataTable
 
         clsOther.Criteria = clsTable.fldIntSecurityID.ToString
-        clsOther.LoadRecordSet(3)
+        clsOther.LoadRecordSet(eLookType.eBrowse)
         dgOther.DataSource = clsOther.DataTable
 
     End Sub

@@ -315,7 +315,7 @@ Public Class frmStandard
             ' The toolbar criteria are copied to the table before the reload so the new record set
             ' uses them.
             objTable.Criteria = MainToolBar.Criteria
-            objTable.LoadRecordSet(3)
+            objTable.LoadRecordSet(eLookType.eBrowse)
             ' Assigning FormMode to itself is how the menus and toolbar are recomputed after the
             ' record count changes; the setter has no same-value check.
             FormMode = FormMode

@@ -131,7 +131,7 @@ Public Class frmSuppliesEntry
 
         'Populate data for basic grid 
         clsDetail.Criteria = "0"
-        clsDetail.LoadRecordSet(3)
+        clsDetail.LoadRecordSet(eLookType.eBrowse)
         clsDetail.DataGridBasics(dgParts, "NONE")
 
         'Set current datagrid 
@@ -747,7 +747,7 @@ Public Class frmSuppliesEntry
         ' they are enlisted in it. The detail read therefore borrows the header's transaction.
         clsDetail.Transaction = clsHeader.Transaction
         clsDetail.Criteria = clsHeader.fldIntSuppliesHeaderID.ToString
-        clsDetail.LoadRecordSet(3)
+        clsDetail.LoadRecordSet(eLookType.eBrowse)
         dgParts.DataSource = clsDetail.DataTable
     End Sub
 

@@ -229,7 +229,7 @@ Public Class frmSystemControlTable
         CreateTabPages(tabSystemControl)
 
         Try
-            clsTable.LoadRecordSet(3)
+            clsTable.LoadRecordSet(eLookType.eBrowse)
         Catch SQLError As SqlException
             Dim DisplayErrorForm As New frmDisplayError
             DisplayErrorForm.SQLError = SQLError

@@ -42,7 +42,7 @@ Partial Public Class frmUnitMasterTable
             clsSystemControl.SQLConnection = SQLConnection
             clsSystemControl.SystemID = SystemID
             clsSystemControl.InitializeClass()
-            clsSystemControl.LoadRecordSet(3)
+            clsSystemControl.LoadRecordSet(eLookType.eBrowse)
             lblUserName1.Text = clsSystemControl.fldUserName1
             lblUserName2.Text = clsSystemControl.fldUserName2
             lblUserName3.Text = clsSystemControl.fldUserName3
