@@ -24,7 +24,7 @@ Partial Public Class frmMain
         ' security ID. Swapping the two lines would fill DataTable from whatever Criteria was set
         ' earlier.
         clsReports.Criteria = lngSecurityID.ToString
-        clsReports.LoadRecordSet(3)
+        clsReports.LoadRecordSet(FWShared.eLookType.eBrowse)
 
         ' An empty table leaves every report menu item unchanged. When several rows name the same
         ' item, the row that comes later in the table decides its final state.
@@ -207,7 +207,7 @@ Partial Public Class frmMain
         ' Criteria has to be set before LoadRecordSet, for the same reason as in
         ' SetReportSecurity.
         clsUtilities.Criteria = lngSecurityID.ToString
-        clsUtilities.LoadRecordSet(3)
+        clsUtilities.LoadRecordSet(FWShared.eLookType.eBrowse)
 
         For Each rdrData As DataRow In clsUtilities.DataTable.Rows
             ' A non-numeric or DBNull Granted value denies access. A numeric value outside 0 to

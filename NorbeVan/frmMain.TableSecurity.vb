@@ -174,7 +174,7 @@ Partial Public Class frmMain
 		clsPermission.Criteria = lngSecurityID.ToString
 		' Fills clsPermission.DataTable, which the loop below reads, with the rows selected by
 		' Criteria.
-		clsPermission.LoadRecordSet(3)
+		clsPermission.LoadRecordSet(FWShared.eLookType.eBrowse)
 		For	Each objRow In clsPermission.DataTable.Rows
 			' CBool throws on a DBNull or non-boolean Granted value. That stops the loop with only
 			' the earlier rows applied, and SetSecurity never reaches its module checks or the

@@ -25,7 +25,7 @@ Partial Public Class frmMain
             .SQLConnection = Me.SQLConnection
             .SystemID = Me.SystemID
             .InitializeClass()
-            .LoadRecordSet(3)
+            .LoadRecordSet(FWShared.eLookType.eBrowse)
             ' This writes the field behind the Company property directly, so the company name is
             ' set before the caption is built.
             strCompany = .fldStrCompanyName

@@ -329,7 +329,7 @@ Public Class frmSignOn
                 If strCompany <> "[DEFAULT]" Then
                     'reset the critaria to limit the records pulled
                     clsSystemControl.Criteria = strCompany
-                    clsSystemControl.LoadRecordSet(2)
+                    clsSystemControl.LoadRecordSet(FWShared.eLookType.eCode)
 
                     If clsSystemControl.fldStrSystemCode = cmbCompanyNames.Text.ToUpper Then
                         intSystemID = clsSystemControl.fldIntSystemID
@@ -341,7 +341,7 @@ Public Class frmSignOn
                     End If
                 Else
                     clsSystemControl.Criteria = ""
-                    clsSystemControl.LoadRecordSet(1)
+                    clsSystemControl.LoadRecordSet(FWShared.eLookType.eForward)
                     intSystemID = clsSystemControl.fldIntSystemID
                     clsINI.ActiveCompany = clsSystemControl.fldStrSystemCode
 
@@ -352,7 +352,7 @@ Public Class frmSignOn
 
             'Remove All companies and re-add them to the ini file
             clsSystemControl.Criteria = ""
-            clsSystemControl.LoadRecordSet(1)
+            clsSystemControl.LoadRecordSet(FWShared.eLookType.eForward)
 
             clsINI.Companies.Clear()
 
@@ -411,7 +411,7 @@ Public Class frmSignOn
             clsSecurity.SortOrder = "USER NAME"
             clsSecurity.Criteria = txtUserName.Text
             clsSecurity.TypeSearch = "EXACT"
-            clsSecurity.LoadRecordSet(3)
+            clsSecurity.LoadRecordSet(FWShared.eLookType.eBrowse)
 
             If clsSecurity.RecordCount > 0 Then
                 'does the security code exsist in the security table
@@ -438,7 +438,7 @@ Public Class frmSignOn
             Else
                 clsSecurity.TypeSearch = "FIND FIRST"
                 clsSecurity.Criteria = "0"
-                clsSecurity.LoadRecordSet(3)
+                clsSecurity.LoadRecordSet(FWShared.eLookType.eBrowse)
                 If clsSecurity.RecordCount > 0 Then
                     MessageBox.Show("You must enter a valid user number!", "Error Message", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1, MessageBoxOptions.DefaultDesktopOnly)
                     Return False
