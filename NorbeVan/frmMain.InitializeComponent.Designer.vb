@@ -1579,7 +1579,7 @@ Partial Class frmMain
         Me.MainToolBar.SpecialButtonEnabled = False
         Me.MainToolBar.SpecialButtonToolTip = ""
         Me.MainToolBar.TabIndex = 0
-        Me.MainToolBar.TypeCriteria = 0
+        Me.MainToolBar.TypeCriteria = FWShared.eTypeCriteria.StringCriteria
         Me.MainToolBar.TypeSearch = ""
         Me.MainToolBar.TypeSearchEnabled = False
         Me.MainToolBar.UndoButtonEnabled = False
