@@ -322,7 +322,7 @@ Public Class frmFluidTicketEntryForm
     Private Sub lookUnitID_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles lookUnitID.KeyDown
         If e.KeyCode = Keys.F2 Then
             Dim ms As New System.Windows.Forms.Message
-            ms.Msg = 898731
+            ms.Msg = eTableLookups.eUnitMasterTable
             MdiParent.PreProcessMessage(ms)
         End If
     End Sub
@@ -330,7 +330,7 @@ Public Class frmFluidTicketEntryForm
     Private Sub lookTypeFluid_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles lookTypeFluid.KeyDown
         If e.KeyCode = Keys.F2 Then
             Dim ms As New System.Windows.Forms.Message
-            ms.Msg = 898728
+            ms.Msg = eTableLookups.eTypeFluidCodeTable
             MdiParent.PreProcessMessage(ms)
         End If
     End Sub
@@ -340,9 +340,9 @@ Public Class frmFluidTicketEntryForm
             Dim ms As New System.Windows.Forms.Message
             ' The code depends on whether the lookup currently holds tanks or vendors.
             If chkOutsidePurchase.Checked = False Then
-                ms.Msg = 898720
+                ms.Msg = eTableLookups.eTankCodeTable
             Else
-                ms.Msg = 898730
+                ms.Msg = eTableLookups.eVendorCodeTable
             End If
             MdiParent.PreProcessMessage(ms)
         End If
@@ -351,7 +351,7 @@ Public Class frmFluidTicketEntryForm
     Private Sub lookEmployee_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles lookEmployee.KeyDown
         If e.KeyCode = Keys.F2 Then
             Dim ms As New System.Windows.Forms.Message
-            ms.Msg = 898709
+            ms.Msg = eTableLookups.eEmployeeMasterTable
             MdiParent.PreProcessMessage(ms)
         End If
     End Sub
@@ -359,7 +359,7 @@ Public Class frmFluidTicketEntryForm
     Private Sub lookDepartment_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles lookDepartment.KeyDown
         If e.KeyCode = Keys.F2 Then
             Dim ms As New System.Windows.Forms.Message
-            ms.Msg = 898708
+            ms.Msg = eTableLookups.eDepartmentCodeTable
             MdiParent.PreProcessMessage(ms)
         End If
     End Sub
@@ -367,7 +367,7 @@ Public Class frmFluidTicketEntryForm
     Private Sub lookTaxCode_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles lookTaxCode.KeyDown
         If e.KeyCode = Keys.F2 Then
             Dim ms As New System.Windows.Forms.Message
-            ms.Msg = 898721
+            ms.Msg = eTableLookups.eTaxCodeTable
             MdiParent.PreProcessMessage(ms)
         End If
     End Sub

@@ -389,56 +389,56 @@ Partial Public Class frmUnitMasterTable
     ''' </summary>
     Private Sub btnComponents_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnComponents.Click
         Dim msg As New System.Windows.Forms.Message
-        msg.Msg = 898733
+        msg.Msg = eTableLookups.eUnitComponents
         Me.MdiParent.PreProcessMessage(msg)
         MainToolBar.FocusCriteria()
     End Sub
 
     Private Sub btnLicense_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnLicense.Click
         Dim msg As New System.Windows.Forms.Message
-        msg.Msg = 898734
+        msg.Msg = eTableLookups.eUnitLicenses
         Me.MdiParent.PreProcessMessage(msg)
         MainToolBar.FocusCriteria()
     End Sub
 
     Private Sub btnMeters_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnMeters.Click
         Dim msg As New System.Windows.Forms.Message
-        msg.Msg = 898735
+        msg.Msg = eTableLookups.eUnitMeters
         Me.MdiParent.PreProcessMessage(msg)
         MainToolBar.FocusCriteria()
     End Sub
 
     Private Sub btnParts_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnParts.Click
         Dim msg As New System.Windows.Forms.Message
-        msg.Msg = 898736
+        msg.Msg = eTableLookups.eUnitParts
         Me.MdiParent.PreProcessMessage(msg)
         MainToolBar.FocusCriteria()
     End Sub
 
     Private Sub btnPictures_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPictures.Click
         Dim msg As New System.Windows.Forms.Message
-        msg.Msg = 898737
+        msg.Msg = eTableLookups.eUnitPictures
         Me.MdiParent.PreProcessMessage(msg)
         MainToolBar.FocusCriteria()
     End Sub
 
     Private Sub btnPMSched_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPMSched.Click
         Dim msg As New System.Windows.Forms.Message
-        msg.Msg = 898738
+        msg.Msg = eTableLookups.eUnitPMSched
         Me.MdiParent.PreProcessMessage(msg)
         MainToolBar.FocusCriteria()
     End Sub
 
     Private Sub btnCharges_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCharges.Click
         Dim msg As New System.Windows.Forms.Message
-        msg.Msg = 898732
+        msg.Msg = eTableLookups.eUnitCharges
         Me.MdiParent.PreProcessMessage(msg)
         MainToolBar.FocusCriteria()
     End Sub
 
     Private Sub btnTickler_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnTickler.Click
         Dim msg As New System.Windows.Forms.Message
-        msg.Msg = 898739
+        msg.Msg = eTableLookups.eUnitTicklers
         Me.MdiParent.PreProcessMessage(msg)
         MainToolBar.FocusCriteria()
     End Sub
