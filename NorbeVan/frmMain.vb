@@ -261,198 +261,198 @@ Partial Public Class frmMain
             ' Category, and 898729 (Unit Status) and 898730 (Vendor) are handled apart from the
             ' 898731-898739 unit tables. Look an id up by its case, not by where it sits in the
             ' list.
-            Case 898701
+            Case FWShared.eTableLookups.eAssemblyCodeTable
                 If mnuAssemblyCodeTable.Enabled Then
                     mnuAssemblyCodeTable.PerformClick()
                 End If
 
-            Case 898702
+            Case FWShared.eTableLookups.eBinShelfTable
                 If mnuBinShelfCodeTable.Enabled Then
                     mnuBinShelfCodeTable.PerformClick()
                 End If
 
-            Case 898704
+            Case FWShared.eTableLookups.eCategoryCodeTable
                 If mnuCategoryCodeTable.Enabled Then
                     mnuCategoryCodeTable.PerformClick()
                 End If
 
-            Case 898703
+            Case FWShared.eTableLookups.eClassCodeTable
                 If mnuClassCodeTable.Enabled Then
                     mnuClassCodeTable.PerformClick()
                 End If
 
-            Case 898705
+            Case FWShared.eTableLookups.eComponentCodeTable
                 If mnuComponentCodeTable.Enabled Then
                     mnuComponentCodeTable.PerformClick()
                 End If
 
-            Case 898706
+            Case FWShared.eTableLookups.eCostCodeTable
                 If mnuCostCodeTable.Enabled Then
                     mnuCostCodeTable.PerformClick()
                 End If
 
-            Case 898707
+            Case FWShared.eTableLookups.eCustomerCodeTable
                 If mnuCustomerCodeTable.Enabled Then
                     mnuCustomerCodeTable.PerformClick()
                 End If
 
-            Case 898708
+            Case FWShared.eTableLookups.eDepartmentCodeTable
                 If mnuDepartmentCodeTable.Enabled Then
                     mnuDepartmentCodeTable.PerformClick()
                 End If
 
-            Case 898709
+            Case FWShared.eTableLookups.eEmployeeMasterTable
                 If mnuEmployeeMasterTable.Enabled Then
                     mnuEmployeeMasterTable.PerformClick()
                 End If
 
-            Case 898710
+            Case FWShared.eTableLookups.eJobCodeTable
                 If mnuJobCodeTable.Enabled Then
                     mnuJobCodeTable.PerformClick()
                 End If
 
-            Case 898711
+            Case FWShared.eTableLookups.eLicenseTypeCodeTable
                 If mnuLicenseTypeCodeTable.Enabled Then
                     mnuLicenseTypeCodeTable.PerformClick()
                 End If
 
-            Case 898712
+            Case FWShared.eTableLookups.eLocationCodeTable
                 If mnuLocationCodeTable.Enabled Then
                     mnuLocationCodeTable.PerformClick()
                 End If
 
-            Case 898713
+            Case FWShared.eTableLookups.eManufacturerCodeTable
                 If mnuManufacturerCodeTable.Enabled Then
                     mnuManufacturerCodeTable.PerformClick()
                 End If
 
-            Case 898714
+            Case FWShared.eTableLookups.eModelCodeTable
                 If mnuModelCodeTable.Enabled Then
                     mnuModelCodeTable.PerformClick()
                 End If
 
-            Case 898715
+            Case FWShared.eTableLookups.ePartCodeTable
                 If mnuPartCodeTable.Enabled Then
                     mnuPartCodeTable.PerformClick()
                 End If
 
-            Case 898716
+            Case FWShared.eTableLookups.ePMGroupCodeTable
                 If mnuPMGroupCodeTable.Enabled Then
                     mnuPMGroupCodeTable.PerformClick()
                 End If
 
-            Case 898717
+            Case FWShared.eTableLookups.ePriceLevelTable
                 If mnuPriceLevelTable.Enabled Then
                     mnuPriceLevelTable.PerformClick()
                 End If
 
-            Case 898718
+            Case FWShared.eTableLookups.eReasonCodeTable
                 If mnuReasonCodeTable.Enabled Then
                     mnuReasonCodeTable.PerformClick()
                 End If
 
-            Case 898719
+            Case FWShared.eTableLookups.eRepairCodeTable
                 If mnuRepairCodeTable.Enabled Then
                     mnuRepairCodeTable.PerformClick()
                 End If
 
-            Case 898720
+            Case FWShared.eTableLookups.eTankCodeTable
                 If mnuTankCodeTable.Enabled Then
                     mnuTankCodeTable.PerformClick()
                 End If
 
-            Case 898721
+            Case FWShared.eTableLookups.eTaxCodeTable
                 If mnuTaxCodeTable.Enabled Then
                     mnuTaxCodeTable.PerformClick()
                 End If
 
-            Case 898722
+            Case FWShared.eTableLookups.eTermsCodeTable
                 If mnuTermsCodeTable.Enabled Then
                     mnuTermsCodeTable.PerformClick()
                 End If
 
-            Case 898723
+            Case FWShared.eTableLookups.eTireDefinitionTable
                 If mnuTireDefinitionCodeTable.Enabled Then
                     mnuTireDefinitionCodeTable.PerformClick()
                 End If
 
-            Case 898724
+            Case FWShared.eTableLookups.eTireLocationTable
                 If mnuTireLocationCodeTable.Enabled Then
                     mnuTireLocationCodeTable.PerformClick()
                 End If
 
-            Case 898725
+            Case FWShared.eTableLookups.eTireManufacturerTable
                 If mnuTireManufactuerCodeTable.Enabled Then
                     mnuTireManufactuerCodeTable.PerformClick()
                 End If
 
             ' This opens the same menu as the cmdTires toolbar button.
-            Case 898726
+            Case FWShared.eTableLookups.eTireMasterTable
                 If mnuTireInventoryTable.Enabled Then
                     mnuTireInventoryTable.PerformClick()
                 End If
 
-            Case 898727
+            Case FWShared.eTableLookups.eTrackerOtherCodeTable
                 If mnuTrackerOtherCodeTable.Enabled Then
                     mnuTrackerOtherCodeTable.PerformClick()
                 End If
 
-            Case 898728
+            Case FWShared.eTableLookups.eTypeFluidCodeTable
                 If mnuTypeFluidCodeTable.Enabled Then
                     mnuTypeFluidCodeTable.PerformClick()
                 End If
 
-            Case 898731
+            Case FWShared.eTableLookups.eUnitMasterTable
                 If mnuUnitMasterTable.Enabled Then
                     mnuUnitMasterTable.PerformClick()
                 End If
 
-            Case 898729
+            Case FWShared.eTableLookups.eUnitStatusCodeTable
                 If mnuUnitStatusTable.Enabled Then
                     mnuUnitStatusTable.PerformClick()
                 End If
 
-            Case 898732
+            Case FWShared.eTableLookups.eUnitCharges
                 If mnuUnitRecurringChargeTable.Enabled Then
                     mnuUnitRecurringChargeTable.PerformClick()
                 End If
 
-            Case 898733
+            Case FWShared.eTableLookups.eUnitComponents
                 If mnuUnitComponentTable.Enabled Then
                     mnuUnitComponentTable.PerformClick()
                 End If
 
-            Case 898734
+            Case FWShared.eTableLookups.eUnitLicenses
                 If mnuUnitLicenseTable.Enabled Then
                     mnuUnitLicenseTable.PerformClick()
                 End If
 
-            Case 898735
+            Case FWShared.eTableLookups.eUnitMeters
                 If mnuUnitMeterTable.Enabled Then
                     mnuUnitMeterTable.PerformClick()
                 End If
 
-            Case 898736
+            Case FWShared.eTableLookups.eUnitParts
                 If mnuUnitPartsTable.Enabled Then
                     mnuUnitPartsTable.PerformClick()
                 End If
 
-            Case 898737
+            Case FWShared.eTableLookups.eUnitPictures
                 If mnuUnitPictureTable.Enabled Then
                     mnuUnitPictureTable.PerformClick()
                 End If
 
-            Case 898738
+            Case FWShared.eTableLookups.eUnitPMSched
                 If mnuUnitPMScheduleTable.Enabled Then
                     mnuUnitPMScheduleTable.PerformClick()
                 End If
 
-            Case 898739
+            Case FWShared.eTableLookups.eUnitTicklers
                 If mnuUnitTicklerTable.Enabled Then
                     mnuUnitTicklerTable.PerformClick()
                 End If
 
-            Case 898730
+            Case FWShared.eTableLookups.eVendorCodeTable
                 If mnuVendorCodeTable.Enabled Then
                     mnuVendorCodeTable.PerformClick()
                 End If
