@@ -67,13 +67,13 @@ Public Class frmDatabaseUtility
         Catch ex As SqlException
             ' SqlException is caught before Exception so SQL errors reach frmDisplayError through
             ' SQLError, and every other error through SystemError.
-            Dim objfrmhowerror As New FWShared.frmDisplayError
-            objfrmhowerror.SQLError = ex
-            objfrmhowerror.ShowDialog()
+            Dim frmShowError As New FWShared.frmDisplayError
+            frmShowError.SQLError = ex
+            frmShowError.ShowDialog()
         Catch ex As Exception
-            Dim objfrmhowerror As New FWShared.frmDisplayError
-            objfrmhowerror.SystemError = ex
-            objfrmhowerror.ShowDialog()
+            Dim frmShowError As New FWShared.frmDisplayError
+            frmShowError.SystemError = ex
+            frmShowError.ShowDialog()
         Finally
             ' Runs on success, failure or a No answer, so the wait cursor never stays on.
             btnCancel.Focus()
@@ -150,13 +150,13 @@ Public Class frmDatabaseUtility
             End With
 
         Catch ex As SqlException
-            Dim objfrmhowerror As New FWShared.frmDisplayError
-            objfrmhowerror.SQLError = ex
-            objfrmhowerror.ShowDialog()
+            Dim frmShowError As New FWShared.frmDisplayError
+            frmShowError.SQLError = ex
+            frmShowError.ShowDialog()
         Catch ex As Exception
-            Dim objfrmhowerror As New FWShared.frmDisplayError
-            objfrmhowerror.SystemError = ex
-            objfrmhowerror.ShowDialog()
+            Dim frmShowError As New FWShared.frmDisplayError
+            frmShowError.SystemError = ex
+            frmShowError.ShowDialog()
         Finally
             btnCancel.Focus()
             Me.Cursor = Cursors.Default
@@ -166,7 +166,7 @@ Public Class frmDatabaseUtility
     '******************************************************************************
     ' Shrink Database
     '******************************************************************************
-    Private Sub btnCompact_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnShrink.Click
+    Private Sub btnShrink_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnShrink.Click
 
         Dim cmdSql As New SqlCommand
         Dim cmdSql2 As New SqlCommand
@@ -190,13 +190,13 @@ Public Class frmDatabaseUtility
             End If
 
         Catch ex As SqlException
-            Dim objfrmhowerror As New FWShared.frmDisplayError
-            objfrmhowerror.SQLError = ex
-            objfrmhowerror.ShowDialog()
+            Dim frmShowError As New FWShared.frmDisplayError
+            frmShowError.SQLError = ex
+            frmShowError.ShowDialog()
         Catch ex As Exception
-            Dim objfrmhowerror As New FWShared.frmDisplayError
-            objfrmhowerror.SystemError = ex
-            objfrmhowerror.ShowDialog()
+            Dim frmShowError As New FWShared.frmDisplayError
+            frmShowError.SystemError = ex
+            frmShowError.ShowDialog()
         Finally
             btnCancel.Focus()
             Me.Cursor = Cursors.Default
@@ -277,13 +277,13 @@ Public Class frmDatabaseUtility
 
 
         Catch ex As SqlException
-            Dim objfrmhowerror As New FWShared.frmDisplayError
-            objfrmhowerror.SQLError = ex
-            objfrmhowerror.ShowDialog()
+            Dim frmShowError As New FWShared.frmDisplayError
+            frmShowError.SQLError = ex
+            frmShowError.ShowDialog()
         Catch ex As Exception
-            Dim objfrmhowerror As New FWShared.frmDisplayError
-            objfrmhowerror.SystemError = ex
-            objfrmhowerror.ShowDialog()
+            Dim frmShowError As New FWShared.frmDisplayError
+            frmShowError.SystemError = ex
+            frmShowError.ShowDialog()
         Finally
             Me.Cursor = Cursors.Default
         End Try

@@ -117,7 +117,7 @@ Public Class frmTermsCodeTable
         numDueDays.Text = clsTable.fldIntDueDays.ToString()
 	End Sub
 
-	Private Sub frmPartTable_UndoLookupFields() Handles Me.UndoLookupFields
+	Private Sub frmTermsCodeTable_UndoLookupFields() Handles Me.UndoLookupFields
 	End Sub
 #End Region
 

@@ -66,7 +66,7 @@ Public Class frmTimeTrackerTable
         PrintReport(clsPayrollTimeRpts, cmdOutput)
     End Sub
 
-    Private Sub frmPayrollTimeTable_HelpRequested(ByVal sender As Object, ByVal hlpevent As System.Windows.Forms.HelpEventArgs) Handles MyBase.HelpRequested
+    Private Sub frmTimeTrackerTable_HelpRequested(ByVal sender As Object, ByVal hlpevent As System.Windows.Forms.HelpEventArgs) Handles MyBase.HelpRequested
         HelpProvider1.SetHelpKeyword(Me, "Time Tracker Table")
     End Sub
 

@@ -134,7 +134,7 @@ Public Class frmTypeFluidCodeTable
     End Try
   End Sub
 
-  Private Sub frmPartTable_UndoLookupFields() Handles Me.UndoLookupFields
+  Private Sub frmTypeFluidCodeTable_UndoLookupFields() Handles Me.UndoLookupFields
     'This is where you would put the code to reset the lookups all to the original value.
     'The call to Me.Undo will automatically reset all bound controls so this code will be
     'used to reset all other fields that are not bound. This is done when a user presses

@@ -241,7 +241,7 @@ Partial Public Class frmUnitPMScheduleTable
 
     End Sub
 
-    Private Sub frmUnitMeterTable_HelpRequested(ByVal sender As Object, ByVal hlpevent As System.Windows.Forms.HelpEventArgs) Handles MyBase.HelpRequested
+    Private Sub frmUnitPMScheduleTable_HelpRequested(ByVal sender As Object, ByVal hlpevent As System.Windows.Forms.HelpEventArgs) Handles MyBase.HelpRequested
 
         HelpProvider1.SetHelpKeyword(Me, "Unit PM Schedule Table")
 
