@@ -108,7 +108,7 @@ Public Class frmAttachDB
         Me.Dispose()
     End Sub
 
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmAttachDB_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.Label4.Text = "Type the server name.  Than click on the Attach DB button to attach the Database."
         Me.txtServerName.Text = "LocalHost"
     End Sub
