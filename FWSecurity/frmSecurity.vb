@@ -89,7 +89,7 @@ Public Class frmSecurity
         RevokeExistingAccess(True)
     End Sub
 
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmSecurity_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim sSpace As String = Space(0)
         Label4.Text = "Enter the server name for which you wish to create security.  This is the same server name you entered when you created the DrabeDexVB Database." & vbCrLf & vbCrLf
         Label4.Text &= "Enter the domain name for which you wish to create security.  This is normally the same as the servername." & vbCrLf & vbCrLf
