@@ -24,7 +24,7 @@ Public Class frmDetachDB
 
         Dim cmdLocal As New System.Data.SqlClient.SqlCommand
         Dim objSaveLocation As New System.Windows.Forms.OpenFileDialog
-        Dim strResult As Object
+        Dim objResult As Object
         Dim strDBPath As String
         Dim strMDFPath As String
 
@@ -41,10 +41,10 @@ Public Class frmDetachDB
                 .Connection = cnLocal
                 .CommandType = System.Data.CommandType.Text
             End With
-            strResult = cmdLocal.ExecuteScalar
+            objResult = cmdLocal.ExecuteScalar
             ' ExecuteScalar returns Nothing when no row matches, which compares unequal to the
             ' name here, so a missing database takes the not-attached branch.
-            If CType(strResult, String) = conDatabaseRoot Then
+            If CType(objResult, String) = conDatabaseRoot Then
                 ' Runs without EXEC, which T-SQL allows only when the procedure call is the first
                 ' statement in the batch.
                 cmdLocal.CommandText = "sp_detach_db DrabeDexVB"
@@ -70,7 +70,7 @@ Public Class frmDetachDB
         Me.Dispose()
     End Sub
 
-    Private Sub Form1_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmDetachDB_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         Label4.Text = "Type the server name.  Than click on the Detach DB button to detach the DrabeDex VB Database."
         txtServerName.Text = "LocalHost"
