@@ -39,7 +39,7 @@ Public Class frmCreateCompany
         Me.Dispose()
     End Sub
 
-    Private Sub frmLogServer_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmCreateCompany_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         txtServerName.Text = "LOCALHOST"
         ' Typed codes are converted to upper case before they reach the SystemCode insert.
