@@ -497,7 +497,7 @@ Partial Public Class frmMain
         ShowForm("Create New Meter")
     End Sub
 
-    Private Sub mnuCreateRecurringCharges_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuCreateRecurringCharges.Click
+    Private Sub mnuCreateRecurringCharges_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuCreateRecurringCharges.Click
         ShowForm("Create Recurring Charges")
     End Sub
     Private Sub mnuDatabaseUtility_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuDatabaseUtility.Click
