@@ -101,11 +101,11 @@ Public Class frmMaintenanceHistory
             ' TypeCode is 0 for repair (also the fallback), 1 for assembly and 2 for cost. It must
             ' match the table the radio click handlers load into lookCode.
             If rbAssemblyCode.Checked = True Then
-                clsHistory.TypeCode = 1
+                clsHistory.TypeCode = GarroRo.clsMaintenanceHistoryView.TypeCodes.AssemblyCode
             ElseIf rbCostCode.Checked = True Then
-                clsHistory.TypeCode = 2
+                clsHistory.TypeCode = GarroRo.clsMaintenanceHistoryView.TypeCodes.CostCode
             Else
-                clsHistory.TypeCode = 0
+                clsHistory.TypeCode = GarroRo.clsMaintenanceHistoryView.TypeCodes.RepairCode
             End If
 
             clsHistory.BindHeader()

@@ -88,9 +88,9 @@ Partial Public Class frmVendorHistory
             ' The lookup table and TypeCode both follow the radio buttons: 1 for assembly codes, 0
             ' for repair codes.
             If rbAssemblyCode.Checked Then
-                clsHistory.TypeCode = 1
+                clsHistory.TypeCode = clsVendorHistoryView.TypeCodes.AssemblyCode
             Else
-                clsHistory.TypeCode = 0
+                clsHistory.TypeCode = clsVendorHistoryView.TypeCodes.RepairCode
             End If
             clsHistory.BindHeader()
             dgHeader.DataSource = clsHistory.HeaderTable
