@@ -7,7 +7,7 @@ Public Class frmContractCodeTable
         txtContractCode.Text = clsTable.fldStrContractCode
         chkActive.Checked = clsTable.fldB_Active
         numAllocation.Text = clsTable.fldSngAllocation.ToString
-        txtNotes.Text = clsTable.fldStrNotes.ToString
+        txtNotes.Text = clsTable.fldStrNotes
     End Sub
 
     Private Sub frmContractCodeTable_DeleteRecord() Handles Me.DeleteRecord

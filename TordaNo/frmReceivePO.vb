@@ -1131,7 +1131,7 @@ Public Class frmReceivePO
                         ' Tax for the inventory transaction is recomputed from the saved line with
                         ' the same formula as CalculateSalesTax. The stored line tax is not used
                         ' here.
-                        sngRecTaxEach = CSng(sngRecQtyEach * sngRecCostEach * clsHeader.fldSngPartsTaxRate)
+                        sngRecTaxEach = sngRecQtyEach * sngRecCostEach * clsHeader.fldSngPartsTaxRate
                     End If
                     sngRecFreightEach = clsDetail.fldSngRecFreight
 

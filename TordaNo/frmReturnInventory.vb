@@ -341,7 +341,7 @@ Public Class frmReturnInventory
 					dgParts.DataSource = Nothing
 				Else
 					'If form is disable, prepare datagrid to be focused if user wants to add or edit record.
-					If CBool(dgParts.Visible) = True Then
+					If dgParts.Visible = True Then
 						FocusGrid(dgParts)
 						dgParts.Refresh()
 						dgParts.DataSource = clsDetail.DataTable

@@ -45,7 +45,7 @@ Partial Public Class frmUnitPMScheduleTable
         If CInt(numServiceDays.Value) > 0 Then
             ' The due date is the last service date plus the whole number of interval days, shown
             ' in the current culture's short date format.
-            dNextDate.Text = DateAdd(DateInterval.Day, CInt(numServiceDays.Value), CDate(dLastDate.DateValue)).ToShortDateString
+            dNextDate.Text = DateAdd(DateInterval.Day, CInt(numServiceDays.Value), dLastDate.DateValue).ToShortDateString
         Else : dNextDate.Text = Space(0)
         End If
 
