@@ -8,7 +8,7 @@ Public Class frmAboutDrabeDex
 
   Private Sub frmAboutDrabeDex_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
-    Dim x As String = Assembly.GetExecutingAssembly.Location
+    Dim strAppFolder As String = Assembly.GetExecutingAssembly.Location
     Dim strAppPath As String
     Dim strVersion As String
     Dim strCopywrite As String
@@ -30,20 +30,20 @@ Public Class frmAboutDrabeDex
     ' This leaves the folder with its trailing separator, e.g. "/opt/app/NorbeVan.exe" becomes
     ' "/opt/app/". The names are written as the build makes them, since a file system may tell case
     ' apart. If the exe is renamed, nothing is removed and every lookup below fails.
-    x = x.Replace("NorbeVan.exe", "")
+    strAppFolder = strAppFolder.Replace("NorbeVan.exe", "")
     ' Each file must sit beside the exe. GetVersionInfo throws FileNotFoundException for a missing
     ' one, which ends Load before any label is set.
-    strVersion = FileVersionInfo.GetVersionInfo(x & "NorbeVan.exe").FileVersion.ToString
-    strControlsVersion = FileVersionInfo.GetVersionInfo(x & "FWControls.dll").FileVersion.ToString
-    strDataClassVersion = FileVersionInfo.GetVersionInfo(x & "GarroRo.dll").FileVersion.ToString
-    strFormsVersion = FileVersionInfo.GetVersionInfo(x & "TordaNo.dll").FileVersion.ToString
-    strReportClassVersion = FileVersionInfo.GetVersionInfo(x & "FWReportClass.dll").FileVersion.ToString
-    strReportFormsVersion = FileVersionInfo.GetVersionInfo(x & "FWReportForms.dll").FileVersion.ToString
-    strSharedVersion = FileVersionInfo.GetVersionInfo(x & "FWShared.dll").FileVersion.ToString
+    strVersion = FileVersionInfo.GetVersionInfo(strAppFolder & "NorbeVan.exe").FileVersion.ToString
+    strControlsVersion = FileVersionInfo.GetVersionInfo(strAppFolder & "FWControls.dll").FileVersion.ToString
+    strDataClassVersion = FileVersionInfo.GetVersionInfo(strAppFolder & "GarroRo.dll").FileVersion.ToString
+    strFormsVersion = FileVersionInfo.GetVersionInfo(strAppFolder & "TordaNo.dll").FileVersion.ToString
+    strReportClassVersion = FileVersionInfo.GetVersionInfo(strAppFolder & "FWReportClass.dll").FileVersion.ToString
+    strReportFormsVersion = FileVersionInfo.GetVersionInfo(strAppFolder & "FWReportForms.dll").FileVersion.ToString
+    strSharedVersion = FileVersionInfo.GetVersionInfo(strAppFolder & "FWShared.dll").FileVersion.ToString
 
-    ' Unlike x, this keeps the exe name.
+    ' Unlike strAppFolder, this keeps the exe name.
     strAppPath = Assembly.GetExecutingAssembly.Location
-    strCopywrite = FileVersionInfo.GetVersionInfo(x & "NorbeVan.exe").LegalCopyright
+    strCopywrite = FileVersionInfo.GetVersionInfo(strAppFolder & "NorbeVan.exe").LegalCopyright
 
     lblVersion.Text = strVersion
     lblAppPath.Text = strAppPath
