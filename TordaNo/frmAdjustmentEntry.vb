@@ -642,7 +642,7 @@ Partial Public Class frmAdjustmentEntry
         Dim iNumOfRecs As Integer = 0
         Dim iCount As Integer = 0
 
-        Dim lngTempCurrentQty As Single = 0
+        Dim sngTempCurrentQty As Single = 0
         Dim sngTempCurrentCost As Single = 0
 
         Try
@@ -667,7 +667,7 @@ Partial Public Class frmAdjustmentEntry
             For iCount = 1 To iNumOfRecs
 
                 sngTempCurrentCost = 0
-                lngTempCurrentQty = 0
+                sngTempCurrentQty = 0
 
                 'Get the Old information
                 clsInvCommon.SelectInventoryByID(clsDetail.fldIntInventoryID)
@@ -683,14 +683,14 @@ Partial Public Class frmAdjustmentEntry
                     ' For a quantity adjustment the transaction quantity is the change from what
                     ' is on hand now, priced at the current cost. For example, 10 on hand and a
                     ' new quantity of 7 posts -3 at the old cost.
-                    lngTempCurrentQty = clsDetail.fldSngNewQuantity - clsInvCommon.fldSngOldQtyOnHand
+                    sngTempCurrentQty = clsDetail.fldSngNewQuantity - clsInvCommon.fldSngOldQtyOnHand
                 Else
                     'Adjust the Cost.
                     sngTempCurrentCost = clsDetail.fldSngNewPartCost - clsDetail.fldSngOldPartCost 'this is to get just the difference in costs for the WI
                     ' For a cost adjustment the whole quantity on hand is posted at the cost
                     ' difference. For example, 40 on hand with the cost going from 2.50 to 3.00
                     ' posts 40 units at 0.50.
-                    lngTempCurrentQty = clsInvCommon.fldSngOldQtyOnHand
+                    sngTempCurrentQty = clsInvCommon.fldSngOldQtyOnHand
                 End If
 
                 ' The two values above are read from the inventory row before these lines
@@ -701,7 +701,7 @@ Partial Public Class frmAdjustmentEntry
                 clsInvCommon.fldSngOldPartCost = clsDetail.fldSngOldPartCost
                 clsInvCommon.fldSngOldQtyOnHand = clsDetail.fldSngOldQuantity
                 clsInvCommon.fldSngTranCost = sngTempCurrentCost        'This adjusts the cost.
-                clsInvCommon.fldSngTranQty = lngTempCurrentQty          'This adjusts the quantity.
+                clsInvCommon.fldSngTranQty = sngTempCurrentQty          'This adjusts the quantity.
                 clsInvCommon.fldSngTranFreight = 0
                 clsInvCommon.fldSngTranTax = 0
 

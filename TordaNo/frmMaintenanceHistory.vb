@@ -391,16 +391,16 @@ Public Class frmMaintenanceHistory
     ''' CInt rounds to 162; 850 wide gives 425.
     ''' </summary>
     Private Sub frmMaintenanceHistory_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Resize
-        Dim decHeight As Single = 0
-        Dim decWidth As Single = 0
-        decHeight = Me.Height
-        decHeight = decHeight / 4
-        decWidth = Me.Width
-        decWidth = decWidth / 2
+        Dim sngHeight As Single = 0
+        Dim sngWidth As Single = 0
+        sngHeight = Me.Height
+        sngHeight = sngHeight / 4
+        sngWidth = Me.Width
+        sngWidth = sngWidth / 2
 
-        panelHeader.Height = CInt(decHeight)
-        panelDetail.Height = CInt(decHeight)
-        panelLaborVendor.Width = CInt(decWidth)
+        panelHeader.Height = CInt(sngHeight)
+        panelDetail.Height = CInt(sngHeight)
+        panelLaborVendor.Width = CInt(sngWidth)
 
     End Sub
 

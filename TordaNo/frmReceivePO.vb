@@ -1034,7 +1034,7 @@ Public Class frmReceivePO
         Dim sngRecFreightEach As Single = 0
         Dim strBOStatus As String
         Dim tnThisTransaction As SqlClient.SqlTransaction
-        Dim decInvoiceTotal As Single = 0
+        Dim sngInvoiceTotal As Single = 0
         strBOStatus = Space(0)
 
         ' Initialize variables
@@ -1105,7 +1105,7 @@ Public Class frmReceivePO
                 GetDetail()
 
                 'Setup up to process Inventory information
-                decInvoiceTotal = clsHeader.fldSngRecTotalPartCost
+                sngInvoiceTotal = clsHeader.fldSngRecTotalPartCost
                 lngDetailRecCount = clsDetail.RecordCount 'get the detail count
                 ' The count is taken once before the loop, and MoveNextRec advances one row per
                 ' pass. With no detail rows the loop is skipped and the receipt is still marked
