@@ -47,7 +47,7 @@ Public Class frmAutomatedPO
 
 
     Private Sub btnAllVendors_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAllVendors.Click
-        Dim SS As SqlTransaction = Nothing
+        Dim sqlTran As SqlTransaction = Nothing
         Beep()
         ' Button2 (Cancel) is the default, so pressing Enter does not create purchase orders.
         If MessageBox.Show( _
@@ -62,8 +62,8 @@ Public Class frmAutomatedPO
                 ' The transaction is started on the connection from the property, which is opened
                 ' if needed, and then handed to clsAuto so that its work runs inside this
                 ' transaction.
-                SS = SQLConnection.BeginTransaction()
-                clsAuto.Transaction = SS
+                sqlTran = SQLConnection.BeginTransaction()
+                clsAuto.Transaction = sqlTran
                 clsAuto.CreateAllPOs()
 
                 Beep()
@@ -72,7 +72,7 @@ Public Class frmAutomatedPO
                      "DrabeDex VB.Net", MessageBoxButtons.OK, _
                      MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, MessageBoxOptions.DefaultDesktopOnly)
 
-                SS.Dispose()
+                sqlTran.Dispose()
                 Me.Cursor = Cursors.Default
                 ' After all purchase orders are created, the form disposes itself instead of
                 ' staying open.
@@ -86,8 +86,8 @@ Public Class frmAutomatedPO
                 frmDE.SystemError = excSystem
                 frmDE.ShowDialog()
             Finally
-                If SS IsNot Nothing Then
-                    SS.Dispose()
+                If sqlTran IsNot Nothing Then
+                    sqlTran.Dispose()
                 End If
                 Me.Cursor = Cursors.Default
             End Try
@@ -96,7 +96,7 @@ Public Class frmAutomatedPO
     End Sub
 
     Private Sub btnSelectedVendor_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSelectedVendor.Click
-        Dim SS As SqlTransaction = Nothing
+        Dim sqlTran As SqlTransaction = Nothing
         Beep()
         ' Cancel is the default here too, so a stray Enter creates nothing.
         If MessageBox.Show( _
@@ -110,8 +110,8 @@ Public Class frmAutomatedPO
 
                 ' The transaction is set up before the row position and the PO call, so that all
                 ' of their work runs inside it.
-                SS = SQLConnection.BeginTransaction()
-                clsAuto.Transaction = SS
+                sqlTran = SQLConnection.BeginTransaction()
+                clsAuto.Transaction = sqlTran
                 ' The binding manager must point at the grid's current row before
                 ' CreatePOForVendor runs, because that row picks the vendor and location for the
                 ' new purchase order.
@@ -136,8 +136,8 @@ Public Class frmAutomatedPO
                 frmDE.SystemError = excSystem
                 frmDE.ShowDialog()
             Finally
-                If SS IsNot Nothing Then
-                    SS.Dispose()
+                If sqlTran IsNot Nothing Then
+                    sqlTran.Dispose()
                 End If
                 Me.Cursor = Cursors.Default
             End Try
