@@ -42,7 +42,7 @@ Public Class frmAdjustmentReports
         '   ***** Part Descriptions *****
         Me.chkIncludeDescription.Checked = False
 
-        Me.FormMode = 3
+        Me.FormMode = FWShared.eFormMode.ReportMode
         Me.ResumeLayout()
 
     End Sub

@@ -33,7 +33,7 @@ Public Class frmCustomerCodeReports
         Me.lookLastCode.GetLastCode()
 
         Me.ResumeLayout()
-        Me.FormMode = 3
+        Me.FormMode = FWShared.eFormMode.ReportMode
 
     End Sub
 

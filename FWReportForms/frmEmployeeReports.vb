@@ -139,7 +139,7 @@ Public Class frmEmployeeReports
 		cmb.Text = clsRpt.SortOrder
 		cmb = Nothing
 
-		Me.FormMode = 3
+		Me.FormMode = eFormMode.ReportMode
 		ResumeLayout()
 	End Sub
 

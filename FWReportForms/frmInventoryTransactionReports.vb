@@ -102,7 +102,7 @@ Public Class frmInventoryTransactionReports
 
         chkIncludeDescription.Checked = False
 
-        FormMode = 3
+        FormMode = eFormMode.ReportMode
         Me.ResumeLayout()
 
     End Sub

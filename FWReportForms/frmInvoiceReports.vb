@@ -45,7 +45,7 @@ Public Class frmInvoiceReports
 
         chkIncludeDescription.Checked = False
 
-        FormMode = 3
+        FormMode = eFormMode.ReportMode
         ResumeLayout()
     End Sub
 

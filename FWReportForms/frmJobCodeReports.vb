@@ -71,7 +71,7 @@ Public Class frmJobCodeReports
 
         Me.ResumeLayout()
 
-        Me.FormMode = 3
+        Me.FormMode = eFormMode.ReportMode
     End Sub
 
     Private Sub frmJobCodeReports_PrintReport(ByVal cmdOutput As String) Handles MyBase.PrintReport

@@ -52,7 +52,7 @@ Public Class frmLocationReports : Inherits frmRptStandard
         Me.lookLastCode.GetLastCode()
 
         Me.ResumeLayout()
-        Me.FormMode = 3
+        Me.FormMode = FWShared.eFormMode.ReportMode
     End Sub
 
     Private Sub frmLocationReports_PrintReport(ByVal cmdOutPut As String) Handles MyBase.PrintReport

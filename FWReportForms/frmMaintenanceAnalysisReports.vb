@@ -131,7 +131,7 @@ Public Class frmMaintenanceAnalysisReports
 
         Me.ResumeLayout()
 
-        FormMode = 3
+        FormMode = FWShared.eFormMode.ReportMode
 
     End Sub
 

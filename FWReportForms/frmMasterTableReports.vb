@@ -31,7 +31,7 @@ Public Class frmMasterTableReports
             Me.lookFirstCode.Enabled = True
             Me.lookLastCode.Enabled = True
 
-            Me.FormMode = 3
+            Me.FormMode = FWShared.eFormMode.ReportMode
 
         Catch ex As Exception
             MessageBox.Show(ex.ToString, "Error Message", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1, MessageBoxOptions.DefaultDesktopOnly)

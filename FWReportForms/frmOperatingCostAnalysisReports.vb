@@ -62,7 +62,7 @@ Public Class frmOperatingCostAnalysisReports : Inherits FWReportForms.frmRptStan
 
         Me.ResumeLayout()
 
-        Me.FormMode = 3
+        Me.FormMode = FWShared.eFormMode.ReportMode
 
     End Sub
 

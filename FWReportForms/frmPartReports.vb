@@ -36,7 +36,7 @@ Public Class frmPartReports
         End With
 
         Me.ResumeLayout()
-        Me.FormMode = 3       'allow other questions to be made
+        Me.FormMode = FWShared.eFormMode.ReportMode       'allow other questions to be made
 
     End Sub
 

@@ -180,7 +180,7 @@ Public Class frmPurchaseOrderReports : Inherits frmRptStandard
 		dLastDate.Enabled = True
 		chkIncludeDescription.Checked = False
 
-		FormMode = 3
+		FormMode = FWShared.eFormMode.ReportMode
 		Me.ResumeLayout()
 	End Sub
 

@@ -92,7 +92,7 @@ Partial Public Class frmRepairCodeReports
 
         ResumeLayout()
 
-        FormMode = 3
+        FormMode = eFormMode.ReportMode
 
     End Sub
 

@@ -115,7 +115,7 @@ Partial Public Class frmReturnInventoryReports
         chkIncludeDescription.Checked = False
 
         ' Set the form mode to a SELECTION mode
-        FormMode = 3
+        FormMode = FWShared.eFormMode.ReportMode
 
         Me.ResumeLayout()
 

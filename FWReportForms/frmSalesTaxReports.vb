@@ -37,7 +37,7 @@ Public Class frmSalesTaxReports
         dFirstDate.Text = "01/01/1980"
         dLastDate.Text = Today.ToShortDateString
         ResumeLayout()
-        FormMode = 3
+        FormMode = FWShared.eFormMode.ReportMode
 
     End Sub
     Private Sub frmSalesTaxReports_PrintReport(ByVal cmdOutPut As String) Handles MyBase.PrintReport

@@ -31,7 +31,7 @@ Public Class frmSuppliesInventoryReports
 
 		chkIncludeDescription.Checked = False
 
-		FormMode = 3
+		FormMode = FWShared.eFormMode.ReportMode
 		Me.ResumeLayout()
 	End Sub
 

@@ -145,7 +145,7 @@ Partial Public Class frmTimeTrackerReports
 		dLastDate.Text = Today.ToShortDateString 
 		
 		Me.ResumeLayout()
-		FormMode = 3
+		FormMode = FWShared.eFormMode.ReportMode
 
 	End Sub
 	

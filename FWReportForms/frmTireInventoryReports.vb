@@ -141,7 +141,7 @@ Public Class frmTireInventoryReports
         Me.dLastDate.Enabled = False
 
         Me.ResumeLayout()
-        Me.FormMode = 3
+        Me.FormMode = FWShared.eFormMode.ReportMode
 
     End Sub
 

@@ -36,7 +36,7 @@ Public Class frmTransferInventoryReports
 		lookLast.InitializeLookup(SQLConnection, "TransferHeaderTable", Me, SecurityID, SystemID, "TRANSACTION #")
 		lookLast.GetLastCode()
 		chkIncludeDescription.Checked = False
-		FormMode = 3
+		FormMode = eFormMode.ReportMode
 		Me.ResumeLayout()
 
 	End Sub

@@ -222,7 +222,7 @@ Partial Public Class frmUnitCostAnalysisReports
 
 		Me.ResumeLayout()
 
-		FormMode = 3
+		FormMode = FWShared.eFormMode.ReportMode
 
 	End Sub
 

@@ -37,7 +37,7 @@ Public Class frmUnitMaintenanceRecord
 		
 		chkPageBreak.Checked = False
         Me.ResumeLayout()
-		FormMode = 3
+		FormMode = FWShared.eFormMode.ReportMode
 	End Sub
 'SUB: frmUnitMaintenanceRecord_PrintReport
 'PARAMETERS: 

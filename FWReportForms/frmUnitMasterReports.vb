@@ -46,7 +46,7 @@ Public Class frmUnitMasterReports
             .Text = clsRpt.TypeReport
         End With
 
-        Me.FormMode = 3
+        Me.FormMode = FWShared.eFormMode.ReportMode
 
         Me.ResumeLayout()
 

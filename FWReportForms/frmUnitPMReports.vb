@@ -92,7 +92,7 @@ Public Class frmUnitPMReports
         End With
 #End Region
 
-        FormMode = 3
+        FormMode = FWShared.eFormMode.ReportMode
         Me.ResumeLayout()
     End Sub
 #End Region

@@ -79,7 +79,7 @@ Public Class frmUnitPictureReports
 
         cbx.Text = clsRpt.SortOrder
 
-        FormMode = 3
+        FormMode = eFormMode.ReportMode
         Me.ResumeLayout()
 
     End Sub

@@ -90,7 +90,7 @@ Public Class frmUnitTicklerReports
             .Text = clsRpt.SortOrder
         End With
 
-        Me.FormMode = 3
+        Me.FormMode = eFormMode.ReportMode
         Me.ResumeLayout()
     End Sub
 

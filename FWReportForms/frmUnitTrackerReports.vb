@@ -155,7 +155,7 @@ Public Class frmUnitTrackerReports
         End With
         Me.dFirstDate.Text = "01/01/1980"
         Me.dLastDate.Text = Today.ToShortDateString
-        FormMode = 3
+        FormMode = FWShared.eFormMode.ReportMode
         ' This runs on every open and saves every record before the form is usable.
         CalculateTime()
         Me.ResumeLayout()

@@ -55,7 +55,7 @@ Public Class frmUnitWarrantyReports
             .Text = clsRpt.SortOrder
         End With
 
-        FormMode = 3
+        FormMode = eFormMode.ReportMode
 
         ResumeLayout()
 

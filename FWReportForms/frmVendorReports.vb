@@ -30,7 +30,7 @@ Public Class frmVendorReports
         Call lookLastCode.GetLastCode()
 
         Me.ResumeLayout()
-        FormMode = 3
+        FormMode = FWShared.eFormMode.ReportMode
     End Sub
 
     Private Sub frmVendorReports_PrintReport(ByVal cmdOutPut As String) Handles MyBase.PrintReport
