@@ -182,7 +182,7 @@ Public Class FWLookUp
                     Case Else
                         ' Type criteria 1 is the number type, as in GetFirstCode, so any key
                         ' IsNumeric rejects is refused. Exit Sub still runs the Finally block.
-                        If clsTable.TypeCriteria = 1 Then
+                        If clsTable.TypeCriteria = FWShared.eTypeCriteria.NumericCriteria Then
                             If IsNumeric(e.KeyChar.ToString) = False Then
                                 e.Handled = True
                                 Beep()
@@ -285,13 +285,13 @@ Public Class FWLookUp
     Sub GetFirstCode()
         Try
             Select Case clsTable.TypeCriteria
-                Case 2
+                Case FWShared.eTypeCriteria.DateCriteria
                     'DATE
                     clsTable.Criteria = "01/01/1980"
-                Case 1
+                Case FWShared.eTypeCriteria.NumericCriteria
                     'Number
                     clsTable.Criteria = "0"
-                Case 0
+                Case FWShared.eTypeCriteria.StringCriteria
                     'Variable Characters
                     clsTable.Criteria = Space(0)
             End Select
@@ -322,13 +322,13 @@ Public Class FWLookUp
 
         Try
             Select Case clsTable.TypeCriteria
-                Case 2
+                Case FWShared.eTypeCriteria.DateCriteria
                     'DATE
                     clsTable.Criteria = Today.ToShortDateString
-                Case 1
+                Case FWShared.eTypeCriteria.NumericCriteria
                     'Number
                     clsTable.Criteria = "99999999"
-                Case 0
+                Case FWShared.eTypeCriteria.StringCriteria
                     'Variable Characters
                     clsTable.Criteria = "ZZZZZZZZZZZZZZZZZZZZZZZZZZZZZZZZZZZZZZZZZZZZZZZZZ"
             End Select
