@@ -23,7 +23,7 @@ Public Class FWLookUp
             clsTable.Criteria = Me.Text
             ' MaxRecords stays at 100 on clsTable after the browse.
             clsTable.MaxRecords = 100
-            clsTable.LoadRecordSet(3)
+            clsTable.LoadRecordSet(FWShared.eLookType.eBrowse)
             ' The browse form works on this control's own clsTable, so the record it leaves
             ' current becomes the value here.
             frmBrowse.BasicTable = clsTable
@@ -78,12 +78,12 @@ Public Class FWLookUp
                     End If
                     If Eof = False Then
                         ' Mode 1 steps forward, as GetFirstCode uses it from the lowest value.
-                        clsTable.LoadRecordSet(1)
+                        clsTable.LoadRecordSet(FWShared.eLookType.eForward)
                         ' An empty result means the end was passed. The record for the current
                         ' criteria is reloaded with mode 2, and Eof makes further Down presses
                         ' beep instead of querying again.
                         If clsTable.Recordcount = 0 Then
-                            clsTable.LoadRecordSet(2)
+                            clsTable.LoadRecordSet(FWShared.eLookType.eCode)
                             Eof = True
                             Bof = False
                         End If
@@ -107,10 +107,10 @@ Public Class FWLookUp
                     If Bof = False Then
                         ' Mode 0 steps backward, as GetLastCode uses it from a high value. An
                         ' empty result sets Bof the same way Down sets Eof.
-                        clsTable.LoadRecordSet(0)
+                        clsTable.LoadRecordSet(FWShared.eLookType.eBackWard)
 
                         If clsTable.Recordcount = 0 Then
-                            clsTable.LoadRecordSet(2)
+                            clsTable.LoadRecordSet(FWShared.eLookType.eCode)
                             Bof = True
                             Eof = False
                         End If
@@ -203,7 +203,7 @@ Public Class FWLookUp
                         clsTable.Criteria = strText.ToUpper
                         ' Mode 2 is asked for a code for the typed prefix. A hit is kept only if
                         ' its code really starts with that prefix, which the next lines check.
-                        clsTable.LoadRecordSet(2)
+                        clsTable.LoadRecordSet(FWShared.eLookType.eCode)
                         If clsTable.Recordcount > 0 Then
                             strCompare = clsTable.LookupCode
                             If strCompare.Length >= strText.Length Then
@@ -295,7 +295,7 @@ Public Class FWLookUp
                     'Variable Characters
                     clsTable.Criteria = Space(0)
             End Select
-            clsTable.LoadRecordSet(1)
+            clsTable.LoadRecordSet(FWShared.eLookType.eForward)
             Me.Text = clsTable.LookupCode
             PrimaryKey = clsTable.LookupID
             bActive = clsTable.LookupActive
@@ -332,7 +332,7 @@ Public Class FWLookUp
                     'Variable Characters
                     clsTable.Criteria = "ZZZZZZZZZZZZZZZZZZZZZZZZZZZZZZZZZZZZZZZZZZZZZZZZZ"
             End Select
-            clsTable.LoadRecordSet(0)
+            clsTable.LoadRecordSet(FWShared.eLookType.eBackWard)
             clsTable.MoveLastRec()
             Me.Text = clsTable.LookupCode
             PrimaryKey = clsTable.LookupID
@@ -547,7 +547,7 @@ Public Class FWLookUp
             ' another query.
             If Me.Text <> clsTable.LookupCode Then
                 clsTable.Criteria = Me.Text
-                clsTable.LoadRecordSet(2)
+                clsTable.LoadRecordSet(FWShared.eLookType.eCode)
                 ' strCode is the uppercased text, so the match must be exact in uppercase. A
                 ' partial match from mode 2 falls to the unknown-code branch.
                 If strCode = clsTable.LookupCode Then
@@ -563,7 +563,7 @@ Public Class FWLookUp
                         If MessageBox.Show("Do you want to add this code?", "Warning Message", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2, MessageBoxOptions.DefaultDesktopOnly) = vbYes Then
                             ' The new record is created and saved through clsTable before the text
                             ' and key are read back, so both come from the saved record.
-                            clsTable.LoadRecordSet(3)
+                            clsTable.LoadRecordSet(FWShared.eLookType.eBrowse)
                             clsTable.NewRecord()
                             clsTable.AddCodeFromLookup(strCode)
                             clsTable.SaveRecord()
@@ -709,7 +709,7 @@ Public Class FWLookUp
     Public Sub Validate()
         Try
             clsTable.Criteria = Me.Text
-            clsTable.LoadRecordSet(2)
+            clsTable.LoadRecordSet(FWShared.eLookType.eCode)
             PrimaryKey = clsTable.LookupID
             Me.Text = clsTable.LookupCode
         Catch SQLExcept As SqlClient.SqlException

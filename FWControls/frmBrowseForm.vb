@@ -491,7 +491,7 @@ Public Class frmBrowseForm
 
 		Try
 
-			clsTable.LoadRecordSet(3)
+			clsTable.LoadRecordSet(FWShared.eLookType.eBrowse)
 			Me.DataGrid1.DataSource = clsTable.DataTable
 			Me.DataGrid1.CurrentRowIndex = 0
 			' Clearing the box also clears clsTable.Criteria through TextChanged, so the next load
