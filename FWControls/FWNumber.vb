@@ -190,7 +190,7 @@ Public Class FWNumber
 
 			intTypeNumber = Value
 			Select Case Value
-				Case 5
+				Case eTypeNumber.eYear
 					Me.Decimals = 0
 					Me.Max = 2080
 					Me.Min = 1980
@@ -269,7 +269,7 @@ Public Class FWNumber
 				If (fData >= Me.Min) And (fData <= Me.Max) Then
 					' Entries above 1 or showing "%" are whole percents, e.g. "15" is stored as
 					' 0.15; other entries of 1 or less are fractions, so "1" means 100%.
-					If Me.TypeNumber = 3 Then
+					If Me.TypeNumber = eTypeNumber.ePercent Then
 						If fData > 1 OrElse InStr(Me.Text, "%") > 0 Then
 							Me.Value = CDec(sData) / 100
 						Else
@@ -329,15 +329,15 @@ Public Class FWNumber
 
 			If bHasFocus Then Exit Sub
 			Select Case Me.TypeNumber
-				Case 0 'Currency
+				Case eTypeNumber.eCurrency 'Currency
 					Me.Text = FormatCurrency(Value, Me.Decimals, TriState.True, , TriState.True)
-				Case 2
+				Case eTypeNumber.eDouble
 					Me.Text = FormatNumber(Value, Me.Decimals, TriState.True, TriState.False, TriState.True)
-				Case 3 'Percentage
+				Case eTypeNumber.ePercent 'Percentage
 					Me.Text = FormatPercent(Value, Me.Decimals, TriState.True, TriState.False, TriState.False)
-				Case 4
+				Case eTypeNumber.eGeneral
 					Me.Text = FormatNumber(Value, Me.Decimals, TriState.True, TriState.False, TriState.False)
-				Case 5
+				Case eTypeNumber.eYear
 					Me.Text = FormatNumber(Value, 0, TriState.False, TriState.False, TriState.False)
 				Case Else
 					Me.Text = FormatNumber(Value, 0, TriState.True, TriState.False, TriState.True)
