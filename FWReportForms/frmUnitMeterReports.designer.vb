@@ -129,7 +129,7 @@ Partial Class frmUnitMeterReports
         Me.numYear.Size = New System.Drawing.Size(48, 20)
         Me.numYear.TabIndex = 11
         Me.numYear.Text = "$0"
-        Me.numYear.TypeNumber = CType(0, Short)
+        Me.numYear.TypeNumber = FWShared.eTypeNumber.eCurrency
         Me.numYear.Value = New Decimal(New Integer() {0, 0, 0, 0})
         '
         'cmbMonth

@@ -212,7 +212,7 @@ Public Class frmUnitTrackerReports
         clsMaster.InitializeClass()
         ' The recordset is not capped, so every record is processed.
         clsMaster.MaxRecords = 999999999
-        clsMaster.LoadRecordSet(3)
+        clsMaster.LoadRecordSet(FWShared.eLookType.eBrowse)
 
         frmGauge.MdiParent = Me.MdiParent
         frmGauge.Show()
