@@ -216,7 +216,7 @@ Public Class FWToolbar
             ' intRecordCount > 0 test below still leaves the button disabled.
             If RecordCount = 0 Then Value = False
             Select Case FormMode
-                Case 1, 2
+                Case eFormMode.EditMode, eFormMode.AddMode
                     Value = False
             End Select
             ' The separator at 12 and the button at 13 are made visible on every set, even when
@@ -744,13 +744,13 @@ Public Class FWToolbar
                     SetReadOnlyMode()
                 Case Else
                     Select Case intFormMode
-                        Case 0
+                        Case eFormMode.BrowseMode
                             SetModeBrowse()
-                        Case 1, 2
+                        Case eFormMode.EditMode, eFormMode.AddMode
                             SetModeAddEdit()
-                        Case 3
+                        Case eFormMode.ReportMode
                             SetModeReport()
-                        Case 4
+                        Case eFormMode.DisabledMode
                             SetModeDisabled()
                     End Select
             End Select
@@ -764,7 +764,7 @@ Public Class FWToolbar
     Private Sub SetSystemControlMode(ByVal intMode As Integer)
         If bReadOnlyForm = False Then
             Select Case intMode
-                Case 0
+                Case eFormMode.BrowseMode
                     ' Browse Mode
                     NewButtonEnabled = False : EditButtonEnabled = True
                     SaveButtonEnabled = False : UndoButtonEnabled = False
@@ -776,7 +776,7 @@ Public Class FWToolbar
                     FilterEnabled = False : TypeSearchEnabled = False
                     CriteriaEnabled = False : MaxRecordsEnabled = False
                     LoadSQLEnabled = False
-                Case 1
+                Case eFormMode.EditMode
                     ' Edit Mode
                     NewButtonEnabled = False : EditButtonEnabled = False
                     SaveButtonEnabled = True : UndoButtonEnabled = True
@@ -812,7 +812,7 @@ Public Class FWToolbar
         If bDetailLevel = False Then
             ' Program as a Master Level Form.
             Select Case intMode
-                Case 0
+                Case eFormMode.BrowseMode
                     ' Browse Mode
                     If bReadOnlyForm = False Then
                         NewButtonEnabled = True
@@ -885,7 +885,7 @@ Public Class FWToolbar
                     CriteriaEnabled = True
                     MaxRecordsEnabled = True
                     LoadSQLEnabled = True
-                Case 1, 2
+                Case eFormMode.EditMode, eFormMode.AddMode
                     ' Edit and Add Mode
                     NewButtonEnabled = False : EditButtonEnabled = False
                     SaveButtonEnabled = True : UndoButtonEnabled = True
@@ -902,7 +902,7 @@ Public Class FWToolbar
         End If
 
         Select Case intMode
-            Case 0
+            Case eFormMode.BrowseMode
                 If RecordCount > 0 Then
                     If bReadOnlyForm = False And bPosted = False Then
                         NewButtonEnabled = True
@@ -931,7 +931,7 @@ Public Class FWToolbar
                 SaveButtonEnabled = False : UndoButtonEnabled = False
                 SpecialButtonEnabled = False
 
-            Case 1, 2
+            Case eFormMode.EditMode, eFormMode.AddMode
                 ' In add/edit a detail form keeps New enabled beside Save unless it is posted or
                 ' read-only. Undo is always on.
                 If bReadOnlyForm = False And bPosted = False Then
@@ -964,7 +964,7 @@ Public Class FWToolbar
         ' Tracker Master Table - Edit/Save 
         ' Tracker History Table - Edit/Save
         ' Posted Fluid Ticket Table - Edit/Save
-        If intMode = 0 Then
+        If intMode = eFormMode.BrowseMode Then
             ' Browse Mode
             NewButtonEnabled = False : SaveButtonEnabled = False
             UndoButtonEnabled = False
@@ -992,7 +992,7 @@ Public Class FWToolbar
             SortOrderEnabled = True : FilterEnabled = True
             TypeSearchEnabled = True : CriteriaEnabled = True
             MaxRecordsEnabled = True : LoadSQLEnabled = True
-        ElseIf intMode = 1 Then
+        ElseIf intMode = eFormMode.EditMode Then
             ' Edit Mode - Saving allowed if not read/only
             ' No add ability.  Edit only table.
             NewButtonEnabled = False
