@@ -415,23 +415,23 @@ Public Class FWToolbar
             ' one raises nothing but still refocuses the criteria box.
             Select Case strKey
                 Case "cmdNew" '               0
-                    RaiseEvent ButtonClick(0)
+                    RaiseEvent ButtonClick(eCommands.cmdNew)
                 Case "cmdEdit" '              1
-                    RaiseEvent ButtonClick(1)
+                    RaiseEvent ButtonClick(eCommands.cmdEdit)
                 Case "cmdSave" '              2
-                    RaiseEvent ButtonClick(2)
+                    RaiseEvent ButtonClick(eCommands.cmdSave)
                 Case "cmdUndo" '              3
-                    RaiseEvent ButtonClick(3)
+                    RaiseEvent ButtonClick(eCommands.cmdUndo)
                 Case "cmdDelete" '            4
-                    RaiseEvent ButtonClick(4)
+                    RaiseEvent ButtonClick(eCommands.cmdDelete)
                 Case "cmdBrowse" '            5
-                    RaiseEvent ButtonClick(5)
+                    RaiseEvent ButtonClick(eCommands.cmdBrowse)
                 Case "cmdPrint" '             6
-                    RaiseEvent ButtonClick(6)
+                    RaiseEvent ButtonClick(eCommands.cmdPrint)
                 Case "cmdPreview" '           7
-                    RaiseEvent ButtonClick(7)
+                    RaiseEvent ButtonClick(eCommands.cmdPreview)
                 Case "cmdSpecial" '           8
-                    RaiseEvent ButtonClick(8)
+                    RaiseEvent ButtonClick(eCommands.cmdSpecial)
             End Select
             ' Focus goes back to the criteria box after every action so typing and arrow-key
             ' browsing continue from there.
@@ -457,16 +457,16 @@ Public Class FWToolbar
             ' txtCriteria_KeyDown raises the same codes.
             Select Case strKey
                 Case "cmdFirst"
-                    RaiseEvent ButtonClick(11)
+                    RaiseEvent ButtonClick(eCommands.cmdFirst)
 
                 Case "cmdPrevious"
-                    RaiseEvent ButtonClick(10)
+                    RaiseEvent ButtonClick(eCommands.cmdPrevious)
 
                 Case "cmdNext"
-                    RaiseEvent ButtonClick(9)
+                    RaiseEvent ButtonClick(eCommands.cmdNext)
 
                 Case "cmdLast"
-                    RaiseEvent ButtonClick(12)
+                    RaiseEvent ButtonClick(eCommands.cmdLast)
             End Select
             txtCriteria.Focus()
 
@@ -490,7 +490,7 @@ Public Class FWToolbar
     ''' </summary>
     Private Sub btnLoadSQL_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnLoadSQL.Click
         Try
-            RaiseEvent ButtonClick(15)
+            RaiseEvent ButtonClick(eCommands.cmdLoadSQL)
             txtCriteria.Focus()
 
         Catch ex As SqlException
@@ -543,7 +543,7 @@ Public Class FWToolbar
                 Case 1
                     Select Case e.KeyChar
                         Case ChrW(Keys.Enter)
-                            RaiseEvent ButtonClick(15)
+                            RaiseEvent ButtonClick(eCommands.cmdLoadSQL)
                             ' Reset to "0" after the search so the numeric box never stays empty.
                             txtCriteria.Text = "0"
                             txtCriteria.SelectAll()
@@ -575,7 +575,7 @@ Public Class FWToolbar
                                 End If
                             End If
 
-                            RaiseEvent ButtonClick(15)
+                            RaiseEvent ButtonClick(eCommands.cmdLoadSQL)
                             ' Cleared after the search, so the next Enter with no input sends
                             ' 01/01/1950 again.
                             txtCriteria.Text = Space(0)
@@ -594,7 +594,7 @@ Public Class FWToolbar
                     Select Case e.KeyChar
 
                         Case ChrW(Keys.Enter)
-                            RaiseEvent ButtonClick(15)
+                            RaiseEvent ButtonClick(eCommands.cmdLoadSQL)
                             txtCriteria.Text = Space(0)
                             txtCriteria.SelectAll()
                             e.Handled = True
@@ -622,22 +622,22 @@ Public Class FWToolbar
         Try
             Select Case e.KeyCode
                 Case Keys.Down
-                    RaiseEvent ButtonClick(9)
+                    RaiseEvent ButtonClick(eCommands.cmdNext)
                     e.Handled = True
                     txtCriteria.SelectAll()
 
                 Case Keys.Up '38
-                    RaiseEvent ButtonClick(10)
+                    RaiseEvent ButtonClick(eCommands.cmdPrevious)
                     e.Handled = True
                     txtCriteria.SelectAll()
 
                 Case Keys.PageDown
-                    RaiseEvent ButtonClick(12)
+                    RaiseEvent ButtonClick(eCommands.cmdLast)
                     e.Handled = True
                     txtCriteria.SelectAll()
 
                 Case Keys.PageUp
-                    RaiseEvent ButtonClick(11)
+                    RaiseEvent ButtonClick(eCommands.cmdFirst)
                     e.Handled = True
                     txtCriteria.SelectAll()
             End Select
