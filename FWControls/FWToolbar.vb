@@ -515,9 +515,9 @@ Public Class FWToolbar
             ' value seeds today's short date. Only 2 gets date key checks in txtCriteria_KeyPress;
             ' any other value is keyed as text.
             Select Case Value
-                Case 0
+                Case eTypeCriteria.StringCriteria
                     txtCriteria.Text = Space(0)
-                Case 1
+                Case eTypeCriteria.NumericCriteria
                     txtCriteria.Text = "0"
                 Case Else
                     txtCriteria.Text = Today.ToShortDateString
@@ -540,7 +540,7 @@ Public Class FWToolbar
             ' Enter raises 15 in every mode. Other keys are filtered by type: digits for 1, date
             ' characters for 2, and anything passes for text.
             Select Case TypeCriteria
-                Case 1
+                Case eTypeCriteria.NumericCriteria
                     Select Case e.KeyChar
                         Case ChrW(Keys.Enter)
                             RaiseEvent ButtonClick(eCommands.cmdLoadSQL)
@@ -557,7 +557,7 @@ Public Class FWToolbar
                             End If
                     End Select
 
-                Case 2
+                Case eTypeCriteria.DateCriteria
                     Select Case e.KeyChar
                         Case ChrW(Keys.Enter)
                             ' An empty date box on Enter becomes 01/01/1950 before the event, so
