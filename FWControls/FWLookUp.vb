@@ -919,85 +919,85 @@ Public Class FWLookUp
         ShowTable = New Message
         Select Case strTableName
             Case "AssemblyCodeTable"
-                ShowTable.Msg = 898701
+                ShowTable.Msg = FWShared.eTableLookups.eAssemblyCodeTable
             Case "BinShelfCodeTable"
-                ShowTable.Msg = 898702
+                ShowTable.Msg = FWShared.eTableLookups.eBinShelfTable
             Case "CategoryCodeTable"
-                ShowTable.Msg = 898704
+                ShowTable.Msg = FWShared.eTableLookups.eCategoryCodeTable
             Case "ClassCodeTable"
-                ShowTable.Msg = 898703
+                ShowTable.Msg = FWShared.eTableLookups.eClassCodeTable
             Case "ComponentCodeTable"
-                ShowTable.Msg = 898705
+                ShowTable.Msg = FWShared.eTableLookups.eComponentCodeTable
             Case "ContractCodeTable"
-                ShowTable.Msg = 898740
+                ShowTable.Msg = FWShared.eTableLookups.eContractCodeTable
             Case "CostCodeTable"
-                ShowTable.Msg = 898706
+                ShowTable.Msg = FWShared.eTableLookups.eCostCodeTable
             Case "CustomerCodeTable"
-                ShowTable.Msg = 898707
+                ShowTable.Msg = FWShared.eTableLookups.eCustomerCodeTable
             Case "DepartmentCodeTable"
-                ShowTable.Msg = 898708
+                ShowTable.Msg = FWShared.eTableLookups.eDepartmentCodeTable
             Case "EmployeeMasterTable"
-                ShowTable.Msg = 898709
+                ShowTable.Msg = FWShared.eTableLookups.eEmployeeMasterTable
             Case "JobCodeTable"
-                ShowTable.Msg = 898710
+                ShowTable.Msg = FWShared.eTableLookups.eJobCodeTable
             Case "LicenseTypeCodeTable"
-                ShowTable.Msg = 898711
+                ShowTable.Msg = FWShared.eTableLookups.eLicenseTypeCodeTable
             Case "LocationCodeTable"
-                ShowTable.Msg = 898712
+                ShowTable.Msg = FWShared.eTableLookups.eLocationCodeTable
             Case "ManufacturerCodeTable"
-                ShowTable.Msg = 898713
+                ShowTable.Msg = FWShared.eTableLookups.eManufacturerCodeTable
             Case "ModelCodeTable"
-                ShowTable.Msg = 898714
+                ShowTable.Msg = FWShared.eTableLookups.eModelCodeTable
             Case "PartCodeTable"
-                ShowTable.Msg = 898715
+                ShowTable.Msg = FWShared.eTableLookups.ePartCodeTable
             Case "PMGroupCodeTable"
-                ShowTable.Msg = 898716
+                ShowTable.Msg = FWShared.eTableLookups.ePMGroupCodeTable
             Case "PriceLevelTable"
-                ShowTable.Msg = 898717
+                ShowTable.Msg = FWShared.eTableLookups.ePriceLevelTable
             Case "ReasonCodeTable"
-                ShowTable.Msg = 898718
+                ShowTable.Msg = FWShared.eTableLookups.eReasonCodeTable
             Case "RepairCodeTable"
-                ShowTable.Msg = 898719
+                ShowTable.Msg = FWShared.eTableLookups.eRepairCodeTable
             Case "TankCodeTable"
-                ShowTable.Msg = 898720
+                ShowTable.Msg = FWShared.eTableLookups.eTankCodeTable
             Case "TaxCodeTable"
-                ShowTable.Msg = 898721
+                ShowTable.Msg = FWShared.eTableLookups.eTaxCodeTable
             Case "TermsCodeTable"
-                ShowTable.Msg = 898722
+                ShowTable.Msg = FWShared.eTableLookups.eTermsCodeTable
             Case "TireDefinitionCodeTable"
-                ShowTable.Msg = 898723
+                ShowTable.Msg = FWShared.eTableLookups.eTireDefinitionTable
             Case "TireLocationTable"
-                ShowTable.Msg = 898724
+                ShowTable.Msg = FWShared.eTableLookups.eTireLocationTable
             Case "TireManufacturerCodeTable"
-                ShowTable.Msg = 898725
+                ShowTable.Msg = FWShared.eTableLookups.eTireManufacturerTable
             Case "TireInventoryTable"
-                ShowTable.Msg = 898726
+                ShowTable.Msg = FWShared.eTableLookups.eTireMasterTable
             Case "TrackerOtherCodeTable"
-                ShowTable.Msg = 898727
+                ShowTable.Msg = FWShared.eTableLookups.eTrackerOtherCodeTable
             Case "TypeFluidCodeTable"
-                ShowTable.Msg = 898728
+                ShowTable.Msg = FWShared.eTableLookups.eTypeFluidCodeTable
             Case "UnitRecurringChargeTable"
-                ShowTable.Msg = 898732
+                ShowTable.Msg = FWShared.eTableLookups.eUnitCharges
             Case "UnitLicenseTable"
-                ShowTable.Msg = 898734
+                ShowTable.Msg = FWShared.eTableLookups.eUnitLicenses
             Case "UnitComponentTable"
-                ShowTable.Msg = 898733
+                ShowTable.Msg = FWShared.eTableLookups.eUnitComponents
             Case "UnitMasterTable"
-                ShowTable.Msg = 898731
+                ShowTable.Msg = FWShared.eTableLookups.eUnitMasterTable
             Case "UnitMeterTable"
-                ShowTable.Msg = 898735
+                ShowTable.Msg = FWShared.eTableLookups.eUnitMeters
             Case "UnitPartsTable"
-                ShowTable.Msg = 898736
+                ShowTable.Msg = FWShared.eTableLookups.eUnitParts
             Case "UnitPictureTable"
-                ShowTable.Msg = 898737
+                ShowTable.Msg = FWShared.eTableLookups.eUnitPictures
             Case "UnitPMScheduleTable"
-                ShowTable.Msg = 898738
+                ShowTable.Msg = FWShared.eTableLookups.eUnitPMSched
             Case "UnitStatusCodeTable"
-                ShowTable.Msg = 898729
+                ShowTable.Msg = FWShared.eTableLookups.eUnitStatusCodeTable
             Case "UnitTicklerTable"
-                ShowTable.Msg = 898739
+                ShowTable.Msg = FWShared.eTableLookups.eUnitTicklers
             Case "VendorCodeTable"
-                ShowTable.Msg = 898730
+                ShowTable.Msg = FWShared.eTableLookups.eVendorCodeTable
             Case Else
                 Exit Sub
         End Select
