@@ -815,7 +815,7 @@ Public Class FWLookUp
                         End Select
 
                         cmdSecurity.Connection = SQLConnection
-                        cmdSecurity.CommandTimeout = 60
+                        cmdSecurity.CommandTimeout = FWShared.constIntTimeOut
                         cmdSecurity.CommandText = "Select Granted, ReadOnly From SecurityPermissionTable Where SecurityID = @SecurityID AND SecurityItem = @SecurityItem"
                         cmdSecurity.Parameters.AddWithValue("@SecurityID", SecurityID)
                         cmdSecurity.Parameters.AddWithValue("@SecurityItem", strSecurityItem)
