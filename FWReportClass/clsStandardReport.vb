@@ -171,7 +171,7 @@ Public MustInherit Class clsStandardReport
             localCMD.CommandText = SQLCommand
             localCMD.Connection = SQLConnection
             ' Value in seconds.
-            localCMD.CommandTimeout = 60
+            localCMD.CommandTimeout = FWShared.constIntTimeOut
             localDA.SelectCommand = localCMD
             localDA.Fill(dtData)
             CreateDataTable = dtData

@@ -133,7 +133,7 @@ Public Class clsUnitMasterRpts
 
         objCommand.Connection = SQLConnection
         ' Timeout in seconds for reading the control row.
-        objCommand.CommandTimeout = 60
+        objCommand.CommandTimeout = FWShared.constIntTimeOut
         ' TOP 1 without ORDER BY takes a single row of the control table. Every label comes from
         ' that one row.
         objCommand.CommandText = "Select Top 1 * From SystemControlTable"

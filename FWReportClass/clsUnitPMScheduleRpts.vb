@@ -671,7 +671,7 @@ Public Class clsUnitPMScheduleRpts
         dtBuffer = New DataTable
 
         cmdToExecute.Connection = SQLConnection
-        cmdToExecute.CommandTimeout = 60
+        cmdToExecute.CommandTimeout = FWShared.constIntTimeOut
         cmdToExecute.CommandText = "Select Top 1 * From SystemControlTable;"
 
         daBuffer.SelectCommand = cmdToExecute
