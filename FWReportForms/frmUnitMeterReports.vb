@@ -88,7 +88,7 @@ Public Class frmUnitMeterReports
             .Text = clsRpt.ReportLevel
         End With
 
-        numYear.TypeNumber() = 5
+        numYear.TypeNumber() = eTypeNumber.eYear
         numYear.Text = Today.Year.ToString
 
         With cmbMonth
@@ -109,7 +109,7 @@ Public Class frmUnitMeterReports
             .SelectedIndex = Today.Month - 1
         End With
 
-        FormMode() = 3
+        FormMode() = eFormMode.ReportMode
 
         Me.ResumeLayout()
     End Sub
