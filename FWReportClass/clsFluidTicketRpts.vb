@@ -174,7 +174,7 @@ Public Class clsFluidTicketRpts
                     "Where (ContractCodeTable.ContractCode Between '" & SQLText(FirstCode) & "' AND '" & SQLText(LastCode) & "') " & _
                     "AND (PostedFluidTicketTable.SystemID = " & CStr(Me.SystemID) & ") " & _
                     "AND  (PostedFluidTicketTable.ReadingDate Between " & _
-                    "'" & CDate(FirstDate) & "' AND '" & CDate(LastDate) & "') " & _
+                    "'" & FirstDate & "' AND '" & LastDate & "') " & _
                     "AND (PostedFluidTicketTable.FluidCategory = '" & "FUEL" & "') " & _
                     "Order By ContractCodeTable.ContractCode, ReadingDate, UnitCode"
         Else
@@ -190,7 +190,7 @@ Public Class clsFluidTicketRpts
                     "Where (ContractCodeTable.ContractCode Between '" & SQLText(FirstCode) & "' AND '" & SQLText(LastCode) & "') " & _
                     "AND (PostedFluidTicketTable.SystemID = " & CStr(Me.SystemID) & ") " & _
                     "AND (PostedFluidTicketTable.ReadingDate Between " & _
-                    "'" & CDate(FirstDate) & "' AND '" & CDate(LastDate) & "') " & _
+                    "'" & FirstDate & "' AND '" & LastDate & "') " & _
                     "AND (PostedFluidTicketTable.FluidCategory = '" & "FUEL" & "') " & _
                     "Group By PostedFluidTicketTable.ContractID, ContractCodeTable.ContractCode " & _
                     "Order By ContractCodeTable.ContractCode; " & _
@@ -248,8 +248,8 @@ Public Class clsFluidTicketRpts
 
         ' The dates are turned into strings by the default Date conversion, so the literal follows
         ' the current culture's date format.
-        sWhere = sWhere & " AND FluidTicketEntryTable.ReadingDate Between '" & CDate(FirstDate) & "' AND '" & CDate(LastDate) & "' "
-        Me.ReportFilterText = "READING DATE BETWEEN " & CDate(FirstDate).ToShortDateString & " AND " & CDate(LastDate).ToShortDateString
+        sWhere = sWhere & " AND FluidTicketEntryTable.ReadingDate Between '" & FirstDate & "' AND '" & LastDate & "' "
+        Me.ReportFilterText = "READING DATE BETWEEN " & FirstDate.ToShortDateString & " AND " & LastDate.ToShortDateString
 
         ' "NO FILTER" matches no case, so every fluid category is included and the filter text
         ' stays as the date range alone. Each matching case adds one category condition and
@@ -329,8 +329,8 @@ Public Class clsFluidTicketRpts
                 sWhere = sWhere & " AND UnitMasterTable.UnitCode Between '" & SQLText(FirstCode) & "' AND '" & SQLText(LastCode) & "' "
         End Select
 
-        sWhere = sWhere & " AND PostedFluidTicketTable.ReadingDate Between '" & CDate(FirstDate) & "' AND '" & CDate(LastDate) & "' "
-        Me.ReportFilterText = "READING DATE BETWEEN " & CDate(FirstDate).ToShortDateString & " AND " & CDate(LastDate).ToShortDateString
+        sWhere = sWhere & " AND PostedFluidTicketTable.ReadingDate Between '" & FirstDate & "' AND '" & LastDate & "' "
+        Me.ReportFilterText = "READING DATE BETWEEN " & FirstDate.ToShortDateString & " AND " & LastDate.ToShortDateString
 
         Select Case Filter
             Case "DIFFERENTIAL FLUID"
@@ -428,15 +428,15 @@ Public Class clsFluidTicketRpts
         ' flagged FuelTaxReport = 1.
         Select Case TypeReport
             Case rptConsumptionReadingDate
-                sWhere = sWhere & " AND PostedFluidTicketTable.ReadingDate Between '" & CDate(FirstDate) & "' AND '" & CDate(LastDate) & "' "
-                Me.ReportFilterText = "READING DATE BETWEEN " & CDate(FirstDate).ToShortDateString & " AND " & CDate(LastDate).ToShortDateString
+                sWhere = sWhere & " AND PostedFluidTicketTable.ReadingDate Between '" & FirstDate & "' AND '" & LastDate & "' "
+                Me.ReportFilterText = "READING DATE BETWEEN " & FirstDate.ToShortDateString & " AND " & LastDate.ToShortDateString
             Case rptConsumptionTicketDate
-                sWhere = sWhere & " AND PostedFluidTicketTable.TicketDate Between '" & CDate(FirstDate) & "' AND '" & CDate(LastDate) & "' "
-                Me.ReportFilterText = "TICKET DATE BETWEEN " & CDate(FirstDate).ToShortDateString & " AND " & CDate(LastDate).ToShortDateString
+                sWhere = sWhere & " AND PostedFluidTicketTable.TicketDate Between '" & FirstDate & "' AND '" & LastDate & "' "
+                Me.ReportFilterText = "TICKET DATE BETWEEN " & FirstDate.ToShortDateString & " AND " & LastDate.ToShortDateString
             Case rptFuelTaxReport
                 sWhere = sWhere & " AND PostedFluidTicketTable.FuelTaxReport = 1 "
-                sWhere = sWhere & " AND PostedFluidTicketTable.ReadingDate Between '" & CDate(FirstDate) & "' AND '" & CDate(LastDate) & "' "
-                Me.ReportFilterText = "READING DATE BETWEEN " & CDate(FirstDate).ToShortDateString & " AND " & CDate(LastDate).ToShortDateString
+                sWhere = sWhere & " AND PostedFluidTicketTable.ReadingDate Between '" & FirstDate & "' AND '" & LastDate & "' "
+                Me.ReportFilterText = "READING DATE BETWEEN " & FirstDate.ToShortDateString & " AND " & LastDate.ToShortDateString
         End Select
 
         Select Case Filter
@@ -506,7 +506,7 @@ Public Class clsFluidTicketRpts
 
         sWhere = sWhere & " WHERE (PostedFluidTicketTable.SystemID = " & CStr(Me.SystemID) & ") " & _
                         "AND (VendorCodeTable.VendorCode Between '" & SQLText(FirstCode) & "' AND '" & SQLText(LastCode) & "') " & _
-                        "AND (PostedFluidTicketTable.ReadingDate Between '" & CDate(FirstDate) & "' AND '" & CDate(LastDate) & "')"
+                        "AND (PostedFluidTicketTable.ReadingDate Between '" & FirstDate & "' AND '" & LastDate & "')"
         ' Clearing the filter text replaces any text left on this object by an earlier report.
         ReportFilterText = Space(0)
         Me.SQLCommand = sWhere
@@ -709,10 +709,10 @@ Public Class clsFluidTicketRpts
                 For Each crReportObject In crSection.ReportObjects
                     Select Case crReportObject.Name
                         Case "FirstDate"
-                            sMsg = "FIRST DATE:  " & CDate(FirstDate).ToShortDateString
+                            sMsg = "FIRST DATE:  " & FirstDate.ToShortDateString
                             crReportObject.SetText(sMsg.ToUpper)
                         Case "LastDate"
-                            sMsg = "LAST DATE:  " & CDate(LastDate).ToShortDateString
+                            sMsg = "LAST DATE:  " & LastDate.ToShortDateString
                             crReportObject.SetText(sMsg.ToUpper)
 
                     End Select

@@ -157,10 +157,10 @@ Public Class clsQuickReceiptInventoryReports
         If (LastCode = Space(0)) Or Not IsNumeric(LastCode) Then LastCode = "999999999"
 
         ' The ID range is spliced in without quotes, so only numeric text can reach it.
-        SQLCommand &= " WHERE (ReceiveInventoryHeaderTable.SystemID = " & CInt(SystemID) & ") " & " AND "
+        SQLCommand &= " WHERE (ReceiveInventoryHeaderTable.SystemID = " & SystemID & ") " & " AND "
         ' The concatenated dates take the current culture's format, so the database must accept
         ' that format. Between includes both end values.
-        SQLCommand &= " (ReceiveInventoryHeaderTable.ReceiptDate Between '" & CDate(FirstDate) & "' and '" & CDate(LastDate) & "') AND "
+        SQLCommand &= " (ReceiveInventoryHeaderTable.ReceiptDate Between '" & FirstDate & "' and '" & LastDate & "') AND "
         SQLCommand &= " (ReceiveInventoryHeaderTable.ReceiveInventoryHeaderID Between " & FirstCode & " and " & LastCode & ") "
         SQLCommand &= " Order By ReceiveInventoryHeaderTable.ReceiveInventoryHeaderID"
 
@@ -197,8 +197,8 @@ Public Class clsQuickReceiptInventoryReports
         " INNER JOIN VendorCodeTable ON ReceiveInventoryHeaderTable.VendorID = VendorCodeTable.VendorID " & _
         " INNER JOIN LocationCodeTable ON ReceiveInventoryHeaderTable.LocationID = LocationCodeTable.LocationID "
 
-        SQLCommand &= " WHERE (ReceiveInventoryHeaderTable.SystemID = " & CInt(SystemID) & ") "
-        SQLCommand &= " AND (ReceiveInventoryHeaderTable.ReceiptDate BETWEEN '" & CDate(FirstDate) & "' AND '" & CDate(LastDate) & "') "
+        SQLCommand &= " WHERE (ReceiveInventoryHeaderTable.SystemID = " & SystemID & ") "
+        SQLCommand &= " AND (ReceiveInventoryHeaderTable.ReceiptDate BETWEEN '" & FirstDate & "' AND '" & LastDate & "') "
 
         ' A sort order that matches none of these cases adds no code filter and no Order By.
         Select Case Me.SortOrder

@@ -65,7 +65,7 @@ Public Class clsUnitMaintenanceRecord
 		SQLParameters.Add(New SqlClient.SqlParameter("@LastDate", LastDate.AddDays(1)))
 		' This text shows only the date range, not the code range or the open and suspended
 		' rule.
-		ReportFilterText = "DATE BETWEEN " & CStr(FirstDate.ToShortDateString) & " AND " & CStr(LastDate.ToShortDateString)
+		ReportFilterText = "DATE BETWEEN " & FirstDate.ToShortDateString & " AND " & LastDate.ToShortDateString
 	End Sub
 
 	Private Sub clsUnitMaintenanceRecord_FormatSections() Handles Me.FormatSections
