@@ -51,17 +51,13 @@ Public Class FWNotes
 			Me.Text = strString
 		Catch ex As SqlClient.SqlException
 			'SqlException - If you get an error related to sql abort this sub and close all database connections
-			Dim vSqlError As SqlClient.SqlException
-			vSqlError = ex
 			Dim vError As New FWShared.frmDisplayError
-			vError.SQLError = vSqlError
+			vError.SQLError = ex
 			vError.ShowDialog()
 		Catch ex As Exception
 			'Exception - If you get an error unrelated to sql abort this sub and close all database connections
-			Dim vSystemError As Exception
-			vSystemError = ex
 			Dim vError As New FWShared.frmDisplayError
-			vError.SystemError = vSystemError
+			vError.SystemError = ex
 			vError.ShowDialog()
 		End Try
 	End Sub
@@ -91,17 +87,13 @@ Public Class FWNotes
 			End Select
 		Catch ex As SqlClient.SqlException
 			'SqlException - If you get an error related to sql abort this sub and close all database connections
-			Dim vSqlError As SqlClient.SqlException
-			vSqlError = ex
 			Dim vError As New FWShared.frmDisplayError
-			vError.SQLError = vSqlError
+			vError.SQLError = ex
 			vError.ShowDialog()
 		Catch ex As Exception
 			'Exception - If you get an error unrelated to sql abort this sub and close all database connections
-			Dim vSystemError As Exception
-			vSystemError = ex
 			Dim vError As New FWShared.frmDisplayError
-			vError.SystemError = vSystemError
+			vError.SystemError = ex
 			vError.ShowDialog()
 		End Try
 	End Sub

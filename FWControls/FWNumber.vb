@@ -84,17 +84,13 @@ Public Class FWNumber
 			End If
 		Catch ex As SqlClient.SqlException
 			'SqlException - If you get an error related to sql abort this sub and close all database connections
-			Dim vSqlError As SqlClient.SqlException
-			vSqlError = ex
 			Dim vError As New FWShared.frmDisplayError
-			vError.SQLError = vSqlError
+			vError.SQLError = ex
 			vError.ShowDialog()
 		Catch ex As Exception
 			'Exception - If you get an error unrelated to sql abort this sub and close all database connections
-			Dim vSystemError As Exception
-			vSystemError = ex
 			Dim vError As New FWShared.frmDisplayError
-			vError.SystemError = vSystemError
+			vError.SystemError = ex
 			vError.ShowDialog()
 		End Try
 	End Sub
@@ -299,17 +295,13 @@ Public Class FWNumber
 			End If
 		Catch ex As SqlClient.SqlException
 			'SqlException - If you get an error related to sql abort this sub and close all database connections
-			Dim vSqlError As SqlClient.SqlException
-			vSqlError = ex
 			Dim vError As New FWShared.frmDisplayError
-			vError.SQLError = vSqlError
+			vError.SQLError = ex
 			vError.ShowDialog()
 		Catch ex As Exception
 			'Exception - If you get an error unrelated to sql abort this sub and close all database connections
-			Dim vSystemError As Exception
-			vSystemError = ex
 			Dim vError As New FWShared.frmDisplayError
-			vError.SystemError = vSystemError
+			vError.SystemError = ex
 			vError.ShowDialog()
 		End Try
 
@@ -344,17 +336,13 @@ Public Class FWNumber
 			End Select
 		Catch ex As SqlClient.SqlException
 			'SqlException - If you get an error related to sql abort this sub and close all database connections
-			Dim vSqlError As SqlClient.SqlException
-			vSqlError = ex
 			Dim vError As New FWShared.frmDisplayError
-			vError.SQLError = vSqlError
+			vError.SQLError = ex
 			vError.ShowDialog()
 		Catch ex As Exception
 			'Exception - If you get an error unrelated to sql abort this sub and close all database connections
-			Dim vSystemError As Exception
-			vSystemError = ex
 			Dim vError As New FWShared.frmDisplayError
-			vError.SystemError = vSystemError
+			vError.SystemError = ex
 			vError.ShowDialog()
 		End Try
 

@@ -14,8 +14,7 @@ Public Class FWPhone
     End Sub
 
     Private Sub FWPhone_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles MyBase.KeyPress
-        Dim intAsciiCode As Integer, sExceptionMessage As System.Data.SqlClient.SqlException
-        Dim sSystemException As System.Exception
+        Dim intAsciiCode As Integer
         Dim dlgDisplayError As FWShared.frmDisplayError
         Try
             ' Clears the previous key's error first, so the icon only ever reflects the latest
@@ -46,14 +45,12 @@ Public Class FWPhone
         Catch excep As System.Data.SqlClient.SqlException
             ' Errors are shown in the shared dialog and not rethrown, so a failing keystroke never
             ' reaches the form.
-            sExceptionMessage = excep
             dlgDisplayError = New FWShared.frmDisplayError
-            dlgDisplayError.SQLError = sExceptionMessage
+            dlgDisplayError.SQLError = excep
             dlgDisplayError.ShowDialog()
         Catch excep As System.Exception
-            sSystemException = excep
             dlgDisplayError = New FWShared.frmDisplayError
-            dlgDisplayError.SystemError = sSystemException
+            dlgDisplayError.SystemError = excep
             dlgDisplayError.ShowDialog()
         End Try
     End Sub
@@ -122,18 +119,14 @@ Public Class FWPhone
             End If
             ErrorProvider1.SetError(Me, Nothing)
         Catch excep As System.Data.SqlClient.SqlException
-            Dim sExceptionMessage As System.Data.SqlClient.SqlException
             Dim dlgDisplayError As FWShared.frmDisplayError
-            sExceptionMessage = excep
             dlgDisplayError = New FWShared.frmDisplayError
-            dlgDisplayError.SQLError = sExceptionMessage
+            dlgDisplayError.SQLError = excep
             dlgDisplayError.ShowDialog()
         Catch excep As System.Exception
-            Dim sSystemException As System.Exception
             Dim dlgDisplayError As FWShared.frmDisplayError
-            sSystemException = excep
             dlgDisplayError = New FWShared.frmDisplayError
-            dlgDisplayError.SystemError = sSystemException
+            dlgDisplayError.SystemError = excep
             dlgDisplayError.ShowDialog()
         End Try
     End Sub

@@ -35,8 +35,6 @@ Public Class FWTextBox
     End Sub
 
     Private Sub FWTextBox_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Me.KeyPress
-        Dim sExceptionMessage As System.Data.SqlClient.SqlException
-        Dim sSystemException As System.Exception
         Dim dlgDisplayError As FWShared.frmDisplayError
 
         Try
@@ -54,14 +52,12 @@ Public Class FWTextBox
                     SendKeys.Send("{Tab}")
             End Select
         Catch excep As System.Data.SqlClient.SqlException
-            sExceptionMessage = excep
             dlgDisplayError = New FWShared.frmDisplayError
-            dlgDisplayError.SQLError = sExceptionMessage
+            dlgDisplayError.SQLError = excep
             dlgDisplayError.ShowDialog()
         Catch excep As System.Exception
-            sSystemException = excep
             dlgDisplayError = New FWShared.frmDisplayError
-            dlgDisplayError.SystemError = sSystemException
+            dlgDisplayError.SystemError = excep
             dlgDisplayError.ShowDialog()
         End Try
     End Sub

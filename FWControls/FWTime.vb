@@ -18,7 +18,7 @@ Public Class FWTime
     End Sub
 
     Private Sub FWTime_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Me.KeyPress
-        Dim intAsciiCode As Integer, sExceptionMessage As System.Data.SqlClient.SqlException
+        Dim intAsciiCode As Integer
         ' Captured before the key is applied, so lengths below are those before this keystroke.
         Dim strDate As String = Text
 
@@ -71,21 +71,17 @@ Public Class FWTime
                     End Select
             End Select
         Catch excep As System.Data.SqlClient.SqlException
-            sExceptionMessage = excep
             Dim dlgDisplayError As New FWShared.frmDisplayError
-            dlgDisplayError.SQLError = sExceptionMessage
+            dlgDisplayError.SQLError = excep
             dlgDisplayError.ShowDialog()
         Catch excep As System.Exception
-            Dim sSystemException As System.Exception
-            sSystemException = excep
             Dim dlgDisplayError As New FWShared.frmDisplayError
-            dlgDisplayError.SystemError = sSystemException
+            dlgDisplayError.SystemError = excep
             dlgDisplayError.ShowDialog()
         End Try
     End Sub
 
     Private Sub FWTime_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.Validating
-        Dim sExceptionMessage As System.Data.SqlClient.SqlException
         Dim dtmTime As Date, strTime As String = Text
 
         ' A period is accepted as the separator, so "9.30" is parsed as "9:30".
@@ -109,15 +105,12 @@ Public Class FWTime
                 e.Cancel = True
             End If
         Catch excep As System.Data.SqlClient.SqlException
-            sExceptionMessage = excep
             Dim dlgDisplayError As New FWShared.frmDisplayError
-            dlgDisplayError.SQLError = sExceptionMessage
+            dlgDisplayError.SQLError = excep
             dlgDisplayError.ShowDialog()
         Catch excep As System.Exception
-            Dim sSystemException As System.Exception
-            sSystemException = excep
             Dim dlgDisplayError As New FWShared.frmDisplayError
-            dlgDisplayError.SystemError = sSystemException
+            dlgDisplayError.SystemError = excep
             dlgDisplayError.ShowDialog()
         End Try
     End Sub
@@ -180,16 +173,12 @@ Public Class FWTime
                 End If
             End If
         Catch excep As System.Data.SqlClient.SqlException
-            Dim sExceptionMessage As System.Data.SqlClient.SqlException
-            sExceptionMessage = excep
             Dim dlgDisplayError As New FWShared.frmDisplayError
-            dlgDisplayError.SQLError = sExceptionMessage
+            dlgDisplayError.SQLError = excep
             dlgDisplayError.ShowDialog()
         Catch excep As System.Exception
-            Dim sSystemException As System.Exception
-            sSystemException = excep
             Dim dlgDisplayError As New FWShared.frmDisplayError
-            dlgDisplayError.SystemError = sSystemException
+            dlgDisplayError.SystemError = excep
             dlgDisplayError.ShowDialog()
         End Try
     End Sub
