@@ -145,12 +145,10 @@ Public Class FWLookUp
             Dim intLocation As Integer
             Dim strText As String
             Dim strCompare As String
-            Dim strTempChar As String
 
             intLocation = Me.SelectionStart
             strText = Me.Text
             strCompare = Space(0)
-            strTempChar = e.KeyChar.ToString
 
             Cursor = Cursors.Default
             Me.ErrorProvider1.SetError(Me, Nothing)
@@ -524,10 +522,8 @@ Public Class FWLookUp
     ''' </summary>
     Private Function ValidateCode() As Boolean
         Dim strCode As String
-        Dim intPKey As Integer
 
         strCode = Me.Text.ToUpper
-        intPKey = PrimaryKey
         Cursor = Cursors.Default
 
         Try
