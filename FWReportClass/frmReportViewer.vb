@@ -54,16 +54,14 @@ Public Class frmReportViewer
             ResumeLayout()
             Exit Sub
         Catch SQLException As SqlClient.SqlException
-            Dim localFirstSQLException As SqlClient.SqlException = SQLException
             Dim localfrmDisplayError As New frmDisplayError()
-            localfrmDisplayError.SQLError = localFirstSQLException
+            localfrmDisplayError.SQLError = SQLException
             localfrmDisplayError.ShowDialog()
             localfrmDisplayError.Dispose()
             Exit Sub
         Catch except As Exception
-            Dim localFirstException As Exception = except
             Dim localfrmDisplayError As New frmDisplayError()
-            localfrmDisplayError.SystemError = localFirstException
+            localfrmDisplayError.SystemError = except
             localfrmDisplayError.ShowDialog()
             localfrmDisplayError.Dispose()
             Exit Sub
