@@ -3,7 +3,6 @@ Public Class frmPreTripInspectionReports
     Private clsRpt As New FWReportClass.clsPreTripInspectionRpts
     Private Sub frmPreTripInspectionReports_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim strValue As String = Space(0)
-        Dim dtNow As Date
         Me.SuspendLayout()
         Me.Text = "Pre Trip Inspection List"
 
@@ -32,8 +31,7 @@ Public Class frmPreTripInspectionReports
         ' The default range runs from an early fixed date up to today, so every inspection is
         ' included until the user narrows it.
         dFirstDate.Text = "01/01/1980"
-        dtNow = Today
-        dLastDate.Text = dtNow.ToShortDateString
+        dLastDate.Text = Today.ToShortDateString
         Me.ResumeLayout()
 
         Me.FormMode = FWShared.eFormMode.ReportMode

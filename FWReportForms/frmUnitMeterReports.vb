@@ -68,7 +68,6 @@ Public Class frmUnitMeterReports
 
     Private Sub frmUnitMeterReports_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim Item As String
-        Dim strType As String = Space(0)
         Me.SuspendLayout()
 
         Me.Text = "Unit Meter Report"
@@ -78,8 +77,7 @@ Public Class frmUnitMeterReports
         With cmbSelectReport
             .Sorted = False
             For Each Item In clsRpt.TypeReports
-                strType = Item
-                .Items.Add(strType)
+                .Items.Add(Item)
             Next
             ' Raises cmbSelectReport_SelectedIndexChanged, which fills the sort orders. Throws if
             ' TypeReports is empty.
