@@ -79,7 +79,6 @@ Public Class clsAdjustmentRpts
   End Property
 
   Private Sub clsAdjustmentRpts_FormatSections() Handles MyBase.FormatSections
-    Dim sSpace As String = Space(0)
     Dim section As CRAXDRT.Section
     If Not IncludeDescription Then
       ' Section 5 stays hidden unless IncludeDescription is set.

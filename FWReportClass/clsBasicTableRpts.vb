@@ -376,7 +376,6 @@ Public Class clsBasicTableRpts
     End Sub
     Private Sub BasicTableRpts_FormatSections() Handles MyBase.FormatSections
         Dim objSection As CRAXDRT.Section
-        Dim strDateRangeText As String = Space(0)
         Dim objReportObject As Object
         ' The caption object is searched for only in the third section of the report. A layout
         ' whose FieldCaption text object sits in another section keeps its design-time text.

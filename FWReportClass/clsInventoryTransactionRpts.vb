@@ -74,7 +74,6 @@ Public Class clsInventoryTransactionRpts
     ''' ReportFilterText. An unlisted type leaves both as they were.
     ''' </summary>
     Private Sub clsPurchaseOrderRpts_GetSQLCommand() Handles MyBase.GetSQLCommand
-        Dim strSQLCommand As String = Space(0)
 
         ' Get SQL command
         Select Case TypeReport
@@ -142,7 +141,6 @@ Public Class clsInventoryTransactionRpts
     ''' </summary>
     Private Sub clsPurchaseOrderRpts_FormatSections() Handles MyBase.FormatSections
         ' Description
-        Dim strSQLCommand As String = Space(0)
         Dim objSection As CRAXDRT.Section
 
         Select Case TypeReport

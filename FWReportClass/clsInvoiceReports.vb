@@ -88,7 +88,6 @@ Public Class clsInvoiceReports
 
     Private Sub clsInvoiceReports_FormatSections() Handles Me.FormatSections
         Dim crSection As CRAXDRT.Section
-        Dim strMsg As String = Space(0)
 
 
         ' Section 9 is a position in FW000319.rpt's section list and must stay the description

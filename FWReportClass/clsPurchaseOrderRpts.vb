@@ -185,7 +185,6 @@ Public Class clsPurchaseOrderRpts
     Private Sub clsPurchaseOrderRpts_GetSQLCommand() Handles MyBase.GetSQLCommand
 
         'set the command
-        Dim strSpace As String = Space(0)
         Dim strTypeReport As String
 
         'switch on the report type to determine the SQL statement to use
@@ -214,7 +213,6 @@ Public Class clsPurchaseOrderRpts
 
         Dim Section5 As CRAXDRT.Section
         Dim Section6 As CRAXDRT.Section
-        Dim strSpace As String = Space(0)
         Dim strSortOrder As String
         Dim strTypeReport As String
 

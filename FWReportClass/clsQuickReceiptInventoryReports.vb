@@ -74,8 +74,7 @@ Public Class clsQuickReceiptInventoryReports
 
     Private Sub clsQuickReceiptInventoryReports_FormatSections() Handles MyBase.FormatSections
         'do formatting of sections here
-        Dim secHide As CRAXDRT.Section, SQLCommand As String
-        SQLCommand = Space(0)
+        Dim secHide As CRAXDRT.Section
 
         Select Case Me.TypeReport
 

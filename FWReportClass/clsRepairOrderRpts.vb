@@ -1565,7 +1565,6 @@ Public Class clsRepairOrderRpts
     Private Sub clsSuppliesRpts_FormatSections() Handles MyBase.FormatSections
 
         Dim crSection As CRAXDRT.Section
-        Dim strReportDetail As String = Space(0)
 
         Select Case TypeReport
 

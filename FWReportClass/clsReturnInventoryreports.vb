@@ -88,7 +88,6 @@ Public Class clsReturnInventoryReports
     ''' </summary>
     Private Sub clsReturnInventoryReports_FormatSections() Handles Me.FormatSections
         Dim objSection As CRAXDRT.Section
-        Dim strHeader As String = Space(0)
         If Not Me.IncludeDescription Then
             objSection = crReport.Sections.Item(5)
             objSection.Suppress = True

@@ -194,7 +194,6 @@ Public MustInherit Class clsStandardReport
         Dim objSection As CRAXDRT.Section
         Dim strHeader As String = Space(0)
         Dim obj As Object
-        Dim objObjs() As Object
 
         Dim Item, ThisItem As Object
 
@@ -427,16 +426,11 @@ Public MustInherit Class clsStandardReport
     Private Function GetReportLocation(ByVal strReportName As String) As String
         Dim objIniFile As New FWShared.clsIniFile
         Dim objReportDialog As OpenFileDialog
-        Dim intNamePosition As Integer
-        Dim intExtensionLength As Integer
         Dim strFileLocation As String = Space(0)
 
         objReportDialog = New OpenFileDialog
         Dim strReportLocation As String
         Dim strFileType As String = CurDir()
-        intNamePosition = 0
-        intExtensionLength = Len(strFileType)
-        Dim fileName As Integer = Len("FWReportClass.dll")
         strReportLocation = Assembly.GetExecutingAssembly.Location()
         ' Dir returns only the file name found, or blank, so both sides are uppercased to compare
         ' without regard to case.

@@ -131,7 +131,6 @@ Public Class clsSuppliesRpts
     ' </revisionHistory>
     Private Sub clsSuppliesRpts_FormatSections() Handles Me.FormatSections
         Dim osection As CRAXDRT.Section
-        Dim strWhereClause As String = Space(0)
 
         ' Section 5 is suppressed only when IncludeDescription is False. This needs crReport to be
         ' loaded with at least five sections.

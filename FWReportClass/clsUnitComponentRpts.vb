@@ -309,7 +309,6 @@ End Class
     Private Sub clsTransferRpts_FormatSections() Handles MyBase.FormatSections
 
       Dim Sect As CRAXDRT.Section
-      Dim strValue As String = Space(0)
 
       If IncludeDescription = False Then
         Sect = crReport.Sections(5)

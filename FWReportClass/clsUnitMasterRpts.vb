@@ -177,8 +177,6 @@ Public Class clsUnitMasterRpts
     ''' </summary>
     Private Sub GetListSQLCommand()
         Dim strSQL As String = Space(0)
-        Dim strSelect As String = Space(0)
-        Dim strJoins As String = Space(0)
 
         ' Every lookup is an INNER JOIN, so a unit appears only if all fifteen joined IDs find a
         ' matching row in their code tables. VendorCodeTable and TireDefinitionCodeTable are
