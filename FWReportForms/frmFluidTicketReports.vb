@@ -145,7 +145,6 @@ Public Class frmFluidTicketReports
     End Sub
 
     Private Sub cmbTypeReport_SelectedValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbTypeReport.SelectedValueChanged
-        Dim strItem As String = Space(0)
 
         ' Both lists are cleared first so choices from the previous report type cannot carry over.
         cmbSortOrder.Items.Clear()

@@ -26,7 +26,6 @@ Partial Public Class frmInventoryMasterReports
     End Sub
 
     Private Sub cmbSelectReport_SelectedValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbSelectReport.SelectedValueChanged
-        Dim strReportType As String = Space(0)
 
         cmbReportLevel.Items.Clear()
         ' Sorted is turned off because the designer sets it on; items then keep the order they are

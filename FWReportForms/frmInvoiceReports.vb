@@ -30,8 +30,6 @@ Public Class frmInvoiceReports
     End Sub
 
     Private Sub frmInvoiceReports_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim strSpaces As String
-        strSpaces = Space(0)
 
         SuspendLayout()
         Text = "Invoice Reports"

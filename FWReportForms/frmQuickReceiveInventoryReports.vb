@@ -94,8 +94,6 @@ Public Class frmQuickReceiveInventoryReports
    
     Private Sub frmQuickReceiveInventoryReports_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
-        Dim strzSpace As String
-        strzSpace = Space(0)
 
         Me.SuspendLayout()
 

@@ -113,7 +113,6 @@ Public Class frmRepairOrderReports
     ''' Case here leaves them empty. Enabled is not reset by clearing, so each Case sets it.
     ''' </summary>
     Private Sub cmbTypeReport_SelectedValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbTypeReport.SelectedValueChanged
-        Dim Temp As String = Space(0)
 
         ' Clear the sort order and report levels between types of reports
         cmbSortOrder.Items.Clear()

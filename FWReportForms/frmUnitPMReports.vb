@@ -175,7 +175,6 @@ Public Class frmUnitPMReports
         Me.ResumeLayout()
     End Sub
     Private Sub cmbSelectReport_SelectedValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbSelectReport.SelectedValueChanged
-        Dim strTest As String = Space(0)
         Me.SuspendLayout()
         '  this will rebuild the sort order control when the selection changes
         '  also this will keep the options available to the selected report only
