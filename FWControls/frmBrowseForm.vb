@@ -293,10 +293,8 @@ Public Class frmBrowseForm
 	Private Sub BrowseForm_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
 		Dim strTitle As String
-		Dim strFillIn As String
 
 		strTitle = clsTable.TableName & "BrowseWindow"
-		strFillIn = Space(0)
 
 		Try
 			' A stored 0 for Top or Left falls back to 250 or 30. Width and Height have no
