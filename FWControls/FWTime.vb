@@ -131,7 +131,7 @@ Public Class FWTime
         FormatNow()
     End Sub
 
-    Private Sub FWDate_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Validated
+    Private Sub FWTime_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Validated
         ErrorProvider1.SetError(Me, Nothing)
     End Sub
 
