@@ -696,7 +696,7 @@ Public Class clsFluidTicketRpts
     ''' Runs after a layout is loaded to adjust its sections before output. Report objects are
     ''' matched by name, so renaming them in the layout stops this text from being set.
     ''' </summary>
-    Private Sub clsSuppliesRpts_FormatSections() Handles Me.FormatSections
+    Private Sub clsFluidTicketRpts_FormatSections() Handles Me.FormatSections
         Dim crSection As CRAXDRT.Section
         Dim crReportObject As Object
         Dim sMsg As String = Space(0)

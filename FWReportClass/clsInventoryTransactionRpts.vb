@@ -37,7 +37,7 @@ Public Class clsInventoryTransactionRpts
     ''' Maps the selected report type to its Crystal Reports file and title. A type not listed here
     ''' leaves ReportName and ReportTitle unchanged.
     ''' </summary>
-    Private Sub clsPurchaseOrderRpts_GetReport() Handles MyBase.GetReport
+    Private Sub clsInventoryTransactionRpts_GetReport() Handles MyBase.GetReport
         Select Case TypeReport
             Case typeAdjustmentList
                 ReportName = "FW000302.rpt"
@@ -73,7 +73,7 @@ Public Class clsInventoryTransactionRpts
     ''' Chooses the query builder for the selected type. Each builder sets SQLCommand and
     ''' ReportFilterText. An unlisted type leaves both as they were.
     ''' </summary>
-    Private Sub clsPurchaseOrderRpts_GetSQLCommand() Handles MyBase.GetSQLCommand
+    Private Sub clsInventoryTransactionRpts_GetSQLCommand() Handles MyBase.GetSQLCommand
 
         ' Get SQL command
         Select Case TypeReport
@@ -139,7 +139,7 @@ Public Class clsInventoryTransactionRpts
     ''' files moves the index. Fluid ticket and repair order reports are not listed, so they always
     ''' show descriptions.
     ''' </summary>
-    Private Sub clsPurchaseOrderRpts_FormatSections() Handles MyBase.FormatSections
+    Private Sub clsInventoryTransactionRpts_FormatSections() Handles MyBase.FormatSections
         ' Description
         Dim objSection As CRAXDRT.Section
 

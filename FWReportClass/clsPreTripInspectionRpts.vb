@@ -39,7 +39,7 @@ Public Class clsPreTripInspectionRpts
 
     End Sub
 
-    Private Sub clsRepairRpts_GetReport() Handles MyBase.GetReport
+    Private Sub clsPreTripInspectionRpts_GetReport() Handles MyBase.GetReport
 
         Select Case SortOrder
             Case sortUnitID
@@ -54,7 +54,7 @@ Public Class clsPreTripInspectionRpts
     End Sub
 
 
-    Private Sub clsRepairRpts_GetSQLCommand() Handles MyBase.GetSQLCommand
+    Private Sub clsPreTripInspectionRpts_GetSQLCommand() Handles MyBase.GetSQLCommand
         Dim strSQL As String = Space(0)
 
         ' Inner joins drop any inspection whose unit, unit status, model or employee has no

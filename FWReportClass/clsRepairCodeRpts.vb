@@ -11,7 +11,7 @@ Public Class clsRepairCodeRpts
     Public Const constSummaryRpt As String = "SUMMARY REPORT"
     Public Const constDetailRpt As String = "DETAIL REPORT"
 
-    Private Sub clsRepairRpts_GetReport() Handles Me.GetReport
+    Private Sub clsRepairCodeRpts_GetReport() Handles Me.GetReport
         ' Summary and detail share one report file per sort. Only the title differs here, and
         ' FormatSections applies the level. An unknown level falls back to summary by repair code.
         Select Case Me.ReportLevel
@@ -46,7 +46,7 @@ Public Class clsRepairCodeRpts
 
     End Sub
 
-    Private Sub clsRepairRpts_GetSQLCommand() Handles Me.GetSQLCommand
+    Private Sub clsRepairCodeRpts_GetSQLCommand() Handles Me.GetSQLCommand
         Dim SQLCommand As String = Space(0)
 
         SQLCommand = "SELECT " & _
@@ -126,7 +126,7 @@ Public Class clsRepairCodeRpts
 
     End Sub
 
-    Private Sub clsPartRpts_FormatSections() Handles MyBase.FormatSections
+    Private Sub clsRepairCodeRpts_FormatSections() Handles MyBase.FormatSections
         'do formatting of sections here
         If Me.ReportLevel = constSummaryRpt Then
             Dim swoReporter As CRAXDRT.Section

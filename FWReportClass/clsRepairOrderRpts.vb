@@ -1562,7 +1562,7 @@ Public Class clsRepairOrderRpts
     ''' suppressed; with any other sort, sections 5 and 8. If the section layout of those templates
     ''' changes, these numbers must change too.
     ''' </summary>
-    Private Sub clsSuppliesRpts_FormatSections() Handles MyBase.FormatSections
+    Private Sub clsRepairOrderRpts_FormatSections() Handles MyBase.FormatSections
 
         Dim crSection As CRAXDRT.Section
 

@@ -20,7 +20,7 @@ Public Class clsSalesTaxRpts
         Me.ReportLevel = constTotalsRpt
         Me.TableName = "ROHeaderTable"
     End Sub
-    Private Sub clsPartUsageRpts_GetReport() Handles Me.GetReport
+    Private Sub clsSalesTaxRpts_GetReport() Handles Me.GetReport
         ' A ReportLevel matching none of the constants leaves ReportName and ReportTitle
         ' unchanged.
         Select Case Me.ReportLevel
@@ -36,7 +36,7 @@ Public Class clsSalesTaxRpts
         End Select
     End Sub
 
-    Private Sub clsPartUsageRpts_GetSQLCommand() Handles Me.GetSQLCommand
+    Private Sub clsSalesTaxRpts_GetSQLCommand() Handles Me.GetSQLCommand
         Dim strSQL As String = Space(0)
 
         ' Inventory parts carry no freight, so "0 as ROFreight" keeps the column count and order

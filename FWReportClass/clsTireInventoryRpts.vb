@@ -68,7 +68,7 @@ Public Class clsTireInventoryRpts
     ' </ul>
     ' </revision>
     ' </revisionHistory>
-    Private Sub clsRepairRpts_GetReport() Handles Me.GetReport
+    Private Sub clsTireInventoryRpts_GetReport() Handles Me.GetReport
         ' set up the basic report
         Select Case TypeReport
             ' Inventory and flat reports pick their file from type, level and sort together. For
@@ -153,7 +153,7 @@ Public Class clsTireInventoryRpts
     ' </ul>
     ' </revision>
     ' </revisionHistory>
-    Private Sub clsRepairRpts_GetSQLCommand() Handles Me.GetSQLCommand
+    Private Sub clsTireInventoryRpts_GetSQLCommand() Handles Me.GetSQLCommand
         ' set up the basic SQL
         Select Case TypeReport
             ' The query builder must match the type used in GetReport. The selected columns are

@@ -153,7 +153,7 @@ Public Class clsUnitComponentRpts
   ''' position, so every report file this class uses must keep the sections to hide at positions 5
   ''' and 6 and the column headers at 3.
   ''' </summary>
-  Private Sub clsUnitMasterRpts_FormatSections() Handles MyBase.FormatSections
+  Private Sub clsUnitComponentRpts_FormatSections() Handles MyBase.FormatSections
     Dim Sect As CRAXDRT.Section
     Dim obj As Object
     Dim strValue As String = Space(0)

@@ -202,7 +202,7 @@ Public Class clsUnitMeterRpts
     ''' Section 5 is hidden only for the meter list at summary level. The odometer and hour meter
     ''' files always print every section.
     ''' </summary>
-    Private Sub clsUnitMasterRpts_FormatSections() Handles Me.FormatSections
+    Private Sub clsUnitMeterRpts_FormatSections() Handles Me.FormatSections
         Dim crSection As CRAXDRT.Section
 
         If (Me.TypeReport = constUnitMeterList) AndAlso (Me.ReportLevel = constLevelSummary) Then

@@ -253,7 +253,7 @@ Public Class clsUnitPMScheduleRpts
 
     End Sub
 
-    Private Sub clsUnitMasterRpts_FormatSections() Handles Me.FormatSections
+    Private Sub clsUnitPMScheduleRpts_FormatSections() Handles Me.FormatSections
         Dim crSection As CRAXDRT.Section
 
         ' Summary due lists have their own layouts, so nothing is hidden for them here.

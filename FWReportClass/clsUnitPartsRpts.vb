@@ -89,7 +89,7 @@ Public Class clsUnitPartsRpts
     ''' <summary>
     ''' Both summary levels hide section 5; the detail level prints every section.
     ''' </summary>
-    Private Sub clsUnitMasterRpts_FormatSections() Handles Me.FormatSections
+    Private Sub clsUnitPartsRpts_FormatSections() Handles Me.FormatSections
         Dim crSection As CRAXDRT.Section
 
         If Me.ReportLevel = constSummaryRpt Then

@@ -105,7 +105,7 @@ Public Class clsUnitPictureRpts
     ''' Hides section 5 by position only, so reordering sections in the report file changes what a
     ''' summary hides.
     ''' </summary>
-    Private Sub clsUnitMasterRpts_FormatSections() Handles Me.FormatSections
+    Private Sub clsUnitPictureRpts_FormatSections() Handles Me.FormatSections
         Dim crSection As CRAXDRT.Section
 
         If Me.ReportLevel = constSummaryRpt Then

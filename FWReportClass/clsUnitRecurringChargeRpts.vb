@@ -99,7 +99,7 @@ Public Class clsUnitRecurringChargeRpts
         TableName = "UnitRecurringChargeTable"
     End Sub
 	
-	Private Sub clsUnitMasterRpts_FormatSections() Handles MyBase.FormatSections
+	Private Sub clsUnitRecurringChargeRpts_FormatSections() Handles MyBase.FormatSections
 		'This event is raised by the super class before the report paints. 
 		'Customization of the sections that are visible for the selected report is done here.
 		

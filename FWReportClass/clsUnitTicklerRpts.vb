@@ -118,7 +118,7 @@ Public Class clsUnitTicklerRpts
     ''' <summary>
     ''' The summary level hides section 5 in either layout file.
     ''' </summary>
-    Private Sub clsUnitMasterRpts_FormatSections() Handles Me.FormatSections
+    Private Sub clsUnitTicklerRpts_FormatSections() Handles Me.FormatSections
         Dim mySection As Section
 
         If Me.ReportLevel = constSummaryRpt Then

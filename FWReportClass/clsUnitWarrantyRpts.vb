@@ -137,7 +137,7 @@ Public Class clsUnitWarrantyRpts
         TableName = "UnitMasterTable"
     End Sub
 
-    Private Sub clsUnitMasterRpts_FormatSections() Handles Me.FormatSections
+    Private Sub clsUnitWarrantyRpts_FormatSections() Handles Me.FormatSections
     End Sub
 
     ''' <summary>
