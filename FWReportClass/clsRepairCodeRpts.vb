@@ -129,9 +129,9 @@ Public Class clsRepairCodeRpts
     Private Sub clsRepairCodeRpts_FormatSections() Handles MyBase.FormatSections
         'do formatting of sections here
         If Me.ReportLevel = constSummaryRpt Then
-            Dim swoReporter As CRAXDRT.Section
-            swoReporter = Me.crReport.Sections.Item(6)
-            swoReporter.Suppress = True
+            Dim crSection As CRAXDRT.Section
+            crSection = Me.crReport.Sections.Item(6)
+            crSection.Suppress = True
         End If
 
     End Sub
