@@ -53,15 +53,15 @@ Public Class frmSuppliesInventoryReports
 		Catch ex As System.Data.SqlClient.SqlException
 			' SqlException is caught ahead of the general handler, which would otherwise take it,
 			' so database errors reach SQLError.
-			Dim pClass As New FWShared.frmDisplayError
-			pClass.SQLError = ex
-			pClass.ShowDialog()
-			pClass.Dispose()
+			Dim frmError As New FWShared.frmDisplayError
+			frmError.SQLError = ex
+			frmError.ShowDialog()
+			frmError.Dispose()
 		Catch ex As Exception
-			Dim pClass As New FWShared.frmDisplayError
-			pClass.SystemError = ex
-			pClass.ShowDialog()
-			pClass.Dispose()
+			Dim frmError As New FWShared.frmDisplayError
+			frmError.SystemError = ex
+			frmError.ShowDialog()
+			frmError.Dispose()
 		Finally
 			' Resets the cursor on success and after any error dialog closes.
 			Me.Cursor = System.Windows.Forms.Cursors.Default

@@ -124,9 +124,9 @@ Partial Public Class frmTimeTrackerReports
 	End Sub
 	
 	Private Sub frmTimeTrackerReports_Load(sender As Object, e As System.EventArgs) Handles MyBase.Load
-		Dim Retval As String
+		Dim strTypeReport As String
 		
-		Retval = Space(0)
+		strTypeReport = Space(0)
 		Me.SuspendLayout()
 		Me.Text = "Time Tracker Reports"
 		
@@ -134,8 +134,8 @@ Partial Public Class frmTimeTrackerReports
 			.Sorted = False
             ' TypeReports must hold at least one entry, or SelectedIndex = 0 below throws.
             ' Selecting index 0 fills the sort and level lists through their handler.
-            For Each Retval In clsRpt.TypeReports
-				.Items.Add(Retval)
+            For Each strTypeReport In clsRpt.TypeReports
+				.Items.Add(strTypeReport)
 			Next
 			.SelectedIndex = 0
 			.Enabled = True

@@ -47,7 +47,7 @@ Public Class frmUnitPictureReports
     End Sub
 
     Private Sub frmUnitPictureReports_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim apCodes As String = Space(0)
+        Dim strItem As String = Space(0)
         Dim cbx As FWControls.FWComboBox
 
         Me.SuspendLayout()
@@ -59,8 +59,8 @@ Public Class frmUnitPictureReports
         ' Sorted is switched off before items are added so the entries keep the order clsRpt gives
         ' them, which makes index 0 its first entry.
         cbx.Sorted = False
-        For Each apCodes In clsRpt.ReportLevels
-            Call cbx.Items.Add(apCodes)
+        For Each strItem In clsRpt.ReportLevels
+            Call cbx.Items.Add(strItem)
         Next
         cbx.SelectedIndex = 0
         cbx.Enabled = True
@@ -69,8 +69,8 @@ Public Class frmUnitPictureReports
 
         cbx = cmbSortOrder
         cbx.Sorted = False
-        For Each apCodes In clsRpt.SortOrders
-            Call cbx.Items.Add(apCodes)
+        For Each strItem In clsRpt.SortOrders
+            Call cbx.Items.Add(strItem)
         Next
         ' Selecting an index raises SelectedValueChanged, which sets up both code lookups for that
         ' sort order.
