@@ -12,7 +12,7 @@ Public Class FWNumber
 	''' Display codes used by FormatNow: 0 currency, 2 grouped number, 3 percent, 4 ungrouped
 	''' number, 5 year, and any other code a grouped whole number.
 	''' </summary>
-	Private intTypeNumber As Integer = 0
+	Private intTypeNumber As Integer = eTypeNumber.eCurrency
 	Private intDecimals As Integer = 0
 	Private decValue As Decimal = 0
 	Private bHasFocus As Boolean = False

@@ -12,12 +12,12 @@ Public Class FWToolbar
     Protected colSortOrders As New ArrayList
     Protected colFilters As New ArrayList
     Protected colTypeSearches As New ArrayList
-    Private intTypeCriteria As Integer = 0  '0 = Text, 1 = whole number 2 =  date
+    Private intTypeCriteria As Integer = eTypeCriteria.StringCriteria  '0 = Text, 1 = whole number 2 =  date
     Private intRecordCount As Integer = 0
     Private bReadOnlyForm As Boolean = False
     Private bDetailLevel As Boolean = False
     Private bPosted As Boolean = False
-    Private intFormMode As Integer = 0
+    Private intFormMode As Integer = eFormMode.BrowseMode
     Private strFormName As String = Space(0)
     Private bHasMultiCompany As Boolean = False
     Private bNewButtonEnabled As Boolean = False
