@@ -27,7 +27,7 @@ Public Class frmRptStandard
     Dim strReportName As String = Space(0)
     Dim strCompany As String = Space(0)
     Dim strFormName As String = Space(0)
-    Dim intFormMode As Integer = 0
+    Dim intFormMode As Integer = FWShared.eFormMode.BrowseMode
     Dim intSecurityID As Integer = 0
     Dim intSystemID As Integer = 0
     Dim strHelpPath As String = Space(0)
