@@ -202,7 +202,7 @@ Public Class frmCreateRecurringCharges
                 .Add(New SqlParameter("@Today", SqlDbType.DateTime, 8)).Value = Today
             End With
             .Connection = SQLConnection
-            .CommandTimeout = 60
+            .CommandTimeout = constIntTimeOut
         End With
 
         With cmdInsertStats
@@ -210,7 +210,7 @@ Public Class frmCreateRecurringCharges
                "SystemID, UnitID, StatDate, AccountingCost ) VALUES (" & _
                "@SystemID, @UnitID, @StatDate, @AccountingCost);"
             .Connection = SQLConnection
-            .CommandTimeout = 60
+            .CommandTimeout = constIntTimeOut
             With .Parameters
                 .Add(New SqlParameter("@SystemID", SqlDbType.Int, 4, "SystemID"))
                 .Add(New SqlParameter("@UnitID", SqlDbType.Int, 4, "UnitID"))
@@ -225,7 +225,7 @@ Public Class frmCreateRecurringCharges
                 "SET AccountingCost = AccountingCost + @AccountingCost " & _
                 "WHERE (UnitStatisticsID = @UnitStatisticsID);"
             .Connection = SQLConnection
-            .CommandTimeout = 60
+            .CommandTimeout = constIntTimeOut
             With .Parameters
                 .Add(New SqlParameter("@AccountingCost", SqlDbType.Decimal, 9, ParameterDirection.Input, False, 18, 2, "AccountingCost", System.Data.DataRowVersion.Current, Nothing))
                 .Add(New SqlParameter("@UnitStatisticsID", SqlDbType.Int, 4, "UnitStatisticsID"))
@@ -236,7 +236,7 @@ Public Class frmCreateRecurringCharges
             .CommandText = "Select UnitStatisticsID FROM UnitStatisticsTable WHERE (SystemID = @SystemID) " & _
                 "AND (UnitID = @UnitID AND StatDate = @StatDate);"
             .Connection = SQLConnection
-            .CommandTimeout = 60
+            .CommandTimeout = constIntTimeOut
             With .Parameters
                 .Add(New SqlParameter("@StatDate", SqlDbType.DateTime, 8, "StatDate"))
                 .Add(New SqlParameter("@UnitID", SqlDbType.Int, 4, "UnitID"))

@@ -128,7 +128,7 @@ Public Class frmDatabaseUtility
                         cmdSql.Connection = cnLocal
                         ' If the backup takes longer than 60 seconds, it fails with a
                         ' SqlException, and LastBackupDate is not updated.
-                        cmdSql.CommandTimeout = 60
+                        cmdSql.CommandTimeout = constIntTimeOut
                         cmdSql.ExecuteNonQuery()
                         ' With no WHERE clause, every row of SystemControlTable is updated, so it
                         ' is expected to hold one row. On an empty table nothing is recorded and
@@ -138,7 +138,7 @@ Public Class frmDatabaseUtility
                         ' not as a date value.
                         cmdSql2.Parameters.AddWithValue("@LastBackupDate", CStr(Today))
                         cmdSql2.Connection = cnLocal
-                        cmdSql2.CommandTimeout = 60
+                        cmdSql2.CommandTimeout = constIntTimeOut
                         cmdSql2.ExecuteNonQuery()
                         ' The indexes are rebuilt as part of every backup. If the rebuild fails,
                         ' the backup file and LastBackupDate are already written, but the error
@@ -178,13 +178,13 @@ Public Class frmDatabaseUtility
                 ' shrinking.
                 cmdSql.CommandText = "DBCC SHRINKDATABASE (DrabeDexVB, 10)"
                 cmdSql.Connection = cnLocal
-                cmdSql.CommandTimeout = 60
+                cmdSql.CommandTimeout = constIntTimeOut
                 cmdSql.ExecuteNonQuery()
                 ' LastCompactDate is written only after the shrink finished without error.
                 cmdSql2.CommandText = "Update SystemControlTable Set LastCompactDate = @LastCompactDate;"
                 cmdSql2.Parameters.AddWithValue("@LastCompactDate", CStr(Today))
                 cmdSql2.Connection = cnLocal
-                cmdSql2.CommandTimeout = 60
+                cmdSql2.CommandTimeout = constIntTimeOut
                 cmdSql2.ExecuteNonQuery()
                 MessageBox.Show("The database was shrunk sucessfully!", "DrabeDexVB.Net", MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1, MessageBoxOptions.DefaultDesktopOnly)
             End If
@@ -236,7 +236,7 @@ Public Class frmDatabaseUtility
         ' The connection must already be open. This handler has no Try block, so a query failure
         ' escapes from Load.
         cmdSql.Connection = cnLocal
-        cmdSql.CommandTimeout = 60
+        cmdSql.CommandTimeout = constIntTimeOut
         ' ExecuteScalar returns only the first row's file name. The query has no ORDER BY, so
         ' which file comes first is left to the server. It returns Nothing when there are no rows.
         objReturn = cmdSql.ExecuteScalar
@@ -302,7 +302,7 @@ Public Class frmDatabaseUtility
         Dim cmdSql As New SqlCommand
 
         cmdSql.Connection = cnLocal
-        cmdSql.CommandTimeout = 60
+        cmdSql.CommandTimeout = constIntTimeOut
 
         cmdSql.CommandText = "DBCC DBREINDEX (AdjustmentDetailTable, '', 70);"
         cmdSql.ExecuteNonQuery()

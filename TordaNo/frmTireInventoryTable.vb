@@ -66,7 +66,7 @@ Public Class frmTireInventoryTable
             clsTable.Transaction = Transaction
             Command.Transaction = Transaction
             Command.Connection = SQLConnection
-            Command.CommandTimeout = 60
+            Command.CommandTimeout = constIntTimeOut
 
             ' The flat and retread history rows go first and the tire row last, all inside one
             ' transaction. Reordering these deletes would try to remove the tire while its history
