@@ -110,18 +110,18 @@ Public Class clsTireLocationTable
     End Sub
     ''''''''''
     Protected Overrides Sub GetCurrentRow()
-        Dim blnParameter As Boolean = False
+        Dim blnNoRow As Boolean = False
 
         ' The row is checked for Nothing and Deleted before any item is read. Reading items of a
         ' deleted row throws.
         If IsNothing(drCurrentRow) Then
-            blnParameter = True
+            blnNoRow = True
         ElseIf drCurrentRow.RowState = DataRowState.Deleted Then
-            blnParameter = True
+            blnNoRow = True
         ElseIf IsDBNull(drCurrentRow.Item(1)) Then
-            blnParameter = True
+            blnNoRow = True
         End If
-        If blnParameter = False Then
+        If blnNoRow = False Then
             fldIntTireLocationID = drCurrentRow.Item("TireLocationID")
             fldStrTireLocationCode = drCurrentRow("TireLocationCode")
             fldB_Active = drCurrentRow("Active")

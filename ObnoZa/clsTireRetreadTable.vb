@@ -122,16 +122,16 @@ Public Class clsTireRetreadTable
     End Sub
     ''''''''''
     Protected Overrides Sub GetCurrentRow()
-        Dim blnParameter As Boolean = False
+        Dim blnNoRow As Boolean = False
 
         If IsNothing(drCurrentRow) Then
-            blnParameter = True
+            blnNoRow = True
         ElseIf drCurrentRow.RowState = DataRowState.Deleted Then
-            blnParameter = True
+            blnNoRow = True
         ElseIf IsDBNull(drCurrentRow.Item(1)) Then
-            blnParameter = True
+            blnNoRow = True
         End If
-        If blnParameter = False Then
+        If blnNoRow = False Then
             fldIntTireRetreadID = drCurrentRow.Item("TireRetreadID")
             fldIntTireID = drCurrentRow.Item("TireID")
             fldStrTireCode = drCurrentRow.Item("TireCode")
