@@ -362,7 +362,7 @@ Module modDemoProgram
             .SQLConnection = SQLConnection
             .SystemID = intSystemID
             .InitializeClass()
-            .LoadRecordSet(3)
+            .LoadRecordSet(eLookType.eBrowse)
 
             If .fldB_CheckPMs = True Then
                 With clsDuePMs
