@@ -421,11 +421,9 @@ Public MustInherit Class clsStandardReport
 
 		Dim strTemp As String = Space(0)
 		Dim dlg As New System.Windows.Forms.OpenFileDialog
-		Dim intTemp As Integer
 		Dim intTempLen As Integer
         Dim iniFile As New FWRptShared.clsIniFile
 		Dim strFileName As String = Space(0)
-		intTemp = 0
 
         intTempLen = Len(strFileName)
 

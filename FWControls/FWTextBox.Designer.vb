@@ -6,9 +6,6 @@ Partial Class FWTextBox
             If Not (components Is Nothing) Then
                 components.Dispose()
             End If
-            If Not (ErrorProvider1 Is Nothing) Then
-                ErrorProvider1.Dispose()
-            End If
         End If
         MyBase.Dispose(disposing)
     End Sub
@@ -22,7 +19,8 @@ Partial Class FWTextBox
     'It can be modified using the Windows Form Designer.  
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
-        Me.ErrorProvider1 = New System.Windows.Forms.ErrorProvider
+        Me.components = New System.ComponentModel.Container
+        Me.ErrorProvider1 = New System.Windows.Forms.ErrorProvider(Me.components)
         '
         'ErrorProvider1
         '

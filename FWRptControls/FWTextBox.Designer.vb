@@ -7,9 +7,6 @@ Partial Class FWTextBox
             If Not components Is Nothing Then
                 components.Dispose()
             End If
-            If Not ErrorProvider1 Is Nothing Then
-                ErrorProvider1.Dispose()
-            End If
         End If
         MyBase.Dispose(Disposing)
     End Sub
@@ -19,7 +16,8 @@ Partial Class FWTextBox
     'It can be modified using the Component Designer.
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
-        Me.ErrorProvider1 = New System.Windows.Forms.ErrorProvider
+        Me.components = New System.ComponentModel.Container
+        Me.ErrorProvider1 = New System.Windows.Forms.ErrorProvider(Me.components)
         '
         'ErrorProvider1
         '

@@ -269,11 +269,7 @@ Public Class frmBrowseForm
 			End If
 
 			' State is written on every close, so a Normal close replaces an earlier saved state.
-			If Me.WindowState <> System.Windows.Forms.FormWindowState.Normal Then
-				FWRptShared.modWindowLocation.State(strTitle) = Me.WindowState
-			Else
-				FWRptShared.modWindowLocation.State(strTitle) = System.Windows.Forms.FormWindowState.Normal
-			End If
+			FWRptShared.modWindowLocation.State(strTitle) = Me.WindowState
 
 		Catch excpt As SqlClient.SqlException
 

@@ -473,9 +473,8 @@ Public Class clsAutomatedPurchaseOrder
 
 
         'Get the vendor for the current position
-        intRow = dataBM.Position
-        ' With no rows Position is -1 and this lookup throws, so a row must be current.
-        drFillIn = CType(dataBM.Current, DataRowView).Row
+        ' With no rows GetRow returns Nothing and this lookup throws, so a row must be current.
+        drFillIn = GetRow()
         intVendor = drFillIn("PrimaryVendorID")
         intLoc = drFillIn("LocationID")
 

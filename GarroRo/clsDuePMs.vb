@@ -993,18 +993,12 @@ Public Class clsDuePMs
     ''' AddPMForUnit runs once for intUnitID when dtMaster has rows.
     ''' </summary>
     Public Sub AddAllPMsToCurrentRO(ByVal intUnitID As Integer, ByVal intROHeaderID As Integer)
-        Dim drCurrent As DataRow
 
         cmdD.Transaction = Me.Transaction
         clsUpdatePM.Transaction = Me.Transaction
         cmdAllSelect.Transaction = Me.Transaction
 
-        For Each drCurrent In dtMaster.Rows
-
-            AddPMForUnit(intUnitID, intROHeaderID)
-            Exit For
-
-        Next
+        If dtMaster.Rows.Count > 0 Then AddPMForUnit(intUnitID, intROHeaderID)
 
     End Sub
     ''' <summary>

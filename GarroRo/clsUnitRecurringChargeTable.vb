@@ -384,11 +384,7 @@ Public Class clsUnitRecurringChargeTable
             drCurrentRow("StopDate") = DBNull.Value
         End If
         drCurrentRow("Description") = fldStrDescription
-        ' The stored amount is kept when the field holds it narrowed to a Single (as the form
-        ' sets it).
-        If IsDBNull(drCurrentRow("Amount")) OrElse CSng(drCurrentRow("Amount")) <> fldSngAmount Then
-            drCurrentRow("Amount") = fldSngAmount
-        End If
+        drCurrentRow("Amount") = fldSngAmount
 
     End Sub
 

@@ -179,13 +179,7 @@ Public Class clsROHeaderTable
         Dim strSafeCriteria As String = Replace(strCriteria, "'", "''")
         ' The ID branches compare against a number, so non-numeric criteria become "0". With FIND
         ' FIRST this means every ID >= 0, and with EXACT it looks for ID 0.
-        Dim strNumCriteria As String = strCriteria
-        Dim decNumCriteria As Decimal
-        If Decimal.TryParse(strNumCriteria, System.Globalization.NumberStyles.Number, System.Globalization.CultureInfo.CurrentCulture, decNumCriteria) Then
-            strNumCriteria = decNumCriteria.ToString(System.Globalization.CultureInfo.InvariantCulture)
-        Else
-            strNumCriteria = "0"
-        End If
+        Dim strNumCriteria As String = SqlNumber(strCriteria)
 
         'Build the Order By Clause
         Select Case strSortOrder

@@ -82,18 +82,6 @@ Public Class clsReturnHeaderTable
         Return Replace(strValue, "'", "''")
     End Function
 
-    ''' <summary>
-    ''' Criteria that IsNumeric accepts go into the SQL as a plain number. Anything else becomes
-    ''' "0", so a blank or text criterion still yields valid SQL.
-    ''' </summary>
-    Private Function SqlNumber(ByVal strValue As String) As String
-        If IsNumeric(strValue) Then
-            Return CDbl(strValue).ToString(System.Globalization.CultureInfo.InvariantCulture)
-        Else
-            Return "0"
-        End If
-    End Function
-
     Protected Overrides Sub CreateSelectCommand()
         Dim strTemp As String
         Dim strOrderBy As String

@@ -228,6 +228,18 @@ Public MustInherit Class clsTableStandard
 	End Property
 
 
+	''' <summary>
+	''' Criteria that IsNumeric accepts go into the SQL as a plain number. Anything else becomes
+	''' "0", so a blank or text criterion still yields valid SQL.
+	''' </summary>
+	Protected Function SqlNumber(ByVal strValue As String) As String
+		If IsNumeric(strValue) Then
+			Return CDbl(strValue).ToString(System.Globalization.CultureInfo.InvariantCulture)
+		Else
+			Return "0"
+		End If
+	End Function
+
 	Protected Function GetRow() As DataRow
 		If IsNothing(dataBM) Then
 			CreateBinding()

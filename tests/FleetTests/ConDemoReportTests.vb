@@ -261,7 +261,7 @@ Public Class ConDemoReportTests
     ''' <summary>A repair order with no repair lines yet is still an order of the list.</summary>
     <Fact>
     Public Sub ASummaryRepairOrderListPrintsTheOrdersWithoutRepairLines()
-        ForEachCompany("RN-", Sub(intSystemID, strCode) Add("ROHeaderTable", "SystemID", intSystemID, "UnitID", Unit(intSystemID, strCode), "DateScheduled", Today.AddDays(-1), "DepartmentID", 1, "LocationID", 1, "EmployeeID", 1, "TaxID", 1))
+        AddUnits("RN-", "ROHeaderTable", "DateScheduled", Today.AddDays(-1), "DepartmentID", 1, "LocationID", 1, "EmployeeID", 1, "TaxID", 1)
 
         AssertListsCompaniesInRange(PrintReport("Repair Order Reports", Sub(ctl) Choose(ctl, "cmbTypeReport", "SUMMARY RO LIST")), "RN-")
     End Sub
