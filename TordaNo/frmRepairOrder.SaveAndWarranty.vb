@@ -292,12 +292,12 @@ Partial Public Class frmRepairOrder
 			Me.FormMode = eFormMode.BrowseMode
 
 		Catch SQLError As SqlException
-			tranRO.Rollback()
+			If Not IsNothing(tranRO) AndAlso Not IsNothing(tranRO.Connection) Then tranRO.Rollback()
 			Dim Display As New frmDisplayError
 			Display.SQLError = SQLError
 			Display.ShowDialog()
 		Catch SystemError As Exception
-			tranRO.Rollback()
+			If Not IsNothing(tranRO) AndAlso Not IsNothing(tranRO.Connection) Then tranRO.Rollback()
 			Dim Display As New frmDisplayError
 			Display.SystemError = SystemError
 			Display.ShowDialog()
@@ -369,12 +369,12 @@ Partial Public Class frmRepairOrder
 			Me.dgLaborVendor.CurrentRowIndex = clsLabor.BindMgr.Position
 
 		Catch SQLError As SqlException
-			tranRO.Rollback()
+			If Not IsNothing(tranRO) AndAlso Not IsNothing(tranRO.Connection) Then tranRO.Rollback()
 			Dim Display As New frmDisplayError
 			Display.SQLError = SQLError
 			Display.ShowDialog()
 		Catch SystemError As Exception
-			tranRO.Rollback()
+			If Not IsNothing(tranRO) AndAlso Not IsNothing(tranRO.Connection) Then tranRO.Rollback()
 			Dim Display As New frmDisplayError
 			Display.SystemError = SystemError
 			Display.ShowDialog()
@@ -444,12 +444,12 @@ Partial Public Class frmRepairOrder
 			Me.dgLaborVendor.CurrentRowIndex = clsVendor.BindMgr.Position
 
 		Catch SQLError As SqlException
-			tranRO.Rollback()
+			If Not IsNothing(tranRO) AndAlso Not IsNothing(tranRO.Connection) Then tranRO.Rollback()
 			Dim Display As New frmDisplayError
 			Display.SQLError = SQLError
 			Display.ShowDialog()
 		Catch SystemError As Exception
-			tranRO.Rollback()
+			If Not IsNothing(tranRO) AndAlso Not IsNothing(tranRO.Connection) Then tranRO.Rollback()
 			Dim Display As New frmDisplayError
 			Display.SystemError = SystemError
 			Display.ShowDialog()
@@ -588,12 +588,12 @@ Partial Public Class frmRepairOrder
 			Me.dgParts.CurrentRowIndex = clsParts.BindMgr.Position
 
 		Catch SQLError As SqlException
-			tranRO.Rollback()
+			If Not IsNothing(tranRO) AndAlso Not IsNothing(tranRO.Connection) Then tranRO.Rollback()
 			Dim Display As New frmDisplayError
 			Display.SQLError = SQLError
 			Display.ShowDialog()
 		Catch SystemError As Exception
-			tranRO.Rollback()
+			If Not IsNothing(tranRO) AndAlso Not IsNothing(tranRO.Connection) Then tranRO.Rollback()
 			Dim Display As New frmDisplayError
 			Display.SystemError = SystemError
 			Display.ShowDialog()

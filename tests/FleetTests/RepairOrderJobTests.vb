@@ -145,6 +145,36 @@ Public Class RepairOrderJobTests
     End Sub
 
     <Fact>
+    Public Sub ALineWhoseSaveCannotBeginShowsWhy()
+        NewUnit("TRUCK 16", 1000)
+        Scalar("INSERT INTO EmployeeMasterTable (SystemID, EmployeeCode, ROBillingRate) VALUES (1, 'MECH 16', 40)")
+        Dim intOrder As Integer = NewOrder("TRUCK 16", "OPEN")
+        Dim intLine As Integer = NewLine(intOrder, NewRow("RepairCodeTable", "RepairCode", "BRAKE JOB 16"), True)
+        Dim frmParent As Form = Nothing
+        Dim frm As TordaNo.frmStandard = OpenRepairOrders(frmParent)
+        Dim tranHeld As SqlTransaction = Nothing
+        Try
+            ' A transaction still open on the connection: the labor line's save cannot begin its own.
+            Dim strShown As String = Answered("OK",
+                Sub()
+                    Find(frm.FormToolBar, CStr(intOrder), "RO NUMBER")
+                    Panel(frm, "btnRepairCodes")
+                    Panel(frm, "btnLaborVendor")
+                    Click(frm, "cmdNew")
+                    Enter(frm, "lookMechanicVendor", "MECH 16")
+                    Enter(frm, "numLaborTime", "2")
+                    tranHeld = cn.BeginTransaction()
+                    Click(frm, "cmdSave")
+                End Sub)
+            Assert.True(strShown IsNot Nothing AndAlso strShown.Contains("SqlConnection does not support parallel transactions") AndAlso Not strShown.Contains("NullReferenceException"), strShown)
+        Finally
+            If tranHeld IsNot Nothing Then tranHeld.Rollback()
+            frmParent.Close()
+        End Try
+        Assert.Equal("0", Row("SELECT COUNT(*) FROM ROLaborTable WHERE RODetailID = @p0", intLine))
+    End Sub
+
+    <Fact>
     Public Sub PartsAreTaxedAtTheUnitsRateWhereTheCompanySaysSoAndOutsidePartsAtTheVendorsWithFreight()
         NewUnit("TRUCK 12", 100)
         NewRow("TaxCodeTable", "TaxCode", "CITY 12", "TaxPartsRate", 0.02)
