@@ -891,19 +891,19 @@ Public Class clsTrackerMasterTable
             ' Save the revenue record.
             SQLTran.Commit()
         Catch SQLExcept As SqlException
-            SQLTran.Rollback()
+            If Not IsNothing(SQLTran) AndAlso Not IsNothing(SQLTran.Connection) Then SQLTran.Rollback()
             Dim frmDisplay As New frmDisplayError
             frmDisplay.SQLError = SQLExcept
             frmDisplay.ShowDialog()
             Exit Sub
         Catch e As Exception
-            SQLTran.Rollback()
+            If Not IsNothing(SQLTran) AndAlso Not IsNothing(SQLTran.Connection) Then SQLTran.Rollback()
             Dim frmDisplay As New frmDisplayError
             frmDisplay.SystemError = e
             frmDisplay.ShowDialog()
             Exit Sub
         Finally
-            SQLTran.Dispose()
+            If Not IsNothing(SQLTran) Then SQLTran.Dispose()
         End Try
     End Sub
 
@@ -970,19 +970,19 @@ Public Class clsTrackerMasterTable
 
             SQLTran.Commit()
         Catch SQLExcept As SqlException
-            SQLTran.Rollback()
+            If Not IsNothing(SQLTran) AndAlso Not IsNothing(SQLTran.Connection) Then SQLTran.Rollback()
             Dim frmDisplay As New frmDisplayError
             frmDisplay.SQLError = SQLExcept
             frmDisplay.ShowDialog()
             Exit Sub
         Catch e As Exception
-            SQLTran.Rollback()
+            If Not IsNothing(SQLTran) AndAlso Not IsNothing(SQLTran.Connection) Then SQLTran.Rollback()
             Dim frmDisplay As New frmDisplayError
             frmDisplay.SystemError = e
             frmDisplay.ShowDialog()
             Exit Sub
         Finally
-            SQLTran.Dispose()
+            If Not IsNothing(SQLTran) Then SQLTran.Dispose()
         End Try
     End Sub
     ''' <summary>

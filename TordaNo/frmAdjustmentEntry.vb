@@ -191,17 +191,17 @@ Partial Public Class frmAdjustmentEntry
                     transAdjust.Commit()
                     GetDetail()
                 Catch SQLException As SqlException
-                    transAdjust.Rollback()
+                    If Not IsNothing(transAdjust) AndAlso Not IsNothing(transAdjust.Connection) Then transAdjust.Rollback()
                     Dim dspError As New frmDisplayError
                     dspError.SQLError = SQLException
                     dspError.ShowDialog()
                 Catch SystemError As Exception
-                    transAdjust.Rollback()
+                    If Not IsNothing(transAdjust) AndAlso Not IsNothing(transAdjust.Connection) Then transAdjust.Rollback()
                     Dim dspError As New frmDisplayError
                     dspError.SystemError = SystemError
                     dspError.ShowDialog()
                 Finally
-                    transAdjust.Dispose()
+                    If Not IsNothing(transAdjust) Then transAdjust.Dispose()
                 End Try
             End If
         Else
@@ -521,17 +521,17 @@ Partial Public Class frmAdjustmentEntry
             End Select
 
         Catch SQLException As SqlException
-            transAdjust.Rollback()
+            If Not IsNothing(transAdjust) AndAlso Not IsNothing(transAdjust.Connection) Then transAdjust.Rollback()
             Dim dspError As New frmDisplayError
             dspError.SQLError = SQLException
             dspError.ShowDialog()
         Catch SystemError As Exception
-            transAdjust.Rollback()
+            If Not IsNothing(transAdjust) AndAlso Not IsNothing(transAdjust.Connection) Then transAdjust.Rollback()
             Dim dspError As New frmDisplayError
             dspError.SystemError = SystemError
             dspError.ShowDialog()
         Finally
-            transAdjust.Dispose()
+            If Not IsNothing(transAdjust) Then transAdjust.Dispose()
         End Try
     End Sub
 
@@ -720,17 +720,17 @@ Partial Public Class frmAdjustmentEntry
             FormMode = eFormMode.BrowseMode
 
         Catch SQLException As SqlException
-            transAdjust.Rollback()
+            If Not IsNothing(transAdjust) AndAlso Not IsNothing(transAdjust.Connection) Then transAdjust.Rollback()
             Dim dspError As New frmDisplayError
             dspError.SQLError = SQLException
             dspError.ShowDialog()
         Catch SystemError As Exception
-            transAdjust.Rollback()
+            If Not IsNothing(transAdjust) AndAlso Not IsNothing(transAdjust.Connection) Then transAdjust.Rollback()
             Dim dspError As New frmDisplayError
             dspError.SystemError = SystemError
             dspError.ShowDialog()
         Finally
-            transAdjust.Dispose()
+            If Not IsNothing(transAdjust) Then transAdjust.Dispose()
         End Try
     End Sub
 

@@ -189,17 +189,17 @@ Public Class frmPurchaseOrder
                 trnPO.Commit()
                 GetDetail()
             Catch SQLError As SqlException
-                trnPO.Rollback()
+                If Not IsNothing(trnPO) AndAlso Not IsNothing(trnPO.Connection) Then trnPO.Rollback()
                 Dim frmError As New frmDisplayError
                 frmError.SQLError = SQLError
                 frmError.ShowDialog()
             Catch SystemError As Exception
-                trnPO.Rollback()
+                If Not IsNothing(trnPO) AndAlso Not IsNothing(trnPO.Connection) Then trnPO.Rollback()
                 Dim frmError As New frmDisplayError
                 frmError.SystemError = SystemError
                 frmError.ShowDialog()
             Finally
-                trnPO.Dispose()
+                If Not IsNothing(trnPO) Then trnPO.Dispose()
             End Try
         Else
             Try
@@ -482,17 +482,17 @@ Public Class frmPurchaseOrder
                 FocusParts()
             End If
         Catch SQLError As SqlException
-            trnPO.Rollback()
+            If Not IsNothing(trnPO) AndAlso Not IsNothing(trnPO.Connection) Then trnPO.Rollback()
             Dim frmError As New frmDisplayError
             frmError.SQLError = SQLError
             frmError.ShowDialog()
         Catch SystemError As Exception
-            trnPO.Rollback()
+            If Not IsNothing(trnPO) AndAlso Not IsNothing(trnPO.Connection) Then trnPO.Rollback()
             Dim frmError As New frmDisplayError
             frmError.SystemError = SystemError
             frmError.ShowDialog()
         Finally
-            trnPO.Dispose()
+            If Not IsNothing(trnPO) Then trnPO.Dispose()
         End Try
     End Sub
 
@@ -624,17 +624,17 @@ Public Class frmPurchaseOrder
             FormMode = eFormMode.BrowseMode
 
         Catch SQLError As SqlException
-            trnPO.Rollback()
+            If Not IsNothing(trnPO) AndAlso Not IsNothing(trnPO.Connection) Then trnPO.Rollback()
             Dim frmError As New frmDisplayError
             frmError.SQLError = SQLError
             frmError.ShowDialog()
         Catch SystemError As Exception
-            trnPO.Rollback()
+            If Not IsNothing(trnPO) AndAlso Not IsNothing(trnPO.Connection) Then trnPO.Rollback()
             Dim frmError As New frmDisplayError
             frmError.SystemError = SystemError
             frmError.ShowDialog()
         Finally
-            trnPO.Dispose()
+            If Not IsNothing(trnPO) Then trnPO.Dispose()
         End Try
     End Sub
 

@@ -189,17 +189,17 @@ Public Class frmReceiveInventory
                 trnReceipt.Commit()
                 GetDetail()
             Catch SQLError As SqlException
-                trnReceipt.Rollback()
+                If Not IsNothing(trnReceipt) AndAlso Not IsNothing(trnReceipt.Connection) Then trnReceipt.Rollback()
                 Dim frmError As New frmDisplayError
                 frmError.SQLError = SQLError
                 frmError.ShowDialog()
             Catch SystemError As Exception
-                trnReceipt.Rollback()
+                If Not IsNothing(trnReceipt) AndAlso Not IsNothing(trnReceipt.Connection) Then trnReceipt.Rollback()
                 Dim frmError As New frmDisplayError
                 frmError.SystemError = SystemError
                 frmError.ShowDialog()
             Finally
-                trnReceipt.Dispose()
+                If Not IsNothing(trnReceipt) Then trnReceipt.Dispose()
             End Try
         Else
             Try
@@ -494,17 +494,17 @@ Public Class frmReceiveInventory
                 FocusParts()
             End If
         Catch SQLError As SqlException
-            trnReceipt.Rollback()
+            If Not IsNothing(trnReceipt) AndAlso Not IsNothing(trnReceipt.Connection) Then trnReceipt.Rollback()
             Dim frmError As New frmDisplayError
             frmError.SQLError = SQLError
             frmError.ShowDialog()
         Catch SystemError As Exception
-            trnReceipt.Rollback()
+            If Not IsNothing(trnReceipt) AndAlso Not IsNothing(trnReceipt.Connection) Then trnReceipt.Rollback()
             Dim frmError As New frmDisplayError
             frmError.SystemError = SystemError
             frmError.ShowDialog()
         Finally
-            trnReceipt.Dispose()
+            If Not IsNothing(trnReceipt) Then trnReceipt.Dispose()
         End Try
     End Sub
 
@@ -679,17 +679,17 @@ Public Class frmReceiveInventory
             FormMode = eFormMode.BrowseMode
 
         Catch SQLError As SqlException
-            trnReceipt.Rollback()
+            If Not IsNothing(trnReceipt) AndAlso Not IsNothing(trnReceipt.Connection) Then trnReceipt.Rollback()
             Dim frmError As New frmDisplayError
             frmError.SQLError = SQLError
             frmError.ShowDialog()
         Catch SystemError As Exception
-            trnReceipt.Rollback()
+            If Not IsNothing(trnReceipt) AndAlso Not IsNothing(trnReceipt.Connection) Then trnReceipt.Rollback()
             Dim frmError As New frmDisplayError
             frmError.SystemError = SystemError
             frmError.ShowDialog()
         Finally
-            trnReceipt.Dispose()
+            If Not IsNothing(trnReceipt) Then trnReceipt.Dispose()
         End Try
     End Sub
 

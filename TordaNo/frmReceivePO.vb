@@ -345,7 +345,7 @@ Public Class frmReceivePO
                 ' Reloads the grid after the commit.
                 GetDetail()
             Catch SQLex As SqlClient.SqlException
-                tnThisTransaction.Rollback()
+                If Not IsNothing(tnThisTransaction) AndAlso Not IsNothing(tnThisTransaction.Connection) Then tnThisTransaction.Rollback()
 
                 Dim frmErrorHandlerSQL As New frmDisplayError
 
@@ -353,13 +353,13 @@ Public Class frmReceivePO
                 frmErrorHandlerSQL.SQLError = SQLex
                 frmErrorHandlerSQL.ShowDialog()
             Catch ex As Exception
-                tnThisTransaction.Rollback()
+                If Not IsNothing(tnThisTransaction) AndAlso Not IsNothing(tnThisTransaction.Connection) Then tnThisTransaction.Rollback()
 
                 Dim dlgError As New frmDisplayError
                 dlgError.SystemError = ex
                 dlgError.ShowDialog()
             Finally
-                tnThisTransaction.Dispose()
+                If Not IsNothing(tnThisTransaction) Then tnThisTransaction.Dispose()
             End Try
 
 
@@ -727,7 +727,7 @@ Public Class frmReceivePO
             End If
 
         Catch SQLex As SqlClient.SqlException
-            tnThisTransaction.Rollback()
+            If Not IsNothing(tnThisTransaction) AndAlso Not IsNothing(tnThisTransaction.Connection) Then tnThisTransaction.Rollback()
 
             Dim frmErrorHandlerSQL As New frmDisplayError
 
@@ -735,13 +735,13 @@ Public Class frmReceivePO
             frmErrorHandlerSQL.SQLError = SQLex
             frmErrorHandlerSQL.ShowDialog()
         Catch ex As Exception
-            tnThisTransaction.Rollback()
+            If Not IsNothing(tnThisTransaction) AndAlso Not IsNothing(tnThisTransaction.Connection) Then tnThisTransaction.Rollback()
 
             Dim dlgError As New frmDisplayError
             dlgError.SystemError = ex
             dlgError.ShowDialog()
         Finally
-            tnThisTransaction.Dispose()
+            If Not IsNothing(tnThisTransaction) Then tnThisTransaction.Dispose()
             ' Finally runs after a failed save too, so the freight spread is recomputed from
             ' whatever is on disk on every path. On the detail path this is the second run after
             ' the one just above.
@@ -950,7 +950,7 @@ Public Class frmReceivePO
             tnThisTransaction.Commit()
 
         Catch SQLex As SqlClient.SqlException
-            tnThisTransaction.Rollback()
+            If Not IsNothing(tnThisTransaction) AndAlso Not IsNothing(tnThisTransaction.Connection) Then tnThisTransaction.Rollback()
 
             Dim frmErrorHandlerSQL As New frmDisplayError
 
@@ -958,13 +958,13 @@ Public Class frmReceivePO
             frmErrorHandlerSQL.SQLError = SQLex
             frmErrorHandlerSQL.ShowDialog()
         Catch ex As Exception
-            tnThisTransaction.Rollback()
+            If Not IsNothing(tnThisTransaction) AndAlso Not IsNothing(tnThisTransaction.Connection) Then tnThisTransaction.Rollback()
 
             Dim dlgError As New frmDisplayError
             dlgError.SystemError = ex
             dlgError.ShowDialog()
         Finally
-            tnThisTransaction.Dispose()
+            If Not IsNothing(tnThisTransaction) Then tnThisTransaction.Dispose()
         End Try
 
     End Sub
@@ -1178,19 +1178,19 @@ Public Class frmReceivePO
 
 
             Catch SQLex As SqlClient.SqlException
-                tnThisTransaction.Rollback()
+                If Not IsNothing(tnThisTransaction) AndAlso Not IsNothing(tnThisTransaction.Connection) Then tnThisTransaction.Rollback()
                 Dim frmErrorHandlerSQL As New frmDisplayError
 
                 'display the error information
                 frmErrorHandlerSQL.SQLError = SQLex
                 frmErrorHandlerSQL.ShowDialog()
             Catch ex As Exception
-                tnThisTransaction.Rollback()
+                If Not IsNothing(tnThisTransaction) AndAlso Not IsNothing(tnThisTransaction.Connection) Then tnThisTransaction.Rollback()
                 Dim dlgError As New frmDisplayError
                 dlgError.SystemError = ex
                 dlgError.ShowDialog()
             Finally
-                tnThisTransaction.Dispose()
+                If Not IsNothing(tnThisTransaction) Then tnThisTransaction.Dispose()
                 Me.Cursor = Cursors.Default
             End Try
 

@@ -203,17 +203,17 @@ Public Class frmReturnInventory
 				trnReturn.Commit()
 				GetDetail()
             Catch SQLError As SqlException
-                trnReturn.Rollback()
+                If Not IsNothing(trnReturn) AndAlso Not IsNothing(trnReturn.Connection) Then trnReturn.Rollback()
                 Dim frmError As New frmDisplayError
                 frmError.SQLError = SQLError
                 frmError.ShowDialog()
             Catch SystemError As Exception
-                trnReturn.Rollback()
+                If Not IsNothing(trnReturn) AndAlso Not IsNothing(trnReturn.Connection) Then trnReturn.Rollback()
                 Dim frmError As New frmDisplayError
                 frmError.SystemError = SystemError
                 frmError.ShowDialog()
             Finally
-                trnReturn.Dispose()
+                If Not IsNothing(trnReturn) Then trnReturn.Dispose()
             End Try
 
         Else
@@ -550,17 +550,17 @@ Public Class frmReturnInventory
 				FocusGrid(dgParts)
 			End If
 		Catch SQLError As SqlException
-			trnReturn.Rollback()
+			If Not IsNothing(trnReturn) AndAlso Not IsNothing(trnReturn.Connection) Then trnReturn.Rollback()
 			Dim frmError As New frmDisplayError
 			frmError.SQLError = SQLError
 			frmError.ShowDialog()
 		Catch SystemError As Exception
-			trnReturn.Rollback()
+			If Not IsNothing(trnReturn) AndAlso Not IsNothing(trnReturn.Connection) Then trnReturn.Rollback()
 			Dim frmError As New frmDisplayError
 			frmError.SystemError = SystemError
 			frmError.ShowDialog()
 		Finally
-			trnReturn.Dispose()
+			If Not IsNothing(trnReturn) Then trnReturn.Dispose()
 		End Try
 	End Sub
 
@@ -760,17 +760,17 @@ Public Class frmReturnInventory
 			FormMode = eFormMode.BrowseMode
 
 		Catch SQLError As SqlException
-			trnReturn.Rollback()
+			If Not IsNothing(trnReturn) AndAlso Not IsNothing(trnReturn.Connection) Then trnReturn.Rollback()
 			Dim frmError As New frmDisplayError
 			frmError.SQLError = SQLError
 			frmError.ShowDialog()
 		Catch SystemError As Exception
-			trnReturn.Rollback()
+			If Not IsNothing(trnReturn) AndAlso Not IsNothing(trnReturn.Connection) Then trnReturn.Rollback()
 			Dim frmError As New frmDisplayError
 			frmError.SystemError = SystemError
 			frmError.ShowDialog()
 		Finally
-			trnReturn.Dispose()
+			If Not IsNothing(trnReturn) Then trnReturn.Dispose()
 		End Try
 
 		'End of the POST process.

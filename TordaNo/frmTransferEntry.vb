@@ -186,21 +186,21 @@ Public Class frmTransferEntry
 
 			Catch ex As SqlException
 
-				tnsDelete.Rollback()
+				If Not IsNothing(tnsDelete) AndAlso Not IsNothing(tnsDelete.Connection) Then tnsDelete.Rollback()
 				Dim ErrorDialog As New frmDisplayError
 				ErrorDialog.SQLError = ex
 				ErrorDialog.ShowDialog()
 
 			Catch ex As Exception
 
-				tnsDelete.Rollback()
+				If Not IsNothing(tnsDelete) AndAlso Not IsNothing(tnsDelete.Connection) Then tnsDelete.Rollback()
 				Dim ErrorDialog As New frmDisplayError
 				ErrorDialog.SystemError = ex
 				ErrorDialog.ShowDialog()
 
 			Finally
 
-				tnsDelete.Dispose()
+				If Not IsNothing(tnsDelete) Then tnsDelete.Dispose()
 
 			End Try
 
@@ -588,21 +588,21 @@ Public Class frmTransferEntry
 
 		Catch SQLException As SqlException
 
-			tnsSave.Rollback()
+			If Not IsNothing(tnsSave) AndAlso Not IsNothing(tnsSave.Connection) Then tnsSave.Rollback()
 			Dim ErrorDialog As New frmDisplayError
 			ErrorDialog.SQLError = SQLException
 			ErrorDialog.ShowDialog()
 
 		Catch SystemException As Exception
 
-			tnsSave.Rollback()
+			If Not IsNothing(tnsSave) AndAlso Not IsNothing(tnsSave.Connection) Then tnsSave.Rollback()
 			Dim ErrorDialog As New frmDisplayError
 			ErrorDialog.SystemError = SystemException
 			ErrorDialog.ShowDialog()
 
 		Finally
 
-			tnsSave.Dispose()
+			If Not IsNothing(tnsSave) Then tnsSave.Dispose()
 
 		End Try
 
@@ -813,21 +813,21 @@ Public Class frmTransferEntry
 
 		Catch SQLException
 
-			tnsPostTransfer.Rollback()
+			If Not IsNothing(tnsPostTransfer) AndAlso Not IsNothing(tnsPostTransfer.Connection) Then tnsPostTransfer.Rollback()
 			ErrorDialog = New frmDisplayError
 			ErrorDialog.SQLError = SQLException
 			ErrorDialog.ShowDialog()
 
 		Catch SystemException
 
-			tnsPostTransfer.Rollback()
+			If Not IsNothing(tnsPostTransfer) AndAlso Not IsNothing(tnsPostTransfer.Connection) Then tnsPostTransfer.Rollback()
 			ErrorDialog = New frmDisplayError
 			ErrorDialog.SystemError = SystemException
 			ErrorDialog.ShowDialog()
 
 		Finally
 
-			tnsPostTransfer.Dispose()
+			If Not IsNothing(tnsPostTransfer) Then tnsPostTransfer.Dispose()
 
 		End Try
 
