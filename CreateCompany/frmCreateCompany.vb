@@ -70,7 +70,7 @@ Public Class frmCreateCompany
                             & txtServerName.Text _
                             & "; Connection Timeout =30;"
             Else
-                cnLocal.ConnectionString = "user id=sa;password=DB_PASSWORD_PLACEHOLDER;initial catalog=" & _
+                cnLocal.ConnectionString = "user id=sa;password=" & System.Configuration.ConfigurationManager.AppSettings("SaPassword") & ";initial catalog=" & _
                             "DrabeDexVB" & _
                             ";integrated security=False;persist security info=False;Data Source=" _
                             & txtServerName.Text & ";"

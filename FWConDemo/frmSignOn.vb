@@ -285,7 +285,7 @@ Public Class frmSignOn
             Password = txtPassword.Text.Trim
             UserName = txtUserName.Text.Trim
 
-            cnLocal = New SqlConnection("user id=sa;password=YOUR_SA_PASSWORD;initial catalog=Master;" & _
+            cnLocal = New SqlConnection("user id=sa;password=" & System.Configuration.ConfigurationManager.AppSettings("SaPassword") & ";initial catalog=Master;" & _
                                         "integrated security=False;persist security info=True;" & _
                                         "Data Source=LocalHost;packet size=4096")
 
@@ -305,7 +305,7 @@ Public Class frmSignOn
                 cmd.ExecuteNonQuery()
             End If
 
-            cnLocal = New SqlConnection("user id=sa;password=YOUR_SA_PASSWORD;initial catalog=" & conDBName & ";" & _
+            cnLocal = New SqlConnection("user id=sa;password=" & System.Configuration.ConfigurationManager.AppSettings("SaPassword") & ";initial catalog=" & conDBName & ";" & _
                                         "integrated security=False;persist security info=False;" & _
                                         "Data Source=LocalHost;packet size=4096")
 

@@ -494,7 +494,7 @@ Public Class frmSignOn
             'open the connection
             If cnLocal IsNot Nothing Then cnLocal.Dispose()
             cnLocal = New SqlClient.SqlConnection
-            strConnectionString = "packet size=4096;user id=sa;password=<sa-password>;data source=""ReplaceName"";" & _
+            strConnectionString = "packet size=4096;user id=sa;password=" & System.Configuration.ConfigurationManager.AppSettings("SaPassword") & ";data source=""ReplaceName"";" & _
                                     "Connect Timeout=10;persist security info=False;"
             strConnectionString = strConnectionString.Replace("ReplaceName", strComputerName)
 
@@ -518,7 +518,7 @@ Public Class frmSignOn
             'Reopen Connnection, so Server will be instanced properly
             If cnLocal IsNot Nothing Then cnLocal.Dispose()
             cnLocal = New SqlClient.SqlConnection
-            strConnectionString = "packet size=4096;user id=sa;password=<sa-password>;initial catalog=DrabeDexVB;data source=""ReplaceName"";" & _
+            strConnectionString = "packet size=4096;user id=sa;password=" & System.Configuration.ConfigurationManager.AppSettings("SaPassword") & ";initial catalog=DrabeDexVB;data source=""ReplaceName"";" & _
                                     "Connect Timeout=30;persist security info=True;"
 
             strConnectionString = strConnectionString.Replace("ReplaceName", strComputerName)
@@ -574,7 +574,7 @@ Public Class frmSignOn
             'open the connection
             If cnLocal IsNot Nothing Then cnLocal.Dispose()
             cnLocal = New SqlClient.SqlConnection
-            strConnectionString = "user id=sa;password=<sa-password>;initial catalog=Master;" & _
+            strConnectionString = "user id=sa;password=" & System.Configuration.ConfigurationManager.AppSettings("SaPassword") & ";initial catalog=Master;" & _
                                     "integrated security=False;persist security info=True;" & _
                                     "packet size=4096"
 
@@ -598,7 +598,7 @@ Public Class frmSignOn
             'Reopen Connnection, so Server will be instanced properly
             If cnLocal IsNot Nothing Then cnLocal.Dispose()
             cnLocal = New SqlClient.SqlConnection
-            strConnectionString = "user id=sa;password=<sa-password>;initial catalog=DrabeDexVB;" & _
+            strConnectionString = "user id=sa;password=" & System.Configuration.ConfigurationManager.AppSettings("SaPassword") & ";initial catalog=DrabeDexVB;" & _
                                     "integrated security=False;persist security info=True;" & _
                                     "packet size=4096"
 
