@@ -262,7 +262,7 @@ Public Class clsUnitPMScheduleRpts
 		SQLBuffy += "Update #WorkingData " _
 				   & "Set MasterCode = VendorCodeTable.VendorCode " _
 				   & "From TrackerMasterTable " _
-				   & "Inner Join VendorCodeTable ON TrackerMasterTable.JobID = VendorCodeTable.VendorID " _
+				   & "Inner Join VendorCodeTable ON TrackerMasterTable.VendorID = VendorCodeTable.VendorID " _
 				   & "Where TrackerMasterTable.UnitID = #WorkingData.UnitID " _
 			   & "AND (TrackerMasterTable.LocationType = 'OUTSIDE MAINTENANCE');"
 

@@ -422,7 +422,7 @@ Public Class clsUnitPMScheduleRpts
         strSQL = strSQL & "Set MasterCode = VendorCodeTable.VendorCode "
         strSQL = strSQL & "From TrackerMasterTable "
         strSQL = strSQL & "Inner Join VendorCodeTable ON "
-        strSQL = strSQL & "TrackerMasterTable.JobID = VendorCodeTable.VendorID "
+        strSQL = strSQL & "TrackerMasterTable.VendorID = VendorCodeTable.VendorID "
         strSQL = strSQL & "Where TrackerMasterTable.UnitID = #WorkingData.UnitID "
         strSQL = strSQL & "AND (TrackerMasterTable.LocationType = 'OUTSIDE MAINTENANCE');"
 

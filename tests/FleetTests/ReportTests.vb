@@ -166,4 +166,19 @@ Public Class ReportTests
 
         Assert.Equal(New String() {"CVW-A", "CVW-B"}, Codes(strShown, "CVW-"))
     End Sub
+
+    <Fact>
+    Public Sub ATrackerPMListGroupsAUnitAtOutsideMaintenanceUnderItsVendor()
+        Dim cmd As New SqlCommand("INSERT INTO VendorCodeTable (VendorCode) VALUES ('TPV-SHOP'); " &
+                                  "INSERT INTO UnitMasterTable (SystemID, UnitCode, LocationID, EmployeeID, CustomerID) VALUES (1, 'TPU-1', 1, 1, 1); " &
+                                  "INSERT INTO TrackerMasterTable (SystemID, UnitID, LocationType, VendorID) SELECT 1, UnitID, 'OUTSIDE MAINTENANCE', (SELECT VendorID FROM VendorCodeTable WHERE VendorCode = 'TPV-SHOP') FROM UnitMasterTable WHERE UnitCode = 'TPU-1'; " &
+                                  "INSERT INTO UnitPMScheduleTable (SystemID, UnitID, ServiceDays, LastDate) SELECT 1, UnitID, 30, @LastDate FROM UnitMasterTable WHERE UnitCode = 'TPU-1'", cn)
+        cmd.Parameters.AddWithValue("@LastDate", Today.AddDays(-60))
+        cmd.ExecuteNonQuery()
+        Dim clsRpt As New FWReportClass.clsUnitPMScheduleRpts With {.SystemID = 1, .SQLConnection = cn, .TypeReport = "TRACKER PM SCHEDULE LIST", .Filter = "ALL PM'S"}
+        Dim clsConsolidated As New AlneTia.clsUnitPMScheduleRpts With {.SQLConnection = cn, .FirstCompany = "DEFAULT", .LastCompany = "DEFAULT", .TypeReport = "TRACKER PM SCHEDULE LIST", .Filter = "ALL PM'S"}
+
+        Assert.Equal(New String() {"TPV-SHOP"}, Codes(Printed(Sub() clsRpt.GenerateReport("cmdPrint")), "TPV-"))
+        Assert.Equal(New String() {"TPV-SHOP"}, Codes(Printed(Sub() clsConsolidated.GenerateReport("cmdPrint")), "TPV-"))
+    End Sub
 End Class
