@@ -94,8 +94,8 @@ Public Class FWPhone
     End Property
 
     ''' <summary>
-    ''' Strips "(", ")", "-" and "." and then rebuilds the number. Text whose length is neither 6
-    ''' nor 10 is left unchanged.
+    ''' Strips "(", ")", "-" and "." and then rebuilds the number. Text that keeps neither 6 nor 10
+    ''' characters once stripped is left unchanged.
     ''' </summary>
     Private Sub FormatNow()
         Try
@@ -106,12 +106,12 @@ Public Class FWPhone
                 strPhoneNumber = Replace(strPhoneNumber, ")", "")
                 strPhoneNumber = Replace(strPhoneNumber, "-", "")
                 strPhoneNumber = Replace(strPhoneNumber, ".", "")
-                Select Case Len(Text)
+                Select Case Len(strPhoneNumber)
                     Case 6
                         Text = Strings.Left(strPhoneNumber, 3) & "-" & Mid(strPhoneNumber, 4)
                     Case 10
                         ' Ten characters become area code, exchange and line, e.g. "5551234567"
-                        ' gives "(555) 123-4567".
+                        ' or "555-123-4567" gives "(555) 123-4567".
                         Text = "(" & Strings.Left(strPhoneNumber, 3) & ") "
                         Text = Text & Mid(strPhoneNumber, 4, 3) & "-"
                         Text = Text & Strings.Right(strPhoneNumber, 4)

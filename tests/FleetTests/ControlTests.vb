@@ -65,6 +65,24 @@ Public Class ControlTests
             End Using
         Next
     End Sub
+
+    ''' <summary>A phone number typed with dashes (as on the employee screen) is shown as "(555)
+    ''' 123-4567" once the user leaves the box.</summary>
+    <Fact>
+    Public Sub APhoneTypedWithDashesIsShownFormattedWhenItIsLeft()
+        Using frm As New Form
+            Dim txtPhone As New FWControls.FWPhone
+            Dim txtNext As New TextBox With {.Top = 30}
+            frm.Controls.Add(txtPhone)
+            frm.Controls.Add(txtNext)
+            frm.Show()
+            txtPhone.Focus()
+            txtPhone.Text = "555-123-4567"
+            txtNext.Focus()
+            Application.DoEvents()
+            Assert.Equal("(555) 123-4567", txtPhone.Text)
+        End Using
+    End Sub
 End Class
 
 ''' <summary>The browse windows of the lookups of both families, opened from the lookup's button.</summary>
