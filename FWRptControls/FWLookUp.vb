@@ -497,7 +497,8 @@ Public Class FWLookUp
         End Set
     End Property
     ''' <summary>
-    ''' Same rule as Filter: it reaches clsTable only when clsTable exists.
+    ''' Same rule as Filter: it reaches clsTable only when clsTable exists. The sort order given to
+    ''' InitializeLookup is handed on by CreateClassTable.
     ''' </summary>
     Public Property SortOrder() As String
         Get
@@ -579,6 +580,9 @@ Public Class FWLookUp
             clsTable.TableName = TableName
             clsTable.SQLConnection = SQLConnection
             clsTable.InitializeClass()
+            If SortOrder <> Space(0) Then
+                clsTable.SortOrder = SortOrder
+            End If
         Catch ex As SqlException
             Dim ErrorForm As New FWRptShared.frmDisplayError
             ErrorForm.SQLError = ex
@@ -646,8 +650,8 @@ Public Class FWLookUp
         Try
             cnLocal = cnSQL
             TableName = strTableName
-            ' This assigns the field, not the SortOrder property, so the value is not pushed to
-            ' clsTable here.
+            ' This assigns the field, not the SortOrder property. CreateClassTable hands the value
+            ' on to the new table class.
             Me.strSortOrder = strSortOrder
             CreateClassTable()
             ' The parent form is stored after the table class is created, and ShowMasterTable

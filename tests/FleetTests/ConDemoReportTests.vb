@@ -165,6 +165,23 @@ Public Class ConDemoReportTests
         AssertListsCompaniesInRange(PrintReport(strMenuItem), "CC-")
     End Sub
 
+    ''' <summary>The tire lookups of the tire report browse tires by tire code: the browse list of
+    ''' the first tire starts at that tire, not at a unit.</summary>
+    <Fact>
+    Public Sub TheFirstTireLookupOfTheTireReportBrowsesFromItsTire()
+        Add("TireInventoryTable", "SystemID", intCompanies(0), "TireCode", "BT-1", "UnitID", Unit(intCompanies(0), "BT-2"))
+        Add("TireInventoryTable", "SystemID", intCompanies(0), "TireCode", "BT-2", "UnitID", Unit(intCompanies(0), "BT-1"))
+
+        PrintReport("Tire &Inventory Reports", Sub(ctl)
+                                                   Assert.Equal("BT-1", ctl("lookFirstCode").Text)
+                                                   Using watch As New ModalWatch
+                                                       CType(FormSteps.FindControl(ctl("lookFirstCode"), "btnLookup"), Button).PerformClick()
+                                                       Assert.True(watch.Closed.Count = 1, watch.Shown)
+                                                   End Using
+                                                   Assert.Equal("BT-1", ctl("lookFirstCode").Text)
+                                               End Sub)
+    End Sub
+
     ' ---- Unit reports ----
 
     <Theory>
