@@ -939,8 +939,9 @@ Public Class clsFluidTicketEntryTable
     Public Overrides ReadOnly Property LookupCode() As String
         Get
 
-            If Not IsNothing(drCurrentRow) Then
-                ' Returns the current TicketID as text, or "0" when there is no current row.
+            If Not IsNothing(drCurrentRow) AndAlso Not IsDBNull(drCurrentRow(0)) Then
+                ' Returns the current TicketID as text, or "0" when there is no current row or it
+                ' is not saved yet.
                 LookupCode = drCurrentRow.Item("TicketID")
             Else
                 LookupCode = "0"

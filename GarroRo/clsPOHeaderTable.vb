@@ -651,6 +651,7 @@ Public Class clsPOHeaderTable
                     ' The vendor-code sort also lands here and returns the ID as text.
                     Case Else
                         ' sortPOHeaderID
+                        If IsDBNull(drCurrentRow(0)) Then Return Space(0)
                         Return CType(drCurrentRow("POHeaderID"), String)
                 End Select
             Else

@@ -1206,12 +1206,13 @@ Public Class clsROHeaderTable
 
     ''' <summary>
     ''' Returns the key for the current sort: the ID as text for RO NUMBER, the alternate number for
-    ''' ALT. RO NUMBER, and an empty string for any other sort or when there is no row.
+    ''' ALT. RO NUMBER, and an empty string for any other sort, when there is no row, or for RO
+    ''' NUMBER when the row is not saved yet.
     ''' </summary>
     Public Overrides ReadOnly Property LookupCode() As String
         Get
             If Me.SortOrder = sortRONumber Then
-                If Not IsNothing(drCurrentRow) Then
+                If Not IsNothing(drCurrentRow) AndAlso Not IsDBNull(drCurrentRow.Item(0)) Then
                     Return CStr(drCurrentRow.Item("ROHeaderID"))
                 Else
                     Return Space(0)

@@ -679,6 +679,7 @@ False, CType(0, Byte), CType(0, Byte), "PONumber", DataRowVersion.Original, Noth
                         End If
                     ' The vendor code sort also falls here and returns the transaction number.
                     Case Else
+                        If IsDBNull(drCurrentRow(0)) Then Return Space(0)
                         Return CStr(drCurrentRow("ReceiveInventoryHeaderID"))
                 End Select
             Else

@@ -748,6 +748,7 @@ Public Class clsReceivePOHeaderTable
                         End If
                     Case Else
                         ' For the receipt-number sort, the ID is returned as text.
+                        If IsDBNull(drCurrentRow.Item(0)) Then Return Space(0)
                         Return CType(drCurrentRow.Item("ReceivePOHeaderID"), String)
                 End Select
 

@@ -600,7 +600,7 @@ Public Class clsReturnHeaderTable
 
     Public Overrides ReadOnly Property LookupCode() As String
         Get
-            If Not IsNothing(drCurrentRow) Then
+            If Not IsNothing(drCurrentRow) AndAlso Not IsDBNull(Me.drCurrentRow.Item(0)) Then
                 Return Me.drCurrentRow.Item("ReturnHeaderID")
             Else
                 Return Space(0)

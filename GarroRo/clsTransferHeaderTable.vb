@@ -544,7 +544,7 @@ Public Class clsTransferHeaderTable
         Get
             ' Return the lookup code, which is the transfer header ID
             ' of the current row
-            If Not IsNothing(drCurrentRow) Then
+            If Not IsNothing(drCurrentRow) AndAlso Not IsDBNull(drCurrentRow.Item(0)) Then
                 ' The numeric ID is returned converted to text.
                 Return drCurrentRow("TransferHeaderID")
             Else

@@ -457,8 +457,9 @@ Public Class clsFluidTicketEntryTable
         Get
             'PURPOSE: Get Primary Table key field data if exists.
             'Most key fields are of type integer in which case you must convert to a string.
-            If Not IsNothing(drCurrentRow) Then Return drCurrentRow.Item("TicketID")
-            ' With no current row the code returns "0", matching the 0 used by LookupID.
+            If Not IsNothing(drCurrentRow) AndAlso Not IsDBNull(drCurrentRow.Item(0)) Then Return drCurrentRow.Item("TicketID")
+            ' With no current row, or one not saved yet, the code returns "0", matching the 0 used
+            ' by LookupID.
             Return "0"
 
         End Get

@@ -460,6 +460,7 @@ Public Class clsPOHeaderTable
                         End If
                     Case Else
                         ' In non-PO sorts the numeric ID is returned as text.
+                        If IsDBNull(drCurrentRow(0)) Then Return Space(0)
                         Return drCurrentRow("POHeaderID")
                 End Select
 

@@ -958,7 +958,7 @@ Public Class clsROHeaderTable
         Get
             Select Case SortOrder
                 Case sortRONumber
-                    If Not IsNothing(drCurrentRow) Then
+                    If Not IsNothing(drCurrentRow) AndAlso Not IsDBNull(drCurrentRow(0)) Then
                         Return drCurrentRow("ROHeaderID")
                     Else
                         Return Space(0)

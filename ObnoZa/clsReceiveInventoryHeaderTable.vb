@@ -333,6 +333,7 @@ Public Class clsReceiveInventoryHeaderTable
                             Return Space(0)
                         End If
                     Case Else
+                        If IsDBNull(drCurrentRow.Item(0)) Then Return Space(0)
                         Return drCurrentRow.Item("ReceiveInventoryHeaderID")
                 End Select
             Else

@@ -383,7 +383,7 @@ Public Class clsReturnHeaderTable
 
     Public Overrides ReadOnly Property LookupCode() As String
         Get
-            If Not IsNothing(drCurrentRow) Then
+            If Not IsNothing(drCurrentRow) AndAlso Not IsDBNull(drCurrentRow.Item(0)) Then
                 LookupCode = drCurrentRow.Item("ReturnHeaderID")
             Else
                 LookupCode = Space(0)

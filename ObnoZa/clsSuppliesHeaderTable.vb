@@ -297,7 +297,7 @@ Public Class clsSuppliesHeaderTable
         Get
 
 
-            If Not IsNothing(drCurrentRow) Then
+            If Not IsNothing(drCurrentRow) AndAlso Not IsDBNull(drCurrentRow.Item(0)) Then
                 Return CStr(Me.drCurrentRow.Item("SuppliesHeaderID"))
             Else
                 Return Space(0)

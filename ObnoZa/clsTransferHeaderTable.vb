@@ -338,7 +338,7 @@ Public Class clsTransferHeaderTable
     ''' </summary>
     Public Overrides ReadOnly Property LookupCode() As String
         Get
-            If Not IsNothing(drCurrentRow) Then
+            If Not IsNothing(drCurrentRow) AndAlso Not IsDBNull(drCurrentRow.Item(0)) Then
                 Return drCurrentRow.Item("TransferHeaderID")
             Else
                 Return Space(0)
